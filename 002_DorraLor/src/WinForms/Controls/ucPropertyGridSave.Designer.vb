@@ -1,0 +1,5 @@
+Namespace WinForms.Controls
+Partial Class ucPropertyGridSave
+End Class
+
+End Namespace

@@ -1,0 +1,16 @@
+Imports System
+
+Namespace Attributes
+
+    <AttributeUsage(AttributeTargets.Property, AllowMultiple:=False)>
+    Public Class OptiInfoAttribute
+        Inherits Attribute
+
+        ''' <summary>
+        ''' Stays Keine unless the usage site sets this field explicitly.
+        ''' </summary>
+        Public TypDimensionOnly As IOptiObjects.TypDimensionEnum = IOptiObjects.TypDimensionEnum.Keine
+
+    End Class
+
+End Namespace

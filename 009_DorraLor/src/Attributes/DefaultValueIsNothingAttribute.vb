@@ -1,0 +1,8 @@
+Namespace Attributes
+''' <summary>
+''' Marker with no data, allowed on properties only.
+''' </summary>
+<AttributeUsage(AttributeTargets.Property)> Public Class DefaultValueIsNothingAttribute
+    Inherits Attribute
+End Class
+End Namespace

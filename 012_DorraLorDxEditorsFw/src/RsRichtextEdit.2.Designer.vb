@@ -1,0 +1,350 @@
+Partial Public Class RsRichtextEdit
+    Inherits System.Windows.Forms.UserControl
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart2()
+        Me.ChangeFontColorItem1.Id = 27
+        Me.ChangeFontColorItem1.Name = "ChangeFontColorItem1"
+        Me.ChangeFontHighlightColorItem1.Id = 28
+        Me.ChangeFontHighlightColorItem1.Name = "ChangeFontHighlightColorItem1"
+        Me.ChangeTextCaseItem1.Id = 33
+        Me.ChangeTextCaseItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.MakeTextUpperCaseItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.MakeTextLowerCaseItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.CapitalizeEachWordCaseItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTextCaseItem1)})
+        Me.ChangeTextCaseItem1.Name = "ChangeTextCaseItem1"
+        Me.MakeTextUpperCaseItem1.Id = 29
+        Me.MakeTextUpperCaseItem1.Name = "MakeTextUpperCaseItem1"
+        Me.MakeTextLowerCaseItem1.Id = 30
+        Me.MakeTextLowerCaseItem1.Name = "MakeTextLowerCaseItem1"
+        Me.CapitalizeEachWordCaseItem1.Id = 31
+        Me.CapitalizeEachWordCaseItem1.Name = "CapitalizeEachWordCaseItem1"
+        Me.ToggleTextCaseItem1.Id = 32
+        Me.ToggleTextCaseItem1.Name = "ToggleTextCaseItem1"
+        Me.ClearFormattingItem1.Id = 34
+        Me.ClearFormattingItem1.Name = "ClearFormattingItem1"
+        Me.ShowFontFormItem1.Id = 35
+        Me.ShowFontFormItem1.Name = "ShowFontFormItem1"
+        CType(Me.ParagraphBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.ParagraphBar1.DockCol = 0
+        Me.ParagraphBar1.DockRow = 1
+        Me.ParagraphBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.ParagraphBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleBulletedListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "U", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleNumberingListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "N", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleMultiLevelListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "M", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.DecreaseIndentItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AO", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.IncreaseIndentItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AI", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.RtlToggleBulletedListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "U", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.RtlToggleNumberingListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "N", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.RtlToggleMultiLevelListItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "M", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.RtlDecreaseIndentItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AO", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.RtlIncreaseIndentItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AI", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphLeftToRightItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphRightToLeftItem1), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleParagraphAlignmentLeftItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AL", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleParagraphAlignmentCenterItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AC", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleParagraphAlignmentRightItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AR", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleParagraphAlignmentJustifyItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "AJ", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentArabicJustifyGroupItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentDistributeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentThaiDistributeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleShowWhitespaceItem1), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeParagraphLineSpacingItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "K", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeParagraphBackColorItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "H", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowParagraphFormItem1)})
+        Me.ToggleBulletedListItem1.Id = 36
+        Me.ToggleBulletedListItem1.Name = "ToggleBulletedListItem1"
+        Me.ToggleNumberingListItem1.Id = 37
+        Me.ToggleNumberingListItem1.Name = "ToggleNumberingListItem1"
+        Me.ToggleMultiLevelListItem1.Id = 38
+        Me.ToggleMultiLevelListItem1.Name = "ToggleMultiLevelListItem1"
+        Me.DecreaseIndentItem1.Id = 39
+        Me.DecreaseIndentItem1.Name = "DecreaseIndentItem1"
+        Me.IncreaseIndentItem1.Id = 40
+        Me.IncreaseIndentItem1.Name = "IncreaseIndentItem1"
+        Me.RtlToggleBulletedListItem1.Id = 41
+        Me.RtlToggleBulletedListItem1.Name = "RtlToggleBulletedListItem1"
+        Me.RtlToggleNumberingListItem1.Id = 42
+        Me.RtlToggleNumberingListItem1.Name = "RtlToggleNumberingListItem1"
+        Me.RtlToggleMultiLevelListItem1.Id = 43
+        Me.RtlToggleMultiLevelListItem1.Name = "RtlToggleMultiLevelListItem1"
+        Me.RtlDecreaseIndentItem1.Id = 44
+        Me.RtlDecreaseIndentItem1.Name = "RtlDecreaseIndentItem1"
+        Me.RtlIncreaseIndentItem1.Id = 45
+        Me.RtlIncreaseIndentItem1.Name = "RtlIncreaseIndentItem1"
+        Me.ToggleParagraphLeftToRightItem1.Id = 46
+        Me.ToggleParagraphLeftToRightItem1.Name = "ToggleParagraphLeftToRightItem1"
+        Me.ToggleParagraphRightToLeftItem1.Id = 47
+        Me.ToggleParagraphRightToLeftItem1.Name = "ToggleParagraphRightToLeftItem1"
+        Me.ToggleParagraphAlignmentLeftItem1.Id = 48
+        Me.ToggleParagraphAlignmentLeftItem1.Name = "ToggleParagraphAlignmentLeftItem1"
+        Me.ToggleParagraphAlignmentCenterItem1.Id = 49
+        Me.ToggleParagraphAlignmentCenterItem1.Name = "ToggleParagraphAlignmentCenterItem1"
+        Me.ToggleParagraphAlignmentRightItem1.Id = 50
+        Me.ToggleParagraphAlignmentRightItem1.Name = "ToggleParagraphAlignmentRightItem1"
+        Me.ToggleParagraphAlignmentJustifyItem1.Id = 51
+        Me.ToggleParagraphAlignmentJustifyItem1.Name = "ToggleParagraphAlignmentJustifyItem1"
+        Me.ToggleParagraphAlignmentArabicJustifyGroupItem1.Id = 56
+        Me.ToggleParagraphAlignmentArabicJustifyGroupItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleParagraphAlignmentArabicJustifyItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentJustifyLowItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentJustifyMediumItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphAlignmentJustifyHighItem1)})
+        Me.ToggleParagraphAlignmentArabicJustifyGroupItem1.Name = "ToggleParagraphAlignmentArabicJustifyGroupItem1"
+        Me.ToggleParagraphAlignmentArabicJustifyItem1.Id = 52
+        Me.ToggleParagraphAlignmentArabicJustifyItem1.Name = "ToggleParagraphAlignmentArabicJustifyItem1"
+        Me.ToggleParagraphAlignmentJustifyLowItem1.Id = 53
+        Me.ToggleParagraphAlignmentJustifyLowItem1.Name = "ToggleParagraphAlignmentJustifyLowItem1"
+        Me.ToggleParagraphAlignmentJustifyMediumItem1.Id = 54
+        Me.ToggleParagraphAlignmentJustifyMediumItem1.Name = "ToggleParagraphAlignmentJustifyMediumItem1"
+        Me.ToggleParagraphAlignmentJustifyHighItem1.Id = 55
+        Me.ToggleParagraphAlignmentJustifyHighItem1.Name = "ToggleParagraphAlignmentJustifyHighItem1"
+        Me.ToggleParagraphAlignmentDistributeItem1.Id = 57
+        Me.ToggleParagraphAlignmentDistributeItem1.Name = "ToggleParagraphAlignmentDistributeItem1"
+        Me.ToggleParagraphAlignmentThaiDistributeItem1.Id = 58
+        Me.ToggleParagraphAlignmentThaiDistributeItem1.Name = "ToggleParagraphAlignmentThaiDistributeItem1"
+        Me.ToggleShowWhitespaceItem1.Id = 59
+        Me.ToggleShowWhitespaceItem1.Name = "ToggleShowWhitespaceItem1"
+        Me.ChangeParagraphLineSpacingItem1.Id = 68
+        Me.ChangeParagraphLineSpacingItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetSingleParagraphSpacingItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSesquialteralParagraphSpacingItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetDoubleParagraphSpacingItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowLineSpacingFormItem1), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.AddSpacingBeforeParagraphItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.RemoveSpacingBeforeParagraphItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.AddSpacingAfterParagraphItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.RemoveSpacingAfterParagraphItem1)})
+        Me.ChangeParagraphLineSpacingItem1.Name = "ChangeParagraphLineSpacingItem1"
+        Me.SetSingleParagraphSpacingItem1.Id = 60
+        Me.SetSingleParagraphSpacingItem1.Name = "SetSingleParagraphSpacingItem1"
+        Me.SetSesquialteralParagraphSpacingItem1.Id = 61
+        Me.SetSesquialteralParagraphSpacingItem1.Name = "SetSesquialteralParagraphSpacingItem1"
+        Me.SetDoubleParagraphSpacingItem1.Id = 62
+        Me.SetDoubleParagraphSpacingItem1.Name = "SetDoubleParagraphSpacingItem1"
+        Me.ShowLineSpacingFormItem1.Id = 63
+        Me.ShowLineSpacingFormItem1.Name = "ShowLineSpacingFormItem1"
+        Me.AddSpacingBeforeParagraphItem1.Id = 64
+        Me.AddSpacingBeforeParagraphItem1.Name = "AddSpacingBeforeParagraphItem1"
+        Me.RemoveSpacingBeforeParagraphItem1.Id = 65
+        Me.RemoveSpacingBeforeParagraphItem1.Name = "RemoveSpacingBeforeParagraphItem1"
+        Me.AddSpacingAfterParagraphItem1.Id = 66
+        Me.AddSpacingAfterParagraphItem1.Name = "AddSpacingAfterParagraphItem1"
+        Me.RemoveSpacingAfterParagraphItem1.Id = 67
+        Me.RemoveSpacingAfterParagraphItem1.Name = "RemoveSpacingAfterParagraphItem1"
+        Me.ChangeParagraphBackColorItem1.Id = 69
+        Me.ChangeParagraphBackColorItem1.Name = "ChangeParagraphBackColorItem1"
+        Me.ShowParagraphFormItem1.Id = 70
+        Me.ShowParagraphFormItem1.Name = "ShowParagraphFormItem1"
+        Me.ChangeStyleItem1.Edit = Me.RepositoryItemRichEditStyleEdit1
+        Me.ChangeStyleItem1.Id = 71
+        Me.ChangeStyleItem1.Name = "ChangeStyleItem1"
+        Me.RepositoryItemRichEditStyleEdit1.AutoHeight = False
+        Me.RepositoryItemRichEditStyleEdit1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemRichEditStyleEdit1.Control = Me.RichEditControl1
+        Me.RepositoryItemRichEditStyleEdit1.Name = "RepositoryItemRichEditStyleEdit1"
+        Me.ShowEditStyleFormItem1.Id = 72
+        Me.ShowEditStyleFormItem1.Name = "ShowEditStyleFormItem1"
+        CType(Me.PageSetupBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.PageSetupBar1.DockCol = 0
+        Me.PageSetupBar1.DockRow = 4
+        Me.PageSetupBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.PageSetupBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeSectionPageMarginsItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "M", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeSectionPageOrientationItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "O", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeSectionPaperKindItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "SZ", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeSectionColumnsItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "J", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.InsertBreakItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "B", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeSectionLineNumberingItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "LN", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ChangeHyphenationOptionsItem1)})
+        Me.ChangeSectionPageMarginsItem1.Id = 92
+        Me.ChangeSectionPageMarginsItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetNormalSectionPageMarginsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetNarrowSectionPageMarginsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetModerateSectionPageMarginsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetWideSectionPageMarginsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowPageMarginsSetupFormItem1)})
+        Me.ChangeSectionPageMarginsItem1.Name = "ChangeSectionPageMarginsItem1"
+        Me.SetNormalSectionPageMarginsItem1.Id = 87
+        Me.SetNormalSectionPageMarginsItem1.Name = "SetNormalSectionPageMarginsItem1"
+        Me.SetNarrowSectionPageMarginsItem1.Id = 88
+        Me.SetNarrowSectionPageMarginsItem1.Name = "SetNarrowSectionPageMarginsItem1"
+        Me.SetModerateSectionPageMarginsItem1.Id = 89
+        Me.SetModerateSectionPageMarginsItem1.Name = "SetModerateSectionPageMarginsItem1"
+        Me.SetWideSectionPageMarginsItem1.Id = 90
+        Me.SetWideSectionPageMarginsItem1.Name = "SetWideSectionPageMarginsItem1"
+        Me.ShowPageMarginsSetupFormItem1.Id = 91
+        Me.ShowPageMarginsSetupFormItem1.Name = "ShowPageMarginsSetupFormItem1"
+        Me.ChangeSectionPageOrientationItem1.Id = 95
+        Me.ChangeSectionPageOrientationItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetPortraitPageOrientationItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetLandscapePageOrientationItem1)})
+        Me.ChangeSectionPageOrientationItem1.Name = "ChangeSectionPageOrientationItem1"
+        Me.SetPortraitPageOrientationItem1.Id = 93
+        Me.SetPortraitPageOrientationItem1.Name = "SetPortraitPageOrientationItem1"
+        Me.SetLandscapePageOrientationItem1.Id = 94
+        Me.SetLandscapePageOrientationItem1.Name = "SetLandscapePageOrientationItem1"
+        Me.ChangeSectionPaperKindItem1.Id = 96
+        Me.ChangeSectionPaperKindItem1.Name = "ChangeSectionPaperKindItem1"
+        Me.ChangeSectionColumnsItem1.Id = 101
+        Me.ChangeSectionColumnsItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionOneColumnItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionTwoColumnsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionThreeColumnsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowColumnsSetupFormItem1)})
+        Me.ChangeSectionColumnsItem1.Name = "ChangeSectionColumnsItem1"
+        Me.SetSectionOneColumnItem1.Id = 97
+        Me.SetSectionOneColumnItem1.Name = "SetSectionOneColumnItem1"
+        Me.SetSectionTwoColumnsItem1.Id = 98
+        Me.SetSectionTwoColumnsItem1.Name = "SetSectionTwoColumnsItem1"
+        Me.SetSectionThreeColumnsItem1.Id = 99
+        Me.SetSectionThreeColumnsItem1.Name = "SetSectionThreeColumnsItem1"
+        Me.ShowColumnsSetupFormItem1.Id = 100
+        Me.ShowColumnsSetupFormItem1.Name = "ShowColumnsSetupFormItem1"
+        Me.InsertBreakItem1.Id = 108
+        Me.InsertBreakItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.InsertPageBreakItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.InsertColumnBreakItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.InsertSectionBreakNextPageItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.InsertSectionBreakContinuousItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.InsertSectionBreakEvenPageItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.InsertSectionBreakOddPageItem1)})
+        Me.InsertBreakItem1.Name = "InsertBreakItem1"
+        Me.InsertPageBreakItem1.Id = 102
+        Me.InsertPageBreakItem1.Name = "InsertPageBreakItem1"
+        Me.InsertColumnBreakItem1.Id = 103
+        Me.InsertColumnBreakItem1.Name = "InsertColumnBreakItem1"
+        Me.InsertSectionBreakNextPageItem1.Id = 104
+        Me.InsertSectionBreakNextPageItem1.Name = "InsertSectionBreakNextPageItem1"
+        Me.InsertSectionBreakContinuousItem1.Id = 105
+        Me.InsertSectionBreakContinuousItem1.Name = "InsertSectionBreakContinuousItem1"
+        Me.InsertSectionBreakEvenPageItem1.Id = 106
+        Me.InsertSectionBreakEvenPageItem1.Name = "InsertSectionBreakEvenPageItem1"
+        Me.InsertSectionBreakOddPageItem1.Id = 107
+        Me.InsertSectionBreakOddPageItem1.Name = "InsertSectionBreakOddPageItem1"
+        Me.ChangeSectionLineNumberingItem1.Id = 115
+        Me.ChangeSectionLineNumberingItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionLineNumberingNoneItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionLineNumberingContinuousItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionLineNumberingRestartNewPageItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetSectionLineNumberingRestartNewSectionItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleParagraphSuppressLineNumbersItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowLineNumberingFormItem1)})
+        Me.ChangeSectionLineNumberingItem1.Name = "ChangeSectionLineNumberingItem1"
+        Me.SetSectionLineNumberingNoneItem1.Id = 109
+        Me.SetSectionLineNumberingNoneItem1.Name = "SetSectionLineNumberingNoneItem1"
+        Me.SetSectionLineNumberingContinuousItem1.Id = 110
+        Me.SetSectionLineNumberingContinuousItem1.Name = "SetSectionLineNumberingContinuousItem1"
+        Me.SetSectionLineNumberingRestartNewPageItem1.Id = 111
+        Me.SetSectionLineNumberingRestartNewPageItem1.Name = "SetSectionLineNumberingRestartNewPageItem1"
+        Me.SetSectionLineNumberingRestartNewSectionItem1.Id = 112
+        Me.SetSectionLineNumberingRestartNewSectionItem1.Name = "SetSectionLineNumberingRestartNewSectionItem1"
+        Me.ToggleParagraphSuppressLineNumbersItem1.Id = 113
+        Me.ToggleParagraphSuppressLineNumbersItem1.Name = "ToggleParagraphSuppressLineNumbersItem1"
+        Me.ShowLineNumberingFormItem1.Id = 114
+        Me.ShowLineNumberingFormItem1.Name = "ShowLineNumberingFormItem1"
+        Me.ChangeHyphenationOptionsItem1.Id = 119
+        Me.ChangeHyphenationOptionsItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetHyphenateDocumentNoneItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetHyphenateDocumentAutomaticItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowHyphenationOptionsFormItem1)})
+        Me.ChangeHyphenationOptionsItem1.Name = "ChangeHyphenationOptionsItem1"
+        Me.SetHyphenateDocumentNoneItem1.Id = 116
+        Me.SetHyphenateDocumentNoneItem1.Name = "SetHyphenateDocumentNoneItem1"
+        Me.SetHyphenateDocumentAutomaticItem1.Id = 117
+        Me.SetHyphenateDocumentAutomaticItem1.Name = "SetHyphenateDocumentAutomaticItem1"
+        Me.ShowHyphenationOptionsFormItem1.Id = 118
+        Me.ShowHyphenationOptionsFormItem1.Name = "ShowHyphenationOptionsFormItem1"
+        CType(Me.DocumentViewsBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.DocumentViewsBar1.DockCol = 2
+        Me.DocumentViewsBar1.DockRow = 0
+        Me.DocumentViewsBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.DocumentViewsBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.SwitchToSimpleViewItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "L", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.SwitchToDraftViewItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "E", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.SwitchToPrintLayoutViewItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "P", "")})
+        Me.DocumentViewsBar1.Offset = 509
+        Me.SwitchToSimpleViewItem1.Id = 173
+        Me.SwitchToSimpleViewItem1.Name = "SwitchToSimpleViewItem1"
+        Me.SwitchToDraftViewItem1.Id = 174
+        Me.SwitchToDraftViewItem1.Name = "SwitchToDraftViewItem1"
+        Me.SwitchToPrintLayoutViewItem1.Id = 175
+        Me.SwitchToPrintLayoutViewItem1.Name = "SwitchToPrintLayoutViewItem1"
+        CType(Me.ZoomBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.ZoomBar1.DockCol = 3
+        Me.ZoomBar1.DockRow = 0
+        Me.ZoomBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.ZoomBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ZoomOutItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ZoomInItem1)})
+        Me.ZoomBar1.Offset = 632
+        Me.ZoomOutItem1.Id = 178
+        Me.ZoomOutItem1.Name = "ZoomOutItem1"
+        Me.ZoomInItem1.Id = 179
+        Me.ZoomInItem1.Name = "ZoomInItem1"
+        CType(Me.HeaderFooterToolsDesignNavigationBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.HeaderFooterToolsDesignNavigationBar1.DockCol = 1
+        Me.HeaderFooterToolsDesignNavigationBar1.DockRow = 3
+        Me.HeaderFooterToolsDesignNavigationBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.HeaderFooterToolsDesignNavigationBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.GoToPageHeaderItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "E", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.GoToPageFooterItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "G", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.GoToNextHeaderFooterItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "X", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.GoToPreviousHeaderFooterItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "R", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleLinkToPreviousItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "K", "")})
+        Me.GoToPageHeaderItem1.Id = 180
+        Me.GoToPageHeaderItem1.Name = "GoToPageHeaderItem1"
+        Me.GoToPageFooterItem1.Id = 181
+        Me.GoToPageFooterItem1.Name = "GoToPageFooterItem1"
+        Me.GoToNextHeaderFooterItem1.Id = 182
+        Me.GoToNextHeaderFooterItem1.Name = "GoToNextHeaderFooterItem1"
+        Me.GoToPreviousHeaderFooterItem1.Id = 183
+        Me.GoToPreviousHeaderFooterItem1.Name = "GoToPreviousHeaderFooterItem1"
+        Me.ToggleLinkToPreviousItem1.Id = 184
+        Me.ToggleLinkToPreviousItem1.Name = "ToggleLinkToPreviousItem1"
+        CType(Me.TableDrawBordersBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.TableDrawBordersBar1.DockCol = 0
+        Me.TableDrawBordersBar1.DockRow = 5
+        Me.TableDrawBordersBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.TableDrawBordersBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ChangeTableBorderLineStyleItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ChangeTableBorderLineWeightItem1), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeTableBorderColorItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "C", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeTableBordersItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "B", ""), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ChangeTableCellsShadingItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "H", ""), New DevExpress.XtraBars.LinkPersistInfo(Me.ShowBorderShadingFormItem1)})
+        Me.ChangeTableBorderLineStyleItem1.Edit = Me.RepositoryItemBorderLineStyle1
+        Me.ChangeTableBorderLineStyleItem1.EditWidth = 130
+        Me.ChangeTableBorderLineStyleItem1.Id = 195
+        Me.ChangeTableBorderLineStyleItem1.Name = "ChangeTableBorderLineStyleItem1"
+        Me.RepositoryItemBorderLineStyle1.AutoHeight = False
+        Me.RepositoryItemBorderLineStyle1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemBorderLineStyle1.Control = Me.RichEditControl1
+        Me.RepositoryItemBorderLineStyle1.Name = "RepositoryItemBorderLineStyle1"
+        Me.ChangeTableBorderLineWeightItem1.Edit = Me.RepositoryItemBorderLineWeight1
+        Me.ChangeTableBorderLineWeightItem1.EditValue = 20
+        Me.ChangeTableBorderLineWeightItem1.EditWidth = 130
+        Me.ChangeTableBorderLineWeightItem1.Id = 196
+        Me.ChangeTableBorderLineWeightItem1.Name = "ChangeTableBorderLineWeightItem1"
+        Me.RepositoryItemBorderLineWeight1.AutoHeight = False
+        Me.RepositoryItemBorderLineWeight1.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
+        Me.RepositoryItemBorderLineWeight1.Control = Me.RichEditControl1
+        Me.RepositoryItemBorderLineWeight1.Name = "RepositoryItemBorderLineWeight1"
+        Me.ChangeTableBorderColorItem1.Id = 197
+        Me.ChangeTableBorderColorItem1.Name = "ChangeTableBorderColorItem1"
+        Me.ChangeTableBordersItem1.Id = 209
+        Me.ChangeTableBordersItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsBottomBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsTopBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsLeftBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsRightBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ResetTableCellsAllBordersItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsAllBordersItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsOutsideBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsInsideBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsInsideHorizontalBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableCellsInsideVerticalBorderItem1), New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleShowTableGridLinesItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", "")})
+        Me.ChangeTableBordersItem1.Name = "ChangeTableBordersItem1"
+        Me.ToggleTableCellsBottomBorderItem1.Id = 198
+        Me.ToggleTableCellsBottomBorderItem1.Name = "ToggleTableCellsBottomBorderItem1"
+        Me.ToggleTableCellsTopBorderItem1.Id = 199
+        Me.ToggleTableCellsTopBorderItem1.Name = "ToggleTableCellsTopBorderItem1"
+        Me.ToggleTableCellsLeftBorderItem1.Id = 200
+        Me.ToggleTableCellsLeftBorderItem1.Name = "ToggleTableCellsLeftBorderItem1"
+        Me.ToggleTableCellsRightBorderItem1.Id = 201
+        Me.ToggleTableCellsRightBorderItem1.Name = "ToggleTableCellsRightBorderItem1"
+        Me.ResetTableCellsAllBordersItem1.Id = 202
+        Me.ResetTableCellsAllBordersItem1.Name = "ResetTableCellsAllBordersItem1"
+        Me.ToggleTableCellsAllBordersItem1.Id = 203
+        Me.ToggleTableCellsAllBordersItem1.Name = "ToggleTableCellsAllBordersItem1"
+        Me.ToggleTableCellsOutsideBorderItem1.Id = 204
+        Me.ToggleTableCellsOutsideBorderItem1.Name = "ToggleTableCellsOutsideBorderItem1"
+        Me.ToggleTableCellsInsideBorderItem1.Id = 205
+        Me.ToggleTableCellsInsideBorderItem1.Name = "ToggleTableCellsInsideBorderItem1"
+        Me.ToggleTableCellsInsideHorizontalBorderItem1.Id = 206
+        Me.ToggleTableCellsInsideHorizontalBorderItem1.Name = "ToggleTableCellsInsideHorizontalBorderItem1"
+        Me.ToggleTableCellsInsideVerticalBorderItem1.Id = 207
+        Me.ToggleTableCellsInsideVerticalBorderItem1.Name = "ToggleTableCellsInsideVerticalBorderItem1"
+        Me.ToggleShowTableGridLinesItem1.Id = 208
+        Me.ToggleShowTableGridLinesItem1.Name = "ToggleShowTableGridLinesItem1"
+        Me.ChangeTableCellsShadingItem1.Id = 210
+        Me.ChangeTableCellsShadingItem1.Name = "ChangeTableCellsShadingItem1"
+        Me.ShowBorderShadingFormItem1.Id = 211
+        Me.ShowBorderShadingFormItem1.Name = "ShowBorderShadingFormItem1"
+        CType(Me.TableCellSizeBar1, DevExpress.XtraBars.Commands.ControlCommandBasedBar(Of DevExpress.XtraRichEdit.RichEditControl, DevExpress.XtraRichEdit.Commands.RichEditCommandId)).Control = Me.RichEditControl1
+        Me.TableCellSizeBar1.DockCol = 2
+        Me.TableCellSizeBar1.DockRow = 3
+        Me.TableCellSizeBar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
+        Me.TableCellSizeBar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(DevExpress.XtraBars.BarLinkUserDefines.KeyTip, Me.ToggleTableAutoFitItem1, "", False, True, True, 0, Nothing, DevExpress.XtraBars.BarItemPaintStyle.Standard, "F", "")})
+        Me.ToggleTableAutoFitItem1.Id = 234
+        Me.ToggleTableAutoFitItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableAutoFitContentsItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableAutoFitWindowItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.ToggleTableFixedColumnWidthItem1)})
+        Me.ToggleTableAutoFitItem1.Name = "ToggleTableAutoFitItem1"
+        Me.ToggleTableAutoFitContentsItem1.Id = 231
+        Me.ToggleTableAutoFitContentsItem1.Name = "ToggleTableAutoFitContentsItem1"
+        Me.ToggleTableAutoFitWindowItem1.Id = 232
+        Me.ToggleTableAutoFitWindowItem1.Name = "ToggleTableAutoFitWindowItem1"
+        Me.ToggleTableFixedColumnWidthItem1.Id = 233
+        Me.ToggleTableFixedColumnWidthItem1.Name = "ToggleTableFixedColumnWidthItem1"
+        Me.ToggleTableCellsTopLeftAlignmentItem1.Id = 235
+        Me.ToggleTableCellsTopLeftAlignmentItem1.Name = "ToggleTableCellsTopLeftAlignmentItem1"
+        Me.ToggleTableCellsMiddleLeftAlignmentItem1.Id = 236
+        Me.ToggleTableCellsMiddleLeftAlignmentItem1.Name = "ToggleTableCellsMiddleLeftAlignmentItem1"
+        Me.ToggleTableCellsBottomLeftAlignmentItem1.Id = 237
+        Me.ToggleTableCellsBottomLeftAlignmentItem1.Name = "ToggleTableCellsBottomLeftAlignmentItem1"
+        Me.ToggleTableCellsTopCenterAlignmentItem1.Id = 238
+        Me.ToggleTableCellsTopCenterAlignmentItem1.Name = "ToggleTableCellsTopCenterAlignmentItem1"
+        Me.ToggleTableCellsMiddleCenterAlignmentItem1.Id = 239
+        Me.ToggleTableCellsMiddleCenterAlignmentItem1.Name = "ToggleTableCellsMiddleCenterAlignmentItem1"
+        Me.ToggleTableCellsBottomCenterAlignmentItem1.Id = 240
+        Me.ToggleTableCellsBottomCenterAlignmentItem1.Name = "ToggleTableCellsBottomCenterAlignmentItem1"
+        Me.ToggleTableCellsTopRightAlignmentItem1.Id = 241
+        Me.ToggleTableCellsTopRightAlignmentItem1.Name = "ToggleTableCellsTopRightAlignmentItem1"
+        Me.ToggleTableCellsMiddleRightAlignmentItem1.Id = 242
+        Me.ToggleTableCellsMiddleRightAlignmentItem1.Name = "ToggleTableCellsMiddleRightAlignmentItem1"
+        Me.ToggleTableCellsBottomRightAlignmentItem1.Id = 243
+        Me.ToggleTableCellsBottomRightAlignmentItem1.Name = "ToggleTableCellsBottomRightAlignmentItem1"
+        Me.ShowTableOptionsFormItem1.Id = 244
+        Me.ShowTableOptionsFormItem1.Name = "ShowTableOptionsFormItem1"
+        Me.ChangeFloatingObjectTextWrapTypeItem1.Id = 248
+        Me.ChangeFloatingObjectTextWrapTypeItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectInlineTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectSquareTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectTightTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectThroughTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectTopAndBottomTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectBehindTextWrapTypeItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectInFrontOfTextWrapTypeItem1)})
+        Me.ChangeFloatingObjectTextWrapTypeItem1.Name = "ChangeFloatingObjectTextWrapTypeItem1"
+        Me.SetFloatingObjectInlineTextWrapTypeItem1.Id = 249
+        Me.SetFloatingObjectInlineTextWrapTypeItem1.Name = "SetFloatingObjectInlineTextWrapTypeItem1"
+        Me.SetFloatingObjectSquareTextWrapTypeItem1.Id = 250
+        Me.SetFloatingObjectSquareTextWrapTypeItem1.Name = "SetFloatingObjectSquareTextWrapTypeItem1"
+        Me.SetFloatingObjectTightTextWrapTypeItem1.Id = 251
+        Me.SetFloatingObjectTightTextWrapTypeItem1.Name = "SetFloatingObjectTightTextWrapTypeItem1"
+        Me.SetFloatingObjectThroughTextWrapTypeItem1.Id = 252
+        Me.SetFloatingObjectThroughTextWrapTypeItem1.Name = "SetFloatingObjectThroughTextWrapTypeItem1"
+        Me.SetFloatingObjectTopAndBottomTextWrapTypeItem1.Id = 253
+        Me.SetFloatingObjectTopAndBottomTextWrapTypeItem1.Name = "SetFloatingObjectTopAndBottomTextWrapTypeItem1"
+        Me.SetFloatingObjectBehindTextWrapTypeItem1.Id = 254
+        Me.SetFloatingObjectBehindTextWrapTypeItem1.Name = "SetFloatingObjectBehindTextWrapTypeItem1"
+        Me.SetFloatingObjectInFrontOfTextWrapTypeItem1.Id = 255
+        Me.SetFloatingObjectInFrontOfTextWrapTypeItem1.Name = "SetFloatingObjectInFrontOfTextWrapTypeItem1"
+        Me.ChangeFloatingObjectAlignmentItem1.Id = 256
+        Me.ChangeFloatingObjectAlignmentItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectTopLeftAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectTopCenterAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectTopRightAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectMiddleLeftAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectMiddleCenterAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectMiddleRightAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectBottomLeftAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectBottomCenterAlignmentItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.SetFloatingObjectBottomRightAlignmentItem1)})
+        Me.ChangeFloatingObjectAlignmentItem1.Name = "ChangeFloatingObjectAlignmentItem1"
+        Me.SetFloatingObjectTopLeftAlignmentItem1.Id = 257
+        Me.SetFloatingObjectTopLeftAlignmentItem1.Name = "SetFloatingObjectTopLeftAlignmentItem1"
+        Me.SetFloatingObjectTopCenterAlignmentItem1.Id = 258
+        Me.SetFloatingObjectTopCenterAlignmentItem1.Name = "SetFloatingObjectTopCenterAlignmentItem1"
+        Me.SetFloatingObjectTopRightAlignmentItem1.Id = 259
+        Me.SetFloatingObjectTopRightAlignmentItem1.Name = "SetFloatingObjectTopRightAlignmentItem1"
+        Me.SetFloatingObjectMiddleLeftAlignmentItem1.Id = 260
+        Me.SetFloatingObjectMiddleLeftAlignmentItem1.Name = "SetFloatingObjectMiddleLeftAlignmentItem1"
+        Me.SetFloatingObjectMiddleCenterAlignmentItem1.Id = 261
+        Me.SetFloatingObjectMiddleCenterAlignmentItem1.Name = "SetFloatingObjectMiddleCenterAlignmentItem1"
+        Me.SetFloatingObjectMiddleRightAlignmentItem1.Id = 262
+        Me.SetFloatingObjectMiddleRightAlignmentItem1.Name = "SetFloatingObjectMiddleRightAlignmentItem1"
+        Me.SetFloatingObjectBottomLeftAlignmentItem1.Id = 263
+
+    End Sub
+End Class

@@ -1,0 +1,77 @@
+Namespace DesignerDatabase
+Partial Public Class UcReportDesignerDatabase
+    Inherits DorraLor.Dx.Controls.Base.ucBaseDx
+
+    Public WithEvents panelContainer4 As DevExpress.XtraBars.Docking.DockPanel
+    Public WithEvents ErrorListDockPanel1 As DevExpress.XtraReports.UserDesigner.ErrorListDockPanel
+    Public WithEvents ErrorListDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents GroupAndSortDockPanel1 As DevExpress.XtraReports.UserDesigner.GroupAndSortDockPanel
+    Public WithEvents GroupAndSortDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents ToolBoxDockPanel1 As DevExpress.XtraReports.UserDesigner.ToolBoxDockPanel
+    Public WithEvents ToolBoxDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents panelContainer2 As DevExpress.XtraBars.Docking.DockPanel
+    Public WithEvents FieldListDockPanel1 As DevExpress.XtraReports.UserDesigner.FieldListDockPanel
+    Public WithEvents FieldListDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents ReportExplorerDockPanel1 As DevExpress.XtraReports.UserDesigner.ReportExplorerDockPanel
+    Public WithEvents ReportExplorerDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents panelContainer3 As DevExpress.XtraBars.Docking.DockPanel
+    Public WithEvents ReportGalleryDockPanel1 As DevExpress.XtraReports.UserDesigner.ReportGalleryDockPanel
+    Public WithEvents ReportGalleryDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents PropertyGridDockPanel1 As DevExpress.XtraReports.UserDesigner.PropertyGridDockPanel
+    Public WithEvents PropertyGridDockPanel1_Container As DevExpress.XtraReports.UserDesigner.DesignControlContainer
+    Public WithEvents RibbonStatusBar1 As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Public WithEvents PrintPreviewStaticItem1 As DevExpress.XtraPrinting.Preview.PrintPreviewStaticItem
+    Public WithEvents BarStaticItem1 As DevExpress.XtraBars.BarStaticItem
+    Public WithEvents ProgressBarEditItem1 As DevExpress.XtraPrinting.Preview.ProgressBarEditItem
+    Public WithEvents XrDesignRibbonController1 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonController
+    Public WithEvents BtnSave As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents btnSaveAll As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem52 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem53 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem1 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem2 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem3 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem4 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem5 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem6 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem7 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem8 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem9 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem10 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem11 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem12 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem13 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem14 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem15 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem16 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem17 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem18 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem19 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem20 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem21 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem22 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem23 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem24 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem25 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem26 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandColorBarItem1 As DevExpress.XtraReports.UserDesigner.CommandColorBarItem
+    Public WithEvents CommandColorBarItem2 As DevExpress.XtraReports.UserDesigner.CommandColorBarItem
+    Public WithEvents CommandBarItem27 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem28 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem29 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem30 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem35 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem36 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem37 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents btnSaveAs As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem39 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem40 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem41 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem42 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem43 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem44 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem45 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents CommandBarItem46 As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents BarEditItem1 As DevExpress.XtraBars.BarEditItem
+End Class
+End Namespace

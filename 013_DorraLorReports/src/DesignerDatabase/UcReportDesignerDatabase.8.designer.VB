@@ -1,0 +1,70 @@
+Namespace DesignerDatabase
+Partial Class UcReportDesignerDatabase
+	Inherits DorraLor.Dx.Controls.Base.ucBaseDx
+
+    Public WithEvents PrintPreviewBarItem48 As DevExpress.XtraPrinting.Preview.PrintPreviewBarItem
+    Public WithEvents PrintPreviewBarItem49 As DevExpress.XtraPrinting.Preview.PrintPreviewBarItem
+    Public WithEvents PrintPreviewBarItem50 As DevExpress.XtraPrinting.Preview.PrintPreviewBarItem
+    Public WithEvents PrintPreviewBarItem51 As DevExpress.XtraPrinting.Preview.PrintPreviewBarItem
+    Public WithEvents PrintPreviewBarItem52 As DevExpress.XtraPrinting.Preview.PrintPreviewBarItem
+    Public WithEvents PrintPreviewStaticItem2 As DevExpress.XtraPrinting.Preview.PrintPreviewStaticItem
+    Public WithEvents ZoomTrackBarEditItem1 As DevExpress.XtraPrinting.Preview.ZoomTrackBarEditItem
+    Public WithEvents RepositoryItemZoomTrackBar1 As DevExpress.XtraEditors.Repository.RepositoryItemZoomTrackBar
+    Public WithEvents XrToolboxPageCategory1 As DevExpress.XtraReports.UserDesigner.XRToolboxPageCategory
+    Public WithEvents RibbonPage2 As DevExpress.XtraReports.UserDesigner.XRToolboxRibbonPage
+    Public WithEvents XrDesignRibbonPageGroup2 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup3 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup4 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup5 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup6 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup7 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents XrDesignRibbonPageGroup8 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents RibbonPage4 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPage
+    Public WithEvents PrintPreviewRibbonPageGroup1 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup2 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup3 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup4 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup5 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup6 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents PrintPreviewRibbonPageGroup7 As DevExpress.XtraPrinting.Preview.PrintPreviewRibbonPageGroup
+    Public WithEvents RibbonPage3 As DevExpress.XtraReports.UserDesigner.XRHtmlRibbonPage
+    Public WithEvents XrDesignRibbonPageGroup9 As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents RepositoryItemProgressBar1 As DevExpress.XtraEditors.Repository.RepositoryItemProgressBar
+    Public WithEvents XrDesignDockManager1 As DevExpress.XtraReports.UserDesigner.XRDesignDockManager
+    Public WithEvents RibbonPageGroup1 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents RibbonPageGroup2 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents bsiRaender As DevExpress.XtraBars.BarSubItem
+    Public WithEvents btnRahmenTBGes As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents btnRahmenTBCells As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents btnTableCells As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents btnTrImport As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents btnTrExport As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents RibbonPageGroup3 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents btnTrXml As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents pageDorraLor As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPage
+    Public WithEvents LayProv As DorraLor.Dx.Components.AutoLayoutProviderDx
+    Public WithEvents BtnTest As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents pageRank As DevExpress.XtraBars.Ribbon.RibbonPage
+    Public WithEvents RibbonPageGroup4 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents txtSelectionZusatz As DevExpress.XtraBars.BarStaticItem
+    Public WithEvents ReportDesigner1 As DevExpress.XtraReports.UserDesigner.XRDesignMdiController
+    Public WithEvents BtnTrConnection As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents btnHelp As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents RibbonControl1 As DevExpress.XtraBars.Ribbon.RibbonControl
+    Public WithEvents rpgReport As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPageGroup
+    Public WithEvents RibbonPageReport As DevExpress.XtraReports.UserDesigner.XRDesignRibbonPage
+    Public WithEvents btnInfos As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents RibbonPageGroup5 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents lblReportInfo As DevExpress.XtraBars.BarStaticItem
+    Public WithEvents btnTest2 As DevExpress.XtraBars.BarButtonItem
+    Public WithEvents RibbonPageGroup6 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents DockPanel1 As DevExpress.XtraBars.Docking.DockPanel
+    Public WithEvents DockPanel1_Container As DevExpress.XtraBars.Docking.ControlContainer
+    Public WithEvents PgEigenschaften As PropertyGrid
+    Friend WithEvents BtnOpenFile As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Friend WithEvents BtnNewReport As DevExpress.XtraReports.UserDesigner.CommandBarItem
+    Public WithEvents BtnLastFiles As DorraLor.Components.LastFilesBarSubItem
+    Friend WithEvents BtnGetDbSubReportSourceId As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RpgDbSubReport As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+End Class
+End Namespace

@@ -1,0 +1,28 @@
+Imports DorraLor.Extensions
+
+Namespace Helpers
+''' <summary>
+''' The base class has no storage. HasDatabase returns False, so loading, saving and deleting do
+''' nothing until a subclass overrides it.
+''' </summary>
+Public Class LoadSaveDatabaseHelper
+    Public Overridable Function GetConnectionInfo(ByVal Item As Helpers.cUseComponent) As String
+        Return ""
+    End Function
+
+    Public Overridable Function HasDatabase(ByVal Item As Helpers.cUseComponent) As Boolean
+        Return False
+    End Function
+
+    Public Overridable Sub DoInfo(ByVal UseComponent As Helpers.cUseComponent)
+        Dim Str As String = ""
+        Str.ThRefPrae("Caption=", UseComponent.AutoLayout.Caption, "", vbNewLine)
+        Str.ThRefPrae("Key=", UseComponent.KeyReal, "", vbNewLine)
+        Str.ThRefPrae("ConnectionInfo=", UseComponent.AutoLayout.ConnectionInfo, "", vbNewLine)
+        Str.ThRefPrae("Connection:", Me.GetConnectionInfo(UseComponent), vbNewLine, vbNewLine)
+        ' The info box is owned by the provider's container control.
+        MessageBox.Show(UseComponent.Provider.ContainerControl, Str, "Info")
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,45 @@
+Imports DevExpress.XtraEditors.Repository
+Imports DevExpress.XtraEditors
+Imports System.ComponentModel.DataAnnotations
+Imports DevExpress.Utils
+Imports DorraLor.Dx.RwExtensions
+Imports DorraLor.Helpers
+
+Namespace Dx
+Public Class FktColumnInfoBaseEdit
+    Public Shared Event AddedBaseEdit As EventHandler(Of AddedBaseEditEventArgs)
+    ''' <summary>
+    ''' Returns the same args handed to listeners, so the caller sees whatever they set; every
+    ''' handler has run by then.
+    ''' </summary>
+    Public Shared Function OnAddedBaseEdit(Sender As Object, BaseEdit As BaseEdit, ColumnInfo As ColumnInfo) As AddedBaseEditEventArgs
+        Dim e As New AddedBaseEditEventArgs(BaseEdit, ColumnInfo)
+        OnAddedBaseEdit(Sender, e)
+        Return e
+    End Function
+    Public Shared Sub OnAddedBaseEdit(Sender As Object, e As AddedBaseEditEventArgs)
+        ' Shared event: each subscriber gets editors from every form, and with none attached this
+        ' does nothing.
+        RaiseEvent AddedBaseEdit(Sender, e)
+    End Sub
+
+    Public Class AssignOptionsBaseEdit
+        Public Property UseText As Boolean = True
+        Public Property UseToolTip As Boolean = True
+    End Class
+
+    Public Class AddedBaseEditEventArgs
+        Inherits EventArgs
+        ReadOnly Property BaseEdit As BaseEdit
+        ReadOnly Property ColumnInfo As ColumnInfo
+
+        Sub New(BaseEdit As BaseEdit, ColumnInfo As ColumnInfo)
+            Me._BaseEdit = BaseEdit
+            Me._ColumnInfo = ColumnInfo
+        End Sub
+
+    End Class
+
+End Class
+
+End Namespace

@@ -1,0 +1,3 @@
+Public Class GlobalSettings
+
+End Class

@@ -1,0 +1,13 @@
+using System;
+using SeldeRia.Base;
+
+namespace SeldeRia.Models
+{
+    [Serializable]
+    public class GetOptiDemoSourceSource : SourceWithAccount
+    {
+        public GetOptiDemoSourceSource()
+        {
+        }
+    }
+}
