@@ -107,5 +107,24 @@ namespace optimal2dx
         public virtual extern void BasicCNCGetCut([In] int SheetIndex, [In] int CutIndex, out int TopX, out int TopY, out int BottomX, out int BottomY, out int CutThickness, out int Level, out int Type, out int RepositoryIndex, out int RepositoryExternalID);
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x4c)]
         public virtual extern void GetCutMultiStages([In] int SheetIndex, [In] int CutIndex, out int TopX, out int TopY, out int BottomX, out int BottomY, out int CutThickness, out int Level, out int RepositoryIndex, out int RepositoryExternalID);
+        // properties and events of IOptimization2DX / IOptimization2DXEvents_Event
+        public virtual extern int RandomSeed { get; set; }
+        public virtual extern int OptimizationLevel { get; set; }
+        public virtual extern int BladeWidth { get; set; }
+        public virtual extern int NumberOfRepositoryPieces { get; set; }
+        public virtual extern int NumberOfDemandPieces { get; set; }
+        public virtual extern int Identification { set; }
+        public virtual extern int WasteType { get; set; }
+        public virtual extern int MinimalLengthBreakage { get; set; }
+        public virtual extern int MinimalWidthBreakage { get; set; }
+        public virtual extern int CutAllStripsFirst { get; set; }
+        public virtual extern int SinglePieceStrips { get; set; }
+        public virtual extern int NumberOfStages { get; set; }
+        public virtual extern int OnlyPiecesOfTheSameHeightInAStrip { get; set; }
+        public virtual extern int HeightTolerance { get; set; }
+        public virtual extern int FirstDirectionMultiStages { get; set; }
+        public virtual extern int TotalNumberOfUtilizedRepositoryPieces { get; }
+        public virtual extern event IOptimization2DXEvents_OnFinishEventHandler OnFinish;
+        public virtual extern event IOptimization2DXEvents_OnProgressEventHandler OnProgress;
     }
 }

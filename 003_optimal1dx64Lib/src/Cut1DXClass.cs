@@ -153,5 +153,23 @@ namespace optimal1dx_64Lib
 			MethodCodeType = MethodCodeType.Runtime)]
 		public virtual extern void GetRepositoryRange(out Int32 MinimumLength,
 			out Int32 MaximumLength, out Int32 Step);
+		//-----------------------------------------------------------
+		// ICut1DX properties, _ICut1DXEvents_Event events
+		//-----------------------------------------------------------
+		public virtual extern Int32 RandomSeed { get; set; }
+		public virtual extern Int32 OptimizationLevel { get; set; }
+		public virtual extern Int32 OxRotationAllowed { get; set; }
+		public virtual extern Int32 OyRotationAllowed { get; set; }
+		public virtual extern Int32 OzRotationAllowed { get; set; }
+		public virtual extern Int32 BladeWidth { get; set; }
+		public virtual extern Double SpaceBetweenCuts { get; set; }
+		public virtual extern Int32 NumberOfRepositoryPieces { get; set; }
+		public virtual extern Int32 NumberOfDemandPieces { get; set; }
+		public virtual extern Int32 Identification { set; }
+		public virtual extern Int32 TotalNumberOfUtilizedRepositoryPieces { get; }
+		public virtual extern event _ICut1DXEvents_OnAfterLengthSearchedEventHandler OnAfterLengthSearched;
+		public virtual extern event _ICut1DXEvents_OnNewStrategyEventHandler OnNewStrategy;
+		public virtual extern event _ICut1DXEvents_OnFinishEventHandler OnFinish;
+		public virtual extern event _ICut1DXEvents_OnNewBarEventHandler OnNewBar;
 	} // Cut1DXClass
 }

@@ -304,7 +304,7 @@ namespace optimal1dx_64Lib
 
 		public void Dispose()
 		{
-			Finalize();
+			// Finalize(); -- CS0245: cannot be called directly; the class has no finalizer of its own
 			GC.SuppressFinalize(this);
 		}
 	} // _ICut1DXEvents_EventProvider

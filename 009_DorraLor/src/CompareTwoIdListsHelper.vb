@@ -16,10 +16,10 @@ Public Class CompareTwoIdListsHelper(Of tKey, tItem1, tItem2)
         Dim List2Copy As New List(Of tItem2)(List2)
 
         For Each it1 In List1
-            Dim it1_Key = Key1Helper.Value(it1)
+            Dim it1_Key = Key1Helper.Key(it1)
 
             For Each it2 In List2Copy
-                Dim it2_Key = Key2Helper.Value(it2)
+                Dim it2_Key = Key2Helper.Key(it2)
                 ' Shared Object.Equals, so two Nothing keys match.
                 If Equals(it1_Key, it2_Key) Then
                     Result_1Ja_2Ja.Add(New ResultItem1und2 With {.Item1 = it1, .Item2 = it2})

@@ -18,9 +18,9 @@ Public Class FktValidate
         Dim PropertyDescriptorList As List(Of PropertyDescriptor) = TypeDescriptor.GetProperties(obj).GetNewListFromItemsWithType(Of PropertyDescriptor)()
         ' Filters on ComponentType, the type the property belongs to, not on the property's own
         ' visibility.
-        If PublicOnly Then PropertyDescriptorList = PropertyDescriptorList.Where(Function(x) x.ComponentType.IsPublic).ToListOfT
+        If PublicOnly Then PropertyDescriptorList = PropertyDescriptorList.Where(Function(x) x.ComponentType.IsPublic).ToListOfT(Of PropertyDescriptor)
         ' Excluded names are matched ignoring case.
-        If PropertyNamesNotCheck.Count > 0 Then PropertyDescriptorList = PropertyDescriptorList.Where(Function(x) Not PropertyNamesNotCheck.Contains(x.Name, StringComparison.OrdinalIgnoreCase)).ToListOfT
+        If PropertyNamesNotCheck.Count > 0 Then PropertyDescriptorList = PropertyDescriptorList.Where(Function(x) Not PropertyNamesNotCheck.Contains(x.Name, StringComparison.OrdinalIgnoreCase)).ToListOfT(Of PropertyDescriptor)
 
         ' Messages from all properties go into one flat list. An empty list means the object is
         ' valid.

@@ -3,7 +3,7 @@ Imports DorraLor.Extensions.ExtensionsObject
 Public Class FktAdo
   Public Shared Sub Anpassen_DBParameter_Value(ByVal P As DbParameter)
     Select Case True
-      Case IsDbNullOrNothing(P.Value)
+      Case ExtensionsObject.IsDbNullOrNothing(P.Value)
         P.Value = DBNull.Value
       Case P.Value.GetType Is GetType(String) 'Leere Strings soll es nicht geben --> DBNull
         If CStr(P.Value) = "" Then
@@ -14,7 +14,7 @@ Public Class FktAdo
   End Sub
   Public Shared Sub Anpassen_DBParameter_DBType(ByVal P As DbParameter, ByVal Type As Type)
     Select Case True
-      Case IsDbNullOrNothing(P.Value)
+      Case ExtensionsObject.IsDbNullOrNothing(P.Value)
         If Type.IsEnum Then
           P.DbType = DbType.Int32
         Else
@@ -27,7 +27,7 @@ Public Class FktAdo
                                    ByVal Value As Object)
     Parameter.Value = Value
     Anpassen_DBParameter_Value(Parameter)
-    If Not IsDbNullOrNothing(Value) Then
+    If Not ExtensionsObject.IsDbNullOrNothing(Value) Then
       Anpassen_DBParameter_DBType(Parameter, Value.GetType)
     End If
   End Sub

@@ -14,6 +14,8 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     Public Enum Richtung
         Zurueck
         Vor
+        was_ist_vorher = Zurueck
+        was_ist_nachher = Vor
     End Enum
 
     ''' <summary>
@@ -27,6 +29,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
         Monat = 2
         Tag = 4
         Woche = 10
+        _nicht_definiert = Ohne
     End Enum
 
     Public Enum ModeRunden

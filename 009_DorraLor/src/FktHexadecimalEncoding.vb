@@ -46,7 +46,7 @@ Public Class FktHexadecimalEncoding
     ' array.
     Dim bytes = New Byte(CInt(hexString.Length / 2 - 1)) {}
     For i = 0 To bytes.Length - 1
-      bytes(i) = Convert.ToByte(hexString.Substring(i * 2, 2), 16)
+      bytes(i) = System.Convert.ToByte(hexString.Substring(i * 2, 2), 16)
     Next
     Return bytes
   End Function

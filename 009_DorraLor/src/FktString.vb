@@ -9,7 +9,7 @@ Public Class FktString
     Public Shared Function ValueToText(Value As Object, Optional FMT_Fuer_Zahl_und_Datum As String = "", Optional Value_Bool_ja As String = "1", Optional Value_Bool_nein As String = "0", Optional NullText As String = "", Optional DecimalTrenn As String = ".", Optional EnumAsText As Boolean = False) As String
         If Value Is Nothing Then
             Return NullText
-        ElseIf IsDbNullOrNothing(Value) Then
+        ElseIf ExtensionsObject.IsDbNullOrNothing(Value) Then
             Return NullText
         End If
 
@@ -525,7 +525,7 @@ Public Class FktString
 
         ' Empty entries, after optional trimming, are skipped. This is the only way doubled
         ' separators are avoided.
-        For Each Data In Texte
+        For Each Data As String In Texte
             If Trim Then
                 Data.TrimOkRef()
             End If
@@ -715,7 +715,7 @@ Public Class FktString
 
 
     Public Shared Function Hole_ErstenNichtLeerenText(ParamArray Texte As String()) As String
-        For Each TEXT In Texte
+        For Each TEXT As String In Texte
             ' The untrimmed original is returned. Whitespace-only entries are skipped.
             If TrimOk(TEXT) <> "" Then
                 Return TEXT

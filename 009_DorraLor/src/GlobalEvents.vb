@@ -528,6 +528,8 @@ Public Class GlobalEvents
       Editor
       RepositoryItem
       LayoutItem
+      DataGridViewColumn
+      BaseEdit
     End Enum
     Public ReadOnly Property ColumnInfo As DorraLor.Helpers.ColumnInfo
     Public ReadOnly Property [Object] As Object

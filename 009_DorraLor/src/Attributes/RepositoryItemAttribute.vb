@@ -14,6 +14,7 @@ Namespace Attributes
             ''' Manuell müssen die Daten von autorisierter Stelle zugewiesen werden.
             ''' </summary>
             Manual = 1
+            Create_by_Attribute
         End Enum
 
         Public MustOverride Function GetDataSource() As ICollection

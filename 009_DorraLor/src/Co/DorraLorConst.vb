@@ -12,7 +12,7 @@ Namespace Co
     ''' Passwod-Char
     ''' </summary>
     Public Const PasswordChar As Char = "•"c
-    Public Const NotPasswordChar As Char = Chr(0)
+    Public Const NotPasswordChar As Char = ChrW(0)
     ''' <summary>
     ''' Tabulator here is the placeholder text {Tab}, not a real tab; ReplaceTabulator turns it into
     ''' the tab character. ReadOnly fixes only the array reference, so callers can still overwrite
@@ -288,7 +288,7 @@ Namespace Co
     ''' Kept one day below SqlDateTime.MaxValue, leaving a day of headroom under the SQL Server
     ''' limit.
     ''' </summary>
-    Public Shared ReadOnly Property DateMax As Date = Data.SqlTypes.SqlDateTime.MaxValue.AddDays(-1)
+    Public Shared ReadOnly Property DateMax As Date = Data.SqlTypes.SqlDateTime.MaxValue.Value.AddDays(-1)
   End Class
 
   ''' <summary>

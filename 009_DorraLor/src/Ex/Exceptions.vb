@@ -4,16 +4,6 @@ Imports DorraLor.Extensions.ExtensionsStringBuild
 Imports DorraLor.Extensions
 Namespace Ex
 
-Public Enum Typ
-  Info
-  Warning
-  [Error]
-  [Fatal]
-End Enum
-Public Enum ShowDetails
-  Yes
-  No
-End Enum
 
 Public Class RsException : Inherits Exception
   Public Property Typ As Typ = Typ.Error
@@ -45,7 +35,7 @@ Public Class RsException : Inherits Exception
       Return MyBase.Message
     End Get
     Protected Friend Set(value As String)
-      SetExMessage(Me, value)
+      FktException.SetExMessage(Me, value)
     End Set
   End Property
 

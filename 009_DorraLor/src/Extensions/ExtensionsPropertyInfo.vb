@@ -29,6 +29,7 @@ Public Module ExtensionsPropertyInfo
     ''' <summary>
     ''' Gibt das erste gefundene Attribute zurück
     ''' </summary>
+    <Extension>
     Public Function GetFirstAttribute(Of T As Attribute)(PropertyInfo As PropertyInfo) As T
         ' Any exception during the lookup becomes Nothing, so a failure looks like a missing
         ' attribute. Without <Extension>, this is called as a plain function.

@@ -13,7 +13,7 @@ Namespace Helpers
 					v = Convert.ChangeType(EV.Value, ValueTyp)
 				End If
 
-				Me.Add_CV(FktDate.Hole_Name_WoTag(CType(CInt(EV.Value_Enum), DayOfWeek), Kurz), v)
+				Me.Add_CV(FktDate.Hole_Name_WoTag(CType(EV.Value_Enum, DayOfWeek), Kurz), v)
 			Next
 
 		End Sub

@@ -22,7 +22,7 @@ Public Class ItemWithParentLst(Of tKey)
 #Region "Procedures"
     '-------------------------------------------------------------------------
     Public Overrides Function ToString() As String
-        Return ToStringLst(Me)
+        Return ExtensionsIList.ToStringLst(Me)
     End Function
 #End Region
 End Class

@@ -9,7 +9,7 @@ Namespace Helpers
 ''' Holds the From/To range of each colour channel used to pick random colours.
 ''' </summary>
 <Serializable> _
-<Display(Name:="Zufallsfarben")> _
+<DisplayName("Zufallsfarben")> _
 Public Class RandomColorHelper
     Inherits PropertyChangedBase
 

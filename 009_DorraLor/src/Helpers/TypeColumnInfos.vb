@@ -156,7 +156,7 @@ Namespace Helpers
 
       Private Sub AddToList(ZielList As CreateITreeHelper(Of String, LayoutGroupAttribute).TreeItemLst, ListToAdd As CreateITreeHelper(Of String, LayoutGroupAttribute).TreeItemLst)
         ZielList.AddRange(ListToAdd)
-        For Each item In ListToAdd
+        For Each item As CreateITreeHelper(Of String, LayoutGroupAttribute).TreeItem In ListToAdd
           AddToList(ZielList, item.SubItems)
         Next
       End Sub

@@ -6,7 +6,7 @@ Namespace TypeConverter
     ''' Expands an IList in a property grid as one row per item, named by index and caption.
     ''' </summary>
     Public Class UniversalCollectionTypeConverter
-        Inherits TypeConverter
+        Inherits System.ComponentModel.TypeConverter
 
 #Region "Constructors"
 

@@ -1,4 +1,4 @@
-Namespace Ado.MsAccess
+﻿Namespace Ado.MsAccess
 
     ''' <summary>
     ''' Jet is 1 and ACE is 2, so an unset value of 0 names no provider.
@@ -32,6 +32,9 @@ Namespace En
         Ja = 1
         Nein
         Egal
+        Yes = Ja
+        No = Nein
+        NoMatter = Egal
     End Enum
 
     ''' <summary>
@@ -84,16 +87,25 @@ Namespace En
 
     Public Enum ErrorCodeEnum
         DataRowNotFound
+        Id
     End Enum
 
     Public Enum ExtendedPropertyKeys
         SqlDataType
+        UnderlyingSQDataType
     End Enum
 
     Public Enum FileDialogMode
         FileOpen
         FileSave
         Folder
+        Auto
+        OpenFileDialog = FileOpen
+        SaveFileDialog = FileSave
+        OpenFolderDialog = Folder
+        Open = FileOpen
+        Verzeichniss = Folder
+        SpeichernUnter = FileSave
     End Enum
 
     ''' <summary>
@@ -110,6 +122,7 @@ Namespace En
         Add
         Change
         Delete
+        Remove = Delete
     End Enum
 
     Public Enum LicenseKeyEnum
@@ -140,12 +153,14 @@ Namespace En
         Copy
         CopyDeep
         Both
+        WithoutMasterKeycolumn
     End Enum
 
     Public Enum ModeDataBaseAction
         Load
         Save
         Delete
+        Read = Load
     End Enum
 
     ''' <summary>
@@ -162,6 +177,14 @@ Namespace En
         ThrowError
         [Nothing]
         NewInstanz
+        ShowMessage
+        SetErrorMessageReturnNothing
+        ThrowIfError = ThrowError
+        ExceptionThro = ThrowError
+        KeinFehler = [Nothing]
+        Std_Null_or_Nothing = [Nothing]
+        CreateDefault = NewInstanz
+        vbMException = ShowMessage
     End Enum
 
     ''' <summary>
@@ -172,16 +195,21 @@ Namespace En
         ThrowError
         None
         ShowMessage
+        ShowMsg = ShowMessage
+        MessageBox = ShowMessage
     End Enum
     Public Enum ModeFormShow
         Normal
         Modal
         MDI
+        NonModal = Normal
     End Enum
 
     Public Enum ModeReadSave
         Read
         Save
+        LoadData = Read
+        SaveData = Save
     End Enum
 
     Public Enum ModeRoundToNextInt
@@ -209,6 +237,12 @@ Namespace En
         Previous
         [Next]
         Last
+        Top = First
+        Bottom = Last
+        Up = Previous
+        Down = [Next]
+        OneUp = Previous
+        OneDown = [Next]
     End Enum
 
     Public Enum Orientation
@@ -219,11 +253,15 @@ Namespace En
     Public Enum Position
         Before
         After
+        Davor = Before
+        Dahinter = After
     End Enum
 
     Public Enum ProductDemoTypeEnum
         DemoInstall
         DemoRegistered
+        Stunden
+        None
     End Enum
 
     ''' <summary>
@@ -232,6 +270,7 @@ Namespace En
     Public Enum ProductTypeEnum
         Purchase = 1
         Ticket = 2
+        Anwendungssoftware
     End Enum
 
     Public Enum RegisterTypeEnum
@@ -280,6 +319,7 @@ Namespace En
     Public Enum SortTargetMode
         DataSource
         GridView
+        Database = DataSource
     End Enum
 
     Public Enum StateResult
@@ -287,6 +327,10 @@ Namespace En
         Canceled
         Success
         [Error]
+        OK = Success
+        Cancel = Canceled
+        Fehler = [Error]
+        Undefined = None
     End Enum
 
     Public Enum StateWorking
@@ -294,6 +338,10 @@ Namespace En
         Waiting
         Working
         Finished
+        Nix = None
+        Wartend = Waiting
+        WirdBearbeitet = Working
+        Fertig = Finished
     End Enum
 
     Public Enum TextFormatEnum
@@ -341,11 +389,16 @@ Namespace En
         [Enum]
         [Int]
         [Byte]
+        Standard = [Enum]
+        IntValueAtFirst = [Int]
+        EnumText
+        T7Name
     End Enum
 
     Public Enum TypUpdated
         Added
         Updated
+        Neu = Added
     End Enum
 
     Public Enum VisEnRO
@@ -357,6 +410,10 @@ Namespace En
     Public Enum Wann
         Before
         After
+        Davor = Before
+        Danach = After
+        _1_Vor = Before
+        _2_Nach = After
     End Enum
 
     Public Enum WebMethod
@@ -366,6 +423,8 @@ Namespace En
         NotSet
         [Get]
         Post
+        PostWithJson = Post
+        GetWithQueryString = [Get]
     End Enum
 
 End Namespace
@@ -383,6 +442,7 @@ Namespace En.Dx
         None
         Ascending
         Descending
+        Aufsteigend = Ascending
     End Enum
 
     Public Enum ConditionType
@@ -405,6 +465,9 @@ Namespace En.Dx
         Numeric
         DateTime
         Custom
+        DateTimeUtc
+        DateTime_Binding
+        Number = Numeric
     End Enum
 
     Public Enum HorzAlignment
@@ -412,6 +475,8 @@ Namespace En.Dx
         [Near]
         Center
         Far
+        Left = Near
+        Right = Far
     End Enum
 
     Public Enum MaskType
@@ -458,11 +523,18 @@ Namespace Ex
         No
         Yes
         DevPc
+        OnlyDevPc = DevPc
+        Always = Yes
+        onDemand
+        IsChecked
     End Enum
 
     Public Enum Typ
         [Error]
         Info
+        Warning
+        [Fatal]
+        Fehler = [Error]
     End Enum
 
 End Namespace
@@ -491,6 +563,9 @@ Namespace Helpers.Texts
         MSG_Einst_Deleted
         Word_Fuer
         Word_Settings
+        AnfrageBitte = MSG_Query
+        Informationsfenster = MSG_Info
+        Warnungsfenster = MSG_Achtung
     End Enum
 End Namespace
 
@@ -713,6 +788,7 @@ Namespace Interfaces
 
         Property Key() As tKey
         Property ParentKey() As tKey
+        Property SortInParent() As Integer
 
     End Interface
 

@@ -8,6 +8,10 @@ Namespace Attr.Daten
         ListAndEditor
         TypeInstanz
         Manual
+        ListEdit = ListAndEditor
+        ItemType = TypeInstanz
+        Administrator
+        TabOnly
     End Enum
 
     Public Sub New()

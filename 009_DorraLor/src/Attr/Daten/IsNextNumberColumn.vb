@@ -16,6 +16,8 @@ Public Class IsNextNumberColumn
     Public Enum NextNumberModeEnum
         Collection
         Database
+        WertAusSpalte = Collection
+        WertAusDBFkt = Database
     End Enum
     Public Property NextNumberMode As NextNumberModeEnum
 

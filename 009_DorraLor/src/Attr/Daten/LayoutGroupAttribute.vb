@@ -14,7 +14,7 @@ Public Class LayoutGroupAttribute
     End Sub
     Public Property Key As String Implements ITreeItem(Of String).Key
     Public Property ParentKey As String Implements ITreeItem(Of String).ParentKey
-    Public Property SortInParent As Integer
+    Public Property SortInParent As Integer Implements ITreeItem(Of String).SortInParent
 
     Private _Caption As String
     ''' <summary> If not set-> Name is used </summary>

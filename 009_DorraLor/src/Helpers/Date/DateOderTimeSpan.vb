@@ -66,7 +66,7 @@ Public Class DateVonBis
         Me.BisIncl = BisIncl
     End Sub
     Public Function GetAnzahlTage() As Integer
-        Return Helpers.Date.FktDate.AnzahlTage(Von, BisIncl)
+        Return Global.DorraLor.FktDate.AnzahlTage(Von, BisIncl)
     End Function
     ''' <summary>
     ''' Counts Monday to Friday with both ends included. Holidays are not subtracted. A range from a
@@ -212,7 +212,7 @@ Public Class Feiertag
         Dim sosonderTag_Ostermontag As Date
         Dim Pfingstmontag As Date
         Dim Fronleichnam As Date
-        Helpers.Date.FktDate.Ostern_Pfingsten(Jahr, Karfreitag, sosonderTag_Ostermontag, Pfingstmontag, Fronleichnam)
+        Global.DorraLor.FktDate.Ostern_Pfingsten(Jahr, Karfreitag, sosonderTag_Ostermontag, Pfingstmontag, Fronleichnam)
         Init_Fuer_Jahr.Add(New Feiertag("Karfreitag", Karfreitag, 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("Ostermontag", sosonderTag_Ostermontag, 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("Pfingstmontag", Pfingstmontag, 1, True))
@@ -227,7 +227,7 @@ Public Class Feiertag
 
         ' The Advent Sundays and the days before them are counted back from the fourth Advent in
         ' whole weeks.
-        Dim sosonder As Date = Helpers.Date.FktDate.GetViertenAdvent(Jahr)
+        Dim sosonder As Date = Global.DorraLor.FktDate.GetViertenAdvent(Jahr)
         Init_Fuer_Jahr.Add(New Feiertag("4. Advent", sosonder, 1, False))
 
         Init_Fuer_Jahr.Add(New Feiertag("1. Advent", sosonder.AddDays(-3 * 7), 1, False))
@@ -387,7 +387,7 @@ Public Class KalenderWoche
     Public Sub AssignFromDate(ByVal Datum As DateTime, ByVal TrimMonat As Boolean)
         ' The week number comes from the untrimmed date, so both parts of a cut week share the
         ' same number and year.
-        WocheNummer = Helpers.Date.FktDate.Kalenderwoche(Datum, WocheJahr)
+        WocheNummer = Global.DorraLor.FktDate.Kalenderwoche(Datum, WocheJahr)
         DoTrimMonat(Datum, TrimMonat)
     End Sub
 
@@ -397,11 +397,11 @@ Public Class KalenderWoche
 
         ' VonBis is replaced by a new object, so a reference held from earlier keeps the old
         ' range.
-        VonBis = Helpers.Date.FktDate.Erster_Letzter_Tag_Datum(Datum, Helpers.Date.FktDate.DateIntervall.Woche)
+        VonBis = Global.DorraLor.FktDate.Erster_Letzter_Tag_Datum(Datum, Global.DorraLor.FktDate.DateIntervall.Woche)
 
         If TrimMonat = True Then
             Dim VonBisMonat As DateVonBis
-            VonBisMonat = Helpers.Date.FktDate.Erster_Letzter_Tag_Datum(Datum, Helpers.Date.FktDate.DateIntervall.Monat)
+            VonBisMonat = Global.DorraLor.FktDate.Erster_Letzter_Tag_Datum(Datum, Global.DorraLor.FktDate.DateIntervall.Monat)
             ' Seven days is shorter than any month, so a week crosses at most one month limit and
             ' only one side is cut. A week from the 29th to the 4th, built from the 2nd, becomes
             ' the 1st to the 4th (MonatBegin). Built from the 30th, it ends on that month's last
