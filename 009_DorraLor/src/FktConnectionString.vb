@@ -22,9 +22,9 @@ Public Class FktConnectionString
         Dim lst = Helpers.QuotedLineSplitter.SplitLine(Cs, ";"c, Nothing)
 
         For Each K In lst
-            Dim ar = K.Split("="c)
+            Dim ar = K.Split({"="c}, 2)
             Dim Key = ar(0).Ok.Trim
-            Dim Value = If(ar.Count > 1, ar(1).Ok.Trim, "")
+            Dim Value = If(ar.Count > 1, ar(1).Ok.Trim.Trim(""""c), "")
             ' Add throws when the same key appears twice.
             tmpRetDict.Add(Key, Value)
         Next
