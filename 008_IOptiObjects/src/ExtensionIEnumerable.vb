@@ -77,7 +77,7 @@ Public Module ExtensionIEnumerable
         Return New List(Of T)(Lst)
     End Function
 
-    Public Sub SortItems(Of T)(Lst As IEnumerable(Of T), Comparison As Comparison(Of T))
+    <Extension> Public Sub SortItems(Of T)(Lst As IEnumerable(Of T), Comparison As Comparison(Of T))
         ' The copy is required, because ClearAndAddItemRange empties Lst before reading the items
         ' to add back.
         Dim LocalList As List(Of T) = GetNewListOfT(Lst)
@@ -86,7 +86,7 @@ Public Module ExtensionIEnumerable
         ClearAndAddItemRange(Lst, LocalList)
     End Sub
 
-    Public Sub SortItems(Of T)(Lst As IEnumerable(Of T), Comparer As IComparer(Of T))
+    <Extension> Public Sub SortItems(Of T)(Lst As IEnumerable(Of T), Comparer As IComparer(Of T))
         Dim LocalList As List(Of T) = GetNewListOfT(Lst)
         LocalList.Sort(Comparer)
         ClearAndAddItemRange(Lst, LocalList)

@@ -1,6 +1,6 @@
 Imports System.Runtime.CompilerServices
 
-Friend Module ExtensionDouble
+Public Module ExtensionDouble
 
     ''' <summary>
     ''' Round at 8 digits after comma

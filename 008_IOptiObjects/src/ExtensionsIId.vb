@@ -6,7 +6,7 @@ Public Module ExtensionsIId
     ''' <summary>
     ''' Returns the first item with this Id, or Nothing.
     ''' </summary>
-    Public Function ItemById(Of T As IId)(Lst As IEnumerable(Of T), Id As Integer) As T
+    <Extension> Public Function ItemById(Of T As IId)(Lst As IEnumerable(Of T), Id As Integer) As T
         For Each Item In Lst
             If Item.Id = Id Then Return Item
         Next
@@ -16,7 +16,7 @@ Public Module ExtensionsIId
     ''' <summary>
     ''' Assigns consecutive Ids in list order, e.g. start 5 over three items gives 5, 6, 7.
     ''' </summary>
-    Public Sub RenumberIds(Lst As IEnumerable(Of IId), IdStartIndex As Integer)
+    <Extension> Public Sub RenumberIds(Lst As IEnumerable(Of IId), IdStartIndex As Integer)
         Dim Nr As Integer = IdStartIndex
         For Each Item In Lst
             Item.Id = Nr

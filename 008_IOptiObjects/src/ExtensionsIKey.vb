@@ -3,7 +3,7 @@ Imports System.Collections.Generic
 
 Public Module ExtensionsIKey
 
-    Public Sub MakeKeyOk(Of T As IKey)(Lst As IEnumerable(Of T))
+    <Extension> Public Sub MakeKeyOk(Of T As IKey)(Lst As IEnumerable(Of T))
         For Each Item In Lst
             ' In VB a Nothing string equals "", so empty keys match too. Afterwards no Key is
             ' Nothing.
@@ -14,7 +14,7 @@ Public Module ExtensionsIKey
     ''' <summary>
     ''' "=" treats a Nothing key and "" as equal.
     ''' </summary>
-    Public Function ItemByKey(Of T As IKey)(Lst As IEnumerable(Of T), Key As String) As T
+    <Extension> Public Function ItemByKey(Of T As IKey)(Lst As IEnumerable(Of T), Key As String) As T
         For Each Item In Lst
             If Item.Key = Key Then Return Item
         Next
@@ -24,7 +24,7 @@ Public Module ExtensionsIKey
     ''' <summary>
     ''' Casting
     ''' </summary>
-    Public Function ToSortedtDic(Of T As IKey)(Lst As IEnumerable(Of T)) As SortedDictionary(Of String, T)
+    <Extension> Public Function ToSortedtDic(Of T As IKey)(Lst As IEnumerable(Of T)) As SortedDictionary(Of String, T)
         Dim Dic As New SortedDictionary(Of String, T)
         For Each Item In Lst
             ' Add throws on a duplicate key or a Nothing key. Running MakeKeyOk first removes the

@@ -7,7 +7,7 @@ Public Module ExtensionsIUsedItem
     ''' <summary>
     ''' Returns the first match, or Nothing.
     ''' </summary>
-    Public Function ItemBySourceItemId(Of T As IUsedItem)(Lst As IEnumerable(Of T), SourceItemId As Integer) As T
+    <Extension> Public Function ItemBySourceItemId(Of T As IUsedItem)(Lst As IEnumerable(Of T), SourceItemId As Integer) As T
         Return Lst.FirstOrDefault(Function(x) x.SourceItemId = SourceItemId)
     End Function
 

@@ -61,9 +61,9 @@ Public Class ComponentWithContainer
             If Not value Is Nothing Then
                 ' The site must offer IDesignerHost; otherwise DesignS is Nothing and reading
                 ' RootComponent throws.
-                Dim DesignS As ComponentModel.Design.IDesignerHost = _
+                Dim DesignS As System.ComponentModel.Design.IDesignerHost = _
                     DirectCast(value.GetService(GetType(System.ComponentModel.Design.IDesignerHost)), _
-                    ComponentModel.Design.IDesignerHost)
+                    System.ComponentModel.Design.IDesignerHost)
                 Dim _Comp As IComponent = DesignS.RootComponent
                 ' A root that is not a ContainerControl, such as a plain Component, leaves
                 ' ContainerControl as Nothing.

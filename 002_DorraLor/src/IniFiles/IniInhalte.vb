@@ -108,7 +108,7 @@ Public Class IniInhalte
         IVs.Load_From_File(Filename)
         ' Stops at the first entry that cannot be set, so earlier properties may already hold the
         ' loaded values.
-        Setze_INI_Values(Me, IVs, CR)
+        InIni.Setze_INI_Values(Me, IVs, CR)
     End Sub
 
     Public Function Clone() As Object Implements ICloneable.Clone

@@ -12,13 +12,13 @@ Public Class FktColumnInfoDataDataGridView
     ''' this call rather than found in the grid.
     ''' </summary>
     Public Class ColumnInfoDataGridViewColumn
-        Public Property ColumnInfo As Helpers.ColumnInfo
+        Public Property ColumnInfo As Global.DorraLor.Helpers.ColumnInfo
         Public Property DataGridViewColumn As DataGridViewColumn
 
         Public Property IsNew As Boolean = False
 
 
-        Public Sub New(ColumnInfo As Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
+        Public Sub New(ColumnInfo As Global.DorraLor.Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
             Me.ColumnInfo = ColumnInfo
             Me.DataGridViewColumn = DataGridViewColumn
         End Sub
@@ -28,9 +28,9 @@ Public Class FktColumnInfoDataDataGridView
     Public Class ColumnCreatedEventArgs
         Inherits EventArgs
         Public ReadOnly Property DataGridViewColumn As DataGridViewColumn = Nothing
-        Public ReadOnly Property ColumnInfo As Helpers.ColumnInfo
+        Public ReadOnly Property ColumnInfo As Global.DorraLor.Helpers.ColumnInfo
 
-        Public Sub New(ColumnInfo As Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
+        Public Sub New(ColumnInfo As Global.DorraLor.Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
             Me.ColumnInfo = ColumnInfo
             Me.DataGridViewColumn = DataGridViewColumn
         End Sub
@@ -61,12 +61,12 @@ Public Class FktColumnInfoDataDataGridView
                            Optional ColumnNamesUse As IEnumerable(Of String) = Nothing,
                            Optional ColumnNamesNotUse As IEnumerable(Of String) = Nothing) As List(Of ColumnInfoDataGridViewColumn)
 
-        Dim TypeColumnInfos As Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeOfRow)
+        Dim TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeOfRow)
         Return PopulateDataGridViewColumnsFromColumnInfos(DataGridView, TypeColumnInfos, ColumnNamesUse, ColumnNamesNotUse)
     End Function
 
     Public Shared Function PopulateDataGridViewColumnsFromColumnInfos(DataGridView As System.Windows.Forms.DataGridView,
-                           TypeColumnInfos As Helpers.TypeColumnInfos,
+                           TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos,
                            Optional ColumnNamesUse As IEnumerable(Of String) = Nothing,
                            Optional ColumnNamesNotUse As IEnumerable(Of String) = Nothing, Optional AuchTableInfosToView As Boolean = True) As List(Of ColumnInfoDataGridViewColumn)
 
@@ -79,7 +79,7 @@ Public Class FktColumnInfoDataDataGridView
     End Function
 
     Public Shared Function PopulateColumnsFromColumnInfosDataGridView(DataGridView As System.Windows.Forms.DataGridView,
-                                        TypeColumnInfos As Helpers.TypeColumnInfos,
+                                        TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos,
                                         Optional FieldNamesOnly As IEnumerable(Of String) = Nothing,
                                         Optional AuchTableInfosToView As Boolean = True) As List(Of ColumnInfoDataGridViewColumn)
 
@@ -103,7 +103,7 @@ Public Class FktColumnInfoDataDataGridView
 
     End Function
 
-    Public Shared Sub AssignTableInfosToView(DataGridView As System.Windows.Forms.DataGridView, TableInfo As Helpers.TableInfo)
+    Public Shared Sub AssignTableInfosToView(DataGridView As System.Windows.Forms.DataGridView, TableInfo As Global.DorraLor.Helpers.TableInfo)
         Dim ta = TableInfo.TableInfo
 
         DataGridView.SuspendLayout()
@@ -133,7 +133,7 @@ Public Class FktColumnInfoDataDataGridView
     End Function
 
     Private Shared Function PopulateDataGridViewColumnsFromColumnInfos(Of tColumn As {DataGridViewColumn, New})(DataGridView As System.Windows.Forms.DataGridView,
-                                                                              TypeColumnInfos As Helpers.TypeColumnInfos,
+                                                                              TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos,
                                                                               FieldNamesOnly As IEnumerable(Of String)) As List(Of ColumnInfoDataGridViewColumn)
         ' After this Clear, the grid holds only columns added earlier in this same loop.
         DataGridView.Columns.Clear()
@@ -201,7 +201,7 @@ Public Class FktColumnInfoDataDataGridView
                            Optional ColumnNamesUse As IEnumerable(Of String) = Nothing,
                            Optional ColumnNamesNotUse As IEnumerable(Of String) = Nothing) As List(Of ColumnInfoDataGridViewColumn)
 
-        Dim TypeColumnInfos As Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeOfRow)
+        Dim TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeOfRow)
 
 
         Dim AllFieldNames As String() = TypeColumnInfos.ColumnInfoLst.GetAllFieldNames
@@ -227,9 +227,9 @@ Public Class FktColumnInfoDataDataGridView
         Return Ret
     End Function
 
-    Public Shared Sub AssignColumnInfoToDataGridViewColumn(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfoDataGridViewColumn As ColumnInfoDataGridViewColumn)
+    Public Shared Sub AssignColumnInfoToDataGridViewColumn(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfoDataGridViewColumn As ColumnInfoDataGridViewColumn)
         Dim Column As DataGridViewColumn = ColumnInfoDataGridViewColumn.DataGridViewColumn
-        Dim ColumnInfo As Helpers.ColumnInfo = ColumnInfoDataGridViewColumn.ColumnInfo
+        Dim ColumnInfo As Global.DorraLor.Helpers.ColumnInfo = ColumnInfoDataGridViewColumn.ColumnInfo
         Dim colGridColumnInfo = ColumnInfo.GridColumnInfo
 
         ' Headers are always centred, whatever the cell alignment is.
@@ -251,22 +251,22 @@ Public Class FktColumnInfoDataDataGridView
         ' And binds tighter than Or, so this is (ReadOnly And AllowEdit) Or Not CanWrite. A
         ' property without a setter always yields a read-only column.
         Column.ReadOnly = ColumnInfo.RepositoryInfo.ReadOnly And ColumnInfo.RepositoryInfo.AllowEdit Or Not ColumnInfo.PropertyInfo.CanWrite
-        GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColumnInfo, Column, GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.DataGridViewColumn)
+        Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColumnInfo, Column, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.DataGridViewColumn)
 
 
     End Sub
 
     Public Class DataGridViewColumnCreatingEventArgs
         Inherits EventArgs
-        Public ReadOnly Property TypeColumnInfos As Helpers.TypeColumnInfos
-        Public ReadOnly Property ColumnInfo As Helpers.ColumnInfo
+        Public ReadOnly Property TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos
+        Public ReadOnly Property ColumnInfo As Global.DorraLor.Helpers.ColumnInfo
         ''' <summary>
         ''' Settable so a handler can supply its own column and set Handled.
         ''' </summary>
         Public Property DataGridViewColumn As DataGridViewColumn = Nothing
         Public Property Handled As Boolean = False
 
-        Public Sub New(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfo As Helpers.ColumnInfo)
+        Public Sub New(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfo As Global.DorraLor.Helpers.ColumnInfo)
             Me.ColumnInfo = ColumnInfo
             Me._TypeColumnInfos = TypeColumnInfos
         End Sub
@@ -274,7 +274,7 @@ Public Class FktColumnInfoDataDataGridView
 
     Public Shared Event DataGridViewColumnCreating As EventHandler(Of DataGridViewColumnCreatingEventArgs)
 
-    Friend Shared Function OnDataGridViewColumnCreating(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfo As Helpers.ColumnInfo) As DataGridViewColumnCreatingEventArgs
+    Friend Shared Function OnDataGridViewColumnCreating(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfo As Global.DorraLor.Helpers.ColumnInfo) As DataGridViewColumnCreatingEventArgs
         Dim E As New DataGridViewColumnCreatingEventArgs(TypeColumnInfos, ColumnInfo)
         RaiseEvent DataGridViewColumnCreating(Nothing, E)
         ' Returns E so the caller can read Handled and any column a handler supplied.
@@ -284,11 +284,11 @@ Public Class FktColumnInfoDataDataGridView
 
     Public Class DataGridViewColumnCreatedEventArgs
         Inherits EventArgs
-        Public ReadOnly Property TypeColumnInfos As Helpers.TypeColumnInfos
-        Public ReadOnly Property ColumnInfo As Helpers.ColumnInfo
+        Public ReadOnly Property TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos
+        Public ReadOnly Property ColumnInfo As Global.DorraLor.Helpers.ColumnInfo
         Public ReadOnly Property DataGridViewColumn As DataGridViewColumn = Nothing
 
-        Public Sub New(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfo As Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
+        Public Sub New(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfo As Global.DorraLor.Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn)
             Me._TypeColumnInfos = TypeColumnInfos
             Me.ColumnInfo = ColumnInfo
             Me.DataGridViewColumn = DataGridViewColumn
@@ -297,7 +297,7 @@ Public Class FktColumnInfoDataDataGridView
 
     Public Shared Event DataGridViewColumnCreated As EventHandler(Of DataGridViewColumnCreatedEventArgs)
 
-    Friend Shared Function OnDataGridViewColumnCreated(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfo As Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn) As DataGridViewColumnCreatedEventArgs
+    Friend Shared Function OnDataGridViewColumnCreated(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfo As Global.DorraLor.Helpers.ColumnInfo, DataGridViewColumn As DataGridViewColumn) As DataGridViewColumnCreatedEventArgs
         Dim E As New DataGridViewColumnCreatedEventArgs(TypeColumnInfos, ColumnInfo, DataGridViewColumn)
         RaiseEvent DataGridViewColumnCreated(Nothing, E)
         Return E

@@ -33,7 +33,7 @@ Public Class FktDataGridView
   ''' Order of sources: the creating hook may supply a column. Otherwise the repository item is
   ''' used, otherwise a column is built from the data type. The created hook runs on every path.
   ''' </summary>
-  Public Shared Function GetDataGridViewColumnFromColumnInfo(TypeColumnInfos As Helpers.TypeColumnInfos, ColumnInfo As Helpers.ColumnInfo) As DataGridViewColumn
+  Public Shared Function GetDataGridViewColumnFromColumnInfo(TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos, ColumnInfo As Global.DorraLor.Helpers.ColumnInfo) As DataGridViewColumn
     Dim args = FktColumnInfoDataDataGridView.OnDataGridViewColumnCreating(TypeColumnInfos, ColumnInfo)
     If args.DataGridViewColumn Is Nothing Then
       Dim r = TryCast(ColumnInfo.RepositoryInfo.GetInstanzRepositoryItem, DataGridViewColumn)

@@ -57,6 +57,9 @@ Namespace Crypt
             Dim Key As String = FktString.Hole_Zufalls_Zeichen(0, KeySize - XX, XX, 0, Nothing)
             KeyString = Key
         End Sub
+        Public Function CloneObj() As BinaryKey
+            Return Clone(Of BinaryKey)()
+        End Function
         Public Overrides Function ToString() As String
             Return ""
         End Function

@@ -56,6 +56,9 @@ Namespace Crypt
             End Using
             Me.FromByteArray(Data)
         End Sub
+        Public Function CloneObj() As HexKey
+            Return Clone(Of HexKey)()
+        End Function
         Public Overrides Function ToString() As String
             Return ""
         End Function

@@ -16,8 +16,8 @@ Public Class EditHexKeyForm
         ' only typed input, not text set by the binding.
         Me.HexKeyString.MaxLength = HexKey.KeySize * 2
 
-        Dim AllControlsBindbar As List(Of Control) = FktDataBinding.GetAllBindableControlAndLabelsInContainerControls(Controls:={Me}, IncludeLabels:=True,
-                                                                                                               TypOfControlsToSearch:={GetType(TextBox)}).GetControls
+        Dim AllControlsBindbar As List(Of Control) = FktDataBinding.GetAllBindableControlAndLabelsInContainerControls(ContainerControlLst:={Me}, AuchSubControls:=True,
+                                                                                                               ControlTypesToFind:={GetType(TextBox)}).GetControls
 
         Dim Bindungen As List(Of Binding) = FktDataBinding.Bind_Controls_To_DataSource_LautName(Controls:=AllControlsBindbar, DataSource:=HexKey)
 

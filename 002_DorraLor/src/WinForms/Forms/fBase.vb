@@ -17,7 +17,7 @@ Public Class fBase
     Public Event HandleCreatedFirstRuntime As EventHandler Implements IFirstRuntimeHandleCreated.HandleCreatedFirstRuntime
     Public Event LoadingFirstRuntime As EventHandler Implements IFirstRuntimeLoad.LoadingFirstRuntime
     Public Event LoadFirstRuntime As EventHandler Implements IFirstRuntimeLoad.LoadFirstRuntime
-    Public Event HandleCreatedFirstRuntimeAfter As EventHandler '- Wird immer getriggert, also auch wenn vorher disposed!
+    Public Event HandleCreatedFirstRuntimeAfter As EventHandler Implements IFirstRuntimeHandleCreated.HandleCreatedFirstRuntimeAfter '- Wird immer getriggert, also auch wenn vorher disposed!
 
     ''' <summary>
     ''' Shared: raised for every fBase instance after its own LoadFirstRuntime, with the form as
@@ -51,7 +51,7 @@ Public Class fBase
 
     End Sub
 
-    Public Sub OnHandleCreatedFirstRuntimeAfter()
+    Public Sub OnHandleCreatedFirstRuntimeAfter() Implements IFirstRuntimeHandleCreated.OnHandleCreatedFirstRuntimeAfter
         RaiseEvent HandleCreatedFirstRuntimeAfter(Me, EventArgs.Empty)
 
     End Sub
@@ -161,7 +161,7 @@ Public Class fBase
         mIsInitialized = False
 
         ' No handle exists yet in the constructor, so this only excludes the designer.
-        Dim FirstRuntime As Boolean = (IsDesignerHosted(Me) = False) And (IsHandleCreatedFirstRuntime = False)
+        Dim FirstRuntime As Boolean = (Extensions.ExtensionsControl.IsDesignerHosted(Me) = False) And (IsHandleCreatedFirstRuntime = False)
 
         ' Overrides of OnInitializingRuntime run here, before InitializeComponent and before a
         ' derived class's own field initializers and constructor body.
@@ -203,7 +203,7 @@ Public Class fBase
     Protected Overrides Sub OnHandleCreated(e As EventArgs)
         ' Computed before the base call, because the flag is only set afterwards; a recreated
         ' handle later skips this block.
-        Dim FirstRuntime As Boolean = (IsDesignerHosted(Me) = False) And (IsHandleCreatedFirstRuntime = False)
+        Dim FirstRuntime As Boolean = (Extensions.ExtensionsControl.IsDesignerHosted(Me) = False) And (IsHandleCreatedFirstRuntime = False)
 
         If FirstRuntime Then OnHandleCreatingFirstRuntime()
         MyBase.OnHandleCreated(e)
@@ -219,7 +219,7 @@ Public Class fBase
     End Sub
 
     Protected Overrides Sub OnLoad(e As EventArgs)
-        Dim FirstRuntime As Boolean = (IsDesignerHosted(Me) = False) And (IsLoadedFirstRuntime = False)
+        Dim FirstRuntime As Boolean = (Extensions.ExtensionsControl.IsDesignerHosted(Me) = False) And (IsLoadedFirstRuntime = False)
 
         If FirstRuntime Then OnLoadingFirstRuntime()
         MyBase.OnLoad(e)

@@ -97,7 +97,7 @@ Namespace WinForms.Controls.Base
             RaiseEvent LoadFirstRuntime(Me, EventArgs.Empty)
             mIsLoadedFirstRuntime = True
         End Sub
-        Public Overridable Sub OnLoadFirstRuntimeAfter() Implements IFirstRuntimeLoad.OnLoadFirstRuntimeAfter
+        Public Overridable Sub OnLoadFirstRuntimeAfter()
             RaiseEvent LoadFirstRuntimeAfter(Me, EventArgs.Empty)
         End Sub
 

@@ -1,0 +1,4 @@
+Public Interface IAccount
+    Property UserId As Integer
+    Property LizenzKey As String
+End Interface

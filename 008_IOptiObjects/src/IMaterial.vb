@@ -1,0 +1,5 @@
+Public Interface IMaterial
+    Inherits IKeyTag
+    Property CutWidth As Double
+    Property Dimension As DimensionEnum
+End Interface
