@@ -2,7 +2,6 @@ Imports DorraLor.Infos.Mail
 Imports System.Collections.Generic
 Imports MimeKit
 Imports MailKit.Net.Smtp
-Imports DorraLor.Standard.Log
 Imports DorraLor.Base.Email
 Imports System.Threading
 Imports System.Threading.Tasks
@@ -42,7 +41,7 @@ Public Class SmtpSendMailKit : Inherits SmtpSendBase
                     For Each fileAttachment In MailMessage.FileAttachmentList
                         ' Filename is both the disk path and the attachment name. A missing file
                         ' throws, after earlier messages were already sent.
-                        Dim bytes = IO.File.ReadAllBytes(fileAttachment.Filename)
+                        Dim bytes = System.IO.File.ReadAllBytes(fileAttachment.Filename)
                         builder.Attachments.Add(fileAttachment.Filename, bytes, New ContentType(fileAttachment.MediaTypeFullName, ""))
                     Next
                 End If
@@ -107,7 +106,7 @@ Public Class SmtpSendMailKit : Inherits SmtpSendBase
                     End If
                     If MailMessage.FileAttachmentList.Count > 0 Then
                         For Each fileAttachment In MailMessage.FileAttachmentList
-                            Dim bytes = IO.File.ReadAllBytes(fileAttachment.Filename)
+                            Dim bytes = System.IO.File.ReadAllBytes(fileAttachment.Filename)
                             builder.Attachments.Add(fileAttachment.Filename, bytes, New ContentType(fileAttachment.MediaTypeFullName, ""))
                         Next
                     End If

@@ -7,8 +7,7 @@ Namespace Models
     ''' <summary>
     ''' entpricht API: /api/License/Action
     ''' </summary>
-    <Serializable()>
-    Public Class ActionResult
+    Partial Public Class ActionResult
         Inherits Web.Helpers.WebResultBase
 
     End Class

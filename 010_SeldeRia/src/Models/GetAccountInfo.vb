@@ -7,8 +7,7 @@ Namespace Models
     ''' <summary>
     ''' entpricht API: /api/License/GetAccountInfo
     ''' </summary>
-    <Serializable()>
-    Public Class GetAccountInfoResult
+    Partial Public Class GetAccountInfoResult
         Inherits Web.Helpers.WebResultBase
 
     End Class

@@ -8,8 +8,7 @@ Namespace Models
     ''' Adds nothing to WebResultBase. Its route, /api/License/GetErrorCodes, is set in
     ''' GetErrorCodesAction.
     ''' </summary>
-    <Serializable()>
-    Public Class GetErrorCodesResult
+    Partial Public Class GetErrorCodesResult
         Inherits Web.Helpers.WebResultBase
 
     End Class

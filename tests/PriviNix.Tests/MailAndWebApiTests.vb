@@ -1,0 +1,49 @@
+Imports System.IO
+Imports System.Threading
+Imports DorraLor.Infos.Mail
+Imports SeldeRia.ApiActions
+Imports SeldeRia.Base
+Imports SeldeRia.Models
+Imports Xunit
+
+Public Class MailAndWebApiTests
+
+    <Fact>
+    Public Sub TestMailReachesTheLocalSmtpServer()
+        Dim OutDir = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(OutDir)
+        Using Server = LocalServer.Smtp(OutDir)
+            Dim Info As New SmtpServerInfo With {.Servername = "127.0.0.1", .Port = Server.Port, .Username = "user", .Password = "secret", .FromAdress = "saege@example.org"}
+            Dim Mail As New MailMessage With {.Subject = "Test-Email", .Body = "Das ist eine Test-Email.", .IsBodyHtml = False}
+            Mail.ToAdressList.Add("kunde@example.org")
+            Dim Sender As New DorraLor.Mail.SmtpSendMailKit
+            Sender.DoSendEmailAsync(Info, {Mail}, CancellationToken.None).GetAwaiter.GetResult()
+        End Using
+        Dim Eml = File.ReadAllText(Path.Combine(OutDir, "mail0.eml"))
+        Assert.Contains("Subject: Test-Email", Eml)
+        Assert.Contains("kunde@example.org", Eml)
+        Assert.Contains("auth=True", File.ReadAllText(Path.Combine(OutDir, "mail0.env")))
+    End Sub
+
+    Private Shared Sub Customize(Port As Integer, Secret As String, Action As ActionBase)
+        Action.ApiHelperClient.EndPointBase = $"http://127.0.0.1:{Port}"
+        Action.ApiHelperClient.ClientKey = "client-1"
+        Action.ApiHelperClient.UserKey = "user-1"
+        Action.SecretKey = Secret
+    End Sub
+
+    <Fact>
+    Public Sub LicenceRegistrationIsSentSignedAndRefused()
+        Using Server = LocalServer.WebApi("s3cret")
+            Dim Register As New RegisterProductAction(Sub(a) Customize(Server.Port, "s3cret", a), New RegisterProductSource With {.ProductNumber = 1})
+            Dim Refused = Assert.ThrowsAny(Of Exception)(Sub() Register.DoActionAsync(CancellationToken.None).GetAwaiter.GetResult())
+            Assert.Equal(481, CInt(Register.ApiHelperClient.HttpRequestResult.StatusCode))
+
+            Dim WrongKey As New RegisterProductAction(Sub(a) Customize(Server.Port, "falsch", a), New RegisterProductSource With {.ProductNumber = 1})
+            Assert.ThrowsAny(Of Exception)(Sub() WrongKey.DoActionAsync(CancellationToken.None).GetAwaiter.GetResult())
+            Assert.Equal(460, CInt(WrongKey.ApiHelperClient.HttpRequestResult.StatusCode))
+            Assert.NotEqual(Refused.Message, "")
+        End Using
+    End Sub
+
+End Class
