@@ -106,7 +106,7 @@ Public Class AutoLayoutProvider
                    ex.Message)
         End Try
     End Sub
-    Public Function CanExtend(extendee As Object) As Boolean Implements ComponentModel.IExtenderProvider.CanExtend
+    Public Function CanExtend(extendee As Object) As Boolean Implements System.ComponentModel.IExtenderProvider.CanExtend
         Dim JTyp As Type = extendee.GetType
         Dim ERet As Boolean = GlobalSettings.TypesToUse.ItemByTypeComponente(JTyp) IsNot Nothing
         If ERet Then
@@ -121,10 +121,10 @@ Public Class AutoLayoutProvider
         Return ERet
     End Function
 
-    Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
+    Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
     End Sub
 
-    Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
+    Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         If IsDesignerHosted Then
         Else
             If IsActiv Then

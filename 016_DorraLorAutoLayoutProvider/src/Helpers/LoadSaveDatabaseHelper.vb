@@ -14,6 +14,27 @@ Public Class LoadSaveDatabaseHelper
         Return False
     End Function
 
+    ''' <summary>
+    ''' The stored blob for Key, or Nothing. Called only when HasDatabase is True; the host's
+    ''' subclass reads its store (e.g. the table tbUserLayout).
+    ''' </summary>
+    Public Overridable Function LoadLayoutBlobToDb(ByVal Item As Helpers.cUseComponent, ByVal Key As String) As Byte()
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Inserts or replaces the blob for Key. Called only when HasDatabase is True.
+    ''' </summary>
+    Public Overridable Sub SaveLayoutBlobToDb(ByVal Item As Helpers.cUseComponent, ByVal Key As String, ByVal Blob As Byte())
+    End Sub
+
+    ''' <summary>
+    ''' Removes the blob for Key; True when one was removed. Called only when HasDatabase is True.
+    ''' </summary>
+    Public Overridable Function DeleteLayoutBlobInDb(ByVal Item As Helpers.cUseComponent, ByVal Key As String) As Boolean
+        Return False
+    End Function
+
     Public Overridable Sub DoInfo(ByVal UseComponent As Helpers.cUseComponent)
         Dim Str As String = ""
         Str.ThRefPrae("Caption=", UseComponent.AutoLayout.Caption, "", vbNewLine)

@@ -8,10 +8,10 @@ Namespace Infos
     Public MustInherit Class PropsToSave
         Protected Sub New()
         End Sub
-        Protected MustOverride Sub DoComponentTo(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
-        Protected MustOverride Sub DoComponentFrom(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
+        Protected MustOverride Sub DoComponentTo(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
+        Protected MustOverride Sub DoComponentFrom(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
 
-        Public Sub ComponentTo(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
+        Public Sub ComponentTo(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
             ' If a LayoutRestoring handler sets Cancel, nothing is applied and LayoutRestored is
             ' not raised.
             Dim Args As GlobalEvents.LayoutRestoringEventArgs = GlobalEvents.OnLayoutRestoring(Me, UseComponent, Component)
@@ -22,7 +22,7 @@ Namespace Infos
         ''' <summary>
         ''' Capturing raises no events.
         ''' </summary>
-        Public Sub ComponentFrom(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
+        Public Sub ComponentFrom(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As ComponentModel.Component)
             DoComponentFrom(UseComponent, Component)
         End Sub
     End Class

@@ -23,7 +23,7 @@ Namespace Infos
             Public Property FormatString() As String
         End Class
 
-        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim DataGridView As DataGridView = DirectCast(Component, DataGridView)
             ' Cleared so that repeated captures do not pile up entries.
             ColumnInfoLst.Clear()
@@ -40,7 +40,7 @@ Namespace Infos
                 ColumnInfoLst.Add(ColInfo)
             Next
         End Sub
-        Protected Overrides Sub DoComponentTo(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentTo(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim DataGridView As DataGridView = DirectCast(Component, DataGridView)
             ' A column with no saved entry keeps its current settings. Saved entries whose column
             ' no longer exists are ignored. If names repeat, Find uses the first match.

@@ -17,7 +17,7 @@ Namespace Infos
         Public Property ClientRectangle As Drawing.Rectangle
         Public Property WindowState() As FormWindowState
 
-        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim ChildForm As Form = DirectCast(Component, Form)
             RestoreBounds = ChildForm.RestoreBounds
             ' Reads non-public instance fields declared on Form, by exact name, through
@@ -29,7 +29,7 @@ Namespace Infos
             WindowState = ChildForm.WindowState
             ClientRectangle = ChildForm.ClientRectangle
         End Sub
-        Protected Overrides Sub DoComponentTo(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentTo(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim ChildForm As Form = DirectCast(Component, Form)
             ' Normal and Manual are set first so the form takes the saved Bounds instead of a
             ' position picked by StartPosition.
@@ -65,11 +65,14 @@ Namespace Infos
         ''' </summary>
         Private Function GetPrivateFieldValue(Of T)(ByVal F As Form, ByVal FieldName As String) As T
             Dim FldInfo As FieldInfo = GetType(Form).GetField(FieldName, BindingFlags.NonPublic Or BindingFlags.Instance)
+            ' Mono's Form has none of these .NET Framework fields: then only Bounds/WindowState count.
+            If FldInfo Is Nothing Then Return Nothing
             Dim Value As Object = FldInfo.GetValue(F)
             Return DirectCast(Value, T)
         End Function
         Private Sub SetPrivateFieldValue(ByVal F As Form, ByVal FieldName As String, ByVal Value As Object)
             Dim FldInfo As FieldInfo = GetType(Form).GetField(FieldName, BindingFlags.NonPublic Or BindingFlags.Instance)
+            If FldInfo Is Nothing Then Exit Sub
             FldInfo.SetValue(F, Value)
         End Sub
     End Class

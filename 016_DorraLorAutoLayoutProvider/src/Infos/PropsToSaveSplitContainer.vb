@@ -9,12 +9,12 @@ Namespace Infos
         Public Property Bounds() As Drawing.Rectangle
         Public Property SplitterDistance() As Integer
 
-        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentFrom(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim SplitContainer As SplitContainer = DirectCast(Component, SplitContainer)
             SplitterDistance = SplitContainer.SplitterDistance
             Bounds = SplitContainer.Bounds
         End Sub
-        Protected Overrides Sub DoComponentTo(ByVal UseComponent As AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
+        Protected Overrides Sub DoComponentTo(ByVal UseComponent As Global.DorraLor.AutoLayoutProvider.Helpers.cUseComponent, ByVal Component As System.ComponentModel.Component)
             Dim SplitContainer As SplitContainer = DirectCast(Component, SplitContainer)
             ' Bounds are set before SplitterDistance, so the distance is applied against the saved
             ' size.
