@@ -7,7 +7,9 @@ Public Module Program
     Public Sub Main()
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
-        Application.Run(New MainForm)
+        Dim Main As New MainForm
+        PluginLoader.RunPlugins(Main, AppDomain.CurrentDomain.BaseDirectory)
+        Application.Run(Main)
     End Sub
 
 End Module
