@@ -4,6 +4,7 @@ Public Class En
         Import = 0
         Export = 1
         Calculate = 2
+        ImportExec_2 = 0
     End Enum
 
     Public Enum TypSaveTargetEnum
@@ -55,12 +56,19 @@ Public Class En
         Alle = 1
         Nur1EikettJePackmusterUndZuschnitt = 2
         Nur1EikettJeZuschnitt = 3
+        AlleEtiketten = 1
+        NurEinEtikettJePackmusterUndZuschnitt = 2
+        NurEinEtikettJeZuschnitt = 3
+        Labeltyp = 4
     End Enum
 
 
     Public Enum TypLabelContentEnum
         Project = 1
         Package = 2
+        AllCuts = 1
+        AllePackmuser = 1
+        NurAktuellesPackmuster = 2
     End Enum
 
     ''' <summary>

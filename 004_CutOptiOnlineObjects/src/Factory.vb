@@ -4,7 +4,7 @@
 Public Class Factory
     Inherits RensaBex.Factory
 
-    Public Overrides Function CreateOptiObject(Of T As IOptiObjects.IOptiObject)() As T
+    Public Overrides Function CreateOptiObject(Of T)() As T
         Dim TypeToCreate = GetType(T)
         Dim result As Object = Nothing
         Select Case True

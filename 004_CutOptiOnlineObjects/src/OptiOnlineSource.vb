@@ -442,7 +442,7 @@ End Class
     ''' </summary>
     Function GetCountTotal() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceBlanc In Me
             Ret += item.Count
         Next
         Return Ret
@@ -450,7 +450,7 @@ End Class
 
     Function GetCountTotalUsed() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceBlanc In Me
             If item.Use Then Ret += item.Count
         Next
         Return Ret
@@ -461,7 +461,7 @@ End Class
     ''' </summary>
     Function GetCountUsed() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceBlanc In Me
             If item.Use Then Ret += 1
         Next
         Return Ret
@@ -511,7 +511,7 @@ End Class
     ''' </summary>
     Function GetCountTotal() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceCut In Me
             Ret += item.Count
         Next
         Return Ret
@@ -519,7 +519,7 @@ End Class
 
     Function GetCountTotalUsed() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceCut In Me
             If item.Use Then Ret += item.Count
         Next
         Return Ret
@@ -527,7 +527,7 @@ End Class
 
     Function GetCountUsed() As Integer
         Dim Ret As Integer = 0
-        For Each item In Me
+        For Each item As OptiOnlineSourceCut In Me
             If item.Use Then Ret += 1
         Next
         Return Ret

@@ -23,7 +23,7 @@ Public Module ExtensionsIEnumerableOfT
     ''' Verwendungen zählen
     ''' </summary>
     <Runtime.CompilerServices.Extension>
-    Public Function CountUsedDistinct(Of T As SourceItem)(Lst As IEnumerable(Of T)) As Integer
+    Public Function CountUsedDistinct(Of T As Base.SourceItem)(Lst As IEnumerable(Of T)) As Integer
         CountUsedDistinct = 0
         For Each ROI As T In Lst
             If ROI.Use Then CountUsedDistinct += 1
@@ -35,7 +35,7 @@ Public Module ExtensionsIEnumerableOfT
     ''' give 8 here and 2 there.
     ''' </summary>
     <Extension>
-    Public Function CountUsedTotal(Of T As SourceItem)(Lst As IEnumerable(Of T)) As Integer
+    Public Function CountUsedTotal(Of T As Base.SourceItem)(Lst As IEnumerable(Of T)) As Integer
         CountUsedTotal = 0
         For Each ROI As T In Lst
             If ROI.Use Then CountUsedTotal += ROI.Count

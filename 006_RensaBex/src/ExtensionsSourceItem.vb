@@ -44,10 +44,10 @@ Public Module ExtensionsSourceItem
         Dim lst As New Helpers.TrimPositionsList
         ' The left and bottom entries use the trim offsets, while right and top use the
         ' calculation sizes, so the two size kinds must stay consistent.
-        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Left, pos.Left, It.CalculationHeight))
-        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Right, It.CalculationWidth, It.CalculationHeight, pos.Right))
-        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Top, , pos.Top, It.CalculationWidth))
-        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Bottom, , , It.CalculationWidth, pos.Bottom))
+        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Left, Right:=pos.Left, Top:=It.CalculationHeight))
+        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Right, Right:=It.CalculationWidth, Top:=It.CalculationHeight, Left:=pos.Right))
+        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Top, Bottom:=pos.Top, Right:=It.CalculationWidth, Top:=It.CalculationHeight))
+        lst.Add_A_GT0(New Helpers.TrimPosition(IOptiObjects.SideEnum.Bottom, Right:=It.CalculationWidth, Top:=pos.Bottom))
         Return lst
     End Function
 

@@ -151,7 +151,7 @@ Namespace Reports
 
 			Public ReadOnly Property Rc As ResultCut
 				Get
-					Return Me.ResultPosition.OwnerResultCut
+					Return Me.ResultPosition.Owner
 				End Get
 			End Property
 			Public ReadOnly Property SC As SourceCut
@@ -163,7 +163,7 @@ Namespace Reports
 
 			Public Overrides ReadOnly Property PM As Package
 				Get
-					Return Me.Rc.OwnerPackage
+					Return Me.Rc.Owner
 				End Get
 			End Property
 
@@ -175,7 +175,7 @@ Namespace Reports
 				Get
 					' Height is passed before Width here and in RestLabel, so both label kinds
 					' format sizes the same way.
-					Return FktAllg.GetTextSizeOrLength(Me.SC.Height, Me.SC.Width, Me.IsDim1, False)
+					Return RensaBex.FktAllg.GetTextSizeOrLength(Me.SC.Height, Me.SC.Width, Me.IsDim1, False)
 				End Get
 			End Property
 
@@ -231,7 +231,7 @@ Namespace Reports
 
 			Public Overrides ReadOnly Property PM As Package
 				Get
-					Return Me.Rest.OwnerPackage
+					Return Me.Rest.Owner
 				End Get
 			End Property
 
@@ -240,7 +240,7 @@ Namespace Reports
 			Description:="Größe (Platten), Länge (Stangen)")>
 			Public Overrides ReadOnly Property TextSizeOrLength As String
 				Get
-					Return FktAllg.GetTextSizeOrLength(Me.Rest.Height, Me.Rest.Width, Me.IsDim1, False)
+					Return RensaBex.FktAllg.GetTextSizeOrLength(Me.Rest.Height, Me.Rest.Width, Me.IsDim1, False)
 				End Get
 			End Property
 

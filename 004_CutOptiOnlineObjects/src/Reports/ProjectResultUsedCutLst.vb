@@ -32,7 +32,7 @@ Public Class ProjectResultUsedCutLst
             For Each c In cutsgroup
                 ' Count within the pattern times the owning package's count, e.g. 3 per pattern
                 ' used 4 times gives 12.
-                ucut.CountOfCut += c.Count * c.OwnerPackage.Count
+                ucut.CountOfCut += c.Count * c.Owner.Count
             Next
             ProjectUsedCuts.Add(ucut)
         Next

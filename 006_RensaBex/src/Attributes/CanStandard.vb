@@ -23,6 +23,13 @@ Namespace Attributes
             MyBase.New()
             Me.Info = Info
         End Sub
+
+        Public Property StandardValue As StandardValueEnum
+
+        Public Sub New(ByVal StandardValue As StandardValueEnum)
+            MyBase.New()
+            Me.StandardValue = StandardValue
+        End Sub
     End Class
 
 End Namespace

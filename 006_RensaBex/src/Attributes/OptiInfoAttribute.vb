@@ -10,6 +10,7 @@ Namespace Attributes
         ''' Stays Keine unless the usage site sets this field explicitly.
         ''' </summary>
         Public TypDimensionOnly As IOptiObjects.TypDimensionEnum = IOptiObjects.TypDimensionEnum.Keine
+        Public IsPropertyDim2Only As Boolean
 
     End Class
 

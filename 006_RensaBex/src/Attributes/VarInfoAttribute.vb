@@ -8,6 +8,9 @@ Namespace Attributes
     Public Class VarInfoAttribute
         Inherits Attribute
 
+        Public Sub New()
+        End Sub
+
         ''' <summary>
         ''' TypFormat defaults to Text, which GetFormatedValue turns into a plain Double.ToString
         ''' without a format string.

@@ -43,7 +43,7 @@ Namespace Helpers
             'nothig init
         End Sub
 
-        Public Sub New(ByVal Position As IOptiObjects.SideEnum, ByVal Left As Double, ByVal Top As Double, ByVal Right As Double, ByVal Bottom As Double)
+        Public Sub New(ByVal Position As IOptiObjects.SideEnum, Optional ByVal Left As Double = 0, Optional ByVal Top As Double = 0, Optional ByVal Right As Double = 0, Optional ByVal Bottom As Double = 0)
             ' Argument order here is Left, Top, Right, Bottom, unlike CMargins which takes Left,
             ' Right, Top, Bottom.
             DirectCast(Me, IOptiObjects.IPosition).Init_LTRB(Left, Top, Right, Bottom)

@@ -106,7 +106,7 @@ Namespace OptiObjects
       Return P
     End Function
 
-    Function GetPosition(ByVal Position As ContentAlignment) As PointF
+    Function GetPosition(ByVal Position As DorraLor.En.ContentAlignment) As PointF
       Return GetRectangle().GetPosition(Position)
     End Function
 

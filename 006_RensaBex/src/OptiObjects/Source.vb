@@ -101,7 +101,7 @@ Namespace OptiObjects
         ''' </summary>
         Public Sub DoSetInfoValuesBeforeCalculation()
 
-            SetInfoValues_RoZu(Me)
+            FktInfoValues.SetInfoValues_RoZu(Me)
 
         End Sub
 

@@ -21,7 +21,7 @@ Namespace OptiObjects
   ''' A partial project inside a Result, holding its own SubSource and SubResult.
   ''' </summary>
   <Serializable>
-  Public Class SubProject : Inherits Base.ProjectBase : Implements IOwner(Of Result), ISubProject
+  Public Class SubProject : Inherits ProjectBase : Implements IOwner(Of Result), ISubProject
 
 #Region "Variable/Constante"
     ''' <summary>

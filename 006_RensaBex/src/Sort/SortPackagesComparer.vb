@@ -43,7 +43,7 @@ Namespace Sort
                     Case SortModePackagesEnum.SourceBlancId
                         Vgl = WieVonDiff(Item1.Id - Item2.Id)
                     Case SortModePackagesEnum.SourceBlancDimension
-                        Vgl = Check_Reverse(Check_Gleichheit_XY(x.Dimension, y.Dimension))
+                        Vgl = FktAllg.Check_Reverse(FktAllg.Check_Gleichheit_XY(x.Dimension, y.Dimension))
                 End Select
 
                 If CInt(Vgl) <> 0 Then Exit For

@@ -198,7 +198,7 @@ Public Class ResultPositionWrapper
 	Public ReadOnly Property SourceCutName As String
 		Get
 			' Goes through OwnerResultCut, so a position without an owning cut throws here.
-			With ResultPosition.OwnerResultCut.SourceCut
+			With ResultPosition.Owner.SourceCut
 				Return $"{ .Id}-{ .NameObject}"
 			End With
 		End Get
@@ -315,7 +315,7 @@ Public Class RestWrapper
 		Get
 			' Needs Rest.OwnerPackage. PackageId, SourceBlancName, PackageName and Count all throw
 			' without it.
-			Return Rest.OwnerPackage.Id
+			Return Rest.Owner.Id
 		End Get
 	End Property
 
@@ -387,14 +387,14 @@ Public Class RestWrapper
 	<Display(Name:="Rohling", ShortName:="Rohling", Description:="der Name des Rohlinges, auf dem der Rest liegt")>
 	Public ReadOnly Property SourceBlancName As String
 		Get
-			Return Rest.OwnerPackage.SourceBlanc.NameObject
+			Return Rest.Owner.SourceBlanc.NameObject
 		End Get
 	End Property
 
 	<Display(Name:="Packmuster", ShortName:="Pack", Description:="der Name des Packmusters")>
 	Public ReadOnly Property PackageName As String
 		Get
-			Return Rest.OwnerPackage.GetName()
+			Return Rest.Owner.GetName()
 		End Get
 	End Property
 
@@ -405,7 +405,7 @@ Public Class RestWrapper
 	<Display(Name:="Anzahl", ShortName:="Anz", Description:="Anzahl (= Anzahl des Packmusters, auf dem der Rest entstand)")>
 	Public ReadOnly Property Count As Integer
 		Get
-			Return Rest.OwnerPackage.Count
+			Return Rest.Owner.Count
 		End Get
 	End Property
 
