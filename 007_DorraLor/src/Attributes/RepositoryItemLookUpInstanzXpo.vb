@@ -23,7 +23,7 @@ Namespace Attributes
         End Sub
 
         Public Overrides Function GetDataSource() As ICollection
-            Dim EarsSesion = GlobalEvents.OnNeedSessionForType(Me, XpoObjType)
+            Dim EarsSesion = Global.DorraLor.Xpo.GlobalEvents.OnNeedSessionForType(Me, XpoObjType)
             ' A handler of OnNeedSessionForType must set Session, or this throws, with the type
             ' name added when XpoObjType is set.
             If EarsSesion.Session Is Nothing Then
@@ -32,7 +32,7 @@ Namespace Attributes
                 Throw New ExceptionInfo(s)
             End If
             Dim Coll = EarsSesion.Session.CreateXpCollectionMitReloadHelper(XpoObjType)
-            Dim EarsCrit = GlobalEvents.OnNeedCriteriaForRepositoryItem(Me, XpoObjType)
+            Dim EarsCrit = Global.DorraLor.Xpo.GlobalEvents.OnNeedCriteriaForRepositoryItem(Me, XpoObjType)
             ' A criteria is applied only when a handler supplies one; otherwise every object of
             ' the type is listed.
             If EarsCrit.Criteria IsNot Nothing Then Coll.Criteria = EarsCrit.Criteria

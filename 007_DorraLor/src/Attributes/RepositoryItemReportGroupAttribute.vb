@@ -18,7 +18,7 @@ Namespace Attributes
         End Sub
 
         Public Overrides Function GetDataSource() As ICollection
-            Dim es = GlobalEvents.OnNeedSessionForType(Me, GetType(tbReportGroups))
+            Dim es = Global.DorraLor.Xpo.GlobalEvents.OnNeedSessionForType(Me, GetType(tbReportGroups))
             ' Throws when no handler supplied a session.
             FktConnections.CheckAndThrowSessionNotFoundInOnNeedSessionForType(es.Session, "RepositoryItemReportGroup")
             ' Every report group in that session, without any criteria.

@@ -75,7 +75,7 @@ Public Module ExtensionsSession
     End Function
 
     <Runtime.CompilerServices.Extension()>
-    Public Function CreateXpCollectionMitReloadHelper(Session As Session, XpoObjType As Type, DeleteObjectOnRemove As Boolean) As XPCollection
+    Public Function CreateXpCollectionMitReloadHelper(Session As Session, XpoObjType As Type, Optional DeleteObjectOnRemove As Boolean = False) As XPCollection
 
         ' The session is assigned after construction because this overload builds the collection
         ' from a runtime type.

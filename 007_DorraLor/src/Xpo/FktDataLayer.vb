@@ -23,7 +23,7 @@ Public Class FktDataLayer
       End If
       ' Event handlers may replace the connection string, so only Args.ConnectionString is used
       ' from here on.
-      Dim Args As GlobalEvents.UsingConnectionStringEventArgs = DorraLor.GlobalEvents.OnUsingConnectionString(Nothing, ConnectionString, En.ModeReadSave.Read, Nothing)
+      Dim Args As Global.DorraLor.GlobalEvents.UsingConnectionStringEventArgs = DorraLor.GlobalEvents.OnUsingConnectionString(Nothing, ConnectionString, En.ModeReadSave.Read, Nothing)
       CheckValidConnectionString(Args.ConnectionString, autoCreationOption)
       Return XpoDefault.GetDataLayer(Args.ConnectionString, autoCreationOption)
    End Function

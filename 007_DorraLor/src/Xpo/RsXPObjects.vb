@@ -380,7 +380,7 @@ Public MustInherit Class RsXPObject
 		Return MyBase.SetPropertyValue(propertyName, propertyValueHolder, newValue)
 	End Function
 
-	Public Sub DoSave()
+	Public Sub DoSave() Implements ISaveableObject.DoSave
 		MyBase.Save()
 	End Sub
 
@@ -398,7 +398,7 @@ Public MustInherit Class RsXPObject
 	''' the list, so this must run after it or its results are lost.
 	''' </summary>
 	Public Sub DoValidateUniqueInDbTableAttribute()
-		Dim Tci = GlobalInfos.TypeColumnInfos.GetItemForType(Me.GetType)
+		Dim Tci = Global.DorraLor.GlobalInfos.TypeColumnInfos.GetItemForType(Me.GetType)
 		Dim Cil = Tci.ColumnInfoLst.GetItemsMitAttribut(GetType(Attr.Daten.UniqueInDbTableAttribute))
 		For Each Ci In Cil
 			Dim FieldName = Ci.FieldName

@@ -34,7 +34,7 @@ Public Class LabelFormat
     Return Get_Icon(32).ToBitmap
   End Function
 
-  Public Function Get_Icon(ByVal Size As Integer) As System.Drawing.Icon
+  Public Function Get_Icon(ByVal Size As Integer) As System.Drawing.Icon Implements DorraLor.Interfaces.IImages.Get_Icon
     Return FktIcons.GetIconWithSize(My.Resources.LabelIco, Size)
   End Function
 

@@ -32,7 +32,7 @@ Public Class MaterialDb
         Return Get_Icon(32).ToBitmap
     End Function
 
-    Public Function Get_Icon(Size As Integer) As Icon
+    Public Function Get_Icon(Size As Integer) As Icon Implements DorraLor.Interfaces.IImages.Get_Icon
         ' The icon is decoded from the embedded resource on every call, so Get_Image16 and
         ' Get_Image32 each rebuild it before converting it to a bitmap.
         Return DorraLor.FktIcons.GetIconWithSize(DorraLor.FktIcons.GetIconFromByteArray(My.Resources.MaterialIco), Size)

@@ -29,7 +29,7 @@ Namespace Xpo.Daten
 		''' Key(False) means the database does not generate the key, so the Id comes from the getter
 		''' below or from code.
 		''' </summary>
-		<Key(False)>
+		<DevExpress.Xpo.Key(False)>
 		<Size(450)>
 		<Display()>
 		Public Property Id As String

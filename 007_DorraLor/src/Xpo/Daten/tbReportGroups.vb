@@ -14,13 +14,13 @@ Namespace Xpo.Daten
 	Public Class tbReportGroups
 
 		Inherits RsXPObjectId
-        Implements Interfaces.IHasRepositoryItem
+        Implements Global.DorraLor.Interfaces.IHasRepositoryItem
 
 
         ''' <summary>
         ''' The lookup shows only GroupName and stores the group object itself.
         ''' </summary>
-        Public Function GetRepositoryItemAttribute() As Attributes.RepositoryItemAttribute Implements Interfaces.IHasRepositoryItem.GetRepositoryItemAttribute
+        Public Function GetRepositoryItemAttribute() As Attributes.RepositoryItemAttribute Implements Global.DorraLor.Interfaces.IHasRepositoryItem.GetRepositoryItemAttribute
             Dim x = Me.GetType
             Dim att As New Attributes.RepositoryItemLookUpInstanzXpo(x)
             att.LookUpInfos.DisplayMember = NameOf(GroupName)
@@ -46,7 +46,7 @@ Namespace Xpo.Daten
         ''' Aggregated makes the reports part of the group, so they are deleted with it. With
         ''' DeferredDeletion(False) the rows are removed physically.
         ''' </summary>
-        <Association("ReportGroups-Report")>
+        <DevExpress.Xpo.Association("ReportGroups-Report")>
         <Aggregated()>
         Public ReadOnly Property Reports() As XPCollection(Of tbReports)
             Get

@@ -68,7 +68,7 @@ Namespace Xpo.Daten
         <RepositoryItemReportGroup>
         <Indexed(Unique:=False)>
         <ColumnInfo>
-        <Association("ReportGroups-Report")>
+        <DevExpress.Xpo.Association("ReportGroups-Report")>
         <Display(Name:="Gruppe", ShortName:="", Description:="die Gruppe, zu dem der Report gehört")>
         <Persistent("ReportGroupId")>
         <BindingFieldName("ReportGroup!")>
@@ -249,7 +249,7 @@ Namespace Xpo.Daten
         ''' Name and Info are on separate lines. With an empty Info the tooltip ends in a bare line
         ''' break.
         ''' </summary>
-        Public Function GetTextTooltip() As String Implements IInfoText.GetTextTooltip
+        Public Function GetTextTooltip() As String
             Return $"{ReportName}{vbNewLine}{Info}"
         End Function
 

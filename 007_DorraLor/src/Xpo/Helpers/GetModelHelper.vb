@@ -43,7 +43,7 @@ Public Class GetModelHelper
   ''' <returns>Model der Verbindungen wieder vom ConnectionStringConnections</returns>
   Public Function GetModelFromConnectionString(Of T As {XpoModelConnections, New})(ConnectionStringConnections As String) As T
 
-    GlobalEvents.OnSendText(Owner, "Datenverbindungen herstellen")
+    Global.DorraLor.GlobalEvents.OnSendText(Owner, "Datenverbindungen herstellen")
     ' Stays True until the connections data layer is open, so only a failure to open it gets the
     ' extra hint and hidden details; later errors are rethrown unchanged.
     Dim IsFrist As Boolean = True
@@ -73,7 +73,7 @@ Public Class GetModelHelper
   ''' <returns>Model der Verbindungen wieder vom ConnectionStringConnections</returns>
   Public Function GetModelFromConnectionsDAL(Of T As {XpoModelConnections, New})(Dal As IDataLayer) As T
 
-    GlobalEvents.OnSendText(Owner, "Datenverbindungen herstellen")
+    Global.DorraLor.GlobalEvents.OnSendText(Owner, "Datenverbindungen herstellen")
     Using ses As Session = Dal.GetNewSession()
       Dim XpModelConnections As T = New T()
 
@@ -96,7 +96,7 @@ Public Class GetModelHelper
 
               ' The string returned by OnUsingConnectionString, not the stored row's value, is
               ' kept in the model and opened.
-              With GlobalEvents.OnUsingConnectionString(Me, dbConnectionData.ConnectionString, ModeReadSave.Read, "CheckConnection")
+              With Global.DorraLor.GlobalEvents.OnUsingConnectionString(Me, dbConnectionData.ConnectionString, ModeReadSave.Read, "CheckConnection")
                 XMC.ConnectionString = .ConnectionString
 
                 ' Opening the data layer is the connection check; it is disposed right away.
