@@ -6,6 +6,11 @@ Public Class MainForm
 
     Private ReadOnly Menu As New MenuStrip
 
+    ''' <summary>
+    ''' The program's database and its session.
+    ''' </summary>
+    Public Property Database As ProgramDatabase
+
     Public Sub New()
         Text = "PriviNix"
         Size = New Size(1000, 700)

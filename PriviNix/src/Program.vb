@@ -7,7 +7,7 @@ Public Module Program
     Public Sub Main()
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
-        Dim Main As New MainForm
+        Dim Main As New MainForm With {.Database = New ProgramDatabase(ProgramDatabase.DefaultFilename)}
         PluginLoader.RunPlugins(Main, AppDomain.CurrentDomain.BaseDirectory)
         Application.Run(Main)
     End Sub
