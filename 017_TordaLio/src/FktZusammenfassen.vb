@@ -21,9 +21,9 @@ Friend Class FktZusammenfassen
             Next
         Next
         For Each Cut In PG.Cuts
-            Cut.Positions.Sort_BL_to_TR
+            FktResultPosition.Sort_BL_to_TR(Cut.Positions)
         Next
-        PG.Cuts.Sort_To_FistPosition
+        FktResultCut.Sort_To_FistPosition(PG.Cuts)
     End Sub
 
     Public Shared Sub Packages_Zusammenfassen(ByVal PGs As IEnumerable(Of IPackage))

@@ -24,7 +24,7 @@ Friend Class CalcDx32BitDim1
         End Set
     End Property
 
-    Property OxRotationAllowed As Integer Implements ICalcDx.OxRotationAllowed
+    Property OxRotationAllowed As Integer Implements ICalcDxDim1.OxRotationAllowed
         Get
             Return CalcDx.OxRotationAllowed
         End Get
@@ -33,7 +33,7 @@ Friend Class CalcDx32BitDim1
         End Set
     End Property
 
-    Property OyRotationAllowed As Integer Implements ICalcDx.OyRotationAllowed
+    Property OyRotationAllowed As Integer Implements ICalcDxDim1.OyRotationAllowed
         Get
             Return CalcDx.OyRotationAllowed
         End Get
@@ -42,7 +42,7 @@ Friend Class CalcDx32BitDim1
         End Set
     End Property
 
-    Property OzRotationAllowed As Integer Implements ICalcDx.OzRotationAllowed
+    Property OzRotationAllowed As Integer Implements ICalcDxDim1.OzRotationAllowed
         Get
             Return CalcDx.OzRotationAllowed
         End Get
@@ -61,7 +61,7 @@ Friend Class CalcDx32BitDim1
     End Property
 
 
-    Property SpaceBetweenCuts As Double Implements ICalcDx.SpaceBetweenCuts
+    Property SpaceBetweenCuts As Double Implements ICalcDxDim1.SpaceBetweenCuts
         Get
             Return CalcDx.SpaceBetweenCuts
         End Get
@@ -100,24 +100,24 @@ Friend Class CalcDx32BitDim1
         End Get
     End Property
 
-    Sub SetRepositoryPiece(Index As Integer, Length As Integer, ExternalID As Integer) Implements ICalcDx.SetRepositoryPiece
+    Sub SetRepositoryPiece(Index As Integer, Length As Integer, ExternalID As Integer) Implements ICalcDxDim1.SetRepositoryPiece
         CalcDx.SetRepositoryPiece(Index, Length, ExternalID)
     End Sub
 
-    Sub SetDemandPiece(Index As Integer, Length As Integer, Angle1 As Double, Angle2 As Double, ExternalID As Integer) Implements ICalcDx.SetDemandPiece
+    Sub SetDemandPiece(Index As Integer, Length As Integer, Angle1 As Double, Angle2 As Double, ExternalID As Integer) Implements ICalcDxDim1.SetDemandPiece
         CalcDx.SetDemandPiece(Index, Length, Angle1, Angle2, ExternalID)
     End Sub
 
 
-    Sub GetUtilizedRepositoryPiece(BarIndex As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.GetUtilizedRepositoryPiece
+    Sub GetUtilizedRepositoryPiece(BarIndex As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim1.GetUtilizedRepositoryPiece
         CalcDx.GetUtilizedRepositoryPiece(BarIndex, RepositoryIndex, RepositoryExternalID)
     End Sub
 
-    Sub GetNumberOfUtilizedDemandPieces(BarIndex As Integer, ByRef NoUtilized As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.GetNumberOfUtilizedDemandPieces
+    Sub GetNumberOfUtilizedDemandPieces(BarIndex As Integer, ByRef NoUtilized As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim1.GetNumberOfUtilizedDemandPieces
         CalcDx.GetNumberOfUtilizedDemandPieces(BarIndex, NoUtilized, RepositoryIndex, RepositoryExternalID)
     End Sub
 
-    Sub GetUtilizedDemandPiece(BarIndex As Integer, PieceIndex As Integer, ByRef RepositoryIndex As Integer, ByRef DemandIndex As Integer, ByRef OxRotated As Integer, ByRef OyRotated As Integer, ByRef OzRotated As Integer, ByRef RepositoryExternalID As Integer, ByRef DemandExternalID As Integer) Implements ICalcDx.GetUtilizedDemandPiece
+    Sub GetUtilizedDemandPiece(BarIndex As Integer, PieceIndex As Integer, ByRef RepositoryIndex As Integer, ByRef DemandIndex As Integer, ByRef OxRotated As Integer, ByRef OyRotated As Integer, ByRef OzRotated As Integer, ByRef RepositoryExternalID As Integer, ByRef DemandExternalID As Integer) Implements ICalcDxDim1.GetUtilizedDemandPiece
         CalcDx.GetUtilizedDemandPiece(BarIndex, PieceIndex, RepositoryIndex, DemandIndex, OxRotated, OyRotated, OzRotated, RepositoryExternalID, DemandExternalID)
     End Sub
 
@@ -125,7 +125,7 @@ Friend Class CalcDx32BitDim1
         CalcDx.SaveToFile(FileName, SaveInputData, SaveParameters, SaveResults)
     End Sub
 
-    Sub Start() Implements ICalcDx.Start
+    Sub Start() Implements ICalcDxDim1.Start
         CalcDx.Start()
     End Sub
 

@@ -151,7 +151,7 @@ Namespace Optimieren
         ''' Implements the shared Start directly, whereas the sheet wrapper offers separate start
         ''' methods.
         ''' </summary>
-        Public Sub Start() Implements ICalcDx.Start
+        Public Sub Start() Implements ICalcDxDim1.Start
             CalcDx.Start()
         End Sub
 

@@ -195,46 +195,46 @@ Friend Class CalcDx64BitDim2
     ''' Index is the slot the result getters report back as RepositoryIndex. PackDim1 sets the piece
     ''' count before filling slots, and follows that pattern with its own calculator.
     ''' </summary>
-    Public Sub SetRepositoryPiece(Index As Integer, Length As Integer, Width As Integer, TrimTop As Integer, TrimLeft As Integer, TrimBottom As Integer, TrimRight As Integer, ExternalID As Integer, Priority As Integer, NumberOfHoles As Integer) Implements ICalcDx.SetRepositoryPiece
+    Public Sub SetRepositoryPiece(Index As Integer, Length As Integer, Width As Integer, TrimTop As Integer, TrimLeft As Integer, TrimBottom As Integer, TrimRight As Integer, ExternalID As Integer, Priority As Integer, NumberOfHoles As Integer) Implements ICalcDxDim2.SetRepositoryPiece
         CalcDx.SetRepositoryPiece(Index, Length, Width, TrimTop, TrimLeft, TrimBottom, TrimRight, ExternalID, Priority, NumberOfHoles)
     End Sub
-    Public Sub SetRepositoryHole(RepositoryIndex As Integer, HoleIndex As Integer, TopX As Integer, TopY As Integer, BottomX As Integer, BottomY As Integer, ExternalIDofHole As Integer) Implements ICalcDx.SetRepositoryHole
+    Public Sub SetRepositoryHole(RepositoryIndex As Integer, HoleIndex As Integer, TopX As Integer, TopY As Integer, BottomX As Integer, BottomY As Integer, ExternalIDofHole As Integer) Implements ICalcDxDim2.SetRepositoryHole
         CalcDx.SetRepositoryHole(RepositoryIndex, HoleIndex, TopX, TopY, BottomX, BottomY, ExternalIDofHole)
     End Sub
     ''' <summary>
     ''' Index comes back as DemandIndex from GetUtilizedDemandPiece, so keep slots aligned with the
     ''' caller's own piece list.
     ''' </summary>
-    Public Sub SetDemandPiece(Index As Integer, Length As Integer, Width As Integer, CanRotate As Integer, ExternalID As Integer, Priority As Integer) Implements ICalcDx.SetDemandPiece
+    Public Sub SetDemandPiece(Index As Integer, Length As Integer, Width As Integer, CanRotate As Integer, ExternalID As Integer, Priority As Integer) Implements ICalcDxDim2.SetDemandPiece
         CalcDx.SetDemandPiece(Index, Length, Width, CanRotate, ExternalID, Priority)
     End Sub
     ''' <summary>
     ''' The result getters return their values only through ByRef arguments, which the COM call
     ''' writes into the caller's variables. SheetIndex selects one utilized repository piece.
     ''' </summary>
-    Public Sub SurfaceCovered(SheetIndex As Integer, ByRef SurfaceCovered As Double, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.SurfaceCovered
+    Public Sub SurfaceCovered(SheetIndex As Integer, ByRef SurfaceCovered As Double, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.SurfaceCovered
         CalcDx.SurfaceCovered(SheetIndex, SurfaceCovered, RepositoryIndex, RepositoryExternalID)
     End Sub
-    Public Sub NumberOfUtilizedDemandPieces(SheetIndex As Integer, ByRef NumberOfUtilizedPieces As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.NumberOfUtilizedDemandPieces
+    Public Sub NumberOfUtilizedDemandPieces(SheetIndex As Integer, ByRef NumberOfUtilizedPieces As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.NumberOfUtilizedDemandPieces
         CalcDx.NumberOfUtilizedDemandPieces(SheetIndex, NumberOfUtilizedPieces, RepositoryIndex, RepositoryExternalID)
     End Sub
-    Public Sub GetUtilizedDemandPiece(SheetIndex As Integer, PieceIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef Rotated As Integer, ByRef RepositoryIndex As Integer, ByRef DemandIndex As Integer, ByRef RepositoryExternalID As Integer, ByRef DemandExternalID As Integer) Implements ICalcDx.GetUtilizedDemandPiece
+    Public Sub GetUtilizedDemandPiece(SheetIndex As Integer, PieceIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef Rotated As Integer, ByRef RepositoryIndex As Integer, ByRef DemandIndex As Integer, ByRef RepositoryExternalID As Integer, ByRef DemandExternalID As Integer) Implements ICalcDxDim2.GetUtilizedDemandPiece
         CalcDx.GetUtilizedDemandPiece(SheetIndex, PieceIndex, TopX, TopY, BottomX, BottomY, Rotated, RepositoryIndex, DemandIndex, RepositoryExternalID, DemandExternalID)
     End Sub
-    Public Sub NumberOfWastePieces(SheetIndex As Integer, ByRef NumberOfWastePieces As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.NumberOfWastePieces
+    Public Sub NumberOfWastePieces(SheetIndex As Integer, ByRef NumberOfWastePieces As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.NumberOfWastePieces
         CalcDx.NumberOfWastePieces(SheetIndex, NumberOfWastePieces, RepositoryIndex, RepositoryExternalID)
     End Sub
-    Public Sub GetWastePiece(SheetIndex As Integer, WasteIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.GetWastePiece
+    Public Sub GetWastePiece(SheetIndex As Integer, WasteIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.GetWastePiece
         CalcDx.GetWastePiece(SheetIndex, WasteIndex, TopX, TopY, BottomX, BottomY, RepositoryIndex, RepositoryExternalID)
     End Sub
-    Public Sub NumberOfCuttings(SheetIndex As Integer, ByRef NumberOfCuts As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.NumberOfCuttings
+    Public Sub NumberOfCuttings(SheetIndex As Integer, ByRef NumberOfCuts As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.NumberOfCuttings
         CalcDx.NumberOfCuttings(SheetIndex, NumberOfCuts, RepositoryIndex, RepositoryExternalID)
     End Sub
     ''' <summary>
     ''' CutThickness is reported per cut, not as a single value. The last cut on a sheet can
     ''' therefore differ from BladeWidth.
     ''' </summary>
-    Public Sub GetCut(SheetIndex As Integer, CutIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef CutThickness As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDx.GetCut
+    Public Sub GetCut(SheetIndex As Integer, CutIndex As Integer, ByRef TopX As Integer, ByRef TopY As Integer, ByRef BottomX As Integer, ByRef BottomY As Integer, ByRef CutThickness As Integer, ByRef RepositoryIndex As Integer, ByRef RepositoryExternalID As Integer) Implements ICalcDxDim2.GetCut
         CalcDx.GetCut(SheetIndex, CutIndex, TopX, TopY, BottomX, BottomY, CutThickness, RepositoryIndex, RepositoryExternalID)
     End Sub
 #End Region

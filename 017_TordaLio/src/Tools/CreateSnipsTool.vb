@@ -161,6 +161,8 @@ Namespace Tools
                 ' the empty horizontal list is returned.
                 If GsHor.Count = 0 Then HoleZuNutzendeGsFuerParameter = GsVer
                 If GsVer.Count = 0 Then HoleZuNutzendeGsFuerParameter = GsHor
+                ' Both directions have continuous cuts and no parameter decided: as Max_Count.
+                If HoleZuNutzendeGsFuerParameter Is Nothing Then HoleZuNutzendeGsFuerParameter = If(GsHor.Count > GsVer.Count, GsHor, GsVer)
             End If
         End Function
 
