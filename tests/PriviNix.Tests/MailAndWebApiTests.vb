@@ -46,4 +46,27 @@ Public Class MailAndWebApiTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub OnlineProjectIsSavedAndOpenedAndCalculationWithoutTicketIsRefused()
+        Using Server = LocalServer.WebApi("s3cret")
+            Dim Cb As Action(Of ActionBase) = Sub(a) Customize(Server.Port, "s3cret", a)
+            Dim Folder = New SeldeRia.ApiActions.UpdateRowAction(Cb, New SeldeRia.Models.UpdateRowSource With {
+                .ItemChangedType = DorraLor.En.ItemChangedType.Add, .RowType = SeldeRia.Models.UpdateRowSource.RowTypeEnum.ProjectGroup, .ParentId = -1, .Name = "Kunde A"}).DoActionAsync(CancellationToken.None).GetAwaiter.GetResult()
+            Assert.True(Folder.Success)
+
+            Dim Project As New CutOptiOnlineObjects.OptiOnlineProject
+            Project.Source.Materials.Add(New CutOptiOnlineObjects.OptiOnlineMaterial With {.Key = "Buche19", .CutWidth = 4})
+            Project.Source.Cuts.Add(New CutOptiOnlineObjects.OptiOnlineSourceCut With {.MaterialKey = "Buche19", .Width = 800, .Height = 300, .Count = 3})
+            Dim Saved = New SeldeRia.ApiActions.ProjectSaveAction(Cb, New SeldeRia.Models.ProjectSaveSource With {.OptiOnlineProject = Project, .FolderId = Folder.Id, .ProjectName = "Regal"}).DoActionAsync(CancellationToken.None).GetAwaiter.GetResult()
+            Dim Opened = New SeldeRia.ApiActions.ProjectOpenAction(Cb, New SeldeRia.Models.ProjectOpenSource With {.ProjectId = Saved.ProjectId}).DoActionAsync(CancellationToken.None).GetAwaiter.GetResult()
+            Assert.Equal("Regal", Opened.ProjectName)
+            Assert.Equal(Folder.Id, Opened.FolderId)
+            Assert.Equal(800.0, Opened.OptiOnlineProject.Source.Cuts.Single.Width)
+
+            Dim Calculate As New SeldeRia.ApiActions.CalculateAction(Cb, New SeldeRia.Models.CalculateSource With {.OptiOnlineSource = Project.Source, .TicketNumber = "T-0"})
+            Assert.ThrowsAny(Of Exception)(Sub() Calculate.DoActionAsync(CancellationToken.None).GetAwaiter.GetResult())
+            Assert.Equal(465, CInt(Calculate.ApiHelperClient.HttpRequestResult.StatusCode))
+        End Using
+    End Sub
+
 End Class
