@@ -7,6 +7,7 @@ Public Class MainForm
     Inherits DorraLor.WinForms.Forms.fBase
 
     Private ReadOnly Menu As New MenuStrip
+    Public ReadOnly Layouts As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
 
     ''' <summary>
     ''' The program's database and its session.
@@ -19,10 +20,16 @@ Public Class MainForm
     Public Property Project As New OptiOnlineProject
 
     Public Sub New()
+        Layouts.BeginInit()
         Text = "PriviNix"
-        Size = New Size(1000, 700)
+        Name = "MainForm"
+        StartPosition = FormStartPosition.Manual
+        Bounds = New Rectangle(40, 40, 1000, 700)
         MainMenuStrip = Menu
         Controls.Add(Menu)
+        Layouts.ContainerControl = Me
+        Layouts.SetAutoLayout(Me, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout(Name, True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Key, "Hauptfenster", True))
+        Layouts.EndInit()
         AddCommand("Projekt", "Berechnen", AddressOf DoCalculate)
     End Sub
 

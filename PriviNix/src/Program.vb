@@ -7,7 +7,9 @@ Public Module Program
     Public Sub Main()
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
-        Dim Main As New MainForm With {.Database = New ProgramDatabase(ProgramDatabase.DefaultFilename)}
+        Dim Database As New ProgramDatabase(ProgramDatabase.DefaultFilename)
+        Startup.Init(Database)
+        Dim Main As New MainForm With {.Database = Database}
         PluginLoader.RunPlugins(Main, AppDomain.CurrentDomain.BaseDirectory)
         Application.Run(Main)
     End Sub

@@ -1,0 +1,10 @@
+''' <summary>
+''' What the parts need before the first window opens.
+''' </summary>
+Public Module Startup
+
+    Public Sub Init(Database As ProgramDatabase)
+        DorraLor.AutoLayoutProvider.GlobalSettings.DatabaseHelper = New UserLayoutStore(Database)
+    End Sub
+
+End Module

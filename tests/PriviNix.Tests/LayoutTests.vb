@@ -1,0 +1,41 @@
+Imports DorraLor.Xpo.Daten
+Imports PriviNix
+Imports Xunit
+
+Public Class LayoutTests
+
+    Private Shared Sub Pump()
+        For i = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub MainWindowLayoutIsSavedRestoredAndReset()
+        Dim Db As New ProgramDatabase(DatabaseTests.TempDatabase())
+        Startup.Init(Db)
+        Dim Moved As New Rectangle(120, 130, 520, 410)
+        Using First As New MainForm With {.Database = Db}
+            Dim Standard = First.Bounds
+            First.Show() : Pump()
+            First.Bounds = Moved : Pump()
+            First.Close()
+            Assert.NotNull(tbUserLayout.LayoutLoad(Db.Session, "MainForm"))
+
+            Using Second As New MainForm With {.Database = Db}
+                Second.Show() : Pump()
+                Assert.Equal(Moved, Second.Bounds)
+                Second.Layouts.UseComponents.ItemByComponent(Second).DoClickDelete(Nothing, EventArgs.Empty)
+                Second.Close()
+            End Using
+            Assert.Null(tbUserLayout.LayoutLoad(Db.Session, "MainForm"))
+            Using Third As New MainForm With {.Database = Db}
+                Third.Show() : Pump()
+                Assert.Equal(Standard, Third.Bounds)
+                Third.Close()
+            End Using
+        End Using
+    End Sub
+
+End Class
