@@ -1,3 +1,5 @@
+Imports System.Drawing
+Imports System.Windows.Forms
 Imports DorraLor.Xpo.Daten
 Imports PriviNix
 Imports Xunit
