@@ -13,8 +13,8 @@ Public Class AppearanceAnschnitt
 	Private _BorderColor As Color
 
 	Public Sub New()
-		Me.BackColor = Color.FromArgb(-9767)
-		Me.BorderColor = Color.FromArgb(-8816263)
+		Me.BackColor = System.Drawing.Color.FromArgb(-9767)
+		Me.BorderColor = System.Drawing.Color.FromArgb(-8816263)
 	End Sub
 
 	<Description("Standard Füllfarbe"), DevExpress.Utils.Serializing.XtraSerializableProperty()>

@@ -157,7 +157,7 @@ Public Class Appearances
     Dim _FMT_Limiter As String = "!"
 
     <Description("Hindergrundfarbe")>
-    Public Property BackColor As Color = Color.White
+    Public Property BackColor As Color = System.Drawing.Color.White
 
 
     ' =====================
@@ -218,9 +218,9 @@ Public Class Appearances
             ' [GA_GP!0.0] is split at "!" into the variable and the format "0.0", so 87.456 is
             ' shown as 87.5%.
             .Package.Text.Init("[PM_CO]xPM [PM_ID], [GA_GP!0.0]%, [SB_NA]", "[PM_CO]xPM [PM_ID]", Font, ContentAlignment.MiddleCenter, mCO.Color_GrauRahmen)
-            .Cuts.Text.Init("[SC_NA][$][SC_HOC]x[SC_BRC][RPO_R]", "[SC_BRC][$][SC_HOC]", Font, ContentAlignment.MiddleCenter, Color.Black)
-            .Rests.Text.Init("R [RE_NrPg][$][RE_BR]x[RE_HO]", "[RE_BR][$][RE_HO]", Font, ContentAlignment.MiddleCenter, Color.Black)
-            .Hole.Text.Init("H [HO_ID][$][HO_BR]x[HO_HO]", "[HO_BR][$][HO_HO]", Font, ContentAlignment.MiddleCenter, Color.Black)
+            .Cuts.Text.Init("[SC_NA][$][SC_HOC]x[SC_BRC][RPO_R]", "[SC_BRC][$][SC_HOC]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+            .Rests.Text.Init("R [RE_NrPg][$][RE_BR]x[RE_HO]", "[RE_BR][$][RE_HO]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+            .Hole.Text.Init("H [HO_ID][$][HO_BR]x[HO_HO]", "[HO_BR][$][HO_HO]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
 
 
             'Schnittlinien
@@ -229,7 +229,7 @@ Public Class Appearances
             }
             ' Cutting line numbers are red and 8 pt, one point smaller than the part labels, so
             ' they stand apart from them.
-            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, Color.Red)
+            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, System.Drawing.Color.Red)
             .Cuttinglines.Init_Align(ContentAlignment.BottomLeft, ContentAlignment.BottomLeft)
         End With
     End Sub
@@ -257,14 +257,14 @@ Public Class Appearances
         'RoZu - Parameter
         With App
             .Package.Text.Init("[PM_CO]xPM[PM_ID], [GA_GP!0]%, [SB_NA]", "[PM_CO]xPM [PM_ID]", Font, ContentAlignment.MiddleCenter, mCO.Color_GrauRahmen)
-            .Cuts.Text.Init("[SC_NA]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
-            .Rests.Text.Init("R [RE_NrPg]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
+            .Cuts.Text.Init("[SC_NA]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+            .Rests.Text.Init("R [RE_NrPg]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
 
             'Schnittlinien
             Font = New OptiFont With {
                 .Text_Start_Hoehe_Points = 8
             }
-            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, Color.Red)
+            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, System.Drawing.Color.Red)
             .Cuttinglines.Init_Align(ContentAlignment.BottomLeft, ContentAlignment.BottomLeft)
 
         End With
@@ -286,15 +286,15 @@ Public Class Appearances
         With App
             .Package.Text.Init("[PM_CO]xPM [PM_ID] ([GA_GP!0]%), [SB_NA]", "[PM_CO]xPM [PM_ID]", Font, ContentAlignment.MiddleCenter, mCO.Color_GrauRahmen)
 
-            .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "[SC_HOC]", Font, ContentAlignment.MiddleCenter, Color.Black)
-            .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "[RE_HO]", Font, ContentAlignment.MiddleCenter, Color.Black)
-            .Hole.Text.Init("H [HO_ID][$][HO_HO]", "[HO_HO]", Font, ContentAlignment.MiddleCenter, Color.Black)
+            .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "[SC_HOC]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+            .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "[RE_HO]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+            .Hole.Text.Init("H [HO_ID][$][HO_HO]", "[HO_HO]", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
 
             'Schnittlinien
             Font = New OptiFont With {
                 .Text_Start_Hoehe_Points = 8
             }
-            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, Color.Red)
+            .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, System.Drawing.Color.Red)
             ' Horizontal bars put cutting line numbers at the top left, and upright bars put them
             ' at the bottom left.
             If IstLiegend Then
@@ -318,7 +318,7 @@ Public Class Appearances
         With App
             'Schnittlinien
             If IstLiegend Then
-                .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, Color.Red)
+                .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, System.Drawing.Color.Red)
                 .Cuttinglines.Init_Align(ContentAlignment.TopLeft, ContentAlignment.TopLeft)
 
                 Font = New OptiFont With {
@@ -326,13 +326,13 @@ Public Class Appearances
                 }
                 .Package.Text.Init("[PM_CO]xPM [PM_ID] ([GA_GP!0]%), [SB_NA]", "", Font, ContentAlignment.MiddleCenter, mCO.Color_GrauRahmen)
 
-                .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
-                .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
-                .Hole.Text.Init("H [HO_ID][$][HO_HO]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
+                .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+                .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+                .Hole.Text.Init("H [HO_ID][$][HO_HO]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
             Else
                 .Package.Text.Init("[PM_CO]xPM [PM_ID][$][GA_GP!0]%", "", Font, ContentAlignment.MiddleCenter, mCO.Color_GrauRahmen)
 
-                .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, Color.Red)
+                .Cuttinglines.Text.Init("[GS_NrPg]", "", Font, ContentAlignment.BottomLeft, System.Drawing.Color.Red)
                 ' Unlike the detail view, upright bars also get top-left cutting line labels in
                 ' the overview.
                 .Cuttinglines.Init_Align(ContentAlignment.TopLeft, ContentAlignment.TopLeft)
@@ -340,9 +340,9 @@ Public Class Appearances
                 Font = New OptiFont With {
                     .Text_Start_Hoehe_Points = 9
                 }
-                .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
-                .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
-                .Hole.Text.Init("H [HO_ID][$][HO_HO]", "", Font, ContentAlignment.MiddleCenter, Color.Black)
+                .Cuts.Text.Init("[SC_NA][$][SC_HOC]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+                .Rests.Text.Init("R [RE_NrPg][$][RE_HO]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
+                .Hole.Text.Init("H [HO_ID][$][HO_HO]", "", Font, ContentAlignment.MiddleCenter, System.Drawing.Color.Black)
             End If
         End With
     End Sub

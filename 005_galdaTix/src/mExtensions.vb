@@ -109,6 +109,11 @@ Public Module mExtensions
     End Function
 
     <System.Runtime.CompilerServices.Extension()> _
+    Public Function Int(Value As Single) As Integer
+        Return Math.Round(Value, 0).ToInt
+    End Function
+
+    <System.Runtime.CompilerServices.Extension()> _
         Public Function ToBogenmass(Value As Double) As Double
         ' For example, 90 degrees gives about 1.5708. Grad_to_Bog returns the same value.
         Return Value * Math.PI / 180

@@ -21,7 +21,7 @@ Public Class AppearancePackage
 		' without a border unless it is changed. The getter creates the border, so no Nothing
 		' check is needed.
 		Header_Border.Width_Px = 0
-		Header_BackColor = Color.White
+		Header_BackColor = System.Drawing.Color.White
 	End Sub
 
 	<Description("Abstand der Überschrift (unten) zum Rohling (oben) in mm"),

@@ -15,7 +15,7 @@ Public Class AppearanceRest
 
 	Public Sub New()
 		' Packed ARGB value, set here so a new instance does not start with an empty colour.
-		BackColor = Color.FromArgb(-7482)
+		BackColor = System.Drawing.Color.FromArgb(-7482)
 	End Sub
 
 	<Description("Farbe"),

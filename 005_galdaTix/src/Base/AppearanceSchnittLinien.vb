@@ -22,7 +22,7 @@ Public Class AppearanceSchnittLinien
 	Public Sub New()
 		' Red is set in code because a Color is not a constant that a DefaultValue attribute
 		' argument can hold.
-		LineColor = Color.Red
+		LineColor = System.Drawing.Color.Red
 	End Sub
 
 	<Description("Texteigenschaften"),

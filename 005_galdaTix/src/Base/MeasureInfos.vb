@@ -43,7 +43,7 @@ Namespace Base
 
 		<Description("Farbe")>
 		<XtraSerializableProperty>
-		Public Property Helpline_Color As Color = Color.FromArgb(255, 45, 45, 45)
+		Public Property Helpline_Color As Color = System.Drawing.Color.FromArgb(255, 45, 45, 45)
 
 		<Description("Abstand der ersten Hilfslinie vom Packmuster in mm")>
 		<DefaultValue(0.7F)>

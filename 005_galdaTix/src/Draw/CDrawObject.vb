@@ -28,6 +28,15 @@ Public MustInherit Class CDrawObject
 
     End Property
 
+    ''' <summary>
+    ''' The same conversion as Ppix, under the name the drawing objects call.
+    ''' </summary>
+    Protected ReadOnly Property Pix(dpi As Single, Pmm As PointF) As PointF
+        Get
+            Return Ppix(dpi, Pmm)
+        End Get
+    End Property
+
     Protected ReadOnly Property Rpix(dpi As Single, Rmm As RectangleF) As RectangleF
         Get
             Units.GraphicsDpi.SetGraphicsDpi(dpi)

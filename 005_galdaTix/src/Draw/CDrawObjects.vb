@@ -166,7 +166,7 @@ Public Class CDrawObjects
         S.Height += Abstand_Pix * 2
 
         ' Konversion Pixel in mm
-        GraphicsDpi.SetGraphicsDpi(DPI)
+        DorraLor.Units.GraphicsDpi.SetGraphicsDpi(DPI)
         ' The pixel-to-mm conversion uses the DPI set just before it, so these two calls must stay
         ' in this order.
         Dim SMM = FontUnitConverter.GetFontSizeMM(S)
@@ -184,7 +184,7 @@ Public Class CDrawObjects
     End Function
 
     Function Add_Text_an_Point_ausrichten(Flag As Flag, Font As Font, TextValue As String, Color As Color,
-                  Point_mm As PointF, Gedreht As Boolean, Align As ContentAlignment, dX_mm As Single, dY_mm As Single, BackColor As Color) As OptiText
+                  Point_mm As PointF, Gedreht As Boolean, Align As ContentAlignment, dX_mm As Single, dY_mm As Single, Optional BackColor As Color = Nothing) As OptiText
 
         ' Ergebnis in Pixel
         Dim ri = FontUnitConverter.MeasureString(GR, TextValue, Font)
@@ -253,18 +253,18 @@ Public Class CDrawObjects
     Function Add_Text(Flag As Flag, App As AppearanceRoZu, BackColor As Color, Bounds_Y1Oben As Geo.CMyRect,
                    TextValue As String, TextValueAltenativ As String,
                    StepFontVerkleinern As Double, Draw_BackColor As Boolean, Border As OptiBorder,
-                   TextMode As TextMode, TextAlignment As DevExpress.XtraPrinting.TextAlignment) As OptiText
+                   TextMode As TextMode, Optional TextAlignment As DevExpress.XtraPrinting.TextAlignment = 0) As OptiText
 
         Dim F As Font = App.Text.Font.Get_Font(0)
         Dim TextGL = TextValue
         ' Ermitteln
-        GraphicsDpi.SetGraphicsDpi(96)
+        DorraLor.Units.GraphicsDpi.SetGraphicsDpi(96)
         ' The box size in mm is converted to pixels at 96 DPI, but measuring uses the DPI of GR.
         ' Each SetGraphicsDpi call has to stay directly before the conversion that depends on it.
-        Dim SizeP = GraphicsUnitConverter.MMToPixel(Bounds_Y1Oben.Get_SizeF)
+        Dim SizeP = DorraLor.Units.GraphicsUnitConverter.MMToPixel(Bounds_Y1Oben.Get_SizeF)
         Dim SizeI = SizeP.ToSize
 
-        GraphicsDpi.SetGraphicsDpi(DPI)
+        DorraLor.Units.GraphicsDpi.SetGraphicsDpi(DPI)
         Dim F1_Result = FontUnitConverter.Hole_Passende_Font_Fuer_Size(GR, SizeI, TextGL, F,
                                                      App.Text.Font.Text_Start_Hoehe_Points,
                                                      App.Text.Font.Text_Mindest_Hoehe_Points,

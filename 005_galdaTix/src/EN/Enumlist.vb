@@ -12,6 +12,14 @@ End Enum
 Public Enum Layout
     Uebersicht = 1
     Detail = 2
+    ÜBERSICHT = Uebersicht
+    Projekt = Uebersicht
+    Teilesilhoutten_Klein = Uebersicht
+    Layout_DIN_A4_Quer = Uebersicht
+    Vertikal = Uebersicht
+    Hoehe = Detail
+    nts_Package = Detail
+    Horizontal = Detail
 End Enum
 
 Public Enum Anleimer_SizeMode
@@ -44,12 +52,16 @@ Public Enum Ansicht
     ''' </summary>
     <Description("liegend")> Liegend = 1
     <Description("stehend")> [Stehend] = 2
+    Quer = Liegend
+    Hoch = Stehend
+    VonOben = Stehend
 
 End Enum
 
 Public Enum MeasureTyp
     Distances = 1
     Positions = 2
+    Total = Distances
 End Enum
 
 Public Enum MeasureTextPosition
@@ -57,6 +69,7 @@ Public Enum MeasureTextPosition
     InLine = 2
     BelowLine = 3
     RightAndBottom = 4
+    OFFSET_TOP = AboveLine
 End Enum
 
 
@@ -64,5 +77,6 @@ Public Enum MeasurelineEndTyp
     None = 1
     Arrow = 2
     CrossLines = 3
+    LITTLE_PFEIL = Arrow
 End Enum
 End Namespace

@@ -335,8 +335,8 @@ Namespace Intern
 
       ' The DPI must be set before conversion, so that the maximum text width equals the line
       ' length in pixels.
-      GraphicsDpi.SetGraphicsDpi(DPI.ToInt())
-      Dim MaxWidth As Single = GraphicsUnitConverter.MMToPixel(BreiteHoehe_cm_cur.ToSingle())
+      DorraLor.Units.GraphicsDpi.SetGraphicsDpi(DPI.ToInt())
+      Dim MaxWidth As Single = DorraLor.Units.GraphicsUnitConverter.MMToPixel(BreiteHoehe_cm_cur.ToSingle())
 
       Dim TextP As PointF = New PointF((P1.X + P2.X) / 2, (P1.Y + P2.Y) / 2)
       Dim rect As RectangleF = Nothing
@@ -358,7 +358,7 @@ Namespace Intern
       Dim HintergrundFarbe As Color = Draw.Args.Appearances.BackColor
       ' A transparent background would not cover the line under the text, so white fills the
       ' rectangle instead.
-      If HintergrundFarbe = Color.Transparent Then HintergrundFarbe = Color.White
+      If HintergrundFarbe = System.Drawing.Color.Transparent Then HintergrundFarbe = System.Drawing.Color.White
 
       ' If even the minimum height does not fit, no text is drawn. The line and its end marks
       ' stay.
@@ -408,14 +408,14 @@ Namespace Intern
 
         ' rect is set only for InLine placement.
         If rect <> Nothing Then
-          Draw.DrawObjects.Add_Rect(Flag.Bemassung, rect, Color.Red, HintergrundFarbe, Draw.Args.Appearances.BackColor, 0, BorderSide.All)
+          Draw.DrawObjects.Add_Rect(Flag.Bemassung, rect, System.Drawing.Color.Red, HintergrundFarbe, Draw.Args.Appearances.BackColor, 0, BorderSide.All)
         End If
 
         Dim tempKolor As Color = Draw.Args.Appearances.BackColor
-        If tempKolor = Color.Transparent Then tempKolor = Color.White
+        If tempKolor = System.Drawing.Color.Transparent Then tempKolor = System.Drawing.Color.White
 
-        tempKolor = Color.White '  tempweise für cm#1197
-        Dim OT As OptiText
+        tempKolor = System.Drawing.Color.White '  tempweise für cm#1197
+        Dim OT As galdaTix.Draw.OptiText
 
         OT = Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, ResSize.Font, sT, Args.Color,
                                                             TextP, LeftOrTop, 0, tempKolor, TextAnhaengenFuerMeasure)
@@ -645,11 +645,11 @@ Namespace Intern
       Select Case SideEnumme
         Case SideEnum.Right, SideEnum.Left
           ' Left and right sides measure along the height; top and bottom measure along the width.
-          Length = CSng(Args.SB.Item.CalculationHeight)
-          LengthS = CSng(Args.SB.Item.CalcHeight_Scaled)
+          Length = CSng(Args.SB.CalculationHeight)
+          LengthS = CSng(Args.SB.CalcHeight_Scaled)
         Case Else
-          Length = CSng(Args.SB.Item.CalculationWidth)
-          LengthS = CSng(Args.SB.Item.CalcWidth_Scaled)
+          Length = CSng(Args.SB.CalculationWidth)
+          LengthS = CSng(Args.SB.CalcWidth_Scaled)
       End Select
 
       If Invert Then

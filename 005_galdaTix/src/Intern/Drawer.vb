@@ -105,10 +105,10 @@ Namespace Intern
         Public Function DO_Draw(Args As DrawArguments) As Draw.CDrawObjects
             DrawObjects = New Draw.CDrawObjects(Args.Graphics)
             Me.Args = Args
-            GraphicsDpi.SetGraphicsDpi(Args.DPI)
+            DorraLor.Units.GraphicsDpi.SetGraphicsDpi(Args.DPI)
 
             DrawObjects.Add_Rect(Draw.Flag.MainRectToFill, Args.Bounds_MM,
-                                 Nothing, Args.Appearances.BackColor)
+                                 System.Drawing.Color.Empty, Args.Appearances.BackColor)
 
             Project = Args.DrawObjekt.Project
             ' DO_Scale_Project writes scaled sizes into the project's blancs, cuts and packages.
@@ -160,7 +160,7 @@ Namespace Intern
 
             Dim Rf As New RectangleF(Point.Empty, Size)
             Dim Fo As New Font("Arial", 10)
-            DrawObjects.Add_Text(Draw.Flag.Exception, AllMessages, Rf, Fo, Color.Red)
+            DrawObjects.Add_Text(Draw.Flag.Exception, AllMessages, Rf, Fo, System.Drawing.Color.Red)
 
             Return DrawObjects
         End Function
@@ -356,7 +356,7 @@ Namespace Intern
             ' millimetre is added as a gap.
             If Args.DrawInfos.Show_PackageHeader Then
 
-                Dim wMM = GraphicsUnitConverter.MMToPixel(Args.Bounds_MM.Width)
+                Dim wMM = DorraLor.Units.GraphicsUnitConverter.MMToPixel(Args.Bounds_MM.Width)
                 Dim fr = FontUnitConverter.MeasureString(Args.Graphics, Ar.Text_Replaced_Std,
                                                          Appearance.Package.Text.Font.Get_Font, CInt(wMM))
                 B_Header_MM = fr.SizeMM.Height + 1
@@ -472,7 +472,7 @@ Namespace Intern
 
                         Dim rn = cpos.ToMyRect_Scaled
                         ArgsTrans.Convert_Rect(rn, Pg.IsDim1, True)
-                        DrawObjects.Add_Rect(Draw.Flag.Trim, ArgsTrans.Converted_R, Nothing, Color.Red, 1, False, Drawing2D.DashStyle.Dot)
+                        DrawObjects.Add_Rect(Draw.Flag.Trim, ArgsTrans.Converted_R, Nothing, System.Drawing.Color.Red, 1, False, Drawing2D.DashStyle.Dot)
                     End If
 
                 Next
@@ -535,7 +535,7 @@ Namespace Intern
 
                         ' FromArgb on an Int32 includes the alpha byte, so a value with alpha 0
                         ' draws a transparent hole.
-                        Dim Col As Color = Color.FromArgb(Ho.ColorInt)
+                        Dim Col As Color = System.Drawing.Color.FromArgb(Ho.ColorInt)
                         If Args.DrawInfos.Show_Texts_in_Cuts_and_Rests = False Then
                             Ar.Text_Replaced_Std = ""
                         End If
@@ -647,11 +647,11 @@ Namespace Intern
         Private Sub DO_Draw_Anleimer1(SC As SourceCut, Rcut As CMyRect, RcutTrans As CMyRect, IsRotated As Boolean, Side As SideEnum)
             Dim KanteKey = SC.Protectors.GetProtectorForSide(Side)
             If KanteKey.IsLeer Then Exit Sub
-            Dim ColInvAp As Color = Color.DarkGray
-            Dim ColVis As Color = Color.Black
+            Dim ColInvAp As Color = System.Drawing.Color.DarkGray
+            Dim ColVis As Color = System.Drawing.Color.Black
             Dim Kan = Project.Source.Protectors.ItemByKey(KanteKey)
             If Kan IsNot Nothing Then
-                ColVis = Color.FromArgb(Kan.ColorInt)
+                ColVis = System.Drawing.Color.FromArgb(Kan.ColorInt)
             End If
             ' All moves below change the clone, not the rectangle passed in.
             RcutTrans = RcutTrans.Clone

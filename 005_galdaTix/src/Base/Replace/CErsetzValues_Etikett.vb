@@ -95,7 +95,7 @@ Public Class ErsetzValueForTypeList
 		Return Res
 	End Function
 
-	Friend Sub DO_Replace_Text(Args_ReplaceText As CArgs_ReplaceText, ObjectMitValuesList As IEnumerable(Of Object))
+	Friend Sub DO_Replace_Text(Args_ReplaceText As CArgs_ReplaceText, ParamArray ObjectMitValuesList() As Object)
 		For Each ObjectMitValues In ObjectMitValuesList
 			DO_Replace_Text1(Args_ReplaceText, ObjectMitValues)
 		Next
@@ -146,11 +146,11 @@ Public Class ErsetzValueForTypeList
 End Class
 
 Public Class ErsetzValueForType
-	Public ObjectTyp As galdaTix.CO.ObjectTyp
+	Public ObjectTyp As galdaTix.Base.Replace.ObjectTyp
 	Public Property ObjectType As Type
 	Public ErsetzValues As New ErsetzValueList
 
-	Public Sub New(ObjectTyp As galdaTix.CO.ObjectTyp, ObjectType As Type)
+	Public Sub New(ObjectTyp As galdaTix.Base.Replace.ObjectTyp, ObjectType As Type)
 		Me.ObjectTyp = ObjectTyp
 		Me.ObjectType = ObjectType
 	End Sub

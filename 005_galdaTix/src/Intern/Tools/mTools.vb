@@ -88,7 +88,7 @@ Namespace Intern.Tools
                                 Dim Lst As NameTextLst = ErsetzValue.PropertyInfo.GetValue(OB_mit_Values, Nothing)
                                 If Lst Is Nothing Then
                                 Else
-                                    Dim NTx As NameText = Lst.ItemByName(FMT)
+                                    Dim NTx As RensaBex.Base.NameText = Lst.ItemByName(FMT)
                                     If NTx Is Nothing Then
                                     Else
                                         VarValue = NTx.Value
