@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Format of a value (VarInfo attributes, label placeholders). Names of one format share a value:
-''' text, number, length (number_g3), area (number_g4) and gain (number_g5).
+''' text (a line break is a text), number, length (number_g3), area (number_g4) and gain (number_g5).
 ''' </summary>
 Public Enum TypFormatEnum
     Text = 0
@@ -18,7 +18,7 @@ Public Enum TypFormatEnum
     Ausbeute = 5
     gainStrg = 5
     number_g5 = 5
-    Zeilenumbruch = 6
+    Zeilenumbruch = 0
     Format10bei3 = 7
     number_g8 = 8
     number_g9 = 9
