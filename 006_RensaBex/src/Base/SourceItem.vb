@@ -189,6 +189,7 @@ Namespace Base
     ''' <summary>
     ''' die absolute Länge zur Berechnung (Länge + TrimTop + TrimBottom)
     ''' </summary>
+    <VarInfo("HOC", TypFormatEnum.Laenge)>
     Public ReadOnly Property CalculationHeight As Double Implements IOParent.CalculationHeight
       Get
         ' This is computed on every read and not stored. Height 500 with TrimTop 5 and TrimBottom
@@ -201,6 +202,7 @@ Namespace Base
     ''' <summary>
     ''' die absolute Breite zur Berechnung (Breite + TrimLeft + TrimRight)
     ''' </summary>
+    <VarInfo("BRC", TypFormatEnum.Laenge)>
     Public ReadOnly Property CalculationWidth As Double Implements IOParent.CalculationWidth
       Get
         ' Width 1000 with TrimLeft 2 and TrimRight 3 gives 1005.
