@@ -27,7 +27,7 @@ Partial Class RtfEditForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(RtfEditForm))
-        Me.RsRichtextEdit1 = New GUI.RichTextEditor.RsRichtextEdit()
+        Me.RsRichtextEdit1 = New RsRichtextEdit()
         Me.SuspendLayout()
         '
         'RsRichtextEdit1

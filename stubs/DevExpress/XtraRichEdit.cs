@@ -46,7 +46,7 @@ namespace DevExpress.XtraRichEdit
         public object MenuManager { get; set; }
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
         public string FileName { get; set; } = "";
-        public string RtfText { get => Rtf; set { if (string.IsNullOrEmpty(value)) Clear(); else if (value.TrimStart().StartsWith("{\\rtf")) Rtf = value; else Text = value; } }
+        public string RtfText { get => Rtf; set { if (string.IsNullOrEmpty(value)) Clear(); else if (value.TrimStart().StartsWith("{\\rtf")) { Rtf = value; rtfBeforeHandle = IsHandleCreated ? null : value; } else Text = value; } }
         /// <summary>The text as simple HTML (paragraphs as &lt;p&gt;); set: the markup's text.</summary>
         public string HtmlText
         {
@@ -64,7 +64,7 @@ namespace DevExpress.XtraRichEdit
             return WebUtility.HtmlDecode(s).TrimEnd('\n');
         }
         public event EventHandler ContentChanged, DocumentLoaded, EmptyDocumentCreated;
-        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); ContentChanged?.Invoke(this, e); }
+        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); if (reapplying) return; rtfBeforeHandle = null; ContentChanged?.Invoke(this, e); }
         public void CreateNewDocument() { Clear(); FileName = ""; Modified = false; EmptyDocumentCreated?.Invoke(this, EventArgs.Empty); }
         public bool LoadDocument(string fileName) => LoadDocument(fileName, FormatOf(fileName));
         public bool LoadDocument(string fileName, DocumentFormat format) { using (var s = File.OpenRead(fileName)) LoadDocument(s, format); FileName = fileName; return true; }
@@ -137,7 +137,22 @@ namespace DevExpress.XtraRichEdit
             }
         }
         internal event EventHandler StateChanged;
-        protected override void OnSelectionChanged(EventArgs e) { base.OnSelectionChanged(e); StateChanged?.Invoke(this, e); }
+        // Mono's RichTextBox moves the caret while it creates its handle, before its lines exist (SelectionAlignment
+        // throws then): no state updates until the handle is made.
+        bool creatingHandle;
+        protected override void CreateHandle() { creatingHandle = true; try { base.CreateHandle(); } finally { creatingHandle = false; } }
+        // Mono: a formatted RTF set before the handle exists breaks the first layout once another RichTextBox was shown
+        // (Line.RecalculateLine: "Item has already been added"); the same RTF set again now lays out well. Not a change.
+        bool reapplying; string rtfBeforeHandle;
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            if (rtfBeforeHandle == null) return;
+            var modified = Modified; reapplying = true;
+            try { Rtf = rtfBeforeHandle; } finally { reapplying = false; rtfBeforeHandle = null; }
+            Modified = modified;
+        }
+        protected override void OnSelectionChanged(EventArgs e) { base.OnSelectionChanged(e); if (!creatingHandle) StateChanged?.Invoke(this, e); }
     }
 }
 
