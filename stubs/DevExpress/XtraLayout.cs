@@ -613,7 +613,7 @@ namespace DevExpress.XtraLayout
 
         protected override void OnLayout(LayoutEventArgs e)
         {
-            base.OnLayout(e);
+            try { base.OnLayout(e); } catch (ArgumentOutOfRangeException) { } // Mono scroll recalculation, see OnSizeChanged
             if (root == null || IsUpdateLocked) return;
             var rect = DisplayRectangle;
             var r = new Rectangle(rect.X, rect.Y, ClientSize.Width, Math.Max(ClientSize.Height, root.PreferredHeight));
@@ -622,6 +622,11 @@ namespace DevExpress.XtraLayout
             var need = root.PreferredHeight;
             AutoScrollMinSize = need > ClientSize.Height ? new Size(0, need) : Size.Empty;
             Invalidate();
+        }
+        /// <summary>Mono's scroll recalculation can throw when an auto-scroll control is resized or laid out after its handle exists; the items are arranged in OnLayout anyway.</summary>
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            try { base.OnSizeChanged(e); } catch (ArgumentOutOfRangeException) { }
         }
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -763,8 +768,10 @@ namespace DevExpress.XtraLayout.Customization.Controls
         }
     }
     /// <summary>The hidden items of the owning customization form's layout.</summary>
-    public partial class HiddenItemsList : ListBox
+    public partial class HiddenItemsList : ListBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         protected override void OnCreateControl()
         {
             base.OnCreateControl();

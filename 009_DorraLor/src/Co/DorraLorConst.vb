@@ -24,6 +24,13 @@ Namespace Co
     ''' </summary>
     Public ReadOnly Std_SeparatorDecimalPoint() As String = {".", ","}
 #End Region
+#Region "Colors"
+    ''' <summary>
+    ''' Colours of read-only grid cells.
+    ''' </summary>
+    Public ReadOnly BackColor_Readonly As System.Drawing.Color = System.Drawing.SystemColors.Control
+    Public ReadOnly ForeColor_Readonly As System.Drawing.Color = System.Drawing.SystemColors.GrayText
+#End Region
 #Region "Relations"
     Public Const RsProvider$ = "RsProvider"
     Public ReadOnly Property RelationsTexte() As List(Of String)

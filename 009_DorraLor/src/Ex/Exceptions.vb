@@ -9,6 +9,10 @@ Public Class RsException : Inherits Exception
   Public Property Typ As Typ = Typ.Error
   Public Property ShowDetails As ShowDetails = ShowDetails.Yes
 
+  Public Sub New(ByVal Message As String)
+    Me.New(Message, Typ.Error)
+  End Sub
+
   Public Sub New(ByVal Message As String, ByVal Typ As Typ)
     MyBase.New(Message)
     Me.Typ = Typ

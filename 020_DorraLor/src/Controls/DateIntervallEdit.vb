@@ -17,7 +17,7 @@ Namespace Controls
 ''' date range for that interval. The Down and Up buttons step the range back and forward, and
 ''' DropDown opens a menu of fixed periods.
 ''' </summary>
-<DefaultEvent(NameOf(ChangedCurrentVonBis))> Public Class DateIntervallEdit
+<DefaultEvent(NameOf(DateIntervallEdit.ChangedCurrentVonBis))> Public Class DateIntervallEdit
     Inherits LookUpEdit
 
     ''' <summary>

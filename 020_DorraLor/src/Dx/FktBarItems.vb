@@ -16,7 +16,7 @@ Public Class FktBarItems
     ' A Nothing or empty member falls back to the item's Name, so an item named after the bound
     ' property needs no member.
     If DataMember = "" Then DataMember = BarEditItem.Name
-    Dim DataSourceUpdateMode As DataSourceUpdateMode = GetDataSourceUpdateModeForRepositoryItem(BarEditItem.Edit)
+    Dim DataSourceUpdateMode As DataSourceUpdateMode = FktBaseEdits.GetDataSourceUpdateModeForRepositoryItem(BarEditItem.Edit)
     Return Bind_Object_To_DataSource(BarEditItem, "EditValue", DataSource, DataMember, DataSourceUpdateMode, "")
   End Function
 

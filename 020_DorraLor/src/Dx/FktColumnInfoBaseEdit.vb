@@ -23,6 +23,20 @@ Public Class FktColumnInfoBaseEdit
         RaiseEvent AddedBaseEdit(Sender, e)
     End Sub
 
+    ''' <summary>
+    ''' Like FktColumnInfoGridView.AssignColumnInfoToBaseEdit, for editors in a layout: the
+    ''' options say whether the tooltip is taken over (a check edit's text is set by the layout
+    ''' item code).
+    ''' </summary>
+    Public Shared Sub AssignColumnInfoToBaseEdit(ColInfo As ColumnInfo, BaseEdit As BaseEdit, AuchAssignToRepositoryItem As Boolean, Options As AssignOptionsBaseEdit)
+        If Options Is Nothing Then Options = New AssignOptionsBaseEdit
+        BaseEdit.Enabled = ColInfo.RepositoryInfo.AllowEdit
+        BaseEdit.ReadOnly = ColInfo.ReadOnly
+        If Options.UseToolTip Then BaseEdit.ToolTip = ColInfo.Display.Description
+        If AuchAssignToRepositoryItem Then FktColumnInfoRepositoryItem.AssignColumnInfoToRepositoryItem(ColInfo, BaseEdit.Properties)
+        Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, BaseEdit, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.BaseEdit)
+    End Sub
+
     Public Class AssignOptionsBaseEdit
         Public Property UseText As Boolean = True
         Public Property UseToolTip As Boolean = True

@@ -279,6 +279,93 @@ Partial Public Class FktColumnInfoGridView
   End Function
 
 
+  ''' <summary>
+  ''' Like the tree-list version: the view's columns are cleared, then one column per ColumnInfo
+  ''' is built (a CreatingColumn handler may hand in its own instance), and the sort columns are
+  ''' applied. Returns the new columns.
+  ''' </summary>
+  Friend Shared Function PopulateGridColumnsFromColumnInfos(Of tColumn As {GridColumn, New})(GridView As GridView, TypeColumnInfos As TypeColumnInfos, FieldNamesOnly As IEnumerable(Of String)) As List(Of ColumnInfoGridColumn)
+    GridView.Columns.Clear()
+    Dim CreatedColumns As New List(Of ColumnInfoGridColumn)
+    For Each CItm In TypeColumnInfos.ColumnInfoLst
+      If Not MustCreateColumn(FieldNamesOnly, CItm.FieldName) Then Continue For
+      Try
+        Dim col As New ColumnInfoGridColumn(CItm, GridView.Columns.ColumnByFieldName(CItm.FieldName))
+        col.IsNew = col.GridColumn Is Nothing
+        If col.IsNew Then
+          If Not CItm.GridColumnInfo.Create Then Continue For
+          Dim e As New CreatingColumnEventArgs(TypeColumnInfos, CItm)
+          RaiseEvent CreatingColumn(Nothing, e)
+          col.GridColumn = If(e.NewGridColumnInstanz, New tColumn)
+          ' Added before the info is assigned, so a banded column can be put into its band.
+          GridView.Columns.Add(col.GridColumn)
+          CreatedColumns.Add(col)
+        End If
+        AssignColumnInfoToGridColumn(GridView, TypeColumnInfos, col, True)
+        OnColumnCreated(col)
+      Catch ex As Exception
+        ex.AppendExMessage($"FieldName='{CItm.FieldName}'", ControlChars.CrLf)
+        Throw
+      End Try
+    Next
+
+    GridView.ClearSorting()
+    For Each CItm In TypeColumnInfos.GridViewSortColumns
+      Dim Col = GridView.Columns.ColumnByFieldName(CItm.FieldName)
+      If Col Is Nothing Then Continue For
+      Dim SortInfo = CItm.GridColumnInfo.GridColumnSortInfo
+      Col.SortOrder = SortInfo.SortOrder
+      Col.SortMode = SortInfo.SortMode
+      Col.SortIndex = SortInfo.SortIndex
+    Next
+    Return CreatedColumns
+  End Function
+
+  ''' <summary>
+  ''' Applies the ColumnInfo to the column: name, field, header, tooltip, visibility and position,
+  ''' width, fixing, edit rights, alignment and (for a banded column) its band. With
+  ''' AuchAssignToRepositoryItem the column's editor gets the ColumnInfo too; a column without an
+  ''' editor gets one built from the ColumnInfo.
+  ''' </summary>
+  Public Shared Sub AssignColumnInfoToGridColumn(GridView As GridView, TypeColumnInfos As TypeColumnInfos, ColumnInfoGridColumn As ColumnInfoGridColumn, AuchAssignToRepositoryItem As Boolean)
+    Dim Column As GridColumn = ColumnInfoGridColumn.GridColumn
+    Dim ColInfo As ColumnInfo = ColumnInfoGridColumn.ColumnInfo
+    Dim GCI = ColInfo.GridColumnInfo
+
+    Column.Name = PraefixColumnName & ColInfo.FieldName
+    Column.FieldName = ColInfo.BindingFieldName
+    Column.Caption = ColInfo.CaptionHeader
+    Column.ToolTip = ColInfo.Display.Description
+    Column.Visible = GCI.Visible
+    If GCI.Visible Then Column.VisibleIndex = GCI.VisiblePositionReal
+    Column.Width = GridColumnInfoAttribute.GetWidthRealForType(GCI.Width, ColInfo.DataType)
+    Column.OptionsColumn.FixedWidth = GCI.FixedWidth
+    Column.Fixed = GCI.FixedStyle
+    Column.OptionsColumn.AllowEdit = ColInfo.AllowEdit
+    Column.OptionsColumn.ReadOnly = ColInfo.ReadOnly
+    Column.AppearanceHeader.TextOptions.HAlignment = HorzAlignment.Center
+    FktDx.SetHorzAlignmentToAppearance(ColInfo.Format.HorzAlignment, Column.AppearanceCell)
+
+    If AuchAssignToRepositoryItem Then
+      If Column.ColumnEdit Is Nothing Then
+        Dim Rpi As RepositoryItem = FktColumnInfoRepositoryItem.GetRepositoryItemFromColumnInfo(TypeColumnInfos, ColInfo, True)
+        GridView.GridControl?.RepositoryItems.Add(Rpi)
+        Column.ColumnEdit = Rpi
+      Else
+        FktColumnInfoRepositoryItem.AssignColumnInfoToRepositoryItem(ColInfo, Column.ColumnEdit)
+      End If
+    End If
+
+    Dim BandColumn = TryCast(Column, BandedGrid.BandedGridColumn)
+    Dim BandedView = TryCast(GridView, BandedGrid.BandedGridView)
+    If BandColumn IsNot Nothing AndAlso BandedView IsNot Nothing AndAlso GCI.ViewBandName <> "" Then
+      Dim Band = FindBandInclChildren(BandedView.Bands, GCI.ViewBandName)
+      If Band IsNot Nothing Then Band.Columns.Add(BandColumn)
+    End If
+
+    Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, Column, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.Column)
+  End Sub
+
 #End Region
 
   Public Shared Sub AssignColumnInfoToBaseEdit(ColInfo As ColumnInfo, BaseEdit As BaseEdit, AuchAssignToRepositoryItem As Boolean)
@@ -301,7 +388,7 @@ Partial Public Class FktColumnInfoGridView
     End If
 
     ' This is raised last, so listeners see the editor with all metadata already applied.
-    GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, BaseEdit, GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.BaseEdit)
+    Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, BaseEdit, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.BaseEdit)
   End Sub
 
 End Class

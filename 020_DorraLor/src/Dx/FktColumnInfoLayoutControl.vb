@@ -368,7 +368,7 @@ Namespace Dx
                 Lci.CustomizationFormText = ColumnInfo.Caption
                 If AssignOptionsLayoutItem.UseLciTextVisible Then Lci.TextVisible = ColumnInfo.EditorInfo.ShowLayoutItemText
 
-                GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColumnInfo, Lci, GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.LayoutItem)
+                Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColumnInfo, Lci, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.LayoutItem)
 
                 '3. Evtl ColumInfo am BaseEdit zuordnen
                 If AuchAssignToBaseEdit Then FktColumnInfoBaseEdit.AssignColumnInfoToBaseEdit(ColumnInfo, BaseEdit, AuchAssignToRepositoryItem, AssignOptionsLayoutItem.OptionsBaseEdit)

@@ -168,6 +168,27 @@ Partial Public Class FktColumnInfoRepositoryItem
             Rpi.Items.AddItems(Values)
         End If
     End Sub
+    ''' <summary>
+    ''' Applies the ColumnInfo to an editor: read-only and focus, the string length, the text
+    ''' style of a button edit (when not Standard), the data source of a lookup or combo box, then
+    ''' display format and mask.
+    ''' </summary>
+    Public Shared Sub AssignColumnInfoToRepositoryItem(ColInfo As ColumnInfo, ByVal Rpi As RepositoryItem)
+        Rpi.ReadOnly = ColInfo.ReadOnly
+        Rpi.AllowFocused = ColInfo.RepositoryInfo.AllowFocus
+        Dim RpiText = TryCast(Rpi, RepositoryItemTextEdit)
+        If RpiText IsNot Nothing AndAlso ColInfo.DataType Is GetType(String) AndAlso ColInfo.RepositoryInfo.MaxLength > 0 Then
+            RpiText.MaxLength = ColInfo.RepositoryInfo.MaxLength
+        End If
+        Dim RpiButton = TryCast(Rpi, RepositoryItemButtonEdit)
+        If RpiButton IsNot Nothing AndAlso ColInfo.RepositoryInfo.TextEditStyle <> Global.DorraLor.En.Dx.TextEditStyles.Standard Then
+            RpiButton.TextEditStyle = CType([Enum].Parse(GetType(DevExpress.XtraEditors.Controls.TextEditStyles), ColInfo.RepositoryInfo.TextEditStyle.ToString), DevExpress.XtraEditors.Controls.TextEditStyles)
+        End If
+        If TypeOf Rpi Is RepositoryItemLookUpEditBase Then CheckSetRpiDataSource(ColInfo, DirectCast(Rpi, RepositoryItemLookUpEditBase))
+        If TypeOf Rpi Is RepositoryItemComboBox Then CheckSetRpiDataSource(ColInfo, DirectCast(Rpi, RepositoryItemComboBox))
+        AssignDisplayFormatAndMask(ColInfo, Rpi)
+        Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, Rpi, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.RepositoryItem)
+    End Sub
     Public Shared Sub AssignDisplayFormatAndMask(ColInfo As ColumnInfo, ByVal Rpi As RepositoryItem)
         FktDx.AssignColumnInfoToFormatInfo(ColInfo, Rpi.DisplayFormat)
 

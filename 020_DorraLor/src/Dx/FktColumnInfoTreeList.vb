@@ -65,7 +65,7 @@ Partial Public Class FktColumnInfoTreeList
  ''' ReadOnly and Editable come from separate flags, so both must be set consistently in the table
  ''' info.
  ''' </summary>
- Public Shared Sub AssignTableInfosToView(TreeList As DevExpress.XtraTreeList.TreeList, TableInfo As Helpers.TableInfo)
+ Public Shared Sub AssignTableInfosToView(TreeList As DevExpress.XtraTreeList.TreeList, TableInfo As Global.DorraLor.Helpers.TableInfo)
   Dim TableInfoAttribute = TableInfo.TableInfo
   TreeList.BeginUpdate()
   TreeList.OptionsBehavior.AutoNodeHeight = TableInfoAttribute.RowAutoHeight
@@ -208,6 +208,41 @@ Partial Public Class FktColumnInfoTreeList
   TreeList.EndUpdate()
   Return Lst
  End Function
+
+ ''' <summary>
+ ''' Like FktColumnInfoGridView.AssignColumnInfoToGridColumn, for a tree-list column.
+ ''' </summary>
+ Public Shared Sub AssignColumnInfoToTreeListColumn(TreeList As DevExpress.XtraTreeList.TreeList, TypeColumnInfos As TypeColumnInfos, ColumnInfoTreeListColumn As ColumnInfoTreeListColumn, AuchAssignToRepositoryItem As Boolean)
+  Dim Column = ColumnInfoTreeListColumn.TreeListColumn
+  Dim ColInfo = ColumnInfoTreeListColumn.ColumnInfo
+  Dim GCI = ColInfo.GridColumnInfo
+
+  Column.Name = PraefixColumnName & ColInfo.FieldName
+  Column.FieldName = ColInfo.BindingFieldName
+  Column.Caption = ColInfo.CaptionHeader
+  Column.ToolTip = ColInfo.Display.Description
+  Column.Visible = GCI.Visible
+  If GCI.Visible Then Column.VisibleIndex = GCI.VisiblePositionReal
+  Column.Width = Attr.Daten.GridColumnInfoAttribute.GetWidthRealForType(GCI.Width, ColInfo.DataType)
+  Column.OptionsColumn.FixedWidth = GCI.FixedWidth
+  Column.Fixed = GCI.FixedStyle
+  Column.OptionsColumn.AllowEdit = ColInfo.AllowEdit
+  Column.OptionsColumn.ReadOnly = ColInfo.ReadOnly
+  Column.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
+  FktDx.SetHorzAlignmentToAppearance(ColInfo.Format.HorzAlignment, Column.AppearanceCell)
+
+  If AuchAssignToRepositoryItem Then
+   If Column.ColumnEdit Is Nothing Then
+    Dim Rpi = FktColumnInfoRepositoryItem.GetRepositoryItemFromColumnInfo(TypeColumnInfos, ColInfo, True)
+    TreeList.RepositoryItems.Add(Rpi)
+    Column.ColumnEdit = Rpi
+   Else
+    FktColumnInfoRepositoryItem.AssignColumnInfoToRepositoryItem(ColInfo, Column.ColumnEdit)
+   End If
+  End If
+
+  Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColInfo, Column, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.Column)
+ End Sub
 
  ''' <summary>
  ''' Depth-first search that returns the first band with a matching Name at any depth, or Nothing.

@@ -76,7 +76,7 @@ Public Class FktInfoTexts
   End Function
 
   Public Shared Function GetInfoTextQueryParameter(QueryParameter As QueryParameter) As String
-    Dim Result As String = $"Name: '{QueryParameter.Name} ({QueryParameter.Type.Name}) = {ToStringOb(QueryParameter.Value, "Nothing")}"
+    Dim Result As String = $"Name: '{QueryParameter.Name} ({QueryParameter.Type.Name}) = {DorraLor.Extensions.ExtensionsObject.ToStringOb(QueryParameter.Value, "Nothing")}"
     Return Result
   End Function
 

@@ -15,12 +15,12 @@ Public Class FktMenu
     ''' Load lands at position 1.
     ''' </summary>
     Public Shared Sub AddLayoutMenu(UsedComp As cUseComponent, Items As DXMenuItemCollection, ItemPosition As Integer, EH_ClickSave As EventHandler, EH_ClickDelete As EventHandler,
-                                   EH_ClickLoad As EventHandler, EH_ClickInfo As EventHandler, Tag As Object)
+                                   EH_ClickLoad As EventHandler, EH_ClickInfo As EventHandler, Optional Tag As Object = Nothing)
 
         ' Without a database for the component, no layout menu is added at all.
-        If GlobalSettings.DatabaseHelper.HasDatabase(UsedComp) = False Then Exit Sub
+        If Global.DorraLor.AutoLayoutProvider.GlobalSettings.DatabaseHelper.HasDatabase(UsedComp) = False Then Exit Sub
 
-        Dim Texts As cTexts = GlobalSettings.Texts
+        Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
         Dim Row As Integer = 0
         Dim key As String = UsedComp.AutoLayout.Key
 
@@ -65,7 +65,7 @@ Public Class FktMenu
                                     EH_ClickSave As ItemClickEventHandler, EH_ClickDelete As ItemClickEventHandler, EH_ClickInfo As ItemClickEventHandler,
                                     Optional Tag As Object = Nothing)
 
-        Dim Texts As cTexts = GlobalSettings.Texts
+        Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
         Dim Row As Integer = 0
         Dim ItemPaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu
 
@@ -87,7 +87,7 @@ Public Class FktMenu
                                     Optional Tag As Object = Nothing)
 
         Dim ItemPaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionInMenu
-        Dim Texts As cTexts = GlobalSettings.Texts
+        Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
         Dim Row As Integer = 0
         Dim key As String = UsedComp.AutoLayout.Key
         If EH_ClickSave Is Nothing = False Then

@@ -76,5 +76,17 @@ Partial Public Class FktRpiGridLookUp
   End With
  End Sub
 
+ ''' <summary>
+ ''' When the popup opens, its columns without a fixed width are fitted to their content again
+ ''' (fixed columns keep the width ColumnsToGridLookUp gave them).
+ ''' </summary>
+ Private Shared Sub EhGridLookUp_Popup(sender As Object, e As EventArgs)
+  Dim Edit = TryCast(sender, DevExpress.XtraEditors.GridLookUpEdit)
+  If Edit Is Nothing Then Exit Sub
+  For Each Col As GridColumn In Edit.Properties.View.Columns
+   If Not Col.OptionsColumn.FixedWidth Then Col.BestFit()
+  Next
+ End Sub
+
 End Class
 End Namespace

@@ -35,7 +35,7 @@ Public Class FktRpiLookUp
                              TextEditStyle As TextEditStyles,
                              HAlignment As HorzAlignment)
     ' Alignment and edit style are set after the list is transferred, on every item in RepItems.
-    CVs.To_RepositoryItemLookUpEdits(RepItems, DefaultBoolean.False)
+    CVs.To_RepositoryItemLookUpEdits(RepItems, DevExpress.Utils.DefaultBoolean.False)
     For Each rpi As RepositoryItemLookUpEdit In RepItems
       With rpi
         .Appearance.TextOptions.HAlignment = HAlignment
@@ -48,7 +48,7 @@ Public Class FktRpiLookUp
                                DataSource As System.Collections.IList,
                                ValueMember As String,
                                DisplayMember As String,
-                               Optional AllowNullInput As DefaultBoolean = DefaultBoolean.False,
+                               Optional AllowNullInput As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.False,
                                Optional PopupFilterMode As PopupFilterMode = PopupFilterMode.StartsWith)
 
     ' Every item gets the same DataSource instance, so the items share one list rather than
@@ -61,7 +61,7 @@ Public Class FktRpiLookUp
                                DataSource As System.Collections.IList,
                                ValueMember As String,
                                DisplayMember As String,
-                               Optional AllowNullInput As DefaultBoolean = DefaultBoolean.False,
+                               Optional AllowNullInput As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.False,
                                Optional PopupFilterMode As PopupFilterMode = PopupFilterMode.StartsWith)
     ' **************************************
     With Rpi

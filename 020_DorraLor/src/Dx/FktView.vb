@@ -54,14 +54,14 @@ Public Class FktView
       .BorderStyle = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder
       With .OptionsView
         .ShowGroupPanel = False
-        .ColumnHeaderAutoHeight = DefaultBoolean.True
+        .ColumnHeaderAutoHeight = DevExpress.Utils.DefaultBoolean.True
         .ShowDetailButtons = False
       End With
       With .OptionsSelection
         .MultiSelect = True
         .MultiSelectMode = GridMultiSelectMode.RowSelect
       End With
-      .OptionsView.ColumnHeaderAutoHeight = DefaultBoolean.True
+      .OptionsView.ColumnHeaderAutoHeight = DevExpress.Utils.DefaultBoolean.True
 
       ' Saved layouts keep column options and layout but no appearance. At view level only the
       ' visual options are stored.

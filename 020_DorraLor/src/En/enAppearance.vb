@@ -125,6 +125,28 @@ Public Enum EnablenWie
     CanEditCurrentRow
     CanCopyCurrentRow
     CanDeleteCurrentRow
+    ' Names the callers use for the conditions above
+    WennZeileVorhanden = HasDataSourceCountGt0
+    vAnyRecord = HasDataSourceCountGt0
+    wennZeilen = HasDataSourceCountGt0
+    EnabledIfFocusedRow = HasValidCurrentRow
+    SelectedRows = HasValidCurrentRow
+    SelectRowN = HasValidCurrentRow
+    WennZeileMarkiert = HasValidCurrentRow
+    wennZeile = HasValidCurrentRow
+    WennAllowNew = CanAddNewRow
+    EnabledIfEditable = CanEditCurrentRow
+    DeletableRow = CanDeleteCurrentRow
+    WennAllowDeleteUndMarkiert = CanDeleteCurrentRow
+    ' Conditions of their own (bits, so that callers can add EnabledNotRunning with Or)
+    ''' <summary>always enabled</summary>
+    Immer = 8
+    AllwayEnabled = Immer
+    ImmerMussGanzFkt = Immer
+    ''' <summary>the focused row exists and the view is editable</summary>
+    EnabledIfEditableAndFocusedRow = 16
+    ''' <summary>only while nothing runs: a navigation reports no running work, so this adds no condition (alone: always)</summary>
+    EnabledNotRunning = 32
 End Enum
 
 Public Enum TypCan

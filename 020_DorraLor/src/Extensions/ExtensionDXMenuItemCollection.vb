@@ -61,6 +61,18 @@ Public Module ExtensionDXMenuItemCollection
         Return ItemByTagText(Items, TagText) IsNot Nothing
     End Function
 
+    ''' <summary>The first item with this caption, or Nothing.</summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function ItemByCaption(Items As DXMenuItemCollection, Caption As String) As DXMenuItem
+        Return Items.Cast(Of DXMenuItem).FirstOrDefault(Function(x) x.Caption = Caption)
+    End Function
+
+    ''' <summary>The first item whose Tag, as text, equals TagText, or Nothing.</summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function ItemByTagText(Items As DXMenuItemCollection, TagText As String) As DXMenuItem
+        Return Items.Cast(Of DXMenuItem).FirstOrDefault(Function(x) x.Tag IsNot Nothing AndAlso x.Tag.ToString = TagText)
+    End Function
+
 #End Region
 
 End Module

@@ -12,7 +12,7 @@ Public Module ExtensionsBaseEdit
     <Extension()> _
      Public Function GetDataSourceUpdateModeForBaseEdit(BaseEdit As BaseEdit) As DataSourceUpdateMode
         ' The update mode is taken from the editor's Properties, not from the control itself.
-        Return GetDataSourceUpdateModeForRepositoryItem(BaseEdit.Properties)
+        Return Dx.FktBaseEdits.GetDataSourceUpdateModeForRepositoryItem(BaseEdit.Properties)
     End Function
 
     <Extension()>

@@ -264,7 +264,7 @@ Ende:
     Dim GridControl As GridControl = View.GridControl
     ' A view without a GridControl takes design mode from the component itself.
     If (GridControl Is Nothing) Then
-      Return ExtensionsComponent.GetDesignMode(View)
+      Return View.GetDesignMode()
     Else
       Return ExtensionsControl.IsDesignerHosted(GridControl)
     End If

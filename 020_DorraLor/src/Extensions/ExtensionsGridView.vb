@@ -176,6 +176,7 @@ Namespace Extensions
         End Sub
 
 
+        <System.Runtime.CompilerServices.Extension()>
         Sub _Spalten_NotAllowEdit_WennReadOnly(View As GridView)
             For Each Col As GridColumn In View.Columns
                 With Col.OptionsColumn

@@ -181,7 +181,7 @@ Namespace En
         SetErrorMessageReturnNothing
         ThrowIfError = ThrowError
         ExceptionThro = ThrowError
-        KeinFehler = [Nothing]
+        KeinFehler = NewInstanz
         Std_Null_or_Nothing = [Nothing]
         CreateDefault = NewInstanz
         vbMException = ShowMessage
@@ -248,6 +248,8 @@ Namespace En
     Public Enum Orientation
         Horizontal
         Vertical
+        Vertikal = Vertical
+        Deafult
     End Enum
 
     Public Enum Position
@@ -468,6 +470,7 @@ Namespace En.Dx
         DateTimeUtc
         DateTime_Binding
         Number = Numeric
+        [Double] = Numeric
     End Enum
 
     Public Enum HorzAlignment

@@ -15,6 +15,12 @@ Public Class LayoutGroupAttribute
     Public Property Key As String Implements ITreeItem(Of String).Key
     Public Property ParentKey As String Implements ITreeItem(Of String).ParentKey
     Public Property SortInParent As Integer Implements ITreeItem(Of String).SortInParent
+    ''' <summary> The group's name (the Key given to the constructor) </summary>
+    Public ReadOnly Property GroupName As String
+        Get
+            Return Key
+        End Get
+    End Property
 
     Private _Caption As String
     ''' <summary> If not set-> Name is used </summary>

@@ -34,6 +34,17 @@ Namespace Dx.Components
 
 		End Sub
 
+		Public Sub New()
+		End Sub
+
+		''' <summary>
+		''' The designer's constructor: the provider joins the form's component container.
+		''' </summary>
+		Public Sub New(Container As System.ComponentModel.IContainer)
+			Me.New()
+			If Container IsNot Nothing Then Container.Add(Me)
+		End Sub
+
 
 		Public Overrides Function ToString() As String
 

@@ -88,7 +88,7 @@ Public Class FileOpenSaveProvider
     ''' </summary>
     Public Function GetFileInfos(item As Component) As COpenSaveInfo
         If Me.InnerDictionary.ContainsKey(item) Then
-            Return Me.InnerDictionary(item)
+            Return Me.InnerDictionary.Item(item)
         Else
             Dim Info As COpenSaveInfo = Nothing
             Try
@@ -107,7 +107,7 @@ Public Class FileOpenSaveProvider
     Public Sub SetFileInfos(item As Component, value As COpenSaveInfo)
         Try
             If Me.InnerDictionary.ContainsKey(item) Then
-                Me.InnerDictionary(item) = value
+                Me.InnerDictionary.Item(item) = value
             Else
                 Me.InnerDictionary.Add(item, value)
             End If
@@ -193,7 +193,7 @@ Public Class FileOpenSaveProvider
             ' Info is used below without a null check, so an InfoNotFound handler that does not
             ' cancel has to set Info.
             If Me.InnerDictionary.ContainsKey(Ser) Then
-                Info = Me.InnerDictionary(sender)
+                Info = Me.InnerDictionary.Item(sender)
 
             Else ' --- PropsInfo nicht in Liste
                 Dim iNotFound As New eInfoNotFound(Ser)

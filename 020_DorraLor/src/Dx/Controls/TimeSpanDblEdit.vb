@@ -38,7 +38,7 @@ Namespace Dx.Controls
 
     Private Sub TimeSpanDblEdit_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
       If Not Me.IsDesignerHosted Then  'Extension "IsDesignerHosted"
-        GlobalEvents.OnMessageControlCreated(Me)
+        Global.DorraLor.WinForms.GlobalEvents.OnMessageControlCreated(Me)
       End If
     End Sub
 

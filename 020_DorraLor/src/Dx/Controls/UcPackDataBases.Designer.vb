@@ -25,7 +25,7 @@ Partial Class UcPackDataBases
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(UcPackDataBases))
-        Me.LacMain = New DorraLor.Dx.tLayoutControl()
+        Me.LacMain = New DorraLor.Dx.Controls.tLayoutControl()
         Me.BtnCancel = New DevExpress.XtraEditors.SimpleButton()
         Me.BtnPack = New DevExpress.XtraEditors.SimpleButton()
         Me.NavDatabases = New DorraLor.Dx.Controls.NavBar.TNavBar()
@@ -242,7 +242,7 @@ Partial Class UcPackDataBases
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents LacMain As Dx.tLayoutControl
+    Friend WithEvents LacMain As Dx.Controls.tLayoutControl
     Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
     Friend WithEvents NavDatabases As NavBar.TNavBar
     Friend WithEvents GrdDatabases As Grid.tGrid

@@ -62,7 +62,7 @@ Public Class UcPackDataBases
 
             ' Each connection string is passed through OnUsingConnectionString first, and the
             ' returned string is the one stored. These rows have no connection object.
-            Dim EventArgs = GlobalEvents.OnUsingConnectionString(Nothing, Cs, Nothing, Nothing)
+            Dim EventArgs = Global.DorraLor.GlobalEvents.OnUsingConnectionString(Nothing, Cs, Nothing, Nothing)
             Me.DatabasesToPack.Add(Nothing, EventArgs.ConnectionString)
         Next
 

@@ -24,7 +24,7 @@ Namespace Dx.Controls
       ''' This is the room a splitter can move in: height minus padding for a horizontal splitter,
       ''' width minus padding otherwise. Example: group height 301 with padding height 10 gives 291.
       ''' </summary>
-      Default Private ReadOnly Property SplitterParentWidthHeigth(SPL As SplitterItem) As Integer
+      Default Friend ReadOnly Property SplitterParentWidthHeigth(SPL As SplitterItem) As Integer
          Get
             Dim LG = SPL.Parent
             Return If(SPL.IsHorizontal,

@@ -57,7 +57,7 @@ Public Class tLayoutControl
         RegisterUserCustomizationForm(GetType(fCustomizationForm))
         ' Inside the designer, GlobalEvents is not notified.
         If Not Me.IsDesignerHosted Then
-            GlobalEvents.OnMessageControlCreated(Me)
+            Global.DorraLor.WinForms.GlobalEvents.OnMessageControlCreated(Me)
         End If
 
         MyBase.OnHandleCreated(e)
@@ -196,7 +196,7 @@ Public Class tLayoutControl
     ''' so its range is the parent group's height minus padding. A vertical splitter uses the width
     ''' instead.
     ''' </summary>
-    Private Default ReadOnly Property SplitterParentWidthHeigth(ByVal SPL As SplitterItem) As Integer
+    Friend Default ReadOnly Property SplitterParentWidthHeigth(ByVal SPL As SplitterItem) As Integer
         Get
             Dim LG As LayoutGroup
 

@@ -3,10 +3,10 @@ Imports DorraLor.Extensions
 
 Namespace Dx.Controls
 Public Class ucBekanntePfade
-    Public Property DorraLorReplacePaths As Helpers.ReplaceValueList = Nothing
+    Public Property DorraLorReplacePaths As Global.DorraLor.Helpers.ReplaceValueList = Nothing
 
     Private Sub ucBekanntePfade_HandleCreatedFirstRuntime(Sender As Object, e As EventArgs) Handles Me.HandleCreatedFirstRuntime
-        Dim lstGridColumnInfosItems = FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of Helpers.ReplaceValue)(GvPfade, Nothing, Nothing)
+        Dim lstGridColumnInfosItems = FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of Global.DorraLor.Helpers.ReplaceValue)(GvPfade, Nothing, Nothing)
         ' Bound only once here, so DorraLorReplacePaths must be assigned before the handle is
         ' created; the property has no setter logic to rebind later.
         GrdPfade.DataSource = DorraLorReplacePaths
@@ -31,7 +31,7 @@ Public Class ucBekanntePfade
     Private Sub DoOpenFolder()
         ' A missing focused row gives Nothing, which is skipped below. A row of any other type
         ' makes DirectCast throw, and TrySub reports that error.
-        Dim zRep = DirectCast(GvPfade.GetFocusedRow(), Helpers.ReplaceValue)
+        Dim zRep = DirectCast(GvPfade.GetFocusedRow(), Global.DorraLor.Helpers.ReplaceValue)
         If zRep IsNot Nothing Then
             WinForms.FktApi.OpenFolder(zRep.ValueReplace)
         End If

@@ -135,6 +135,28 @@ Public Class ucSettingsDirectVariables
     End Sub
 
 
+    Private ReadOnly RpiByRow As New Dictionary(Of PropertyItem, DevExpress.XtraEditors.Repository.RepositoryItem)
+
+    ''' <summary>
+    ''' The Value cell of each row gets an editor built from the ColumnInfo of the property it shows
+    ''' (once per row); a CreatingRepositoryItem handler may replace it.
+    ''' </summary>
+    Private Sub TView1_CustomRowCellEdit(sender As Object, e As DevExpress.XtraGrid.Views.Grid.CustomRowCellEditEventArgs)
+        If e.Column.FieldName <> NameOf(PropertyItem.Value) Then Exit Sub
+        Dim Row = TryCast(TView1.GetRow(e.RowHandle), PropertyItem)
+        If Row Is Nothing OrElse Row.ColumnInfo Is Nothing Then Exit Sub
+        Dim Rpi As DevExpress.XtraEditors.Repository.RepositoryItem = Nothing
+        If Not RpiByRow.TryGetValue(Row, Rpi) Then
+            Dim Tci = GlobalInfos.TypeColumnInfos.GetItemForType(Row.Obj.GetType)
+            Dim Args As New CreatingRepositoryItemEventArgs(Row, FktColumnInfoRepositoryItem.GetRepositoryItemFromColumnInfo(Tci, Row.ColumnInfo, True))
+            RaiseEvent CreatingRepositoryItem(Me, Args)
+            Rpi = Args.RepositoryItem
+            TGrid1.RepositoryItems.Add(Rpi)
+            RpiByRow(Row) = Rpi
+        End If
+        e.RepositoryItem = Rpi
+    End Sub
+
     Public Class SettingGroupObject
         Public Sub New()
             PropertyItemList = New PropertyItemList

@@ -16,7 +16,7 @@ Public Class EditHexKeyForm
 
     Private Sub EditHexKeyForm_LoadFirstRuntime(sender As Object, e As EventArgs) Handles MyBase.LoadFirstRuntime
         Dim lst As List(Of Binding)
-        lst = BindBaseEditsInLayoutControlGroupToDataSource(Root, HexKey, True)
+        lst = FktBaseEdits.BindBaseEditsInLayoutControlGroupToDataSource(Root, HexKey, True)
     End Sub
 
     Private Sub KeyString_KeyPress(sender As Object, e As KeyPressEventArgs)

@@ -34,7 +34,7 @@ Public Class ModulesForm
     End Class
 
     Private Sub ModulesForm_LoadFirstRuntime(sender As Object, e As EventArgs) Handles Me.LoadFirstRuntime
-        TrySub(Me, Sub() DoLoad(), True, Nothing)
+        mFktDirekt.TrySub(Me, Sub() DoLoad(), True, Nothing)
 
 
     End Sub

@@ -55,7 +55,7 @@ Namespace Dx.Forms
             If isFirstRuntime Then Me.OnHandleCreatingFirstRuntime()
             MyBase.OnHandleCreated(e)
             If isFirstRuntime Then
-                GlobalEvents.OnMessageControlCreated(Me)
+                Global.DorraLor.WinForms.GlobalEvents.OnMessageControlCreated(Me)
                 Me.OnHandleCreatedFirstRuntime()
                 Me.OnHandleCreatedFirstRuntimeAfter()
             End If
@@ -78,21 +78,21 @@ Namespace Dx.Forms
             End If
         End Sub
 
-        Public Sub OnHandleCreatingFirstRuntime()
+        Public Sub OnHandleCreatingFirstRuntime() Implements IFirstRuntimeHandleCreated.OnHandleCreatingFirstRuntime
             RaiseEvent HandleCreatingFirstRuntime(Me, EventArgs.Empty)
         End Sub
-        Public Sub OnHandleCreatedFirstRuntime()
+        Public Sub OnHandleCreatedFirstRuntime() Implements IFirstRuntimeHandleCreated.OnHandleCreatedFirstRuntime
             ' Set before raising, so handlers already see IsHandleCreatedFirstRuntime as True.
             mIsHandleCreatedFirstRuntime = True
             RaiseEvent HandleCreatedFirstRuntime(Me, EventArgs.Empty)
         End Sub
-        Public Sub OnHandleCreatedFirstRuntimeAfter()
+        Public Sub OnHandleCreatedFirstRuntimeAfter() Implements IFirstRuntimeHandleCreated.OnHandleCreatedFirstRuntimeAfter
             RaiseEvent HandleCreatedFirstRuntimeAfter(Me, EventArgs.Empty)
         End Sub
-        Public Sub OnLoadingFirstRuntime()
+        Public Sub OnLoadingFirstRuntime() Implements IFirstRuntimeLoad.OnLoadingFirstRuntime
             RaiseEvent LoadingFirstRuntime(Me, EventArgs.Empty)
         End Sub
-        Public Sub OnLoadFirstRuntime()
+        Public Sub OnLoadFirstRuntime() Implements IFirstRuntimeLoad.OnLoadFirstRuntime
             ' Set before raising, so handlers already see IsLoadedFirstRuntime as True.
             mIsLoadedFirstRuntime = True
 

@@ -25,9 +25,9 @@ Public Class fExpressionEditor
 
     Private Sub TExpressionEditor1_ButtonClick(ByVal sender As Object, ByVal e As Controls.tExpressionEditor.ButtonClickEventArgs) Handles TExpressionEditor1.ButtonClick
         Select Case e.Button
-            Case Controls.tExpressionEditor.ButtonEnum.Ok
+            Case Dx.Controls.tExpressionEditor.ButtonEnum.Ok
                 Me.Uebernommen = True
-            Case Controls.tExpressionEditor.ButtonEnum.Cancel
+            Case Dx.Controls.tExpressionEditor.ButtonEnum.Cancel
                 'Nix
             Case Else
                 'Nix

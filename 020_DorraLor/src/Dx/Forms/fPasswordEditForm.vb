@@ -59,8 +59,8 @@ Public Class fPasswordEditForm
                 ' The shared check runs only if no handler accepted or set IsHandled; a handler
                 ' that sets IsHandled without IsValid keeps the form open with no message.
                 If Not tE.IsHandled Then
-                    Dim tA As GlobalEvents.PwdChangeCheckBeforeEventArgs =
-                        GlobalEvents.OnPwdChangeCheckBefore(Me, "", .PwdNew, Nothing)
+                    Dim tA As Global.DorraLor.GlobalEvents.PwdChangeCheckBeforeEventArgs =
+                        Global.DorraLor.GlobalEvents.OnPwdChangeCheckBefore(Me, "", .PwdNew, Nothing)
                     If tA.IsValid Then
                         Me.Close()
                     Else

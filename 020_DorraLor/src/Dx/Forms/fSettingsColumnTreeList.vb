@@ -31,7 +31,7 @@ Public Class fSettingsColumnTreeList
         grdData.DataSource = Daten.ColumnValueLst
         gvData.BestFitColumns()
 
-        BindBaseEditsToObject(BaseEdits, Daten.PropsTreeList)
+        FktBaseEdits.BindBaseEditsToObject(BaseEdits, Daten.PropsTreeList)
     End Sub
 
     Private Sub InitViewAndEditors()
@@ -41,7 +41,7 @@ Public Class fSettingsColumnTreeList
 
             Dim colInfoGrid = PopulateGridColumnsFromColumnInfos(Of ColumnValue)(gvData, Nothing, Nothing)
 
-            Dim colInfoLayoutControl = AssignColumnInfosToEditorsInLayoutControlGroups(Of PropsTreeList)(
+            Dim colInfoLayoutControl = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of PropsTreeList)(
                 {LcgViewSettings}, Nothing, False)
 
             BaseEdits = ExtensionsLayoutControlHilfen.GetBaseEdits(colInfoLayoutControl)

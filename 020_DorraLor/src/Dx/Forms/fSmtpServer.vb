@@ -74,7 +74,7 @@ Public Class fSmtpServer
     Private Sub fConnections_HandleCreatedFirstRuntime(Sender As Object, e As EventArgs) Handles Me.HandleCreatedFirstRuntime
         Dim SmtpServerInfoOptions As New FktColumnInfoLayoutControl.AssignOptionsLayoutItem()
         SmtpServerInfoOptions.UseLciTextVisible = False
-        Dim LciList = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of Infos.Mail.SmtpServerInfo)(New LayoutControlGroup() _
+        Dim LciList = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of Global.DorraLor.Infos.Mail.SmtpServerInfo)(New LayoutControlGroup() _
                 {LcgServerDaten}, SmtpServerInfoOptions, False)
     End Sub
 
@@ -192,7 +192,7 @@ Public Class fSmtpServer
             Subject &= " von " & AppName
         End If
 
-        Dim Mail As New Infos.Mail.MailMessage()
+        Dim Mail As New Global.DorraLor.Infos.Mail.MailMessage()
         Mail.ToAdressList.Add(Me.Parameter.ZielAdresse)
         Mail.Subject = Subject
         Mail.Body = $"Das ist eine Tast-Email von '{Me.SmtpServerInfo.FromAdress}'.{vbCrLf}DateUtc: {Date.UtcNow().ToString("dd.MM.yy HH:mm:ss")}"

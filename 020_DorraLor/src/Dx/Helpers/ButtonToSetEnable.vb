@@ -29,8 +29,15 @@ Public Class ButtonToSetEnable
     ''' </summary>
     Public Sub SetEnable(Nav As INavigation)
         Dim Onoff As Boolean = False
+        ' EnabledNotRunning adds nothing a navigation could check; alone it means always.
+        Dim Wie As EnablenWie = EnablenWie And Not EnablenWie.EnabledNotRunning
+        If Wie = EnablenWie.None AndAlso EnablenWie <> EnablenWie.None Then Wie = EnablenWie.Immer
         With Nav
-            Select Case EnablenWie
+            Select Case Wie
+                Case EnablenWie.Immer
+                    Onoff = True
+                Case EnablenWie.EnabledIfEditableAndFocusedRow
+                    Onoff = .CanEditCurrentRow AndAlso .HasValidCurrentRow
                 Case EnablenWie.HasDataSource
                     Onoff = .HasDataSource
                 Case EnablenWie.HasDataSourceCountGt0

@@ -51,7 +51,7 @@ Public Class DXSkinsButtonLoadSave
     Public Property VarnameSkinSkinMaskColor2() As String = "SkinMaskColor2"
     Public Property ShowGalerie As Boolean = True
     Public Property StandardSkinName As String = sM
-    Public Property SizeGalerie As New Drawing.Size(600, 400)
+    Public Property SizeGalerie As New System.Drawing.Size(600, 400)
 
 #End Region
 
@@ -239,8 +239,8 @@ Public Class DXSkinsButtonLoadSave
 
     Public Class CSkinValue
         Public Property SkinName() As String = ""
-        Public Property SkinMaskColor() As Drawing.Color = Drawing.Color.Empty
-        Public Property SkinMaskColor2() As Drawing.Color = Drawing.Color.Empty
+        Public Property SkinMaskColor() As System.Drawing.Color = System.Drawing.Color.Empty
+        Public Property SkinMaskColor2() As System.Drawing.Color = System.Drawing.Color.Empty
 
         ''' <summary>
         ''' Exceptions are swallowed, so an unknown skin name leaves the current look in place. When
@@ -293,10 +293,10 @@ Public Class DXSkinsButtonLoadSave
                 SV.SkinName = CStr(PropertyInfo.GetValue(Objekt, Nothing))
 
                 PropertyInfo = Objekt.GetType.GetProperty(VarnameSkinMaskColor)
-                SV.SkinMaskColor = CType(PropertyInfo.GetValue(Objekt, Nothing), Drawing.Color)
+                SV.SkinMaskColor = CType(PropertyInfo.GetValue(Objekt, Nothing), System.Drawing.Color)
 
                 PropertyInfo = Objekt.GetType.GetProperty(VarnameSkinSkinMaskColor2)
-                SV.SkinMaskColor2 = CType(PropertyInfo.GetValue(Objekt, Nothing), Drawing.Color)
+                SV.SkinMaskColor2 = CType(PropertyInfo.GetValue(Objekt, Nothing), System.Drawing.Color)
 
             Case ModeSaveTarget.Inifile
                 'Ini als file laden
@@ -317,11 +317,11 @@ Public Class DXSkinsButtonLoadSave
     ''' as 0 and likewise reads back as FromArgb(0), not as Color.Empty.
     ''' </summary>
     Private Function GetColor(Text As String) As System.Drawing.Color
-        If Text = "" Then Return Drawing.Color.Empty
+        If Text = "" Then Return System.Drawing.Color.Empty
 
         Dim Wert As Integer
         Integer.TryParse(Text, Wert)
-        Return Drawing.Color.FromArgb(Wert)
+        Return System.Drawing.Color.FromArgb(Wert)
     End Function
 
     ''' <summary>

@@ -33,7 +33,7 @@ Public Class DataBaseAccessItemBarStaticItem
         Dim OBJ As Object = Nothing
         Dim frm As Control = Bsi?.Manager?.Form
         OBJ = frm
-        Dim fr As Dx.Forms.fBaseDx = TryCast(OBJ, Dx.Forms.fBaseDx)
+        Dim fr As Global.DorraLor.Dx.Forms.fBaseDx = TryCast(OBJ, Global.DorraLor.Dx.Forms.fBaseDx)
         ' When the form is missing or not fBaseDx, these checks yield Nothing, which If treats as
         ' False.
         If fr?.IsClosing Then Exit Sub

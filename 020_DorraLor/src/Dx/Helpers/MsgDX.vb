@@ -55,8 +55,8 @@ Public Class MsgDX
             End Select
 
         End If
-        Dim Buttons As DialogResult() = fktIcons.MessageBoxButtonsToDialogResults(MessageBoxButtons)
-        Dim Icon As Drawing.Icon = Forms.fMessageBoxForm.MessageBoxIconToIcon(MessageBoxIcon)
+        Dim Buttons As DialogResult() = Global.DorraLor.WinForms.FktIcons.MessageBoxButtonsToDialogResults(MessageBoxButtons)
+        Dim Icon As System.Drawing.Icon = Forms.fMessageBoxForm.MessageBoxIconToIcon(MessageBoxIcon)
         If Owner IsNot Nothing Then
             ' An owner without a window handle can neither parent the dialog nor marshal a call,
             ' so the box is shown without an owner.

@@ -13,7 +13,7 @@ Namespace DxFw.Extensions
         ''' <returns>   True if Pipeline.source und Source equals, else false. </returns>
         ''' -------------------------------------------------------------------------------------------------
         <Extension()>
-        Public Function HasSource(Of tSource)(pipeline As IrsPipelineNew(Of tSource), Source As tSource) As Boolean
+        Public Function HasSource(Of tSource As Class)(pipeline As IrsPipelineNew(Of tSource), Source As tSource) As Boolean
             ' Compares references with Is, not Equals. Two distinct but equal objects give False,
             ' and Nothing against Nothing gives True.
             Return pipeline.DoGetSource(Nothing) Is Source

@@ -67,7 +67,7 @@ Public Class CUseComponentLayoutControl
     End Sub
 
     Private Sub LayCo_PopupMenuShowing(sender As Object, e As PopupMenuShowingEventArgs) Handles LayCo.PopupMenuShowing
-        Dim Texts As cTexts = GlobalSettings.Texts
+        Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
 
         ' The layout entries are inserted before the shared event is raised, so subscribers see
         ' them and can add their own items.

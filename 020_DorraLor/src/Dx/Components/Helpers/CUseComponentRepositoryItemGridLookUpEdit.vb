@@ -32,7 +32,7 @@ Public Class CUseComponentRepositoryItemGridLookUpEdit
     End Sub
 
     Private Sub AddMenue(e As PopupMenuShowingEventArgs)
-        Dim Texts As cTexts = GlobalSettings.Texts
+        Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
 
         FktMenu.AddLayoutMenu(Me, e.Menu.Items, 0,
                       AddressOf DoClickSave, AddressOf DoClickDelete, AddressOf DoClickLoad, AddressOf DoClickInfo, Nothing)

@@ -65,7 +65,7 @@ Public Class CUseComponentXtraForm
 
 	Public Sub ShowMenue()
 		Dim Menue As New DorraLor.Dx.Helpers.DXPopupMenuHelper
-		Dim Texts As cTexts = GlobalSettings.Texts
+		Dim Texts As cTexts = Global.DorraLor.AutoLayoutProvider.GlobalSettings.Texts
 
 		FktMenu.AddLayoutMenu(Me, Menue.DXPopupMenu.Items, 0,
 													AddressOf DoClickSave, AddressOf DoClickDelete, AddressOf DoClickLoad, AddressOf DoClickInfo, Nothing)

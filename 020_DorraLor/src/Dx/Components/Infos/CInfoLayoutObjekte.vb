@@ -40,7 +40,7 @@ Namespace Dx.Components.Infos
             bm.RestoreLayoutFromStream(ms)
           End Using
         Catch ex As Exception
-          GlobalEvents.OnException(Component, ex)
+          Global.DorraLor.GlobalEvents.OnException(Component, ex)
         End Try
       End If
     End Sub
@@ -71,7 +71,7 @@ Namespace Dx.Components.Infos
     End Class
     <Serializable> Public Class PropsPanel
       Property DockPanelName As String
-      Property Size As Drawing.Size
+      Property Size As System.Drawing.Size
 
       Friend Sub DoComponentFrom(ByVal DockPanel As DockPanel)
         DockPanelName = DockPanel.Name
@@ -130,7 +130,7 @@ Namespace Dx.Components.Infos
           End If
         Next
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
         ' EndUpdate sits in Finally so the manager is unlocked even when the restore throws.
         bm.EndUpdate()
@@ -274,7 +274,7 @@ Namespace Dx.Components.Infos
           End If
         Next
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
         Grid.EndUpdate()
       End Try
@@ -335,7 +335,7 @@ Namespace Dx.Components.Infos
         ' assigned.
         PropsLookUp.AssignToRpi(Rpi)
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
 
       End Try

@@ -38,7 +38,7 @@ Namespace Dx.Components.Infos
           LayoutControl.RestoreLayoutFromStream(m)
         End Using
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       End Try
     End Sub
   End Class

@@ -47,7 +47,7 @@ Namespace Dx.Components.Infos
         RepoGridLkpEdit.PopupFormSize = Me.PopupFormSize
         Me.PropsView.DoComponentTo(UseComponent, RepoGridLkpEdit.View)
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
       End Try
     End Sub

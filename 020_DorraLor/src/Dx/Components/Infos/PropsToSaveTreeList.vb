@@ -15,12 +15,12 @@ Namespace Dx.Components.Infos
     Friend Sub DoComponentFrom(UseComponent As cUseComponent, TreeList As TreeList)
       Dim LayoutPropsTreeList As CLayoutPropsTreeList = New CLayoutPropsTreeList
       LayoutPropsTreeList.ComponentFrom(UseComponent, TreeList)
-      ExtensionsByteArray.FromSerializableObject(Me.BLOB, LayoutPropsTreeList, GlobalSettings.PackLayoutBlobs)
+      ExtensionsByteArray.FromSerializableObject(Me.BLOB, LayoutPropsTreeList, Global.DorraLor.AutoLayoutProvider.GlobalSettings.PackLayoutBlobs)
     End Sub
     Friend Sub DoComponentTo(UseComponent As cUseComponent, TreeList As TreeList)
       Dim tp As Type = GetType(CLayoutPropsTreeList)
       ' TryCast yields Nothing for any other deserialized type, and then nothing is applied.
-      Dim LayoutPropsTreeList As CLayoutPropsTreeList = TryCast(ExtensionsByteArray.ToSerializableObject(Me.BLOB, GlobalSettings.PackLayoutBlobs, En.ModeError.vbMException, tp), CLayoutPropsTreeList)
+      Dim LayoutPropsTreeList As CLayoutPropsTreeList = TryCast(ExtensionsByteArray.ToSerializableObject(Me.BLOB, Global.DorraLor.AutoLayoutProvider.GlobalSettings.PackLayoutBlobs, En.ModeError.vbMException, tp), CLayoutPropsTreeList)
       If LayoutPropsTreeList IsNot Nothing Then
         LayoutPropsTreeList.ComponentTo(UseComponent, TreeList)
       End If
@@ -56,7 +56,7 @@ Namespace Dx.Components.Infos
       Try
         Me.PropsTreeList.DoComponentTo(UseComponent, GrdTreeList)
       Catch ex As Exception
-        GlobalEvents.OnException(Component, ex)
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
         GrdTreeList.EndUpdate()
       End Try

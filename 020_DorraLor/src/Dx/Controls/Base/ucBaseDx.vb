@@ -113,7 +113,7 @@ Partial Public Class ucBaseDx
                 OnHandleCreatingFirstRuntime()
 
                 Msg = "OnMessageControlHandleCreating"
-                GlobalEvents.OnMessageControlHandleCreating(Me)              '12.02.2018
+                Global.DorraLor.WinForms.GlobalEvents.OnMessageControlHandleCreating(Me)              '12.02.2018
             End If
 
             Msg = "OnHandleCreated"
@@ -121,7 +121,7 @@ Partial Public Class ucBaseDx
 
             If HandleCreatedMustExec Then
                 Msg = "OnMessageControlCreated"
-                GlobalEvents.OnMessageControlCreated(Me)                    '12.02.2018
+                Global.DorraLor.WinForms.GlobalEvents.OnMessageControlCreated(Me)                    '12.02.2018
 
                 Msg = "OnHandleCreatedFirstRuntime"
                 OnHandleCreatedFirstRuntime()

@@ -151,6 +151,13 @@ Public Class GridViewEditForm : Inherits fBaseDx
                 DorraLor.WinForms.Forms.fShowProps.Show_Props(Me.EditableRowClone, Me, "", False)
         End Select
     End Sub
+    ''' <summary>
+    ''' Caption of the dialog: the view's caption (or the row type's name) with "bearbeiten".
+    ''' </summary>
+    Private Sub SetTextMe()
+        Dim Was = If(Me.GridView.ViewCaption <> "", Me.GridView.ViewCaption, Me.RowType.Name)
+        Me.Text = $"{Was} bearbeiten"
+    End Sub
     Private Sub DoIsChanged()
         FktBars.Enablen(Me.IsChanged, Me.BtnCancel, Me.BtnSave)
         If Me.IsChanged = False Then Me.ChangedProperties.Clear()

@@ -135,7 +135,7 @@ Namespace Dx.Controls.Grid
             ' When the call comes from DeleteSelectedRows or DeleteAllItems, the user has already
             ' confirmed the whole set, so no per-row prompt is shown.
             If Not KommtVonDeleteSelectedRows Then _
-                If Not DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.FocusedRow) Then Exit Sub
+                If Not FktView.DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.FocusedRow) Then Exit Sub
             MyBase.DeleteRow(rowHandle)
         End Sub
 #End Region
@@ -160,7 +160,7 @@ Namespace Dx.Controls.Grid
             ' Order matters: subscribers may veto first, and only then is the user asked.
             RaiseEvent DeletingSelectedRows(Me, Args)
             If Args.Cancel Then Exit Sub
-            If Not DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.Selection) Then Exit Sub
+            If Not FktView.DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.Selection) Then Exit Sub
 
 #Disable Warning BC42029
             ' The flag suppresses the per-row prompt inside the base deletion. It is not reset if
@@ -232,17 +232,25 @@ Namespace Dx.Controls.Grid
 #End Region
 
         Public Function GetRowHandlesForUmfang(RowUmfangView As RowUmfangView) As List(Of Integer)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView.GetRowHandlesForUmfang(Me, RowUmfangView)
+            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowHandlesForUmfang(Me, RowUmfangView)
         End Function
 
         Public Function GetRowsFromHandles(Of tRow)(RowHandles As IEnumerable(Of Integer)) As List(Of tRow)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView.GetRowsFromHandles(Of tRow)(Me, RowHandles)
+            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowsFromHandles(Of tRow)(Me, RowHandles)
         End Function
 
 
         Public Function GetRowsForUmfang(Of tRow)(RowUmfangView As RowUmfangView) As List(Of tRow)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView.GetRowsForUmfang(Of tRow)(Me, RowUmfangView)
+            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowsForUmfang(Of tRow)(Me, RowUmfangView)
 
+        End Function
+
+        ''' <summary>
+        ''' Finds the first row whose column ColumnName holds Value and focuses it
+        ''' (ExtensionsColumnView_2._Find_Row). True when found.
+        ''' </summary>
+        Public Function Find_Row(ColumnName As String, Value As Object) As Boolean
+            Return Global.DorraLor.Extensions.ExtensionsColumnView_2._Find_Row(Me, ColumnName, Value)
         End Function
 
         Public Overrides Function ToString() As String
@@ -312,7 +320,7 @@ Namespace Dx.Controls.Grid
             End Get
         End Property
 
-        Public ReadOnly Property HasDataSourceCountGt0 As Boolean
+        Public ReadOnly Property HasDataSourceCountGt0 As Boolean Implements INavigation.HasDataSourceCountGt0
             Get
                 ' False both without a data source and with zero data rows.
                 Return HasDataSource AndAlso DataRowCount > 0
@@ -328,7 +336,7 @@ Namespace Dx.Controls.Grid
 
         Private Function GetRealBoolean(Value As DevExpress.Utils.DefaultBoolean) As Boolean
             ' Both Default and False count as not allowed.
-            Return Value = DefaultBoolean.True
+            Return Value = DevExpress.Utils.DefaultBoolean.True
         End Function
 
 
@@ -356,7 +364,7 @@ Namespace Dx.Controls.Grid
                 ' the delete rule.
                 Return Not OptionsBehavior.ReadOnly AndAlso _
                        DataSource IsNot Nothing AndAlso _
-                       Not OptionsBehavior.AllowAddRows = DefaultBoolean.False
+                       Not OptionsBehavior.AllowAddRows = DevExpress.Utils.DefaultBoolean.False
             End Get
         End Property
 
@@ -364,7 +372,7 @@ Namespace Dx.Controls.Grid
             Get
                 Return Not OptionsBehavior.ReadOnly AndAlso _
                        DataSource IsNot Nothing AndAlso _
-                       Not OptionsBehavior.AllowAddRows = DefaultBoolean.False AndAlso _
+                       Not OptionsBehavior.AllowAddRows = DevExpress.Utils.DefaultBoolean.False AndAlso _
                        IsFocusedRowDataRow()
             End Get
         End Property
@@ -389,7 +397,7 @@ Namespace Dx.Controls.Grid
             RaiseEvent DeletingAllRows(Me, Args)
             If Args.Cancel Then Exit Sub
 
-            If Not DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.All) Then Exit Sub
+            If Not FktView.DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.All) Then Exit Sub
 
             KommtVonDeleteSelectedRows = True
             Try

@@ -491,7 +491,7 @@ Partial Public Class TNavBar
   End Function
 
   Public Function _Add_BarEditItem_CheckEdit(Name As String, Caption As String, Index As Integer, Optional Checked As Boolean = False, Optional Image As Image = Nothing, Optional BeginGroup As Boolean = False, Optional PaintStyle As BarItemPaintStyle = BarItemPaintStyle.CaptionGlyph, Optional Hint As String = "", Optional EnablenWie As EnablenWie = EnablenWie.None, Optional EditValueChangedEventHandler As EventHandler = Nothing) As BarEditItem
-    Dim NeueItem As New Repository.RepositoryItemCheckEdit With {.Caption = Caption}
+    Dim NeueItem As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit With {.Caption = Caption}
     NeueItem.GlyphAlignment = HorzAlignment.Near
 
 

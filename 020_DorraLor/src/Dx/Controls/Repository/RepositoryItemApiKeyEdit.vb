@@ -107,6 +107,19 @@ Partial Public Class RepositoryItemSmtpServerEdit
   End Sub
 
 
+  ''' <summary>
+  ''' The ISmtpServer the editor holds; an empty editor gets a new SmtpServerInfo as its value, so
+  ''' the dialog's result lands in the editor.
+  ''' </summary>
+  Private Function GetISmtpServerInfoFromEditor(ByVal Editor As SmtpServerEdit) As ISmtpServer
+    Dim SmtpServer As ISmtpServer = TryCast(Editor.EditValue, ISmtpServer)
+    If SmtpServer Is Nothing Then
+      SmtpServer = New SmtpServerInfo()
+      Editor.EditValue = SmtpServer
+    End If
+    Return SmtpServer
+  End Function
+
   Private Function DoGetNewSmtpServerInfo(ByVal Editor As SmtpServerEdit) As SmtpServerInfo
     Dim SmtpServer As ISmtpServer = GetISmtpServerInfoFromEditor(Editor)
     Dim NewSmtpServerInfo As New SmtpServerInfo()
@@ -287,8 +300,8 @@ Public Class RepositoryItemHexKeyEdit
       If Bindings IsNot Nothing AndAlso Bindings.Count > 0 Then
         Dim Binding As System.Windows.Forms.Binding = Bindings(0)
         Dim TypeDatenClass As Type = Binding.DataSource.GetType()
-        Dim CIs As Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeDatenClass)
-        Dim CI As Helpers.ColumnInfo = CIs.ColumnInfoLst.GetItemByFieldName(Binding.BindingMemberInfo.BindingMember)
+        Dim CIs As Global.DorraLor.Helpers.TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(TypeDatenClass)
+        Dim CI As Global.DorraLor.Helpers.ColumnInfo = CIs.ColumnInfoLst.GetItemByFieldName(Binding.BindingMemberInfo.BindingMember)
 
         If CI IsNot Nothing Then
           ' MaxLength 255 counts as "no length given". Otherwise two hex characters make one byte,
@@ -515,7 +528,7 @@ Public Class RepositoryItemFilenameEdit
       ' The folder dialog gets only the start folder, not a file name.
       Case En.FileDialogMode.OpenFolderDialog
         '  FolderSelectDialog wiederverwenden, damit im Netz funktioniert
-        Dim fbd As New Components.cFolderSelectDialog()
+        Dim fbd As New Global.DorraLor.WinForms.Components.cFolderSelectDialog()
         fbd.InitialDirectory = InitFolder
         fbd.Title = Titel
         FileFolderDialog = fbd
@@ -549,7 +562,7 @@ Public Class RepositoryItemFilenameEdit
     '  Dialog öffnen und Result holen
     Select Case FileDialogMode
       Case En.FileDialogMode.OpenFolderDialog
-        Dim fbd As Components.cFolderSelectDialog = FileFolderDialog
+        Dim fbd As Global.DorraLor.WinForms.Components.cFolderSelectDialog = FileFolderDialog
         If fbd.ShowDialog(Editor) Then
           NewFilename = fbd.FileName
         End If

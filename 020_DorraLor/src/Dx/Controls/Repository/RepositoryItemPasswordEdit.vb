@@ -99,7 +99,7 @@ Namespace Dx.Controls.Repository
         Friend Function GetDeCrypt(ByVal Value As Object) As String
             ' Decrypts only non-empty text and only when CRT is set. Otherwise the text is
             ' returned unchanged.
-            Dim Ret As String = ValueToText(Value, "", "1", "0", "", ".", False)
+            Dim Ret As String = FktString.ValueToText(Value, "", "1", "0", "", ".", False)
             If Ret <> "" Then
                 If Not CRT Is Nothing Then
                     Ret = CRT.DeCrypt(Ret)
@@ -109,7 +109,7 @@ Namespace Dx.Controls.Repository
         End Function
         Friend Function GetEnCrypt(ByVal Value As Object) As String
             ' Same rule as GetDeCrypt. With CRT Nothing, "abc" stays "abc".
-            Dim Ret As String = ValueToText(Value, "", "1", "0", "", ".", False)
+            Dim Ret As String = FktString.ValueToText(Value, "", "1", "0", "", ".", False)
             If Ret <> "" Then
                 If Not CRT Is Nothing Then
                     Ret = CRT.EnCrypt(Ret)
@@ -169,7 +169,7 @@ Namespace Dx.Controls.Repository
         ''' </summary>
         Public Sub OnBeforeShowPwd(ByVal e As System.ComponentModel.CancelEventArgs)
             RaiseEvent BeforeShowPwd(Me, e)
-            GlobalEvents.OnShowingPassword(Me, e)
+            Global.DorraLor.GlobalEvents.OnShowingPassword(Me, e)
         End Sub
     End Class ' = Ende ================================================
 End Namespace 'Ende ================================================

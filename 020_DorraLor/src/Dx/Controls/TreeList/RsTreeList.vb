@@ -211,7 +211,7 @@ Namespace Dx.Controls.TreeList
          RaiseEvent StatusChanged(Me, e)
       End Sub
 
-      Public Sub OnStatusChanged() Implements INavigation.OnStatusChanged
+      Public Sub OnStatusChanged()
          ' The old node is passed as Nothing, and the current focus is passed as the new node.
          OnStatusChanged(New DevExpress.XtraTreeList.FocusedNodeChangedEventArgs(Nothing, FocusedNode))
       End Sub
@@ -221,6 +221,13 @@ Namespace Dx.Controls.TreeList
 
       Event PropertyChanged(obj As Object, args As System.ComponentModel.PropertyChangedEventArgs) Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 #End Region
+
+      ''' <summary>The record of the focused node as T (Nothing/default when none or of another type).</summary>
+      Public Function GetFocusedRow(Of T)() As T
+         Dim Row = MyBase.GetFocusedRow()
+         If TypeOf Row Is T Then Return DirectCast(Row, T)
+         Return Nothing
+      End Function
 
 #Region "HandleCreated - Load"
       Private Sub Me_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
@@ -250,7 +257,7 @@ Namespace Dx.Controls.TreeList
          ' Begin/EndUpdate keep the intermediate widths from being painted.
          Me.BeginUpdate()
          Dim ls As New List(Of DevExpress.XtraTreeList.Columns.TreeListColumn)
-         For Each co In Me.Columns
+         For Each co As DevExpress.XtraTreeList.Columns.TreeListColumn In Me.Columns
             If co.OptionsColumn.FixedWidth Then
                ls.Add(co)
                co.OptionsColumn.FixedWidth = False
@@ -261,7 +268,7 @@ Namespace Dx.Controls.TreeList
          ' stretched to the control. The saved value is restored afterwards.
          Me.OptionsView.AutoWidth = False
          MyBase.BestFitColumns()
-         For Each co In ls
+         For Each co As DevExpress.XtraTreeList.Columns.TreeListColumn In ls
             co.OptionsColumn.FixedWidth = True
          Next
          Me.OptionsView.AutoWidth = b

@@ -42,6 +42,15 @@ Namespace Dx.Controls.Grid.Extensions
             Return CType(Ergebnis, RsDevExReperitoryItemSearchEdit)
         End Function
 
+        ''' <summary>Puts a new search editor on the column (and into the grid's repository).</summary>
+        <System.Runtime.CompilerServices.Extension()>
+        Public Function FGV_ReperitoryItemSearchEditzuweisen(Me_GridColumn As DevExpress.XtraGrid.Columns.GridColumn) As RsDevExReperitoryItemSearchEdit
+            Dim Rpi As New RsDevExReperitoryItemSearchEdit
+            Me_GridColumn.View?.GridControl?.RepositoryItems.Add(Rpi)
+            Me_GridColumn.ColumnEdit = Rpi
+            Return Rpi
+        End Function
+
 #End Region
 
         <System.Runtime.CompilerServices.Extension()>
@@ -61,6 +70,22 @@ Namespace Dx.Controls.Grid.Extensions
 
         End Sub
 
+
+        ''' <summary>The state behind the view: the data source it shows.</summary>
+        <System.Runtime.CompilerServices.Extension()>
+        Friend Function GetViewState(Me_view As DevExpress.XtraGrid.Views.Base.ColumnView) As Object
+            Return Me_view.DataSource
+        End Function
+
+        <System.Runtime.CompilerServices.Extension()>
+        Friend Function GetValueByProperty(Me_view As DevExpress.XtraGrid.Views.Base.ColumnView, tRow As Object, PropertyName As String) As Object
+            Return CallByName(tRow, PropertyName, CallType.Get)
+        End Function
+
+        <System.Runtime.CompilerServices.Extension()>
+        Friend Sub SetValueByProperty(Me_view As DevExpress.XtraGrid.Views.Base.ColumnView, tRow As Object, PropertyName As String, value As Object)
+            CallByName(tRow, PropertyName, CallType.Let, value)
+        End Sub
 
     End Module
 

@@ -77,7 +77,7 @@ Namespace Dx.Controls.Grid.Helpers
             ' there, so they do nothing.
             AddHandler btn_DROP.ItemClick, AddressOf SORT_ItemClick
 
-            Dim BM As BarManager = btn_DROP.Manager
+            Dim BM As DevExpress.XtraBars.BarManager = btn_DROP.Manager
             btn_SORT_ALT = Add_BTN(BM, "SORT_ALT",
                                    "Standard-Sortierfolge wieder herstellen",
                                    My.Resources.cancel_16)
@@ -92,7 +92,7 @@ Namespace Dx.Controls.Grid.Helpers
 
         End Sub
 
-        Private Function Add_BTN(ByVal BM As BarManager, ByVal Name As String,
+        Private Function Add_BTN(ByVal BM As DevExpress.XtraBars.BarManager, ByVal Name As String,
                                  ByVal Caption As String, ByVal Glyph As Image) As BarButtonItem
 
             Dim BTN As BarButtonItem = New BarButtonItem()
