@@ -4,7 +4,7 @@ Imports CutOptiOnlineObjects
 ''' The program's main window: a command for each job of the program.
 ''' </summary>
 Public Class MainForm
-    Inherits DorraLor.WinForms.Forms.fBase
+    Inherits DorraLor.Dx.Forms.fBaseDx
 
     Private ReadOnly Menu As New MenuStrip
     Public ReadOnly Layouts As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
