@@ -12,17 +12,19 @@ Public Class MailAndWebApiTests
     Public Sub TestMailReachesTheLocalSmtpServer()
         Dim OutDir = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(OutDir)
-        Using Server = LocalServer.Smtp(OutDir)
-            Dim Info As New SmtpServerInfo With {.Servername = "127.0.0.1", .Port = Server.Port, .Username = "user", .Password = "secret", .FromAdress = "saege@example.org"}
-            Dim Mail As New MailMessage With {.Subject = "Test-Email", .Body = "Das ist eine Test-Email.", .IsBodyHtml = False}
-            Mail.ToAdressList.Add("kunde@example.org")
-            Dim Sender As New DorraLor.Mail.SmtpSendMailKit
-            Sender.DoSendEmailAsync(Info, {Mail}, CancellationToken.None).GetAwaiter.GetResult()
+        Using Server = LocalServer.Smtp(OutDir), Dlg As New DorraLor.Dx.Forms.fSmtpServer
+            Dlg.SmtpServerInfo = New SmtpServerInfo With {.Servername = "127.0.0.1", .Port = Server.Port, .Username = "user", .Password = "secret", .FromAdress = "saege@example.org"}
+            Dlg.Show()
+            Dim Reported = ""
+            FrameworkDxTests.WhenShown(Function(f) TypeOf f Is DorraLor.Dx.Forms.fMessageBoxForm, Sub(Box) Reported = FrameworkDxTests.Click(Box, "OK"))
+            Dlg.Controls.Find("btnTestEmail", True).Cast(Of System.Windows.Forms.Button).Single.PerformClick()
+            Assert.Contains("Testmail wurde versendet.", Reported)
         End Using
         Dim Eml = File.ReadAllText(Path.Combine(OutDir, "mail0.eml"))
         Assert.Contains("Subject: Test-Email", Eml)
-        Assert.Contains("kunde@example.org", Eml)
-        Assert.Contains("auth=True", File.ReadAllText(Path.Combine(OutDir, "mail0.env")))
+        Dim Envelope = File.ReadAllText(Path.Combine(OutDir, "mail0.env"))
+        Assert.Contains("to=['saege@example.org']", Envelope)
+        Assert.Contains("auth=True", Envelope)
     End Sub
 
     Private Shared Sub Customize(Port As Integer, Secret As String, Action As ActionBase)
