@@ -235,7 +235,7 @@ Public Class GlobalEvents
   ''' The array is copied into a new list, so tags a handler adds never reach the caller's array. A
   ''' Nothing array makes the List constructor throw ArgumentNullException.
   ''' </summary>
-  Public Shared Function OnCustomAction(ByVal Sender As Object, ByVal ActionKey As String, ByVal Tags() As Object) As CustomActionEventArgs
+  Public Shared Function OnCustomAction(ByVal Sender As Object, ByVal ActionKey As String, ByVal ParamArray Tags() As Object) As CustomActionEventArgs
     Return OnCustomAction(Sender, ActionKey, New List(Of Object)(Tags))
   End Function
   Public Shared Function OnCustomAction(ByVal Sender As Object, ByVal ActionKey As String, Optional ByVal Tags As List(Of Object) = Nothing) As CustomActionEventArgs

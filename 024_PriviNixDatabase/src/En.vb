@@ -8,6 +8,7 @@ Public Class En
         CreateNew
         <Description("Menge erhöhen")>
         AddCount
+        None
     End Enum
 
     Public Enum TypSourceItemEnum

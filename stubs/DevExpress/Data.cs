@@ -85,3 +85,15 @@ namespace DevExpress.Data.Controls.ExpressionEditor
         public event EventHandler Cancel;
     }
 }
+
+namespace DevExpress.Data
+{
+    // Raised before a row is deleted; Cancel keeps it.
+    public partial class RowDeletingEventArgs : CancelEventArgs
+    {
+        public RowDeletingEventArgs(int rowHandle, object row) { RowHandle = rowHandle; Row = row; }
+        public int RowHandle { get; }
+        public object Row { get; }
+    }
+    public delegate void RowDeletingEventHandler(object sender, RowDeletingEventArgs e);
+}

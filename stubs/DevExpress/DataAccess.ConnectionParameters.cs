@@ -48,3 +48,12 @@ namespace DevExpress.DataAccess.Native.Sql
         public Type PropertyType { get; set; }
     }
 }
+
+namespace DevExpress.DataAccess.ConnectionParameters
+{
+    // Parameters of a file-based connection.
+    public abstract partial class FileConnectionParametersBase : DataConnectionParametersBase
+    {
+        public string FileName { get; set; }
+    }
+}

@@ -419,3 +419,35 @@ namespace DevExpress.Utils.Menu
 namespace DevExpress.Utils.Paint { }
 namespace DevExpress.Utils.Helpers { }
 namespace DevExpress.Utils.DragDrop { }
+
+// Members for the report designer (013): tooltip layout, a dock manager's image stream, the object editor.
+namespace DevExpress.Utils
+{
+    public partial class ToolTipItem { public int LeftIndent { get; set; } }
+    public partial class SuperToolTip
+    {
+        public bool FixedTooltipWidth { get; set; }
+        public int MaxWidth { get; set; }
+    }
+    // Images of a designer component (kept as given).
+    public partial class ImageCollectionStreamer { }
+}
+
+namespace DevExpress.Utils.Editors
+{
+    // Edits an object's properties in a dialog with a property grid.
+    public partial class UIObjectEditor : System.Drawing.Design.UITypeEditor
+    {
+        public override System.Drawing.Design.UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context) => System.Drawing.Design.UITypeEditorEditStyle.Modal;
+        public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
+        {
+            if (value == null || value is string || value.GetType().IsValueType) return value;
+            using (var f = new Form { Text = value.GetType().Name, Size = new Size(400, 500), StartPosition = FormStartPosition.CenterParent })
+            {
+                f.Controls.Add(new PropertyGrid { Dock = DockStyle.Fill, SelectedObject = value });
+                f.ShowDialog();
+            }
+            return value;
+        }
+    }
+}

@@ -849,7 +849,7 @@ namespace DevExpress.Xpo
 
     #region enums, event args
     public enum LockingOption { None, Optimistic }
-    public enum ObjectChangeReason { Reset, PropertyChanged, BeginEdit, CancelEdit, EndEdit }
+    public enum ObjectChangeReason { Reset, PropertyChanged, BeginEdit, CancelEdit, EndEdit, None }
     public enum XPCollectionChangedType { BeforeAdd, AfterAdd, BeforeRemove, AfterRemove }
 
     public class ObjectChangeEventArgs : EventArgs
@@ -955,6 +955,8 @@ namespace DevExpress.Xpo
         internal Type materializing;
 
         public Session() { }
+        /// <summary>The session over XpoDefault's data layer.</summary>
+        public static Session DefaultSession => XpoDefault.Session;
         public Session(IContainer container) : this() { container?.Add(this); }
         public Session(IDataLayer layer) { SetLayer(layer); }
         public Session(IDataLayer layer, params IDisposable[] disposeOnDisconnect) : this(layer) { }
@@ -1604,7 +1606,8 @@ namespace DevExpress.Xpo
         }
 
         protected virtual void BeginEdit() { }
-        protected virtual void EndEdit() { }
+        /// <summary>In a Session (not a UnitOfWork) a new or changed object is saved when its edit ends (a grid row is posted).</summary>
+        protected virtual void EndEdit() { if (session != null && !(session is UnitOfWork) && !isDeleted && (isNew || _state == 1)) Save(); }
         protected virtual void CancelEdit() { }
         void IEditableObject.BeginEdit() => BeginEdit();
         void IEditableObject.EndEdit() => EndEdit();
@@ -1955,4 +1958,28 @@ namespace DevExpress.Xpo
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
     #endregion
+}
+
+// Data sources of reports (011/013 read an XPObjectSource's properties and current record; the report
+// toolbox offers an XpoDataSource).
+namespace DevExpress.Xpo
+{
+    public partial class XPObjectSourceProperty
+    {
+        public string Name { get; set; }
+        public Type PropertyType { get; set; }
+    }
+    // The values of one object, in the order of the source's Properties.
+    public partial class XPObjectSourceRecord : List<object> { }
+    public partial class XPObjectSource : Component
+    {
+        public string Name { get; set; }
+        public List<XPObjectSourceProperty> Properties { get; } = new List<XPObjectSourceProperty>();
+    }
+    public partial class XpoDataSource : Component
+    {
+        public string Name { get; set; }
+        public Session Session { get; set; }
+        public Type ObjectType { get; set; }
+    }
 }

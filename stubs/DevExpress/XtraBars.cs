@@ -19,7 +19,7 @@ namespace DevExpress.XtraBars
     public enum BarItemVisibility { Always, Never, OnlyInCustomizing, OnlyInRuntime }
     public enum BarDockStyle { None, Left, Top, Right, Bottom, Standalone }
     [Flags] public enum BarCanDockStyle { None = 0, Floating = 1, Left = 2, Top = 4, Right = 8, Bottom = 16, Standalone = 32, All = 63 }
-    public enum BarItemLinkAlignment { Default, Left, Right }
+    public enum BarItemLinkAlignment { Default, Left, Right, Near = Left, Far = Right }
     public enum BarButtonStyle { Default, Check, DropDown, CheckDropDown }
     public enum BarStaticItemSize { None, Content, Spring }
     public enum CheckBoxVisibility { None, BeforeText, AfterText }
@@ -562,7 +562,7 @@ namespace DevExpress.XtraBars
         public void Remove(Bar bar) { List.Remove(bar); Manager.Rebuild(); }
         public bool Contains(Bar bar) => List.Contains(bar);
     }
-    public partial class BarManagerItemsCollection : CollectionBase
+    public partial class BarManagerItemsCollection : CollectionBase, IEnumerable<BarItem>
     {
         public BarManagerItemsCollection(BarManager manager) { Manager = manager; }
         public BarManager Manager { get; }
@@ -574,6 +574,7 @@ namespace DevExpress.XtraBars
         public void Remove(BarItem item) { if (item == null) return; foreach (var l in item.links.ToArray()) l.Remove(); List.Remove(item); Manager.Rebuild(); }
         public bool Contains(BarItem item) => List.Contains(item);
         public int IndexOf(BarItem item) => List.IndexOf(item);
+        IEnumerator<BarItem> IEnumerable<BarItem>.GetEnumerator() => InnerList.Cast<BarItem>().GetEnumerator();
     }
     public partial class BarDockControls : CollectionBase
     {
@@ -1081,7 +1082,7 @@ namespace DevExpress.XtraBars.Docking
         public ContainerControl Form { get; set; }
         public DockPanelCollection Panels { get; } = new DockPanelCollection();
         public DockPanelCollection RootPanels => Panels;
-        public string[] TopZIndexControls { get; } = new string[0];
+        public System.Collections.Specialized.StringCollection TopZIndexControls { get; } = new System.Collections.Specialized.StringCollection();
         public event EndDockingEventHandler EndDocking;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
         public event EndSizingEventHandler EndSizing;
@@ -1164,6 +1165,7 @@ namespace DevExpress.XtraBars.Navigation
         public bool Enabled { get; set; } = true;
         public object Tag { get; set; }
         public ImageOptionsBase ImageOptions { get; } = new ImageOptionsBase();
+        public Image Image { get => ImageOptions.Image; set => ImageOptions.Image = value; }
         public AccordionControlElementCollection Elements { get; }
         public AccordionControlElement OwnerElement { get; internal set; }
         internal TreeNode node;
@@ -1182,6 +1184,7 @@ namespace DevExpress.XtraBars.Navigation
     }
     public partial class ElementClickEventArgs : EventArgs { public ElementClickEventArgs(AccordionControlElement element) { Element = element; } public AccordionControlElement Element { get; } public bool Handled { get; set; } }
     public delegate void ElementClickEventHandler(object sender, ElementClickEventArgs e);
+    public partial class SelectedElementChangedEventArgs : EventArgs { public SelectedElementChangedEventArgs(AccordionControlElement element) { Element = element; } public AccordionControlElement Element { get; } }
     /// <summary>An accordion shown as a TreeView: groups with their items; clicking an element raises ElementClick.</summary>
     public partial class AccordionControl : Control, ISupportInitialize
     {
@@ -1197,7 +1200,30 @@ namespace DevExpress.XtraBars.Navigation
         public bool AllowItemSelection { get; set; }
         public ScrollBarMode ScrollBarMode { get; set; }
         public AccordionControlViewType ViewType { get; set; }
-        public AccordionControlElement SelectedElement { get; set; }
+        public XtraEditors.IStyleController StyleController { get; set; }
+        AccordionControlElement selected;
+        /// <summary>Setting another element selects its node and raises SelectedElementChanged.</summary>
+        public AccordionControlElement SelectedElement
+        {
+            get => selected;
+            set
+            {
+                if (selected == value) return;
+                selected = value;
+                if (value?.node != null && tree.SelectedNode != value.node) tree.SelectedNode = value.node;
+                SelectedElementChanged?.Invoke(this, new SelectedElementChangedEventArgs(value));
+            }
+        }
+        public void SelectElement(AccordionControlElement element) => SelectedElement = element;
+        /// <summary>Every element, depth-first.</summary>
+        public List<AccordionControlElement> GetElements()
+        {
+            var all = new List<AccordionControlElement>();
+            void Add(AccordionControlElementCollection els) { foreach (AccordionControlElement e in els) { all.Add(e); Add(e.Elements); } }
+            Add(Elements);
+            return all;
+        }
+        public event EventHandler<SelectedElementChangedEventArgs> SelectedElementChanged;
         public event ElementClickEventHandler ElementClick;
         public void BeginInit() { }
         public void EndInit() => Rebuild();
@@ -1226,4 +1252,139 @@ namespace DevExpress.XtraBars.Navigation
 namespace DevExpress.XtraBars.FluentDesignSystem
 {
     public partial class FluentDesignFormControl : Control, ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
+}
+
+// Members for the report designer (013): dock panel tabs and saved states, ribbon settings, page
+// categories, status bar, a five-argument link add.
+namespace DevExpress.XtraBars
+{
+    public partial class BarManager { public Docking.DockManager DockManager { get; set; } }
+    public partial class BarEditItem { public EditorShowMode EditorShowMode { get; set; } }
+    public partial class BarItemLinkCollection
+    {
+        public BarItemLink Add(BarItem item, bool beginGroup, string keyTip, string dropDownKeyTip, bool userDefinedKeyTip)
+        {
+            var l = Add(item, beginGroup);
+            l.KeyTip = keyTip ?? "";
+            return l;
+        }
+    }
+}
+
+namespace DevExpress.XtraBars.Ribbon
+{
+    public enum RibbonQuickAccessToolbarLocation { Default, Above, Below, Hidden }
+    public enum RibbonPageGroupState { Auto, Expanded, Collapsed }
+    public partial class RibbonPageGroup
+    {
+        public DefaultBoolean CaptionButtonVisible { get; set; }
+        public RibbonPageGroupState State { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+    }
+    public partial class RibbonPageCategoryPages : List<RibbonPage> { public new void AddRange(IEnumerable<RibbonPage> pages) => base.AddRange(pages); }
+    // A category of ribbon pages (its pages are also among the ribbon's pages when shown).
+    public partial class RibbonPageCategory : Component
+    {
+        public string Name { get; set; } = "";
+        public string Text { get; set; } = "";
+        public bool Visible { get; set; } = true;
+        public RibbonPageCategoryPages Pages { get; } = new RibbonPageCategoryPages();
+    }
+    public partial class RibbonPageCategoryCollection : List<RibbonPageCategory> { }
+    public partial class RibbonOptionsPageCategories { public bool ShowCaptions { get; set; } = true; }
+    public partial class RibbonQuickToolbar { public bool ShowCustomizeItem { get; set; } = true; }
+    public partial class RibbonControl
+    {
+        public BarButtonItem ExpandCollapseItem { get; } = new BarButtonItem { Name = "ExpandCollapseItem", Visibility = BarItemVisibility.Never };
+        public BarEditItem SearchEditItem { get; } = new BarEditItem { Name = "SearchEditItem", Visibility = BarItemVisibility.Never };
+        public bool AutoHideEmptyItems { get; set; }
+        public RibbonOptionsPageCategories OptionsPageCategories { get; } = new RibbonOptionsPageCategories();
+        public RibbonPageCategoryCollection PageCategories { get; } = new RibbonPageCategoryCollection();
+        public XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new XtraEditors.Repository.RepositoryItemCollection();
+        public DefaultBoolean ShowDisplayOptionsMenuButton { get; set; }
+        public RibbonStatusBar StatusBar { get; set; }
+        public RibbonQuickToolbar Toolbar { get; } = new RibbonQuickToolbar();
+        public RibbonQuickAccessToolbarLocation ToolbarLocation { get; set; }
+        public DefaultBoolean TransparentEditorsMode { get; set; }
+    }
+}
+
+namespace DevExpress.XtraBars.Docking
+{
+    public partial class DockManager
+    {
+        public DockPanelCollection HiddenPanels { get; } = new DockPanelCollection();
+        public object MenuManager { get; set; }
+    }
+
+    public partial class DockPanel
+    {
+        TabControl tabs;
+        DockPanel activeChild;
+        public bool FloatVertical { get; set; }
+        public bool DockedAsTabbedDocument { get; set; }
+        public int SavedIndex { get; set; }
+        public bool SavedMdiDocument { get; set; }
+
+        // The dock panels inside this one (in its tabs when Tabbed).
+        public IEnumerable<DockPanel> ChildPanels => tabs != null
+            ? tabs.TabPages.Cast<TabPage>().SelectMany(p => p.Controls.OfType<DockPanel>())
+            : Controls.OfType<DockPanel>();
+
+        public DockPanel ActiveChild
+        {
+            get => activeChild;
+            set { activeChild = value; SelectChildTab(); }
+        }
+
+        // Tabbed: the child dock panels are shown as tabs.
+        public bool Tabbed
+        {
+            get => tabs != null;
+            set
+            {
+                if (value == (tabs != null)) return;
+                if (value)
+                {
+                    tabs = new TabControl { Dock = DockStyle.Fill };
+                    foreach (var child in Controls.OfType<DockPanel>().ToList())
+                    {
+                        Controls.Remove(child);
+                        var page = new TabPage(child.Text);
+                        child.Dock = DockingStyle.Fill;
+                        page.Controls.Add(child);
+                        tabs.TabPages.Add(page);
+                    }
+                    Controls.Add(tabs);
+                    tabs.BringToFront();
+                    SelectChildTab();
+                }
+                else
+                {
+                    foreach (var child in ChildPanels.ToList()) { child.Parent.Controls.Remove(child); Controls.Add(child); }
+                    Controls.Remove(tabs);
+                    tabs.Dispose();
+                    tabs = null;
+                }
+            }
+        }
+
+        void SelectChildTab()
+        {
+            if (tabs == null || activeChild == null) return;
+            var page = tabs.TabPages.Cast<TabPage>().FirstOrDefault(p => p.Controls.Contains(activeChild));
+            if (page != null) tabs.SelectedTab = page;
+        }
+
+        // A control container added from outside fills the panel in front of the built-in one.
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            if (e.Control is ControlContainer cc && !ReferenceEquals(cc, ControlContainer) && ControlContainer != null)
+            {
+                cc.Dock = DockStyle.Fill;
+                cc.BringToFront();
+            }
+        }
+    }
 }

@@ -832,7 +832,7 @@ namespace DevExpress.XtraEditors.Controls
     public enum PopupCloseMode { Normal, Cancel, Immediate, ButtonClick, CloseUpKey }
     public enum BestFitMode { None, BestFit, BestFitResizePopup }
     public enum CheckStyles { Standard, Radio, UserDefined }
-    public enum ImageLocation { Default, MiddleLeft, MiddleCenter, MiddleRight, TopCenter, BottomCenter }
+    // ImageLocation: see DevExpress.XtraEditors (013 names it there).
 
     public partial class EditorButtonImageOptions : ImageOptionsBase { public ImageLocation Location { get; set; } }
 
@@ -1289,7 +1289,7 @@ namespace DevExpress.XtraEditors.Repository
     {
         public override string EditorTypeName => "GridLookUpEdit";
         public new XtraGrid.Views.Grid.GridView View => (XtraGrid.Views.Grid.GridView)ViewCore;
-        public XtraGrid.Views.Grid.GridView PopupView => View;
+        public XtraGrid.Views.Grid.GridView PopupView { get => View; set => SetPopupView(value); }
     }
 
     public partial class RepositoryItemDateEdit : RepositoryItemPopupBase
@@ -1591,5 +1591,37 @@ namespace DevExpress.XtraEditors.Repository
     {
         public RepositoryItemFontEdit() { foreach (var f in FontFamily.Families) Items.Add(f.Name); }
         public override string EditorTypeName => "FontEdit";
+    }
+}
+
+// Members for 013's forms: image location of a button, menu manager and tooltips of an edit,
+// the null style of a check edit, the progress bar item, the zoom track bar's alignment.
+namespace DevExpress.XtraEditors
+{
+    public enum ImageLocation { Default, TopCenter, TopLeft, TopRight, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter, BottomLeft, BottomRight }
+    public partial class SimpleButtonImageOptions { public ImageLocation Location { get; set; } }
+    public partial class BaseEdit
+    {
+        public object MenuManager { get; set; }
+        public bool ShowToolTips { get; set; } = true;
+    }
+}
+
+namespace DevExpress.XtraEditors.Controls
+{
+    public enum StyleIndeterminate { Unchecked, Checked, Inactive }
+}
+
+namespace DevExpress.XtraEditors.Repository
+{
+    public partial class RepositoryItemCheckEdit { public StyleIndeterminate NullStyle { get; set; } }
+    public partial class RepositoryItemProgressBar : RepositoryItem
+    {
+        public int Minimum { get; set; }
+        public int Maximum { get; set; } = 100;
+    }
+    public partial class RepositoryItemZoomTrackBar
+    {
+        public VertAlignment Alignment { get; set; }
     }
 }

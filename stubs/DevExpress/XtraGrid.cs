@@ -903,8 +903,9 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (source == null || !source.AllowNew) return;
             Grid?.EndEdit();
-            source.AddNew();
-            var h = source.Position;
+            var added = source.AddNew();
+            var h = source.IndexOf(added);
+            if (h >= 0 && source.Position != h) source.Position = h;
             FocusedRowHandle = h;
             RaiseInitNewRow(new Grid.InitNewRowEventArgs(h));
             RaiseRowCountChanged();
@@ -925,6 +926,9 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (source == null || !IsDataRow(rowHandle)) return;
             var row = GetRow(rowHandle);
+            var deleting = new Data.RowDeletingEventArgs(rowHandle, row);
+            RowDeleting?.Invoke(this, deleting);
+            if (deleting.Cancel) return;
             var i = source.IndexOf(row);
             if (i >= 0) source.RemoveAt(i);
             RaiseRowDeleted(new RowDeletedEventArgs(rowHandle, row));
@@ -1001,6 +1005,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public event InvalidRowExceptionEventHandler InvalidRowException;
         public event RowObjectEventHandler RowUpdated;
         public event RowDeletedEventHandler RowDeleted;
+        public event Data.RowDeletingEventHandler RowDeleting;
         public event Grid.InitNewRowEventHandler InitNewRow;
         public event CustomColumnDataEventHandler CustomUnboundColumnData;
         public event CustomColumnDisplayTextEventHandler CustomColumnDisplayText;
@@ -1094,7 +1099,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool ShowPreview { get; set; }
     }
     public partial class GridOptionsBehavior : Base.ColumnViewOptionsBehavior { }
-    public partial class GridOptionsSelection : Base.ColumnViewOptionsSelection { public int CheckBoxSelectorColumnWidth { get; set; } }
+    public partial class GridViewOptionsSelection : Base.ColumnViewOptionsSelection { }
+    public partial class GridOptionsSelection : GridViewOptionsSelection { public int CheckBoxSelectorColumnWidth { get; set; } }
     public partial class GridOptionsCustomization
     {
         public bool AllowColumnMoving { get; set; } = true;
@@ -1108,7 +1114,14 @@ namespace DevExpress.XtraGrid.Views.Grid
         public CustomizationFormSearchBoxVisibility CustomizationFormSearchBoxVisibility { get; set; }
     }
     public enum CustomizationFormSearchBoxVisibility { Default, Visible, Hidden }
-    public partial class GridOptionsDetail { public bool EnableMasterViewMode { get; set; } = true; }
+    public enum DetailMode { Default, Embedded }
+    public partial class GridOptionsDetail
+    {
+        public bool EnableMasterViewMode { get; set; } = true;
+        public bool AllowExpandEmptyDetails { get; set; }
+        public DetailMode DetailMode { get; set; }
+        public DevExpress.Utils.DefaultBoolean ShowEmbeddedDetailIndent { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
+    }
     public partial class GridOptionsPrint : Base.ViewPrintOptionsBase { public bool AutoResetPrintDocument { get; set; } = true; public bool PrintBandHeader { get; set; } = true; }
     public partial class GridOptionsMenu : Base.ViewMenuOptions { }
     public partial class GridViewAppearances
@@ -1142,6 +1155,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         public new GridOptionsBehavior OptionsBehavior => (GridOptionsBehavior)base.OptionsBehavior;
         public new GridOptionsSelection OptionsSelection => (GridOptionsSelection)base.OptionsSelection;
         public GridOptionsCustomization OptionsCustomization { get; } = new GridOptionsCustomization();
+        public int DetailVerticalIndent { get; set; }
+        /// <summary>Takes the focus off every row.</summary>
+        public void FocusInvalidRow() => FocusedRowHandle = GridControl.InvalidRowHandle;
         public GridOptionsDetail OptionsDetail { get; } = new GridOptionsDetail();
         public GridOptionsMenu OptionsMenu { get; } = new GridOptionsMenu();
         public new GridOptionsPrint OptionsPrint => (GridOptionsPrint)base.OptionsPrint;

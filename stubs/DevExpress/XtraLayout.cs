@@ -416,6 +416,7 @@ namespace DevExpress.XtraLayout
                     using (var b = new SolidBrush(SystemColors.ControlLight)) g.FillRectangle(b, cap);
                     var t = (ExpandButtonVisible ? (expanded ? "▾ " : "▸ ") : "") + Text;
                     TextRenderer.DrawText(g, t, new Font(AppearanceGroup.Options.UseFont ? AppearanceGroup.Font : Control.DefaultFont, FontStyle.Bold), new Rectangle(cap.X + 4, cap.Y, cap.Width - 8, cap.Height), SystemColors.ControlText, TextFormatFlags.VerticalCenter | TextFormatFlags.EndEllipsis);
+                    PaintHeaderButtons(g, cap);
                 }
             }
             if (expanded) foreach (BaseLayoutItem i in Items) if (!i.bounds.IsEmpty) i.Paint(g);
@@ -640,6 +641,7 @@ namespace DevExpress.XtraLayout
             if (e.Button == MouseButtons.Left)
             {
                 if (hi.HitType == LayoutItemHitTest.TabHeader && hi.Item is TabbedGroup tg) { tg.SelectedTabPageIndex = tabIndex; }
+                else if (hi.HitType == LayoutItemHitTest.GroupCaption && hi.Item is LayoutGroup hg && hg.HeaderButtonAt(e.Location) is XtraEditors.ButtonPanel.BaseButton hb) hg.RaiseCustomButtonClick(hb);
                 else if (hi.HitType == LayoutItemHitTest.GroupCaption && hi.Item is LayoutGroup g && g.ExpandButtonVisible) { g.Expanded = !g.Expanded; GroupExpandChanged?.Invoke(this, new LayoutGroupEventArgs(g)); }
             }
             else if (e.Button == MouseButtons.Right) ShowContextMenu(e.Location, hi);
@@ -795,5 +797,15 @@ namespace DevExpress.XtraDataLayout
     {
         public object DataSource { get; set; }
         public string DataMember { get; set; } = "";
+    }
+}
+
+namespace DevExpress.XtraLayout
+{
+    public partial class LayoutControlGroup
+    {
+        // Raised when the group is clicked (013 subscribes to it).
+        public event EventHandler Click;
+        internal void RaiseClick() => Click?.Invoke(this, EventArgs.Empty);
     }
 }

@@ -598,3 +598,27 @@ namespace DevExpress.XtraTreeList
         internal void RaiseColumnChanged(TreeListColumn c) { ColumnChanged?.Invoke(this, new ColumnChangedEventArgs(c)); ColumnWidthChanged?.Invoke(this, new ColumnChangedEventArgs(c)); ColumnPositionChanged?.Invoke(c, EventArgs.Empty); }
     }
 }
+
+// Members for 013's group tree: drop modes and the drag arguments of a tree list.
+namespace DevExpress.XtraTreeList
+{
+    public enum DropNodesMode { Default, Standard, Advanced }
+    public partial class TreeListOptionsDragAndDrop
+    {
+        public DropNodesMode DropNodesMode { get; set; }
+        public bool CanCloneNodesOnDrop { get; set; }
+    }
+
+    // The drag arguments of a tree list: where the pointer is.
+    public partial class DXDragEventArgs
+    {
+        public DXDragEventArgs(TreeListHitInfo hitInfo, DragEventArgs args) { HitInfo = hitInfo; Args = args; }
+        public TreeListHitInfo HitInfo { get; }
+        public DragEventArgs Args { get; }
+    }
+    public static partial class DXDragEventArgsExtension
+    {
+        public static DXDragEventArgs GetDXDragEventArgs(this TreeList treeList, DragEventArgs e)
+            => new DXDragEventArgs(treeList.CalcHitInfo(treeList.PointToClient(new Point(e.X, e.Y))), e);
+    }
+}

@@ -22,7 +22,7 @@ Public Class RsException : Inherits Exception
     Me.Typ = Typ
   End Sub
 
-  Public Sub New(ByVal Message As String, ByVal Typ As Typ, ByVal ShowDetails As ShowDetails)
+  Public Sub New(ByVal Message As String, Optional ByVal Typ As Typ = Ex.Typ.Error, Optional ByVal ShowDetails As ShowDetails = Ex.ShowDetails.Yes)
     Me.New(Message, Typ)
     Me.ShowDetails = ShowDetails
   End Sub

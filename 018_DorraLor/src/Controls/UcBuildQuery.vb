@@ -173,7 +173,7 @@ Public Class UcBuildQuery
         dlg.SqlQueryXml = QueryStringClone
         Dim ds = dlg.DoExecute(Of RsTable)()
         If ds IsNot Nothing Then
-            Call Forms.fShowDataEndUser.DoShowDataSource(Me, ds)
+            Call Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, ds)
         End If
     End Sub
 

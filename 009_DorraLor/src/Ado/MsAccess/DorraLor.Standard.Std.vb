@@ -83,6 +83,7 @@ Namespace En
         [True]
         [False]
         [Default]
+        Undefined = [Default]
     End Enum
 
     Public Enum ErrorCodeEnum
@@ -316,6 +317,8 @@ Namespace En
     Public Enum SortOrder
         Asc
         Desc
+        Ascending = Asc
+        Descending = Desc
     End Enum
 
     Public Enum SortTargetMode

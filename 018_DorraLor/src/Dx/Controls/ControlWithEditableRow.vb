@@ -113,11 +113,11 @@ Partial Public Class ControlWithEditableRow
 		Return Nothing
 	End Function
 
-	Private _TypeColumnInfos As Helpers.TypeColumnInfos = Nothing
+	Private _TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos = Nothing
 
 	<DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
 	<Browsable(False)>
-	Public ReadOnly Property TypeColumnInfos As Helpers.TypeColumnInfos
+	Public ReadOnly Property TypeColumnInfos As Global.DorraLor.Helpers.TypeColumnInfos
 		Get
 			' Cached on first read; a later change of RowType does not refresh these infos.
 			If Me._TypeColumnInfos Is Nothing Then Me._TypeColumnInfos = GlobalInfos.TypeColumnInfos.GetItemForType(Me.RowType)

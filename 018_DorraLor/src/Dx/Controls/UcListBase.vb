@@ -46,6 +46,29 @@ Namespace Dx.Controls
 			Me.InitView()
 		End Sub
 
+		''' <summary>
+		''' Columns from the row type's column infos; navbar buttons to add, copy and delete rows as
+		''' AllowAddRows, ModeCopy and AllowDeleleRows say, or the row type's TableInfoAttribute
+		''' when UseTableInfoAttribute.
+		''' </summary>
+		Private Sub InitView()
+			FktColumnInfoGridView.PopulateColumnsFromColumnInfosGridView(Me.View, Me.TypeColumnInfos)
+			If Me.UseTableInfoAttribute Then
+				With Me.TypeColumnInfos.TableInfo.TableInfo
+					Me.AllowAddRows = .AllowAddRows
+					Me.AllowDeleleRows = .AllowDeleleRows
+					Me.ModeCopy = .ModeCopy
+				End With
+			End If
+			With Me.Navbar
+				.Control = Me.View
+				If Me.AllowAddRows Then ._Add_NavButtonAddNew()
+				If Me.ModeCopy <> En.ModeCopy.None AndAlso Me.ModeCopy <> En.ModeCopy.CopyDeep Then ._Add_ActionButtonCopy()
+				If Me.ModeCopy = En.ModeCopy.CopyDeep OrElse Me.ModeCopy = En.ModeCopy.Both Then ._Add_ActionButtonCopyDeepXpo()
+				If Me.AllowDeleleRows Then ._Add_NavButtonDelete()
+			End With
+		End Sub
+
 		Private Sub DoSetLblUserInfoText()
 			Me.LblUserInfo.Text = Me.UserInfoText
 			' In VB, Nothing compares equal to "", so an unset UserInfoText also hides the label.
@@ -139,13 +162,13 @@ Namespace Dx.Controls
 		End Sub
 
 		Public Function GetDataSourceForType() As XPBaseCollection
-			Dim e As New GlobalEvents.NeedSessionForTypeEventArgs(RowType)
+			Dim e As New Xpo.GlobalEvents.NeedSessionForTypeEventArgs(RowType)
 			' NeedSessionForType is Shared, so any handler for any instance may answer.
 			' GlobalEvents is asked only if none did, and the call throws if neither supplies a
 			' session.
 			RaiseEvent NeedSessionForType(Me, e)
 			If e.Session Is Nothing Then
-				Dim e1 As GlobalEvents.NeedSessionForTypeEventArgs = GlobalEvents.OnNeedSessionForType(Me, RowType)
+				Dim e1 As Xpo.GlobalEvents.NeedSessionForTypeEventArgs = Xpo.GlobalEvents.OnNeedSessionForType(Me, RowType)
 				e.Session = e1.Session
 			End If
 			If e.Session Is Nothing Then Throw New Exception(String.Format("Der Event 'DorraLor.Xpo.GlobalEvents.OnNeedSessionForType' gibt keine Session zurück für Type={0} in ucListBaseOfT.", RowType))
@@ -489,7 +512,7 @@ Namespace Dx.Controls
 
 #Region "global"
 
-        Public Shared Event NeedSessionForType(Sender As Object, e As GlobalEvents.NeedSessionForTypeEventArgs)
+        Public Shared Event NeedSessionForType(Sender As Object, e As Xpo.GlobalEvents.NeedSessionForTypeEventArgs)
 
 #End Region
 

@@ -133,7 +133,7 @@ Public Class ucEditorBase
 
     Private Sub BarManager1_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarManager1.ItemClick
 
-        TrySub1(Me, AddressOf DoItemClick, e, True, Nothing)
+        mFktDirekt.TrySub1(Me, AddressOf DoItemClick, e, True, Nothing)
 
     End Sub
 
@@ -234,7 +234,7 @@ Public Class ucEditorBase
 
         If MsgDxFrage(Me, Frage) = DialogResult.Yes Then
 
-            TrySub1(Me, AddressOf DoSaveOrCancel, True, True, Nothing)
+            mFktDirekt.TrySub1(Me, AddressOf DoSaveOrCancel, True, True, Nothing)
 
         End If
 

@@ -138,6 +138,31 @@ Public Class UcEditConnectionsXpo
 #End Region
 
 #Region "Prozeduren"
+    ''' <summary>
+    ''' Columns from tbConnections' column infos (the RepositoryItemCreating/-Created handlers are
+    ''' attached meanwhile) and the navbar's buttons, named as DoItemClick expects.
+    ''' </summary>
+    Private Sub InitViewAndEditors()
+        PopulateGridColumnsFromColumnInfos(Of tbConnections)(Me.GvConnections, Nothing, Nothing)
+        With Me.NavConnections
+            .Control = Me.GvConnections
+            ._Add_NavButtonAddNew()
+            ._Add_NavButtonDelete()
+            ._Add_BarButton("TEST", "Verbindung testen", -1, Images.Bitmaps.refresh_16, True, BarItemPaintStyle.CaptionGlyph, "öffnet die Verbindung der markierten Zeile", En.EnablenWie.HasValidCurrentRow)
+            ._Add_BarButton("EDIT", Me.BtnBuild.Caption, -1, My.Resources.Resources.wizard_16x16, False, BarItemPaintStyle.CaptionGlyph, "wählt die Datenbank der markierten Zeile", En.EnablenWie.HasValidCurrentRow)
+            ._Add_BarButton("Paths", "Bekannte Pfade", -1, Nothing, False, BarItemPaintStyle.CaptionGlyph, "zeigt die Platzhalter für Pfade", En.EnablenWie.None)
+            Me.BtnAccess = ._Add_BarButton("ACCESS", "Access-Datei öffnen", -1, Nothing, False, BarItemPaintStyle.CaptionGlyph, "öffnet die Access-Datei der markierten Zeile", En.EnablenWie.HasValidCurrentRow)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Shows the known path placeholders (DorraLorReplacePaths, else the standard ones).
+    ''' </summary>
+    Private Sub DoPaths()
+        Dim Uc As New Dx.Controls.ucBekanntePfade With {.DorraLorReplacePaths = If(Me.DorraLorReplacePaths, New ReplaceValueList)}
+        Dx.Forms.fShow1Control.DoShow(Me, "Bekannte Pfade", Nothing, Uc).Dispose()
+    End Sub
+
     Private Sub SetData()
         Me.ConnectionInfo.SetConnectionsReal()
         Me.GrdConnections.DataSource = Me.ConnectionInfo.tbConnections
@@ -217,11 +242,11 @@ Public Class UcEditConnectionsXpo
         If DrFocused Is Nothing Then Return
         ' Handlers of the global event may rewrite the string: Read mode before it is shown in the
         ' dialog, Save mode before it is stored.
-        Dim args = GlobalEvents.OnUsingConnectionString(Nothing, DrFocused.ConnectionString, En.ModeReadSave.Read, Me)
+        Dim args = Global.DorraLor.GlobalEvents.OnUsingConnectionString(Nothing, DrFocused.ConnectionString, En.ModeReadSave.Read, Me)
         Dim ConnStr = FktDxUi.GetConnectionStringFromDialog(Me, args.ConnectionString, False)
         ' An empty result means the dialog was cancelled, and the row stays unchanged.
         If ConnStr <> "" Then
-            Dim args_ = GlobalEvents.OnUsingConnectionString(Nothing, ConnStr, En.ModeReadSave.Save, Me)
+            Dim args_ = Global.DorraLor.GlobalEvents.OnUsingConnectionString(Nothing, ConnStr, En.ModeReadSave.Save, Me)
             DrFocused.ConnectionString = args_.ConnectionString
             ' Writes the row at once through the session of the list.
             DrFocused.Save()

@@ -55,7 +55,7 @@ Public Class fSqlSelectXml
             Throw New DorraLor.Ex.ExceptionInfo(ExtensionsException.GetAllMessages(ex, True, True, True))
         End Try
         If MitMsg Then
-            MsgDX(Me, "Ok.", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
+            mFktDirekt.MsgDX(Me, "Ok.", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
         End If
     End Sub
 

@@ -1,0 +1,34 @@
+// Stand-in for DevExpress.XtraTab, written from the callers (013, 015): a tab control is a
+// WinForms TabControl, a tab page a TabPage.
+using System.ComponentModel;
+using System.Windows.Forms;
+
+namespace DevExpress.XtraTab
+{
+    public partial class XtraTabPage : TabPage
+    {
+        public XtraTabPage() { }
+        public XtraTabPage(string text) : base(text) { }
+    }
+
+    public partial class XtraTabPageCollection
+    {
+        readonly TabControl owner;
+        internal XtraTabPageCollection(TabControl owner) { this.owner = owner; }
+        public int Count => owner.TabPages.Count;
+        public XtraTabPage this[int index] => (XtraTabPage)owner.TabPages[index];
+        public void Add(XtraTabPage page) => owner.TabPages.Add(page);
+        public void AddRange(XtraTabPage[] pages) { foreach (var p in pages) owner.TabPages.Add(p); }
+        public void Remove(XtraTabPage page) => owner.TabPages.Remove(page);
+        public System.Collections.IEnumerator GetEnumerator() => owner.TabPages.GetEnumerator();
+    }
+
+    public partial class XtraTabControl : TabControl, ISupportInitialize
+    {
+        public XtraTabControl() { TabPages = new XtraTabPageCollection(this); }
+        public new XtraTabPageCollection TabPages { get; }
+        public XtraTabPage SelectedTabPage { get => SelectedTab as XtraTabPage; set => SelectedTab = value; }
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+}
