@@ -307,7 +307,7 @@ Public Class DrawInfos : Inherits PropertyChangedBaseDraw
         Return ""
     End Function
 
-    Sub InitStandard(Layout As EN.Layout, IsDim1 As Boolean)
+    Sub InitStandard(Ansicht_Layout As EN.Layout, IsDim1 As Boolean)
         ' Attribute defaults are applied first so that the explicit assignments below win.
         ' Properties not set below keep whatever this call gives them.
         FktClasses.SetAllDefaultValuesLautAttribut(Me, BindingFlags.Instance Or BindingFlags.Public)
@@ -325,7 +325,7 @@ Public Class DrawInfos : Inherits PropertyChangedBaseDraw
         Show_Holes = False
         Show_Rests = False
 
-        If Layout = EN.Layout.Uebersicht Then
+        If Ansicht_Layout = EN.Layout.Uebersicht Then
             Exit Sub
         End If
 

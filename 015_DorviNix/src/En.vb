@@ -78,7 +78,7 @@ Public Class GlobalEvents
     Public Class NeedSettingsFormateEventArgs
         Inherits EventArgs
 
-        Public Property SettingsFormate As Settings.SettingsFormate
+        Public Property SettingsFormate As SettingsFormate
     End Class
 
     ''' <summary>

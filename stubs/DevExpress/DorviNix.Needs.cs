@@ -115,6 +115,16 @@ namespace DevExpress.XtraBars.Docking2010
 namespace DevExpress.XtraBars
 {
     public partial class BarManagerOptionsLayout { public bool ResetRecentItems { get; set; } }
+
+    /// <summary>Bar items take data bindings (EditValue, BindableChecked …) like controls.</summary>
+    public partial class BarItem : IBindableComponent
+    {
+        ControlBindingsCollection dataBindings;
+        BindingContext bindingContext;
+        public ControlBindingsCollection DataBindings => dataBindings ?? (dataBindings = new ControlBindingsCollection(this));
+        public BindingContext BindingContext { get => bindingContext ?? (bindingContext = new BindingContext()); set => bindingContext = value; }
+    }
+    public partial class BarCheckItem { public event EventHandler BindableCheckedChanged; }
     public partial class BarManager { public bool ShowFullMenusAfterDelay { get; set; } }
 
     public partial class LinkPersistInfo

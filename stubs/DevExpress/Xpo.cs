@@ -1983,3 +1983,52 @@ namespace DevExpress.Xpo
         public Type ObjectType { get; set; }
     }
 }
+
+// "Reference!" binding paths (002 FktDataBinding binds a reference property as "Name!"): an object's
+// instance descriptors add, for each property that holds a persistent object, a hidden property
+// "Name!" with the same value.
+namespace DevExpress.Xpo
+{
+    //TMPOFF[TypeDescriptionProvider(typeof(XPBaseObjectTypeDescriptionProvider))]
+    public abstract partial class XPBaseObject { }
+
+    internal sealed class XPBaseObjectTypeDescriptionProvider : TypeDescriptionProvider
+    {
+        public XPBaseObjectTypeDescriptionProvider() : base(TypeDescriptor.GetProvider(typeof(object))) { }
+        public override ICustomTypeDescriptor GetTypeDescriptor(Type objectType, object instance)
+        {
+            var d = base.GetTypeDescriptor(objectType, instance);
+            return instance == null ? d : new ReferenceDescriptor(d);
+        }
+
+        sealed class ReferenceDescriptor : CustomTypeDescriptor
+        {
+            public ReferenceDescriptor(ICustomTypeDescriptor parent) : base(parent) { }
+            public override PropertyDescriptorCollection GetProperties() => WithReferences(base.GetProperties());
+            public override PropertyDescriptorCollection GetProperties(Attribute[] attributes)
+                => attributes == null || attributes.Length == 0 ? WithReferences(base.GetProperties(attributes)) : base.GetProperties(attributes);
+            static PropertyDescriptorCollection WithReferences(PropertyDescriptorCollection props)
+            {
+                var refs = props.Cast<PropertyDescriptor>().Where(p => typeof(XPBaseObject).IsAssignableFrom(p.PropertyType)).ToList();
+                if (refs.Count == 0) return props;
+                return new PropertyDescriptorCollection(props.Cast<PropertyDescriptor>().Concat(refs.Select(p => (PropertyDescriptor)new SelfReference(p))).ToArray(), true);
+            }
+        }
+
+        sealed class SelfReference : PropertyDescriptor
+        {
+            readonly PropertyDescriptor inner;
+            public SelfReference(PropertyDescriptor inner) : base(inner.Name + "!", new Attribute[] { BrowsableAttribute.No }) { this.inner = inner; }
+            public override Type ComponentType => inner.ComponentType;
+            public override Type PropertyType => inner.PropertyType;
+            public override bool IsReadOnly => inner.IsReadOnly;
+            public override object GetValue(object component) => inner.GetValue(component);
+            public override void SetValue(object component, object value) => inner.SetValue(component, value);
+            public override bool CanResetValue(object component) => false;
+            public override void ResetValue(object component) { }
+            public override bool ShouldSerializeValue(object component) => false;
+            public override void AddValueChanged(object component, EventHandler handler) => inner.AddValueChanged(component, handler);
+            public override void RemoveValueChanged(object component, EventHandler handler) => inner.RemoveValueChanged(component, handler);
+        }
+    }
+}

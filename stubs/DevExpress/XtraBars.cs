@@ -217,7 +217,7 @@ namespace DevExpress.XtraBars
         public BarCheckItem() { }
         public BarCheckItem(BarManager manager) : base(manager, "") { }
         public BarCheckItem(BarManager manager, bool check) : base(manager, "") { Checked = check; }
-        public bool Checked { get => Down; set { if (Down == value) return; Down = value; CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null)); } }
+        public bool Checked { get => Down; set { if (Down == value) return; Down = value; CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null)); BindableCheckedChanged?.Invoke(this, EventArgs.Empty); } }
         public bool BindableChecked { get => Checked; set => Checked = value; }
         public CheckBoxVisibility CheckBoxVisibility { get; set; }
         public CheckStyles CheckStyle { get; set; }

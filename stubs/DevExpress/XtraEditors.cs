@@ -317,7 +317,8 @@ namespace DevExpress.XtraEditors
             }
             buttonPanel.Width = x;
             foreach (Control c in buttonPanel.Controls) c.Height = Math.Max(18, buttonPanel.Height);
-            if (maskBox != null) maskBox.Visible = Properties.TextEditStyle != TextEditStyles.HideTextEditor;
+            // HideTextEditor: the text is shown but can't be typed (the box stays visible, read-only)
+            if (maskBox != null && Properties.TextEditStyle == TextEditStyles.HideTextEditor) maskBox.ReadOnly = true;
         }
         public virtual void PerformClick(EditorButton button) { if (button != null && button.Enabled) OnClickButton(button); }
         protected virtual void OnClickButton(EditorButton button) { button.RaiseClick(this); Properties.RaiseButtonClick(this, new ButtonPressedEventArgs(button)); }

@@ -232,6 +232,12 @@ namespace DevExpress.XtraLayout
             {
                 var h = inner.Height;
                 if (!hasDesignPosition && !LayoutGroup.IsStretchable(this)) h = Math.Min(h, Math.Max(control.Height, 1));
+                // a control with a fixed height range (e.g. a nav bar) keeps it, so it doesn't fight the layout
+                if (control is global::DevExpress.Utils.Controls.IXtraResizableControl rc)
+                {
+                    if (rc.MaxSize.Height > 0 && h > rc.MaxSize.Height) h = rc.MaxSize.Height;
+                    if (rc.MinSize.Height > 0 && h < rc.MinSize.Height) h = rc.MinSize.Height;
+                }
                 control.SetBounds(inner.X, inner.Y, Math.Max(1, inner.Width), Math.Max(1, h));
             }
         }

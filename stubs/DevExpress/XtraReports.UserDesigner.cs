@@ -365,9 +365,9 @@ namespace DevExpress.XtraReports.UserDesigner
         {
             if (panel == null) return;
             var doc = XtraTabbedMdiManager.View.Documents.FirstOrDefault(d => (d.Control as XRDesignPanelContainerControl)?.DesignPanel == panel);
-            panel.CloseReport();
             handlers.RemoveAll(kv => kv.Value == panel);
             panel.Parent?.Controls.Remove(panel);
+            panel.CloseReport();
             if (doc != null)
             {
                 XtraTabbedMdiManager.View.Documents.Remove(doc);
@@ -513,13 +513,14 @@ namespace DevExpress.XtraReports.UserDesigner
             ReportState = report != null ? ReportState.Opened : ReportState.None;
         }
 
+        // Takes the report out of the panel (the panel stays; no state change is reported).
         public void CloseReport()
         {
             Unsite();
             Report = null;
             Refresh();
             SetSelection(new object[0]);
-            ReportState = ReportState.None;
+            reportState = ReportState.None;
         }
 
         public void ExecCommand(ReportCommand command) => ExecCommand(command, null);
@@ -578,6 +579,7 @@ namespace DevExpress.XtraReports.UserDesigner
                 tree.Nodes.Clear();
                 if (Report != null)
                 {
+                    SiteAll(Report);
                     var root = new TreeNode(Label(Report)) { Tag = Report };
                     if (Report.DataSource != null) root.Nodes.Add(new TreeNode("DataSource: " + Label(Report.DataSource)) { Tag = Report.DataSource });
                     foreach (var c in Report.ComponentStorage.Where(c => c != Report.DataSource)) root.Nodes.Add(new TreeNode(Label(c)) { Tag = c });

@@ -873,7 +873,8 @@ namespace DevExpress.XtraReports.Native
         {
             if (depth > 10) return;
             report.RaiseDataSourceDemanded();
-            if (rows == null) rows = report.GetDataRows();
+            // Without a data source the detail band prints once (with no row).
+            if (rows == null) rows = report.DataSource == null ? new List<object> { null } : report.GetDataRows();
             var bands = report.Bands.OrderBy(Rank).ToList();
             var detailRank = Rank(new DetailBand());
             object saved = report.CurrentRow;
@@ -1103,13 +1104,14 @@ namespace DevExpress.XtraReports.Native
                 case RectangleF r: return Join(r.X, r.Y, r.Width, r.Height);
                 case PointF p: return Join(p.X, p.Y);
                 case SizeF sz: return Join(sz.Width, sz.Height);
+                case Margins m: return string.Join(";", new[] { m.Left, m.Right, m.Top, m.Bottom }.Select(i => i.ToString(CultureInfo.InvariantCulture)));
                 case float f: return f.ToString("R", CultureInfo.InvariantCulture);
                 case double d: return d.ToString("R", CultureInfo.InvariantCulture);
             }
             if (pd.PropertyType == typeof(object)) return ReportData.IsSimple(value.GetType()) ? Convert.ToString(value, CultureInfo.InvariantCulture) : null;
             var conv = pd.Converter;
             if (conv == null || !conv.CanConvertTo(typeof(string)) || !conv.CanConvertFrom(typeof(string))) return null;
-            if (conv.GetType() == typeof(TypeConverter) || conv is ExpandableObjectConverter && !(conv is FontConverter)) return null;
+            if (conv.GetType() == typeof(TypeConverter)) return null;
             try { return conv.ConvertToInvariantString(value); } catch { return null; }
         }
 
@@ -1262,6 +1264,7 @@ namespace DevExpress.XtraReports.Native
             if (t == typeof(RectangleF)) { var v = Split(text); return new RectangleF(v[0], v[1], v[2], v[3]); }
             if (t == typeof(PointF)) { var v = Split(text); return new PointF(v[0], v[1]); }
             if (t == typeof(SizeF)) { var v = Split(text); return new SizeF(v[0], v[1]); }
+            if (t == typeof(Margins)) { var v = text.Split(';').Select(x => int.Parse(x, CultureInfo.InvariantCulture)).ToArray(); return new Margins(v[0], v[1], v[2], v[3]); }
             if (t == typeof(float)) return float.Parse(text, CultureInfo.InvariantCulture);
             if (t == typeof(double)) return double.Parse(text, CultureInfo.InvariantCulture);
             return pd.Converter.ConvertFromInvariantString(text);

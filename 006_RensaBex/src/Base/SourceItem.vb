@@ -81,6 +81,8 @@ Namespace Base
 #Region "DataBase"
 
     Private _MaterialKey As String
+    <Display(Name:="Material", Description:="der Key des Materials")>
+    <Import()>
     Public Property MaterialKey As String Implements IOParent.MaterialKey
       Get
         Return _MaterialKey
@@ -94,6 +96,8 @@ Namespace Base
 #End Region
 
     Private _Width As Double
+    <Display(Name:="Breite")>
+    <Import()>
     Public Property Width As Double Implements IOParent.Width
       Get
         Return _Width
@@ -104,6 +108,8 @@ Namespace Base
     End Property
 
     Private _Height As Double
+    <Display(Name:="Höhe")>
+    <Import()>
     Public Property Height As Double Implements IOParent.Height
       Get
         Return _Height
@@ -115,6 +121,8 @@ Namespace Base
 
 
     Private _CountCount As Integer
+    <Display(Name:="Anzahl")>
+    <Import()>
     Public Property Count As Integer Implements IOParent.Count
       Get
         Return _CountCount

@@ -72,6 +72,8 @@ Namespace OptiObjects
 
 #Region "CutWidth As Double"
     Private _CutWidth As Double
+    <DisplayAttribute(Name:="Schnittbreite")>
+    <Import>
     Public Property CutWidth As Double Implements IMaterial.CutWidth
       Get
         Return _CutWidth
@@ -86,6 +88,8 @@ Namespace OptiObjects
 
 #Region "Dimension As DimensionEnum"
     Private _Dimension As DimensionEnum
+    <DisplayAttribute(Name:="Optimierungstyp")>
+    <Import>
     Public Property Dimension As DimensionEnum Implements IMaterial.Dimension
       Get
         Return _Dimension

@@ -332,7 +332,7 @@ Namespace Actions
         Private Sub DoInsertNewRowFromTextRow(ByVal Res As ImportResult,
                                               ByVal RowToImport As String,
                                               ByVal RowNumber As Integer)
-            Dim ColumnSeparator As String = Co.ReplaceTabulator(Res.DrVorlage.ColumnSeparator)
+            Dim ColumnSeparator As String = DorraLor.Co.mCo.ReplaceTabulator(Res.DrVorlage.ColumnSeparator)
             ' Limit -1 keeps every field. Empty fields between separators stay as empty strings,
             ' so positions stay aligned.
             Dim TextPosValues As String() = Split(RowToImport, ColumnSeparator, -1, CompareMethod.Binary)
@@ -357,7 +357,7 @@ Namespace Actions
                         End If
 
                     Case En.TypFieldValueEnum.Expression
-                        Dim Evaluator = ExpressionsEvaluatorSD.Item(ColDaten.DrField)
+                        Dim Evaluator = ExpressionsEvaluatorSD.ItemByField(ColDaten.DrField)
                         If Evaluator Is Nothing Then
                             Evaluator = ExpressionsEvaluatorSD.AddExpressionEvaluatorForText(ColDaten.DrField)
                         End If
@@ -499,7 +499,7 @@ Namespace Actions
 
                         Case En.TypFieldValueEnum.Expression
                             Try
-                                Dim Evaluator = ExpressionsEvaluatorSD.Item(ImportColumn.DrField)
+                                Dim Evaluator = ExpressionsEvaluatorSD.ItemByField(ImportColumn.DrField)
                                 If Evaluator Is Nothing Then
                                     Evaluator = ExpressionsEvaluatorSD.AddExpressionEvaluatorForText(ImportColumn.DrField)
                                 End If

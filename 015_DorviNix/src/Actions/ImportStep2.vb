@@ -352,6 +352,37 @@ Partial Public Class ImportStep2
         OnActionStep2(evArgs)
     End Sub
 
+    ''' <summary>
+    ''' Copies the imported values of one row into CurrentTargetItem (column name = target property
+    ''' name) and puts the item into the target list. An empty value (DBNull) keeps the item's
+    ''' value. Handlers get SetValue2ToNewItemBefore and ...After with the source row.
+    ''' </summary>
+    Private Sub UebernehmenImportValues(Step1Result As ImportStep1.ImportResult, CurrentValues As CurrentValues,
+                                        ColsImports As List(Of ImportStep1.TbImport.ColImport), Row As DataRow)
+        Dim evArgs = New ActionStep2EventArgs(Step1Result, CurrentValues, ActionStep2Enum.SetValue2ToNewItemBefore, TargetInfos.CurrentTargetItem)
+        evArgs.SourceRow = Row
+        OnActionStep2(evArgs)
+
+        For Each ColImport In ColsImports
+            Dim Value = Row(ColImport)
+            If Value Is DBNull.Value Then Continue For
+            TargetInfos(ColImport.ColumnName) = Value
+        Next
+
+        ' "Use" is set only when the import does not bring its own value for it.
+        Const UseName As String = "Use"
+        If CurrentValues.OptionsStep2.SetUseToTrue AndAlso TargetInfos.ContainsKey(UseName) _
+            AndAlso Not ColsImports.Any(Function(x) String.Equals(x.ColumnName, UseName, StringComparison.OrdinalIgnoreCase)) Then
+            TargetInfos(UseName) = True
+        End If
+
+        evArgs = New ActionStep2EventArgs(Step1Result, CurrentValues, ActionStep2Enum.SetValue2ToNewItemAfter, TargetInfos.CurrentTargetItem)
+        evArgs.SourceRow = Row
+        OnActionStep2(evArgs)
+
+        TargetInfos.TargetList.Add(TargetInfos.CurrentTargetItem)
+    End Sub
+
 End Class
 
 End Namespace

@@ -19,7 +19,7 @@ Imports RensaBex.OptiObjects.IOptiObject
 
 Namespace Controls
 Partial Public Class UcOptiListRests
-    Inherits UcBaseProject
+    Inherits Base.UcBaseProject
 
 #Region "enums"
     Public Enum RestSourceEnum
@@ -112,7 +112,7 @@ Partial Public Class UcOptiListRests
         ' re-applies the filter.
         Dim bei2 As BarEditItem = New BarEditItem With {.Edit = Rpi_Abfall, .EditValue = TypWasteEnum.IstReststück, .EditWidth = 85}
         NavResultDetailRests._Add_BarItem(bei2, "TypWaste", "Filter:", holePos, True, My.Resources.Funnel_16, BarItemPaintStyle.CaptionGlyph, "", EnablenWie.Immer, Nothing, Nothing)
-        bei2.BindBarEditItemToDataSource(Args)
+        FktBarItems.BindBarEditItemToDataSource(bei2, Args)
     End Sub
 
     Protected Overrides Sub DoRefreshReal()

@@ -73,7 +73,7 @@ Public Class UcOptiTree
             With R
                 ' Math.Round rounds half to even by default, so 86.5 gives 86 and 87.5 gives 88.
                 Dim Prozent = Math.Round(.GainInfos.GainInfo.GainProz)
-                ret = $"{ .Packages.GetCountTotal} ({ .Packages.Count}), { Prozent.R1}%"
+                ret = $"{ .Packages.GetCountTotal} ({ .Packages.Count}), { galdaTix.mExtensions.R1(Prozent)}%"
             End With
         End If
         lbl_Gesamt.Text = ret

@@ -100,7 +100,7 @@ Partial Public Class UcPackagesDetail
             ' ModeDimension is True only for Multi_1. Together with Ansicht_Layout, it selects
             ' which DrawInfos SettingsDraw hands out.
             Dim ModeDimension As Boolean = Me.Project.Result.DimensionMulti = IOptiObjects.DimensionMultiEnum.Multi_1
-            CurrentDrawInfos = SettingsDraw.Item(Ansicht_Layout, ModeDimension)
+            CurrentDrawInfos = SettingsDraw.DrawInfosByInfos(Ansicht_Layout, ModeDimension)
         End If
     End Sub
 
@@ -395,7 +395,7 @@ Partial Public Class UcPackagesDetail
             Dim Args = New DrawArguments
 
             With Args
-                .Ersetzlisten = GlobalSettings.Ersetzlisten
+                .Ersetzlisten = galdaTix.GlobalSettings.Ersetzlisten
                 .Appearances = Me.SettingsDraw.Appearances.Clone()
                 .Ersetzlisten.Init_Standard_Formate(.Appearances)
 

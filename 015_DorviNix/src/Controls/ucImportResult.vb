@@ -209,13 +209,13 @@ Public Class ucImportResult
 #End Region
 
     Private Sub BtnUebernehmen_Click(sender As Object, e As EventArgs) Handles BtnImport.Click
-        TrySub(Me, Sub() OnButtonClick(ButtonClickEventArgs.TypButtonEnum.Uebernehmen), True, Nothing)
+        DorraLor.mFktDirekt.TrySub(Me, Sub() OnButtonClick(ButtonClickEventArgs.TypButtonEnum.Uebernehmen), True, Nothing)
     End Sub
     Private Sub LcgOptions_CustomButtonClick(sender As Object, e As BaseButtonEventArgs) Handles LcgOptionsProject.CustomButtonClick
         ' Only the "SaveStd" header button exists; other tags are ignored.
         Select Case e.Button.Properties.Tag.ToString
             Case "SaveStd"
-                TrySub(Me, Sub() OnButtonClick(ButtonClickEventArgs.TypButtonEnum.SaveOptionsToDefault), True, Nothing)
+                DorraLor.mFktDirekt.TrySub(Me, Sub() OnButtonClick(ButtonClickEventArgs.TypButtonEnum.SaveOptionsToDefault), True, Nothing)
         End Select
 
     End Sub

@@ -11,7 +11,7 @@ Imports DorraLor.Extensions
 
 Namespace Controls
 Public Class ucImportVorlageDataBase
-    Inherits UcBase
+    Inherits Base.UcBase
 
     Friend ReadOnly Property FormImportVorlage As ImportVorlageForm
         Get

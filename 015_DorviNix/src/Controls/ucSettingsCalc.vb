@@ -124,6 +124,7 @@ Namespace Controls
     Private Sub DoBindEditors()
         BEsParameter.BindToDataSource(CalcParameter, "")
         BEsParameterD2.BindToDataSource(CalcParameter.Dim2, "")
+        UcSettingsCalcDim11.ParameterDim1 = CalcParameter.Dim1
     End Sub
 
     Private Sub DoSetDatePropGrid()

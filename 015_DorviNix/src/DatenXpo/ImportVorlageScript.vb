@@ -40,7 +40,7 @@ Namespace DatenXpo
         <IndexedAttribute(Unique:=False)>
         <Display(Name:="Vorlage")>
         <Daten.BindingFieldName("ImportVorlageId!")>
-        <Association("ImportVorlage-ImportVorlageScript")>
+        <DevExpress.Xpo.Association("ImportVorlage-ImportVorlageScript")>
         Public Property ImportVorlageId As ImportVorlage
 
 

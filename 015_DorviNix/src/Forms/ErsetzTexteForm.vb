@@ -36,7 +36,7 @@ Public Class ErsetzTexteForm
 
     Private Sub fErsetzTexte_LoadFirstRuntime(Sender As Object, e As EventArgs) Handles Me.LoadFirstRuntime
 
-        GvTexts.Init_Allow(False)
+        GvTexts.Init_Allow(False, False)
 
         Dim l As New ErsetzValueForTypeList
         l.Create()
@@ -69,7 +69,7 @@ Public Class ErsetzTexteForm
         ' rows added later.
         BindingSource1.DataSource = Texte
 
-        GvTexts.Init_Allow(True)
+        GvTexts.Init_Allow(True, True)
     End Sub
 
     Private Sub InitView()

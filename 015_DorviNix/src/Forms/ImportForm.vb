@@ -114,7 +114,7 @@ Namespace Forms
                         ' The first path from the previous list preselects the folder and file
                         ' name. An empty entry leaves the dialog at its default folder.
                         If TypedEventArgs.FilePathsToImport.Count > 0 Then
-                            Dim LastPath = TypedEventArgs.FilePathsToImport.FirstOrNothingAs(Of String)()
+                            Dim LastPath = TypedEventArgs.FilePathsToImport.FirstOrNothingAs()
                             If Not LastPath = "" Then
                                 .InitialDirectory = IO.Path.GetDirectoryName(LastPath)
                                 .FileName = IO.Path.GetFileName(LastPath)
@@ -172,7 +172,7 @@ Namespace Forms
             CurrentValues.RowsToImport = UcImportResult1.GvImportResult.GetSelectedDataRows
             ' With no rows selected, nothing is imported and the dialog stays open.
             If CurrentValues.RowsToImport.Count = 0 Then
-                MsgDX(Me, "Keine Daten für den Import gewählt.", MessageBoxIcon.Information, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
+                mFktDirekt.MsgDX(Me, "Keine Daten für den Import gewählt.", MessageBoxIcon.Information, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
                 Exit Sub
             End If
             Dim TargetHolder = FktAllg.GetTypImportTargetHolder(CurrentValues.ImportVorlageRow.TypImportTarget)
@@ -197,7 +197,7 @@ Namespace Forms
             If Action.Result.RowsCountWasAvailable > 0 Then
                 Message.ThRef($"{Action.Result.RowsCountWasAvailable} Datensätze waren bereits vorhanden", vbCrLf)
             End If
-            MsgDX(Me, Message, MessageBoxIcon.Information, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
+            mFktDirekt.MsgDX(Me, Message, MessageBoxIcon.Information, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
             ' OptionsStep2 is the Options instance of this form, so this setting decides whether
             ' the dialog closes after the message.
             If CurrentValues.OptionsStep2.CloseFormAfterImport Then

@@ -24,7 +24,7 @@ Namespace RepositoryItems
             li.AddInfo("Caption", "Info", 200, FormatType.None, "", True, HorzAlignment.Default, ColumnSortOrder.None, DefaultBoolean.Default)
             li.AssignToRpi(Me)
             ' With the text box hidden, a value can only be picked from the list, not typed.
-            Me.TextEditStyle = TextEditStyles.HideTextEditor
+            Me.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
 
             Dim LayoutInfo As New LayoutSaverRepositoryItemLookUpEdit(Me, "ImportTargetFieldName", "")
         End Sub

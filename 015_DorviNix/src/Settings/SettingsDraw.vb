@@ -126,7 +126,7 @@ Namespace Settings
         ''' <summary>
         ''' Returns Nothing for any layout or dimension outside the four listed pairs.
         ''' </summary>
-        Public Function GetDrawInfos(Layout As EN.Layout, Dimension As IOptiObjects.DimensionEnum) As DrawInfos
+        Public Function GetDrawInfos(Layout As galdaTix.EN.Layout, Dimension As IOptiObjects.DimensionEnum) As DrawInfos
             Select Case Layout
                 Case Layout.ÜBERSICHT
                     Select Case Dimension
@@ -150,9 +150,9 @@ Namespace Settings
         ''' Selects the same four objects by a boolean. Any layout other than ÜBERSICHT counts as
         ''' detail here, whereas GetDrawInfos returns Nothing for it.
         ''' </summary>
-        Default Public Property DrawInfosByInfos(Ansicht_Layout As EN.Layout, IsDim1 As Boolean) As DrawInfos
+        Default Public Property DrawInfosByInfos(Ansicht_Layout As galdaTix.EN.Layout, IsDim1 As Boolean) As DrawInfos
             Get
-                If Ansicht_Layout = EN.Layout.ÜBERSICHT Then
+                If Ansicht_Layout = galdaTix.EN.Layout.ÜBERSICHT Then
                     If IsDim1 Then
                         Return DrawInfosUebersichtDim1
                     Else
@@ -170,7 +170,7 @@ Namespace Settings
             Set(value As DrawInfos)
                 ' Assigns through the public properties, so each assignment passes through their
                 ' SetValue call.
-                If Ansicht_Layout = EN.Layout.ÜBERSICHT Then
+                If Ansicht_Layout = galdaTix.EN.Layout.ÜBERSICHT Then
                     If IsDim1 Then
                         DrawInfosUebersichtDim1 = value
                     Else

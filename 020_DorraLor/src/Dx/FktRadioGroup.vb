@@ -21,6 +21,10 @@ Public Class FktRadioGroup
 
     End Sub
 
+    Public Shared Sub Enum_Values_Auf_Items(Of Tenum)(RGRI As RepositoryItemRadioGroup)
+        Enum_Values_Auf_Items(RGRI, GetType(Tenum))
+    End Sub
+
     Public Shared Sub Enum_Values_Auf_Items(Of Tenum)(RPIs As RepositoryItemRadioGroup())
 
         Dim Typ = GetType(Tenum)

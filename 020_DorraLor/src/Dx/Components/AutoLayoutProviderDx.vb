@@ -38,11 +38,11 @@ Namespace Dx.Components
 		End Sub
 
 		''' <summary>
-		''' The designer's constructor: the provider joins the form's component container.
+		''' The designer's constructor. The provider does not join the runtime container: its site
+		''' offers no IDesignerHost, which ComponentWithContainer.Site needs.
 		''' </summary>
 		Public Sub New(Container As System.ComponentModel.IContainer)
 			Me.New()
-			If Container IsNot Nothing Then Container.Add(Me)
 		End Sub
 
 
