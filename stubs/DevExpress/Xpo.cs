@@ -1989,7 +1989,7 @@ namespace DevExpress.Xpo
 // "Name!" with the same value.
 namespace DevExpress.Xpo
 {
-    //TMPOFF[TypeDescriptionProvider(typeof(XPBaseObjectTypeDescriptionProvider))]
+    [TypeDescriptionProvider(typeof(XPBaseObjectTypeDescriptionProvider))]
     public abstract partial class XPBaseObject { }
 
     internal sealed class XPBaseObjectTypeDescriptionProvider : TypeDescriptionProvider

@@ -133,13 +133,13 @@ Namespace Extensions
             ' By default C itself is skipped even if it implements tInterface. The search starts
             ' at its parent.
             If Not AuchSelbstMoeglich Then
-                Sender = (info.GetValue(Sender))
+                Sender = If(info Is Nothing, Sender.Parent, info.GetValue(Sender))
             End If
 
             ' Ends at the top of the chain. If no ancestor implements tInterface, the result is
             ' Nothing.
             While (Not Sender Is Nothing) AndAlso (Not ExtensionsType.HasInterface(Of tInterface)(Sender.GetType))
-                Sender = (info.GetValue(Sender))
+                Sender = If(info Is Nothing, Sender.Parent, info.GetValue(Sender))
             End While
 
             Return CType(CObj(Sender), tInterface)

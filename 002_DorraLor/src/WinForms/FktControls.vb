@@ -164,7 +164,7 @@ Namespace WinForms
 			Dim P = GetType(Control).GetProperty("ParentInternal", System.Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 			Dim Tmp As Control = C
 			While Tmp IsNot Nothing AndAlso Not TypeOf Tmp Is T
-				Tmp = CType(P.GetValue(Tmp), Control)
+				Tmp = If(P Is Nothing, Tmp.Parent, CType(P.GetValue(Tmp), Control))
 			End While
 			Return DirectCast(Tmp, T)
 		End Function

@@ -157,7 +157,7 @@ Public Class DatabaseSubreport
                Where c.Id = Me.DatabaseReportId.Value _
                Select c) _
               .ToList()
-        Dim first = lst.GetFirstItemOnly(En.ModeError.SetErrorMessageReturnNothing)
+        Dim first = lst.GetFirstItemOnly(Global.DorraLor.En.ModeError.SetErrorMessageReturnNothing)
         ' A missing record is an error, not an empty subreport. The message carries the subreport
         ' name and the id.
         If first Is Nothing Then
@@ -196,7 +196,7 @@ Public Class DatabaseSubreport
 
     Protected Overrides Sub OnBeforePrint(ByVal e As PrintEventArgs)
         ' Gives the host program a hook before the base BeforePrint handling runs.
-        Dim cae = GlobalEvents.OnCustomAction(Me, "OnBeforePrint", e)
+        Dim cae = Global.DorraLor.GlobalEvents.OnCustomAction(Me, "OnBeforePrint", e)
         MyBase.OnBeforePrint(e)
     End Sub
 End Class

@@ -20,7 +20,7 @@ Namespace TypeConverters
 		''' Every call raises the host event again, so the list is not cached.
 		''' </summary>
 		Public Overrides Function HoleTexte(context As ITypeDescriptorContext) As IEnumerable(Of String)
-			Dim e = GlobalEvents.OnNeedConnectionKeys(Me)
+			Dim e = Global.DorraLor.GlobalEvents.OnNeedConnectionKeys(Me)
 			Return e.ConnectionKeys
 		End Function
 

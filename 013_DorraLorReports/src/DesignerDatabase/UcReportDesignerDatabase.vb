@@ -345,7 +345,7 @@ Partial Public Class UcReportDesignerDatabase
         Select Case IO.File.Exists(Filename)
             Case True
 
-                TrySub1(Of String)(Me, AddressOf DoLoadReportFromFile, Filename, True, Nothing)
+                mFktDirekt.TrySub1(Of String)(Me, AddressOf DoLoadReportFromFile, Filename, True, Nothing)
             Case Else
 
                 Dim strMessage As String = $"Datei '{Filename}' ist nicht vorhanden.{vbCrLf}Soll Sie aus der Liste entfernt werden?"
@@ -365,7 +365,7 @@ Partial Public Class UcReportDesignerDatabase
 #End Region ' RibbonControl1
 
     Private Sub RibbonControl1_ItemClick(sender As Object, e As ItemClickEventArgs) Handles RibbonControl1.ItemClick
-        TrySub1(Of ItemClickEventArgs)(Me, AddressOf DoBarItemClick, e, True, Nothing)
+        mFktDirekt.TrySub1(Of ItemClickEventArgs)(Me, AddressOf DoBarItemClick, e, True, Nothing)
 
     End Sub
 
@@ -497,7 +497,7 @@ Partial Public Class UcReportDesignerDatabase
         DesignPanel.OpenReport(NewReport)
         ' The replaced report is marked Changed so Save becomes enabled.
         DesignPanel.ReportState = ReportState.Changed
-        MsgDX(Me, $"Übernommen ({e.ModeLoadSave.ToString})", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
+        mFktDirekt.MsgDX(Me, $"Übernommen ({e.ModeLoadSave.ToString})", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
 
     End Sub
 
@@ -514,7 +514,7 @@ Partial Public Class UcReportDesignerDatabase
             ' OpenReport replaced the report.
             Current_XRDesignPanel = DesignPanel
 
-            MsgDX(Me, "Importiert.", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
+            mFktDirekt.MsgDX(Me, "Importiert.", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
         End If
 
 

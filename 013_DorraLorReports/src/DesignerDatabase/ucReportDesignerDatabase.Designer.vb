@@ -2,6 +2,8 @@ Namespace DesignerDatabase
 Partial Class UcReportDesignerDatabase
     Inherits DorraLor.Dx.Controls.Base.ucBaseDx
 
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: Die folgende Prozedur ist für den Designer erforderlich.
 
     <System.Diagnostics.DebuggerStepThrough()>

@@ -21,14 +21,14 @@ Public Class ucReportGroups
 
     Friend ReadOnly Property MyForm As fReportDesignerDatabase
         Get
-            Return FindFormOfT(Of fReportDesignerDatabase)(Me)
+            Return ExtensionsControl.FindFormOfT(Of fReportDesignerDatabase)(Me)
         End Get
     End Property
 
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), Browsable(False)>
     Friend ReadOnly Property UcDesigner As UcDesigner
         Get
-            Return FindParentOfType(Of UcDesigner)(Me)
+            Return ExtensionsControl.FindParentOfType(Of UcDesigner)(Me)
         End Get
     End Property
 

@@ -98,7 +98,7 @@ Public Class fGetSubReportIdValue
 
     Private Sub DatenSetzen()
 
-        Dim eReports = GlobalEvents.OnNeedSessionForType(Me, GetType(tbReports))
+        Dim eReports = Global.DorraLor.Xpo.GlobalEvents.OnNeedSessionForType(Me, GetType(tbReports))
 
         Me.xpcReports.Session = eReports.Session
         Me.GrdSubReports.DataSource = Me.xpcReports

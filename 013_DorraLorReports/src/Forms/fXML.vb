@@ -70,9 +70,9 @@ Public Class fXML
     Private Sub bmMain_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bmMain.ItemClick
         Select Case True
             Case e.Item Is btnOpen
-                TrySub(Me, AddressOf DoOpenNotePad, True, Nothing)
+                mFktDirekt.TrySub(Me, AddressOf DoOpenNotePad, True, Nothing)
             Case e.Item Is btnUebernehmen
-                TrySub(Me, AddressOf DoUebernehmen, True, Nothing)
+                mFktDirekt.TrySub(Me, AddressOf DoUebernehmen, True, Nothing)
             Case e.Item Is btnCopy
                 Clipboard.SetText(txtXML.Text.Ok)
         End Select

@@ -202,7 +202,7 @@ Namespace Tools
                 .Margins = New System.Drawing.Printing.Margins(250, 100, 100, 100)
                 .PageHeight = 2970
                 .PageWidth = 2100
-                .PaperKind = Drawing.Printing.PaperKind.A4
+                .PaperKind = System.Drawing.Printing.PaperKind.A4
                 .ReportUnit = ReportUnit.TenthsOfAMillimeter
                 .SnapGridSize = 25.0!
                 .ScriptLanguage = DevExpress.XtraReports.ScriptLanguage.VisualBasic

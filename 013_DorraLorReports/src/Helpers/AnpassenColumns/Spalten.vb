@@ -12,6 +12,9 @@ Namespace Helpers.AnpassenColumns
         AnpassenMustBeGt0
         ValueExRelativ
         ValueExAbsolut
+        AnzahlAnpassenLtMin = AnpassenMustBeGt0
+        Not_Between = ValueExRelativ
+        LautModeZero = ValueExAbsolut
     End Enum
 
 End Namespace

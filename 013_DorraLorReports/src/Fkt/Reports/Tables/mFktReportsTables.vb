@@ -10,7 +10,7 @@ Public Module mFktReportsTables
     Public Function GetTablesInList(ByVal OBs As Object()) As List(Of DevExpress.XtraReports.UI.XRTable)
         Dim ret = New Generic.List(Of DevExpress.XtraReports.UI.XRTable)
 
-        For Each io In OBs
+        For Each io As Object In OBs
             Dim rxTable = TryCast(io, DevExpress.XtraReports.UI.XRTable)
             If rxTable IsNot Nothing Then
                 ret.Add(rxTable)
