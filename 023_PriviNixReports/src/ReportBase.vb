@@ -75,16 +75,16 @@ Public Class ReportBase
             Dim Setting = If(SettingsDrawCurrent, SettingsDraw)
             PackageImage.Properties_CutOpti.Appearances = Setting.Appearances
             PackageImage.Properties_CutOpti.DrawInfos = Setting.GetDrawInfos(PackageImage.Layout, Dim1)
-            PackageImage.Ersetzlisten = GlobalSettings.Ersetzlisten
+            PackageImage.Ersetzlisten = galdaTix.GlobalSettings.Ersetzlisten
             PackageImage.CurrentProjektObject = OptiOnlineProject.CalcProject
             ' Horizontal 2D images get a fixed height of 300 and are always drawn from above.
-            If PackageImage.Layout = EN.Layout.Horizontal AndAlso Dim1 = IOptiObjects.DimensionEnum._2D Then
+            If PackageImage.Layout = galdaTix.EN.Layout.Horizontal AndAlso Dim1 = IOptiObjects.DimensionEnum._2D Then
                 PackageImage.HeightF = 300
-                If PackageImage.Properties_CutOpti.DrawInfos.Ansicht <> EN.Ansicht.VonOben Then
+                If PackageImage.Properties_CutOpti.DrawInfos.Ansicht <> galdaTix.EN.Ansicht.VonOben Then
                     ' Clone first, so the view change applies only to this image and not to the
                     ' object GetDrawInfos returned.
                     PackageImage.Properties_CutOpti.DrawInfos = PackageImage.Properties_CutOpti.DrawInfos.Clone()
-                    PackageImage.Properties_CutOpti.DrawInfos.Ansicht = EN.Ansicht.VonOben
+                    PackageImage.Properties_CutOpti.DrawInfos.Ansicht = galdaTix.EN.Ansicht.VonOben
                 End If
             End If
         End If
@@ -97,7 +97,7 @@ Public Class ReportBase
     ''' package's source blank, so OptiIdPackage must name a package in the result.
     ''' </summary>
     Private Function GetDimension(PackageImage As Base.Package_Base) As IOptiObjects.DimensionEnum
-        If PackageImage.Layout = EN.Layout.Vertikal Then
+        If PackageImage.Layout = galdaTix.EN.Layout.Vertikal Then
             Return OptiOnlineProject.CalcProject.Result.DimensionMulti.GetDimension
         Else
             Dim PackageToDraw = GetPackageToDraw(PackageImage)
@@ -111,7 +111,7 @@ Public Class ReportBase
     ''' chain is Nothing.
     ''' </summary>
     Private Function GetPackageToDraw(PackageImage As Base.Package_Base) As Package
-        If PackageImage.Layout = EN.Layout.Vertikal Then
+        If PackageImage.Layout = galdaTix.EN.Layout.Vertikal Then
             Return Nothing
         End If
 

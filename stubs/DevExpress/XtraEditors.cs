@@ -119,11 +119,35 @@ namespace DevExpress.XtraEditors
         RepositoryItem properties;
         object editValue;
         internal bool updating;
+        Binding pulling;
 
         public BaseEdit()
         {
             CreateRepositoryItem();
             Size = new Size(100, 20);
+            DataBindings.CollectionChanged += (s, e) =>
+            {
+                if (e.Action != CollectionChangeAction.Add || !(e.Element is Binding b)) return;
+                b.Parse += ParseDbNull;
+                // Mono's Binding doesn't listen to INotifyPropertyChanged of a plain object: refresh on its event,
+                // except for the change this binding writes itself.
+                if (b.DataSource is INotifyPropertyChanged n && !(b.DataSource is System.Collections.IEnumerable))
+                {
+                    b.Parse += (o, a) => { pulling = b; if (IsHandleCreated) BeginInvoke((Action)(() => pulling = null)); };
+                    n.PropertyChanged += (o, a) =>
+                    {
+                        if (a.PropertyName != b.BindingMemberInfo.BindingField) return;
+                        if (pulling != b && b.IsBinding && b.Control == this) b.ReadValue();
+                    };
+                }
+            };
+        }
+        // An empty editor holds DBNull; written back to a reference-typed property of an object it is Nothing
+        // (Mono's Binding hands DBNull on as it is).
+        static void ParseDbNull(object sender, ConvertEventArgs e)
+        {
+            if (e.Value is DBNull && e.DesiredType != null && !e.DesiredType.IsValueType && e.DesiredType != typeof(object)
+                && !(((Binding)sender).BindingManagerBase?.Current is System.Data.DataRowView)) e.Value = null;
         }
         protected virtual void CreateRepositoryItem()
         {

@@ -204,6 +204,11 @@ namespace DevExpress.XtraReports.UI
         public virtual float WidthF { get => BoundsF.Width; set => SizeF = new SizeF(value, BoundsF.Height); }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual float HeightF { get => BoundsF.Height; set => SizeF = new SizeF(BoundsF.Width, value); }
+        // Whole report units.
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public int Width { get => (int)Math.Round(WidthF); set => WidthF = value; }
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public int Height { get => (int)Math.Round(HeightF); set => HeightF = value; }
 
         // Units per inch of the bounds: set on the control, else its report's.
         float? dpi;
@@ -258,6 +263,13 @@ namespace DevExpress.XtraReports.UI
                 return null;
             }
         }
+        public XtraReport GetRootReport() => RootReport;
+
+        // Paints the control on a design surface (the stand-in designer paints none).
+        protected virtual void OnDraw(DrawEventArgs e) { }
+        // Called after the layout has set the control's properties.
+        protected virtual void DeserializeProperties(Serialization.XRSerializer serializer) { }
+        internal void RaiseDeserializeProperties() => DeserializeProperties(new Serialization.XRSerializer());
 
         public event PrintEventHandler BeforePrint;
         protected virtual void OnBeforePrint(PrintEventArgs e) => BeforePrint?.Invoke(this, e);
@@ -283,6 +295,14 @@ namespace DevExpress.XtraReports.UI
     }
 
     public partial class XRPanel : XRControl { }
+
+    // Arguments of XRControl.OnDraw: the control's bounds and the graphics to paint them on.
+    public partial class DrawEventArgs : EventArgs
+    {
+        public DrawEventArgs(XtraPrinting.IGraphics graphics, RectangleF bounds) { UniGraphics = graphics; Bounds = bounds; }
+        public XtraPrinting.IGraphics UniGraphics { get; }
+        public RectangleF Bounds { get; }
+    }
 
     public partial class XRLabel : XRControl
     {
@@ -1197,6 +1217,7 @@ namespace DevExpress.XtraReports.Native
         static void ReadControl(XRControl c, XElement e, Dictionary<string, object> refs)
         {
             ReadProperties(c, e, refs);
+            c.RaiseDeserializeProperties();
             if (c is XtraReportBase rb && e.Attribute("DataSource") is XAttribute ds && refs.TryGetValue(ds.Value, out var src)) rb.DataSource = src;
             var db = e.Element("DataBindings");
             if (db != null)
@@ -1286,6 +1307,12 @@ namespace DevExpress.XtraReports.Native
             return -1;
         }
     }
+}
+
+namespace DevExpress.XtraReports.Serialization
+{
+    // Reads a control's properties from a layout (the layout XML has set them when the hook runs).
+    public partial class XRSerializer { }
 }
 
 namespace DevExpress.XtraReports.Design

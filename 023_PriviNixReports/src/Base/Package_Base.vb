@@ -363,7 +363,7 @@ Public MustInherit Class Package_Base
         If ExtensionsObject.IsNotDBNullOrNothing(ProjektBlob) Then
 
             Try
-                Ret = DorraLor.FktBlob.ObjectFromBlob(Of Project)(ProjektBlobTyped, BlobIsPacked)
+                Ret = DorraLor.FktBlob.ObjectFromBlob(Of Project)(ProjektBlobTyped, BlobIsPacked, DorraLor.En.ModeError.ThrowError)
             Catch ex As Exception
                 Throw
             End Try

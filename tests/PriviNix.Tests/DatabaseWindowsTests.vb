@@ -1,0 +1,191 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports DevExpress.Data.Filtering
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DorraLor.Dx.Controls
+Imports DorraLor.Dx.Forms
+Imports DorraLor.Xpo.Daten
+Imports DorraLor.Xpo.WinForms.Forms
+Imports PriviNix
+Imports PriviNixDatabase.CutOptiData
+Imports Xunit
+
+''' <summary>Jobs 2, 3 and 22 through the main window's commands, on the start's own wiring.</summary>
+Public Class DatabaseWindowsTests
+    Implements IDisposable
+
+    ''' <summary>Errors the program showed, and dialogs that did not come or had to be closed.</summary>
+    Private ReadOnly Failures As New List(Of String)
+    Private ReadOnly OnError As Global.DorraLor.GlobalEvents.ExceptionEventHandler = Sub(s, e) Failures.Add(e.Exception.ToString)
+    Private ReadOnly Timers As New List(Of Timer)
+    Private ReadOnly Seen As New Dictionary(Of Form, Date)
+
+    Public Sub New()
+        AddHandler Global.DorraLor.GlobalEvents.Exception, OnError
+    End Sub
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Global.DorraLor.GlobalEvents.Exception, OnError
+        Timers.ForEach(Sub(t) t.Dispose())
+    End Sub
+    ''' <summary>As the start does it, on that file. A dialog nobody answers is closed after 15 s (hidden if it refuses), so nothing blocks.</summary>
+    Private Function Start(File As String) As MainForm
+        Dim Guard As New Timer With {.Interval = 500}
+        AddHandler Guard.Tick, Sub()
+                                   For Each F In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).Reverse.ToList
+                                       If Not Seen.ContainsKey(F) Then Seen(F) = Date.Now
+                                       If Date.Now < Seen(F).AddSeconds(15) Then Continue For
+                                       Failures.Add("left open: " & FrameworkDxTests.Click(F))
+                                       If F.Visible Then Failures.Add("refused to close: " & F.Text) : F.Hide()
+                                   Next
+                               End Sub
+        Timers.Add(Guard) : Guard.Start()
+        Dim Database As New ProgramDatabase(File)
+        Startup.Init(Database)
+        Return New MainForm With {.Database = Database}
+    End Function
+    ''' <summary>Once Find returns a form, Act runs on it from a timer: that answers a modal dialog from its own loop.</summary>
+    Private Sub WhenReady(What As String, Find As Func(Of Form), Act As Action(Of Form))
+        Dim T As New Timer With {.Interval = 100}, Deadline = Date.Now.AddSeconds(20)
+        AddHandler T.Tick, Sub()
+                               Dim F = Find()
+                               If F Is Nothing AndAlso Date.Now < Deadline Then Return
+                               T.Dispose()
+                               If F Is Nothing Then Failures.Add(What & ": not shown") : Return
+                               Try : Act(F) : Catch ex As Exception : Failures.Add(What & ": " & ex.ToString) : End Try
+                           End Sub
+        Timers.Add(T) : T.Start()
+    End Sub
+    Private Sub AssertNoFailures()
+        Assert.True(Failures.Count = 0, String.Join(vbLf, Failures))
+    End Sub
+    Private Shared Function AllControls(C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+    Private Shared Function Modal(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+    End Function
+    ''' <summary>Clicks the toolbar button of the bar item with that name, as the user does.</summary>
+    Private Shared Sub Press(Root As Control, Name As String)
+        AllControls(Root).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
+    End Sub
+    Private Shared Function Cells(Root As Control, Field As String) As String()
+        Dim View = DirectCast(If(TryCast(Root, GridControl), AllControls(Root).OfType(Of GridControl).Single).MainView, GridView)
+        Return Enumerable.Range(0, View.DataRowCount).Select(Function(i) CStr(View.GetRowCellValue(i, Field))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub ConnectionAddedAndTestedInTheConnectionsWindowIsThereAfterARestart()
+        Dim Db = DatabaseTests.TempDatabase(), LagerFile = Path.Combine(Path.GetDirectoryName(Db), "Lager.sqlite")
+        Dim Lager = $"XpoProvider=SQLite;Data Source={LagerFile}", Tested = ""
+        Using Main = Start(Db)
+            File.WriteAllBytes(LagerFile, {})
+            WhenReady("Verbindungen", AddressOf Modal(Of fEditConnectionsXpo),
+                      Sub(F)
+                          Dim Uc = DirectCast(F, fEditConnectionsXpo).UcEditConnectionsXpo1, View = Uc.GvConnections
+                          Press(Uc, "BtnAddNew")
+                          View.SetRowCellValue(View.FocusedRowHandle, "ConnectionKey", "Lager")
+                          View.SetRowCellValue(View.FocusedRowHandle, "ConnectionString", Lager)
+                          WhenReady("Testergebnis", AddressOf Modal(Of fMessageBoxForm), Sub(Box) Tested = FrameworkDxTests.Click(Box))
+                          Press(Uc, "TEST")
+                          F.Close()
+                      End Sub)
+            Main.ShowConnections()
+        End Using
+        AssertNoFailures()
+        Assert.Contains("Verbindung zu 'Lager", Tested)
+        Dim Row = New ProgramDatabase(Db).Session.FindObject(Of tbConnections)(CriteriaOperator.Parse("ConnectionKey = 'Lager'"))
+        Assert.Equal(Lager, Row?.ConnectionString)
+    End Sub
+
+    <Fact>
+    Public Sub BasisDataWindowListsTheMaterialsAndKeepsWhatIsEditedAddedAndDeleted()
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Using Main = Start(Db)
+            Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
+            Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+            WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                      Sub(F)
+                          AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
+                          WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing),
+                                    Sub()
+                                        Dim List = Lists(F).ucListBase1, Editor = Lists(F).ucEditorBase1
+                                        Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
+                                        Listed = Cells(List.Grd, "MaterialKey")
+                                        List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                                        Press(Editor, "BtnAllowEdit")
+                                        Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                                        Press(Editor, "BtnSave")
+                                        Press(List, "BtnAddNew")
+                                        Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                                        Press(Editor, "BtnSave")
+                                        List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                                        WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                                        Press(List, "BtnDeleteCurrentItem")
+                                        F.Close()
+                                    End Sub)
+                      End Sub)
+            Main.ShowBasisData()
+        End Using
+        AssertNoFailures()
+        Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
+        Dim Stored = New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).ToDictionary(Function(m) m.MaterialKey, Function(m) m.CutWidth)
+        Assert.Equal({"Buche", "Eiche"}, Stored.Keys.OrderBy(Function(x) x))
+        Assert.Equal(3.5, Stored("Eiche"))
+    End Sub
+
+    <Fact>
+    Public Sub QueryBuiltFromXmlInTheQueryDesignerRunsAndReturnsItsRows()
+        Dim Xml = "<Query Type=""CustomSqlQuery"" Name=""Dicke""><Parameter Name=""w"" Type=""System.Double"">1</Parameter>" &
+                  "<Sql>SELECT MaterialKey, CutWidth FROM tbMaterial WHERE CutWidth &gt; @w</Sql></Query>"
+        Dim Rows As String() = Nothing
+        Using Main = Start(DatabaseTests.TempDatabase())
+            Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Eiche", .CutWidth = 4}.Save()
+            Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Pappe", .CutWidth = 0}.Save()
+            WhenReady("Abfrage erstellen", AddressOf Modal(Of fQueryDesigner),
+                      Sub(F)
+                          Dim Query = AllControls(F).OfType(Of DorraLor.Controls.UcBuildQuery).Single
+                          WhenReady("Abfrage-Xml", AddressOf Modal(Of fSqlSelectXml),
+                                    Sub(X)
+                                        AllControls(X).OfType(Of MemoEdit).Single.Text = Xml
+                                        Press(X, "btnOk")
+                                    End Sub)
+                          Press(Query, "BtnBuild")
+                          WhenReady("Daten", AddressOf Modal(Of fShowDataEndUser),
+                                    Sub(D)
+                                        Rows = Cells(D, "MaterialKey")
+                                        D.Close()
+                                    End Sub)
+                          Press(Query, "BtnTest")
+                          Press(Query, "BtnSave")
+                          F.Close()
+                      End Sub)
+            Main.ShowQueryDesigner()
+            AssertNoFailures()
+            Assert.Equal({"Eiche"}, Rows)
+            Assert.Equal(Xml, Main.QueryXml)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NotUsedFieldsWindowListsTheTablesXpoCreatedAndFindsAColumnNoClassHas()
+        Dim Tables As String() = Nothing, Columns As String() = Nothing, InModel As String() = Nothing
+        Using Main = Start(DatabaseTests.TempDatabase())
+            Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Eiche"}.Save()
+            Main.Database.Session.ExecuteNonQuery("ALTER TABLE [tbMaterial] ADD COLUMN [Kantenfarbe] TEXT")
+            WhenReady("Nicht genutzte Spalten", AddressOf Modal(Of DorraLor.Forms.CheckNotUsedFieldsInDbForm),
+                      Sub(F)
+                          Tables = Cells(F, "SchemaTableName") : Columns = Cells(F, "SchemaColumnName") : InModel = Cells(F, "DxColumnName")
+                          F.Close()
+                      End Sub)
+            Main.ShowNotUsedFields()
+        End Using
+        AssertNoFailures()
+        Dim Listed = Tables.Zip(Columns, Function(t, c) t & "." & c).ToArray
+        Assert.Contains("tbConnections.ConnectionString", Listed)
+        Assert.Contains("tbMaterial.MaterialKey", Listed)
+        Assert.Equal({"tbMaterial.Kantenfarbe"}, Listed.Where(Function(x, i) InModel(i) Is Nothing))
+    End Sub
+
+End Class
