@@ -1,6 +1,15 @@
 Imports CutOptiOnlineObjects
+Imports DevExpress.Xpo
+Imports DevExpress.XtraGrid
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DorraLor.Xpo.Interfaces
 Imports DorraLor.Xpo.WinForms.Forms
+Imports DorviNix.Actions
+Imports DorviNix.Controls
+Imports DorviNix.Forms
+Imports DorviNix.Helpers
 Imports PriviNixDatabase.CutOptiData
+Imports RensaBex.OptiObjects
 
 ''' <summary>
 ''' The program's main window: a command for each job of the program.
@@ -12,9 +21,41 @@ Public Class MainForm
     Public ReadOnly Layouts As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
 
     ''' <summary>
-    ''' The program's database and its session.
+    ''' The client area: the project's lists and the result views, each on a page.
+    ''' </summary>
+    Private ReadOnly Pages As New TabControl With {.Name = "Pages", .Dock = DockStyle.Fill}
+    Private ReadOnly MaterialsView, BlancsView, CutsView As GridView
+    Private ReadOnly Overview As New UcPackagesUebersicht, Detail As New UcPackagesDetail, Tree As New UcOptiTree
+    Private ReadOnly UsedBlancs As New UcOptiListUsedBlancs, NotUsedCuts As New UcOptiListNotUsedCuts
+    Private ReadOnly Rests As New UcOptiListRests With {.RestSource = UcOptiListRests.RestSourceEnum.Result}
+    Private ReadOnly Snips As New UcOptiListSnips, Positions As New UcOptiListCutPositions
+
+    ''' <summary>
+    ''' Chooses the package the detail view, the package lists, the DXF export and the labels work on.
+    ''' </summary>
+    Private ReadOnly PackageChoice As New ToolStripComboBox With {.Name = "PackageChoice", .DropDownStyle = ComboBoxStyle.DropDownList, .ToolTipText = "Packmuster"}
+
+    ''' <summary>
+    ''' The program's database and its session; setting it loads the settings stored there.
     ''' </summary>
     Public Property Database As ProgramDatabase
+        Get
+            Return _Database
+        End Get
+        Set(value As ProgramDatabase)
+            _Database = value
+            Settings = New ProgramSettings(value.Session)
+            Project.Source.Parameter = Settings.Parameter.Parameter.CloneDeepOfT(Of Parameter)()
+            Overview.SettingsDraw = Settings.Draw
+            Detail.SettingsDraw = Settings.Draw
+        End Set
+    End Property
+    Private _Database As ProgramDatabase
+
+    ''' <summary>
+    ''' The settings of import, calculation, drawing, DXF export and labels.
+    ''' </summary>
+    Public Property Settings As ProgramSettings
 
     ''' <summary>
     ''' The current project: what was imported, its calculation and result.
@@ -33,16 +74,34 @@ Public Class MainForm
         StartPosition = FormStartPosition.Manual
         Bounds = New Rectangle(40, 40, 1000, 700)
         MainMenuStrip = Menu
+        Controls.Add(Pages)
         Controls.Add(Menu)
+        MaterialsView = AddList(Of OptiOnlineMaterial)("Materialien")
+        BlancsView = AddList(Of OptiOnlineSourceBlanc)("Rohlinge")
+        CutsView = AddList(Of OptiOnlineSourceCut)("Zuschnitte")
+        AddPage("Übersicht", Overview) : AddPage("Packmuster", Detail) : AddPage("Baum", Tree)
+        AddPage("Verwendete Rohlinge", UsedBlancs) : AddPage("Nicht verwendete Zuschnitte", NotUsedCuts) : AddPage("Reste", Rests)
+        AddPage("Schnitte", Snips) : AddPage("Positionen", Positions)
         Layouts.ContainerControl = Me
         Layouts.SetAutoLayout(Me, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout(Name, True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Key, "Hauptfenster", True))
         Layouts.EndInit()
+        AddCommand("Projekt", "Importvorlagen", AddressOf ShowImportTemplates)
+        AddCommand("Projekt", "Importieren", AddressOf ShowImport)
+        AddCommand("Projekt", "Materialien aus Bibliothek", AddressOf ShowLibrary)
+        AddCommand("Projekt", "Berechnungsparameter", AddressOf ShowCalcSettings)
         AddCommand("Projekt", "Berechnen", AddressOf DoCalculate)
+        AddCommand("Ausgabe", "DXF-Export", AddressOf ShowDxfExport)
+        AddCommand("Ausgabe", "Etiketten Zuschnitte", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetResultCutLabelList))
+        AddCommand("Ausgabe", "Etiketten Reste", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetRestLabelList))
+        AddCommand("Ausgabe", "Etiketten-Einstellungen", AddressOf ShowLabelSettings)
+        AddCommand("Ausgabe", "Platzhalter", Sub() Call New ErsetzTexteForm().ShowDialog(Me))
         AddCommand("Datenbank", "Verbindungen", AddressOf ShowConnections)
         AddCommand("Datenbank", "Basisdaten", AddressOf ShowBasisData)
         AddCommand("Datenbank", "Abfrage entwerfen", AddressOf ShowQueryDesigner)
         AddCommand("Datenbank", "Abfrage als XML", AddressOf ShowQueryXml)
         AddCommand("Datenbank", "Nicht genutzte Spalten", AddressOf ShowNotUsedFields)
+        Menu.Items.Add(PackageChoice)
+        AddHandler PackageChoice.SelectedIndexChanged, Sub() ShowPackage()
     End Sub
 
     Private Sub AddCommand(MenuText As String, CommandText As String, Command As Action)
@@ -53,6 +112,168 @@ Public Class MainForm
         End If
         Top.DropDownItems.Add(CommandText, Nothing, Sub() DorraLor.FktTry.TrySub(Me, Command))
     End Sub
+
+    Private Sub AddPage(Text As String, View As Control)
+        View.Dock = DockStyle.Fill
+        Dim Page As New TabPage(Text) With {.Name = Text}
+        Page.Controls.Add(View)
+        Pages.TabPages.Add(Page)
+    End Sub
+
+    Private Function AddList(Of T)(Text As String) As GridView
+        Dim Grid As New GridControl With {.Name = Text}
+        Dim View = DirectCast(Grid.MainView, GridView)
+        DorraLor.Dx.FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of T)(View)
+        AddPage(Text, Grid)
+        Return View
+    End Function
+
+    ''' <summary>
+    ''' Shows the current project in the lists and its result in the views; the first package
+    ''' becomes the current one.
+    ''' </summary>
+    Public Sub ShowProject()
+        For Each x In {(MaterialsView, CObj(Project.Source.Materials)), (BlancsView, Project.Source.Blancs), (CutsView, Project.Source.Cuts)}
+            x.Item1.GridControl.DataSource = x.Item2
+            x.Item1.GridControl.RefreshDataSource()
+        Next
+        For Each View As DorviNix.Controls.Base.UcBaseProject In {Overview, Detail, Tree, UsedBlancs, NotUsedCuts, Rests, Snips, Positions}
+            View.Project = Project.CalcProject
+        Next
+        PackageChoice.Items.Clear()
+        If Project.HasResult Then
+            PackageChoice.Items.AddRange(Project.CalcProject.Result.Packages.Select(Function(p) CObj($"PM {p.Id}")).ToArray)
+            PackageChoice.SelectedIndex = 0
+        End If
+        ShowPackage()
+    End Sub
+
+    Public ReadOnly Property CurrentPackage As Package
+        Get
+            If PackageChoice.SelectedIndex < 0 OrElse Not Project.HasResult Then Return Nothing
+            Return Project.CalcProject.Result.Packages(PackageChoice.SelectedIndex)
+        End Get
+    End Property
+
+    Private Sub ShowPackage()
+        Detail.PackageId = If(CurrentPackage?.Id, -1)
+        Snips.Package = CurrentPackage
+        Positions.Package = CurrentPackage
+    End Sub
+
+    Public Sub ShowImportTemplates()
+        Using Form As New ImportVorlageForm(Database.Session)
+            Form.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Imports with a template (text or database source) into the project or into the library.
+    ''' </summary>
+    Public Sub ShowImport()
+        Using Form As New ImportForm(Database.Session, Settings.Import, Project)
+            AddHandler Form.ActionStep2, AddressOf ImportStep
+            AddHandler Form.NeedNewMaterialInfo, AddressOf NewMaterialFromLibrary
+            AddHandler Form.NeedToSaveImportesDatabaseRows, AddressOf SaveImportedLibraryRow
+            AddHandler Form.ClickedSaveOptionsToDefault, Sub()
+                                                             Settings.Import = Form.Options.Clone(Of OptionsImport)()
+                                                             Settings.Save(Settings.Import)
+                                                         End Sub
+            Form.ShowDialog(Me)
+        End Using
+        ShowProject()
+    End Sub
+
+    ''' <summary>
+    ''' Imported blanks and cuts come without Ids (-1): they get the next free ones.
+    ''' </summary>
+    Private Sub ImportStep(sender As Object, e As ImportStep2.ActionStep2EventArgs)
+        If e.Action = ImportStep2.ActionStep2Enum.ImportFinished AndAlso e.CurrentValues.Project IsNot Nothing Then
+            RensaBex.FktOptiObjects.CheckAndSetSourceItemIds(e.CurrentValues.Project.Source.Blancs)
+            RensaBex.FktOptiObjects.CheckAndSetSourceItemIds(e.CurrentValues.Project.Source.Cuts)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A material the import creates in the project takes its type and cut width from the library.
+    ''' </summary>
+    Private Sub NewMaterialFromLibrary(sender As Object, e As ImportStep2.NeedNewMaterialInfoEventArgs)
+        Dim Row = MaterialDb.GetRowForMaterialKey(Database.Session, e.NewMaterial.Key)
+        If Row IsNot Nothing Then
+            e.NewMaterial.Dimension = Row.Dimension
+            e.NewMaterial.CutWidth = Row.CutWidth
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' An imported library row is saved into the program's database unless the library has it.
+    ''' </summary>
+    Private Sub SaveImportedLibraryRow(sender As Object, e As ImportStep2.NeedToSaveImportesDatabaseRowsEventArgs)
+        If TryCast(e.CurrentImportedRow, ICheckRowExistInDatabase)?.CheckRowExistInDatabase(Database.Session, e.CurrentImportedRow) IsNot Nothing Then
+            e.SaveResult = ImportStep2.NeedToSaveImportesDatabaseRowsEventArgs.SaveResultEnum.NotSaved
+        Else
+            CType(New DorraLor.Xpo.Helpers.CloneHelper(Database.Session, False).Clone(e.CurrentImportedRow), XPBaseObject).Save()
+            e.SaveResult = ImportStep2.NeedToSaveImportesDatabaseRowsEventArgs.SaveResultEnum.Saved
+        End If
+    End Sub
+
+    Public Sub ShowLibrary()
+        Call New MaterialFromDatabaseHelper(MaterialsView, Project, Database.Session).DoFromDb()
+        ShowProject()
+    End Sub
+
+    ''' <summary>
+    ''' The calculation parameters: edited on a copy, saved into the project and the settings.
+    ''' </summary>
+    Public Sub ShowCalcSettings()
+        Dim Edit As New ucSettingsCalc
+        AddHandler Edit.Action, Sub(s, e)
+                                    Select Case e.ActionType
+                                        Case ActionTypeEnum.ClickedNeedCurrentSavedValue : Edit.CalcParameter = Project.Source.Parameter.CloneDeepOfT(Of Parameter)()
+                                        Case ActionTypeEnum.ClickedNeedDefault : Edit.CalcParameter = New Parameter
+                                        Case ActionTypeEnum.ClickedSave
+                                            Project.Source.Parameter = Edit.CalcParameter.CloneDeepOfT(Of Parameter)()
+                                            Settings.Parameter.Parameter = Edit.CalcParameter.CloneDeepOfT(Of Parameter)()
+                                            Settings.Save(Settings.Parameter)
+                                    End Select
+                                    e.Handled = True
+                                End Sub
+        DorraLor.Dx.Forms.fShow1Control.DoShow(Me, "Berechnungsparameter", Nothing, Edit).Dispose()
+    End Sub
+
+    Public Sub ShowDxfExport()
+        Using Form As New ExportDxfForm
+            Form.ArgsIn.SettingsExportDxf = Settings.ExportDxf.Clone
+            Form.ArgsIn.OptiOnlineProject = Project
+            Form.ArgsIn.ReplacePaths = New DorraLor.Helpers.ReplaceValueList
+            Form.ArgsIn.ReplacePaths.Add(DorraLor.Co.AppDataPath, IO.Path.GetDirectoryName(ProgramDatabase.DefaultFilename))
+            Form.ArgsIn.CurrentPackage = CurrentPackage
+            AddHandler Form.Action, Sub()
+                                        Settings.ExportDxf = Form.ArgsIn.SettingsExportDxf.Clone
+                                        Settings.Save(Settings.ExportDxf)
+                                    End Sub
+            Form.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Which labels are built (all packages or the current one, one per piece or per cut) and
+    ''' their order.
+    ''' </summary>
+    Public Sub ShowLabelSettings()
+        Dim Edit = Settings.Etiketten.Clone
+        If DorraLor.WinForms.Forms.fShowProps.Show_Props(Edit, Me, "Etiketten-Einstellungen", True) Then
+            Settings.Etiketten = Edit
+            Settings.Save(Edit)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The label rows of the calculated project, as the label settings say.
+    ''' </summary>
+    Public Function Labels() As EtikettenErmittelnArgumentsCurrent
+        Return New EtikettenErmittelnArgumentsCurrent With {.OptiOnlineProject = Project, .CurrentPackage = CurrentPackage, .Args = Settings.Etiketten.OptionenErmitteln}
+    End Function
 
     Public Sub ShowConnections()
         Using Form As New fEditConnectionsXpo
@@ -99,13 +320,15 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Calculates the current project (bars and sheets) and keeps the result in it.
+    ''' Calculates the current project (bars and sheets), keeps the result in it and shows it.
     ''' </summary>
     Public Sub DoCalculate()
+        Project.Source.SetInfoValues_RoZu()
         Project.Source.CheckValidElements()
         Dim CalcProject As New RensaBex.OptiObjects.Project With {.Source = Project.Source.ToCalcSource()}
         TordaLio.Calculation.DoCalculate(New Factory, CalcProject)
         Project.CalcProject = CalcProject
+        ShowProject()
     End Sub
 
 End Class

@@ -649,7 +649,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 {
                     g.DataSource = null;
                     source = ds == null ? null : new BindingSource(ds, DataMember);
-                    if (source != null) source.ListChanged += (s, e) => { if (e.ListChangedType == ListChangedType.Reset || e.ListChangedType == ListChangedType.ItemAdded || e.ListChangedType == ListChangedType.ItemDeleted) RaiseRowCountChanged(); };
+                    if (source != null) source.ListChanged += (s, e) => { if (e.ListChangedType == ListChangedType.PropertyDescriptorChanged && ds is BindingSource && columns.Count == 0 && OptionsBehavior.AutoPopulateColumns) LayoutChanged(); if (e.ListChangedType == ListChangedType.Reset || e.ListChangedType == ListChangedType.ItemAdded || e.ListChangedType == ListChangedType.ItemDeleted) RaiseRowCountChanged(); };
                 }
                 if (columns.Count == 0 && source != null && OptionsBehavior.AutoPopulateColumns && !IsLoading) PopulateColumnsQuiet();
                 var keep = g.CurrentCell?.RowIndex ?? -1;

@@ -1,0 +1,339 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraLayout
+Imports DorviNix.DatenXpo
+Imports DorviNix.En
+Imports IOptiObjects
+Imports PriviNix
+Imports PriviNixDatabase.CutOptiData
+Imports Xunit
+Imports T = PriviNix.Tests.CalculationTests
+Imports Field = System.ValueTuple(Of String, DorviNix.En.TypFieldValueEnum, String)
+
+''' <summary>Jobs 4-8 and 11-14 through the main window's menu commands, as the start wires them, on the user's input.</summary>
+<Collection("Calculation")>
+Public Class ProjectJobsTests
+    Implements IDisposable
+
+    ''' <summary>Errors the program reported (kept from showing), texts of the message boxes (answered Yes or OK) and dialogs left open.</summary>
+    Private ReadOnly Errors As New List(Of String), Messages As New List(Of String), Opened As New Dictionary(Of Form, Date)
+    Private ReadOnly Guard As New Timer With {.Interval = 100}
+    Private ReadOnly Dir As String = Path.GetDirectoryName(DatabaseTests.TempDatabase())
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        AddHandler Global.DorraLor.GlobalEvents.Exception, AddressOf OnError
+        AddHandler Guard.Tick, Sub()
+                                   For Each F In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).Reverse.ToList
+                                       If TypeOf F Is Global.DorraLor.Dx.Forms.fMessageBoxForm Then Messages.Add(FrameworkDxTests.Click(F, "Yes")) : Continue For
+                                       If Not Opened.ContainsKey(F) Then Opened(F) = Date.Now
+                                       If Date.Now > Opened(F).AddSeconds(20) Then Errors.Add("left open: " & FrameworkDxTests.Click(F))
+                                   Next
+                               End Sub
+        Guard.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Global.DorraLor.GlobalEvents.Exception, AddressOf OnError
+        Guard.Dispose()
+    End Sub
+    Private Sub OnError(Sender As Object, e As Global.DorraLor.GlobalEvents.ExceptionEventArgs)
+        Errors.Add(e.Exception.ToString)
+        e.Handled = True
+    End Sub
+
+    ''' <summary>The start's own wiring on the program database in this test's folder; the main window is shown.</summary>
+    Private Function Start() As MainForm
+        Dim Database As New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite"))
+        Startup.Init(Database)
+        Start = New MainForm With {.Database = Database}
+        Start.Show()
+    End Function
+
+    ''' <summary>Clicks the main window's menu command; Act runs (from a timer) on the window it opens, which is then closed.</summary>
+    Private Sub Run(Main As MainForm, Menu As String, Command As String, Optional Act As Action(Of Form) = Nothing)
+        Dim Before = Application.OpenForms.Cast(Of Form).ToList
+        If Act IsNot Nothing Then FrameworkDxTests.WhenShown(Function(f) f.Modal AndAlso Not Before.Contains(f) AndAlso TypeOf f IsNot Global.DorraLor.Dx.Forms.fMessageBoxForm,
+                                                            Sub(f)
+                                                                Try : Act(f) : Catch ex As Exception : Errors.Add(ex.ToString) : End Try
+                                                                If f.Visible Then f.Close()
+                                                            End Sub)
+        Dim Top = Main.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Menu)
+        Top.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Command).PerformClick()
+    End Sub
+
+    Private Shared Function AllControls(C As Control) As IEnumerable(Of Control)
+        Return C.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+    Private Shared Function Find(Of TC As Control)(C As Control, Name As String) As TC
+        Return AllControls(C).OfType(Of TC).First(Function(x) x.Name = Name)
+    End Function
+    Private Shared Sub Click(C As Control, Name As String)
+        Find(Of Button)(C, Name).PerformClick()
+    End Sub
+    ''' <summary>Clicks the toolbar button of the bar item with that name.</summary>
+    Private Shared Sub Press(C As Control, Name As String)
+        AllControls(C).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
+    End Sub
+    ''' <summary>Types the value into the named editor and leaves it; first opens the layout tab page it is on, as the user does.</summary>
+    Private Shared Sub Edit(C As Control, Name As String, Value As Object)
+        Dim E = Find(Of BaseEdit)(C, Name)
+        For Each Tabs In AllControls(C).OfType(Of LayoutControl).SelectMany(Function(l) l.Items.OfType(Of TabbedGroup))
+            For i = 0 To Tabs.TabPages.Count - 1
+                If Not E.Visible Then Tabs.SelectedTabPageIndex = i : Application.DoEvents()
+            Next
+        Next
+        E.EditValue = Value
+        E.DoValidate()
+    End Sub
+    Private Shared Function View(C As Control, Optional Name As String = Nothing) As GridView
+        Return DirectCast(AllControls(C).OfType(Of GridControl).First(Function(g) Name Is Nothing OrElse g.Name = Name).MainView, GridView)
+    End Function
+    ''' <summary>The grid's rows, each as its cells' texts joined by blanks.</summary>
+    Private Shared Function Rows(V As GridView, ParamArray Fields As String()) As String()
+        Return Enumerable.Range(0, V.DataRowCount).Select(Function(i) String.Join(" ", Fields.Select(Function(f) V.GetRowCellValue(i, f)))).ToArray
+    End Function
+
+    ''' <summary>A template saved through the template code, reading a text file (or, for SELECT, the program's database); a field's value is a
+    ''' column number or name, a fixed text or a formula.</summary>
+    Private Shared Sub Template(Db As ProgramDatabase, Name$, Target As TypImportTargetEnum, Source$, ParamArray Fields As Field())
+        Dim V As New ImportVorlage(Db.Session) With {.NameVorlage = Name, .TypImportTarget = Target, .FirstRowNumber1Base = 2, .Info = "", .InfoKurz = "",
+            .TextImportFilePathInpuMode = ModeImportFileDialogEnum.niemals, .TextImportFilePath = Source, .DbConnectionString = Db.ConnectionString,
+            .TypImportSource = If(Source.StartsWith("SELECT"), TypImportSourceEnum.Datenbank, TypImportSourceEnum.Text), .DbQueryXml = $"<Query Type=""CustomSqlQuery"" Name=""Import""><Sql>{Source}</Sql></Query>"}
+        V.Save()
+        For Each F In Fields
+            Dim Column = F.Item2 = TypFieldValueEnum.Datenquelle
+            V.Felder.Add(New ImportVorlageField(Db.Session) With {.TargetFieldName = F.Item1, .TypFieldValue = F.Item2, .TextPositionInSource1Base = If(Column AndAlso IsNumeric(F.Item3), CInt(F.Item3), 1),
+                .DbSourceFieldName = If(Column AndAlso Not IsNumeric(F.Item3), F.Item3, ""), .FixValueText = If(F.Item2 = TypFieldValueEnum.FesterWert, F.Item3, ""),
+                .ExpressionString = If(F.Item2 = TypFieldValueEnum.Expression, F.Item3, "")})
+            V.Felder.Last.Save()
+        Next
+    End Sub
+    Private Shared Function Source(Target$, Column$) As Field
+        Return (Target, TypFieldValueEnum.Datenquelle, Column)
+    End Function
+    Private Shared Sub Library(Db As ProgramDatabase, ParamArray Materials As (Key$, Dimension As DimensionEnum, CutWidth#)())
+        For Each M In Materials : Call New MaterialDb(Db.Session) With {.MaterialKey = M.Key, .Dimension = M.Dimension, .CutWidth = M.CutWidth}.Save() : Next
+    End Sub
+
+    ''' <summary>In the import window: focuses the template, reads its source and, when Take, takes the rows over.</summary>
+    Private Shared Sub Import(F As Form, Name$, Take As Boolean)
+        Dim Templates = View(F, "GrdImportVorlagen")
+        Templates.FocusedRowHandle = Array.IndexOf(Rows(Templates, "NameVorlage"), Name)
+        Click(F, "BtnQuelleLesen")
+        If Take Then Click(F, "BtnImport")
+    End Sub
+
+    <Fact>
+    Public Sub TemplateWindowShowsTheFieldMappingsOfASavedTemplateAndKeepsItsEdits()
+        Dim Shown As String() = Nothing
+        Using Main = Start()
+            Template(Main.Database, "Zuschnitte", TypImportTargetEnum.Zuschnitt, "", Source("MaterialKey", "2"),
+                     ("Text1", TypFieldValueEnum.FesterWert, "Lager"), ("NameObject", TypFieldValueEnum.Expression, "[Field5] + ' ' + [Field2]"))
+            Run(Main, "Projekt", "Importvorlagen",
+                Sub(F)
+                    Dim Fields = View(F, "GrdImportVorlageField")
+                    Shown = Rows(Fields, "TargetFieldName", "TypFieldValue", "TextPositionInSource1Base", "FixValueText", "ExpressionString")
+                    Edit(F, "NameVorlage", "Zuschnitte CSV")
+                    Edit(F, "TextPositionInSource1Base", 1)
+                    Fields.UpdateCurrentRow()
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"MaterialKey Datenquelle 2  ", "Text1 FesterWert 1 Lager ", "NameObject Expression 1  [Field5] + ' ' + [Field2]"}, Shown)
+        Dim Saved = New DevExpress.Xpo.XPCollection(Of ImportVorlage)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).Single
+        Assert.Equal(("Zuschnitte CSV", 1), (Saved.NameVorlage, Saved.Felder(0).TextPositionInSource1Base))
+    End Sub
+
+    <Fact>
+    Public Sub TextFilesReadWithSavedTemplatesFillTheProjectWithAFormulaComputedAndABadRowReported()
+        Dim Blancs = Path.Combine(Dir, "rohlinge.csv"), Cuts = Path.Combine(Dir, "zuschnitte.csv")
+        File.WriteAllText(Blancs, String.Join(vbCrLf, "Material;Hoehe;Breite;Anzahl", "SP;2070;2800;5", "ST;6000;0;10"))
+        File.WriteAllText(Cuts, String.Join(vbCrLf, "Material;Hoehe;Breite;Anzahl;Name", "SP;600;400;4;Seite", "# Kommentar", "ST;1250;0;6;Profil", "SP;300;200;1e12;Fach"))
+        Using Main = Start()
+            Library(Main.Database, ("ST", DimensionEnum.Dim1, 3), ("SP", DimensionEnum.Dim2, 4))
+            Template(Main.Database, "Rohlinge", TypImportTargetEnum.Rohling, Blancs, Source("MaterialKey", "1"), Source("Height", "2"), Source("Width", "3"), Source("Count", "4"))
+            Template(Main.Database, "Zuschnitte", TypImportTargetEnum.Zuschnitt, Cuts, Source("MaterialKey", "1"), Source("Height", "2"), Source("Width", "3"), Source("Count", "4"),
+                     ("NameObject", TypFieldValueEnum.Expression, "[Field5] + ' ' + [Field2] + 'x' + [Field3]"), ("Text1", TypFieldValueEnum.FesterWert, "Küche"))
+            Run(Main, "Projekt", "Importieren", Sub(F) Import(F, "Rohlinge", True))
+            Run(Main, "Projekt", "Importieren",
+                Sub(F)
+                    Import(F, "Zuschnitte", False)
+                    File.WriteAllText(Cuts, File.ReadAllText(Cuts).Replace("1e12", "2"))
+                    Import(F, "Zuschnitte", True)
+                End Sub)
+            Assert.Contains("Zeile in Quelle: 4", Errors.Single) : Assert.Contains("Wert in Quelle: 1e12", Errors.Single)
+            Dim Src = Main.Project.Source
+            Assert.Equal({"SP Dim2 4", "ST Dim1 3"}, Src.Materials.Select(Function(m) $"{m.Key} {m.Dimension} {m.CutWidth}").OrderBy(Function(x) x))
+            Assert.Equal({"SP 2070x2800 5", "ST 6000x0 10"}, Src.Blancs.Select(Function(b) $"{b.MaterialKey} {b.Height}x{b.Width} {b.Count}"))
+            Assert.Equal({"SP 600x400 4 Seite 600x400 Küche", "ST 1250x0 6 Profil 1250x0 Küche", "SP 300x200 2 Fach 300x200 Küche"},
+                         Src.Cuts.Select(Function(c) $"{c.MaterialKey} {c.Height}x{c.Width} {c.Count} {c.NameObject} {c.Text1}"))
+            Assert.All({Src.Blancs.Select(Function(b) b.Id), Src.Cuts.Select(Function(c) c.Id)}, Sub(Ids) Assert.True(Ids.Min >= 0 AndAlso Ids.Distinct.Count = Ids.Count))
+            Assert.Equal(3, View(Main, "Zuschnitte").DataRowCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseTemplatesImportQueryRowsIntoTheProjectAndIntoTheMaterialLibrary()
+        Using Main = Start()
+            Dim Db = Main.Database
+            Db.Session.ExecuteNonQuery("CREATE TABLE Teile (mat TEXT, h REAL, w REAL, n INTEGER, name TEXT); INSERT INTO Teile VALUES ('SP', 800, 450, 1, 'Ruecken'), ('SP', 500, 300, 2, 'Tuer');" &
+                                       "CREATE TABLE Lager (k TEXT, d INTEGER, cw REAL); INSERT INTO Lager VALUES ('SP', 2, 4), ('EI', 2, 3.5)")
+            Library(Db, ("SP", DimensionEnum.Dim2, 4))
+            Template(Db, "Teile", TypImportTargetEnum.Zuschnitt, "SELECT mat, h, w, n, name FROM Teile ORDER BY h", Source("MaterialKey", "mat"), Source("Height", "h"),
+                     Source("Width", "w"), Source("Count", "n"), ("NameObject", TypFieldValueEnum.Expression, "Upper([name]) + ' (' + [mat] + ')'"))
+            Template(Db, "Lager", TypImportTargetEnum.MaterialDb, "SELECT k, d, cw FROM Lager", Source("MaterialKey", "k"), Source("Dimension", "d"), Source("CutWidth", "cw"))
+            Run(Main, "Projekt", "Importieren", Sub(F) Import(F, "Teile", True))
+            Run(Main, "Projekt", "Importieren", Sub(F) Import(F, "Lager", True))
+            Assert.Empty(Errors)
+            Assert.Equal({"SP 500x300 2 TUER (SP)", "SP 800x450 1 RUECKEN (SP)"}, Main.Project.Source.Cuts.Select(Function(c) $"{c.MaterialKey} {c.Height}x{c.Width} {c.Count} {c.NameObject}"))
+            Assert.Contains("1 Datensätze waren bereits vorhanden", Messages.Last)
+        End Using
+        Assert.Equal({"EI Dim2 3.5", "SP Dim2 4"}, New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).
+                     Select(Function(m) $"{m.MaterialKey} {m.Dimension} {m.CutWidth}").OrderBy(Function(x) x))
+    End Sub
+
+    <Fact>
+    Public Sub LibraryMaterialsChosenInTheLibraryDialogComeIntoTheProjectAndItsList()
+        Using Main = Start()
+            Library(Main.Database, ("SP", DimensionEnum.Dim2, 4), ("ST", DimensionEnum.Dim1, 3))
+            Main.Project.Source.Materials.Add(T.Material("SP", DimensionEnum.Dim2, 5))
+            Run(Main, "Projekt", "Materialien aus Bibliothek",
+                Sub(F)
+                    View(F).SelectAll()
+                    Press(F, "Uebernehmen")
+                End Sub)
+            Assert.Empty(Errors)
+            Assert.Equal({"SP Dim2 5", "ST Dim1 3"}, Main.Project.Source.Materials.Select(Function(m) $"{m.Key} {m.Dimension} {m.CutWidth}"))
+            Assert.Contains("'SP'", Messages.Single)
+            Assert.Equal({"SP", "ST"}, Rows(View(Main, "Materialien"), "Key"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavedCalculationParametersReachTheCalculationAndTheNextStart()
+        Using Main = Start()
+            Main.Project = T.Bars()
+            Run(Main, "Projekt", "Berechnungsparameter",
+                Sub(F)
+                    Edit(F, "CutsMinimalHeightToBeRest", 3000)
+                    Click(F, "btnSave")
+                End Sub)
+            Run(Main, "Projekt", "Berechnen")
+            Assert.Empty(Errors)
+            Dim Pgs = Main.Project.CalcProject.Result.Packages
+            Assert.All(Pgs.SelectMany(Function(p) p.RestsAccordingToParameters), Sub(r) Assert.True(r.Height >= 3000))
+            Assert.Contains(Pgs.SelectMany(Function(p) p.Wastes), Function(r) r.Height >= 500)
+        End Using
+        Using Again = Start()
+            Assert.Equal(3000.0, Again.Project.Source.Parameter.Dim1.CutsMinimalHeightToBeRest)
+        End Using
+    End Sub
+
+    ''' <summary>The sheets of CalculationTests plus bars, each part named, calculated through the main window's command.</summary>
+    Private Sub Calculated(Main As MainForm)
+        Main.Project = T.Sheets()
+        With Main.Project.Source
+            .Materials.Add(T.Material("ST", DimensionEnum.Dim1, 3)) : .Blancs.Add(T.Blanc(2, "ST", 6000, 0, 3))
+            .Cuts.Add(T.Cut(21, "ST", 1200, 0, 4)) : .Cuts.Add(T.Cut(22, "ST", 850, 0, 3))
+            For Each C In .Cuts : C.NameObject = "Teil" & C.Id : Next
+        End With
+        Run(Main, "Projekt", "Berechnen")
+    End Sub
+
+    <Fact>
+    Public Sub ResultViewsDrawThePatternsAndListTheRowsOfTheResultAndOfTheChosenPackage()
+        Using Main = Start()
+            Calculated(Main)
+            Dim R = Main.Project.CalcProject.Result, Pages = Find(Of TabControl)(Main, "Pages")
+            Dim Show = Function(Page As String) As Control
+                           Pages.SelectedTab = Pages.TabPages(Page)
+                           For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(10) : Next
+                           Return Pages.SelectedTab
+                       End Function
+            Dim Colours = Function(Img As System.Drawing.Bitmap) Enumerable.Range(0, Img.Width \ 4).SelectMany(Function(x) Enumerable.Range(0, Img.Height \ 4).Select(Function(y) Img.GetPixel(x * 4, y * 4).ToArgb)).Distinct.Count
+            Dim Drawing = Function(Page As String) DirectCast(AllControls(Show(Page)).OfType(Of PictureBox).Single.Image, System.Drawing.Bitmap)
+            Assert.True(Colours(Drawing("Übersicht")) > 2)
+            Assert.True(AllControls(Show("Baum")).OfType(Of TreeView).Single.GetNodeCount(True) > R.Packages.Count)
+            Assert.Equal(R.UsedBlancs.Count, View(Show("Verwendete Rohlinge")).DataRowCount)
+            Assert.Equal(R.NotUsedCuts.Count, View(Show("Nicht verwendete Zuschnitte")).DataRowCount)
+            Assert.Subset(Rows(View(Show("Reste")), "PackageId", "Id").ToHashSet, R.Packages.SelectMany(Function(p) p.RestsAll.Where(Function(x) Not x.IsWaste).Select(Function(x) $"{p.Id} {x.Id}")).ToHashSet)
+            Dim Choice = DirectCast(Main.MainMenuStrip.Items("PackageChoice"), ToolStripComboBox)
+            Assert.Equal(R.Packages.Select(Function(p) $"PM {p.Id}"), Choice.Items.Cast(Of String))
+            For Each i In {0, R.Packages.Count - 1}
+                Choice.SelectedIndex = i
+                Assert.True(Colours(Drawing("Packmuster")) > 2)
+                Assert.Equal(R.Packages(i).GuillotineSnips.Count, View(Show("Schnitte")).DataRowCount)
+                Assert.Equal(R.Packages(i).Cuts.Sum(Function(c) c.Positions.Count), View(Show("Positionen")).DataRowCount)
+            Next
+            Assert.Empty(Errors)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DxfExportWritesOneFilePerPatternWithItsParts()
+        Dim Folder = Path.Combine(Dir, "dxf")
+        Using Main = Start()
+            Calculated(Main)
+            Run(Main, "Ausgabe", "DXF-Export",
+                Sub(F)
+                    Edit(F, "FileJePackage", True)
+                    Edit(F, "Folder", Folder)
+                    Click(F, "BtnDoExport")
+                End Sub)
+            Assert.Empty(Errors)
+            Dim Pgs = Main.Project.CalcProject.Result.Packages
+            Assert.Equal(Pgs.Select(Function(p) $"Packmuster_{p.Id:000}.dxf").OrderBy(Function(x) x), Directory.GetFiles(Folder).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x))
+            For Each Pg In Pgs
+                Dim L = File.ReadAllLines(Path.Combine(Folder, $"Packmuster_{Pg.Id:000}.dxf")), Ents As New List(Of Dictionary(Of Integer, String)) From {New Dictionary(Of Integer, String) From {{0, ""}}}
+                For i = 0 To L.Length - 2 Step 2
+                    If CInt(L(i)) = 0 Then Ents.Add(New Dictionary(Of Integer, String))
+                    Ents.Last()(CInt(L(i))) = L(i + 1)
+                Next
+                Dim Corners = Ents.Where(Function(e) e(0) = "VERTEX" AndAlso e(8) = $"PG_{Pg.Id:000}_CUTs").Select(Function(e) (X:=Val(e(10)), Y:=Val(e(20)))).ToList
+                Dim Ps = Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) (c.SourceCutId, p, Right:=If(Pg.Dimension = DimensionEnum.Dim1, p.Left + Main.Settings.ExportDxf.WidthDim1, p.Right)))).ToList
+                Assert.Equal(Ps.Select(Function(x) $"{x.p.Left:0.##} {x.p.Bottom:0.##} {x.Right:0.##} {x.p.Top:0.##}"), Enumerable.Range(0, Corners.Count \ 4).Select(Function(i) Corners.Skip(4 * i).Take(4)).
+                    Select(Function(c) $"{c.Min(Function(p) p.X):0.##} {c.Min(Function(p) p.Y):0.##} {c.Max(Function(p) p.X):0.##} {c.Max(Function(p) p.Y):0.##}"))
+                Assert.Equal({$"PM {Pg.Id}"}.Concat(Ps.Select(Function(x) "Teil" & x.SourceCutId)), Ents.Where(Function(e) e(0) = "TEXT").Select(Function(e) e(1)))
+            Next
+            Assert.Contains($"Es wurden {Pgs.Count} Dateien erzeugt.", Messages.Single)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlaceholderWindowListsThePlaceholdersOfEachResultObjectType()
+        Dim Listed As String() = Nothing
+        Using Main = Start()
+            Run(Main, "Ausgabe", "Platzhalter", Sub(F) Listed = Rows(View(F), "Key", "ObjectType"))
+        End Using
+        Assert.Empty(Errors)
+        Assert.Subset(Listed.ToHashSet, New HashSet(Of String) From {"[$] Allgemein", "[SC_NA] SourceCut", "[RC_CO] ResultCut"})
+        Assert.All(Listed, Sub(x) Assert.Matches("^\[[^\]]+\] \w+$", x))
+    End Sub
+
+    <Fact>
+    Public Sub LabelRowsAreOnePerPlacedPieceAndPerRestAndCarryTheNamesAndNumbers()
+        Dim Cuts As String() = Nothing, Rests As String() = Nothing
+        Using Main = Start()
+            Calculated(Main)
+            Run(Main, "Ausgabe", "Etiketten-Einstellungen",
+                Sub(F)
+                    DirectCast(AllControls(F).OfType(Of PropertyGrid).Single.SelectedObject, DorviNix.SettingsEtiketten).OptionenErmitteln.Filter = CutOptiOnlineObjects.En.TypLabelDetectFilter.AlleEtiketten
+                    Click(F, "btn_OK")
+                End Sub)
+            Run(Main, "Ausgabe", "Etiketten Zuschnitte", Sub(F) Cuts = Rows(View(F), "TextNumberCount", "ItemName"))
+            Run(Main, "Ausgabe", "Etiketten Reste", Sub(F) Rests = Rows(View(F), "ItemName"))
+            Assert.Empty(Errors)
+            Dim Pgs = Main.Project.CalcProject.Result.Packages
+            Dim PerPiece = Pgs.SelectMany(Function(p) Enumerable.Repeat(p.Cuts.SelectMany(Function(c) c.Positions.Select(Function(x) "Teil" & c.SourceCutId)), p.Count).SelectMany(Function(x) x)).ToList
+            Assert.Equal(PerPiece.OrderBy(Function(x) x), Cuts.Select(Function(x) x.Split(" "c)(1)).OrderBy(Function(x) x))
+            Assert.Equal(Enumerable.Range(1, PerPiece.Count).Select(Function(i) $"{i}/{PerPiece.Count}"), Cuts.Select(Function(x) x.Split(" "c)(0)))
+            Dim PerRest = Pgs.SelectMany(Function(p) Enumerable.Repeat(p.RestsAccordingToParameters.Select(Function(x) $"Rest {x.Id}"), p.Count).SelectMany(Function(x) x))
+            Assert.Equal(PerRest.OrderBy(Function(x) x), Rests.OrderBy(Function(x) x))
+        End Using
+    End Sub
+
+End Class
