@@ -44,10 +44,8 @@ Public Class MainForm
         End Get
         Set(value As ProgramDatabase)
             _Database = value
-            Settings = New ProgramSettings(value.Session)
+            LoadSettings()
             Project.Source.Parameter = Settings.Parameter.Parameter.CloneDeepOfT(Of Parameter)()
-            Overview.SettingsDraw = Settings.Draw
-            Detail.SettingsDraw = Settings.Draw
         End Set
     End Property
     Private _Database As ProgramDatabase
@@ -91,10 +89,19 @@ Public Class MainForm
         AddCommand("Projekt", "Berechnungsparameter", AddressOf ShowCalcSettings)
         AddCommand("Projekt", "Berechnen", AddressOf DoCalculate)
         AddCommand("Ausgabe", "DXF-Export", AddressOf ShowDxfExport)
-        AddCommand("Ausgabe", "Etiketten Zuschnitte", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetResultCutLabelList))
-        AddCommand("Ausgabe", "Etiketten Reste", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetRestLabelList))
-        AddCommand("Ausgabe", "Etiketten-Einstellungen", AddressOf ShowLabelSettings)
         AddCommand("Ausgabe", "Platzhalter", Sub() Call New ErsetzTexteForm().ShowDialog(Me))
+        AddCommand("Etiketten", "Zuschnitte", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetResultCutLabelList))
+        AddCommand("Etiketten", "Reste", Sub() DorraLor.Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, Labels().GetRestLabelList))
+        AddRows("Etiketten", Function() New XPCollection(Of LabelReport)(Database.Session).Where(Function(r) r.ShowInCombo).
+                    Select(Function(r) (r.LabelName, CType(Sub() PrintLabels(r), Action))))
+        AddCommand("Berichte", "Designer (Datei)", Sub() NewReport(Of PriviNixReports.ReportDesigner)().DoShowDesigner(True))
+        AddCommand("Berichte", "Designer (Datenbank)", AddressOf ShowReportDesignerDatabase)
+        AddRows("Berichte", Function() New XPCollection(Of MenueReport)(Database.Session).Where(Function(r) r.ShowInMenu.GetValueOrDefault).
+                    OrderBy(Function(r) r.MenuPosition).Select(Function(r) (r.MenuText, CType(Sub() ShowReport(r), Action))))
+        AddCommand("Einstellungen", "Zeichnen", Sub() EditSettings(Of DorviNix.Settings.SettingsDraw)("Zeichnen"))
+        AddCommand("Einstellungen", "Formate", Sub() EditSettings(Of DorviNix.SettingsFormate)("Formate"))
+        AddCommand("Einstellungen", "Etiketten", Sub() EditSettings(Of DorviNix.SettingsEtiketten)("Etiketten"))
+        AddCommand("Einstellungen", "Bibliothek", Sub() EditSettings(Of DorviNix.Settings.SettingsLibrary)("Bibliothek"))
         AddCommand("Datenbank", "Verbindungen", AddressOf ShowConnections)
         AddCommand("Datenbank", "Basisdaten", AddressOf ShowBasisData)
         AddCommand("Datenbank", "Abfrage entwerfen", AddressOf ShowQueryDesigner)
@@ -111,6 +118,22 @@ Public Class MainForm
             Menu.Items.Add(Top)
         End If
         Top.DropDownItems.Add(CommandText, Nothing, Sub() DorraLor.FktTry.TrySub(Me, Command))
+    End Sub
+
+    ''' <summary>
+    ''' Commands of the menu that stand for database rows: listed anew each time the menu opens.
+    ''' </summary>
+    Private Sub AddRows(MenuText As String, Rows As Func(Of IEnumerable(Of (Text As String, Command As Action))))
+        Dim Top = Menu.Items.OfType(Of ToolStripMenuItem).First(Function(x) x.Text = MenuText)
+        Dim Fixed = Top.DropDownItems.Count
+        AddHandler Top.DropDownOpening, Sub()
+                                            While Top.DropDownItems.Count > Fixed
+                                                Top.DropDownItems.RemoveAt(Fixed)
+                                            End While
+                                            For Each Row In Rows()
+                                                AddCommand(MenuText, Row.Text, Row.Command)
+                                            Next
+                                        End Sub
     End Sub
 
     Private Sub AddPage(Text As String, View As Control)
@@ -256,15 +279,20 @@ Public Class MainForm
         End Using
     End Sub
 
+    Private Sub LoadSettings()
+        Settings = New ProgramSettings(Database.Session)
+        Overview.SettingsDraw = Settings.Draw
+        Detail.SettingsDraw = Settings.Draw
+    End Sub
+
     ''' <summary>
-    ''' Which labels are built (all packages or the current one, one per piece or per cut) and
-    ''' their order.
+    ''' Edits the stored settings of that class; OK saves them and they apply from then on.
     ''' </summary>
-    Public Sub ShowLabelSettings()
-        Dim Edit = Settings.Etiketten.Clone
-        If DorraLor.WinForms.Forms.fShowProps.Show_Props(Edit, Me, "Etiketten-Einstellungen", True) Then
-            Settings.Etiketten = Edit
+    Private Sub EditSettings(Of T As New)(Caption As String)
+        Dim Edit = Settings.Load(Of T)()
+        If DorraLor.WinForms.Forms.fShowProps.Show_Props(Edit, Me, Caption, True) Then
             Settings.Save(Edit)
+            LoadSettings()
         End If
     End Sub
 
@@ -274,6 +302,76 @@ Public Class MainForm
     Public Function Labels() As EtikettenErmittelnArgumentsCurrent
         Return New EtikettenErmittelnArgumentsCurrent With {.OptiOnlineProject = Project, .CurrentPackage = CurrentPackage, .Args = Settings.Etiketten.OptionenErmitteln}
     End Function
+
+    ''' <summary>
+    ''' Prints the label rows of the calculated project with the layout of the label report: cut or
+    ''' rest labels as its type says, on the page and margins of its label format.
+    ''' </summary>
+    Public Sub PrintLabels(Row As LabelReport)
+        Dim Report = DorraLor.Reports.Tools.Reports.GetXtraReportFromXml(Row.ReportLayoutXml, DorraLor.En.ModeError.ThrowError)
+        Dim Fill As EventHandler = Sub(s, e)
+                                       DirectCast(s, CutOptiOnlineObjects.Reports.LabelReport).ResultCutList.AddRange(Labels().GetResultCutLabelList)
+                                       DirectCast(s, CutOptiOnlineObjects.Reports.LabelReport).ResultRestList.AddRange(Labels().GetRestLabelList)
+                                   End Sub
+        AddHandler CutOptiOnlineObjects.Reports.LabelReport.NeedLabelReportData, Fill
+        Try
+            Report.DataSource = New CutOptiOnlineObjects.Reports.LabelReport
+        Finally
+            RemoveHandler CutOptiOnlineObjects.Reports.LabelReport.NeedLabelReportData, Fill
+        End Try
+        Report.DataMember = If(Row.TypLabel = PriviNixDatabase.En.TypLabelEnum.Rest, "ResultRestList", "ResultCutList")
+        If Row.LabelFormat IsNot Nothing Then
+            With Row.LabelFormat
+                Report.ReportUnit = DevExpress.XtraReports.UI.ReportUnit.TenthsOfAMillimeter
+                Report.PaperKind = Printing.PaperKind.Custom
+                Report.PageWidth = .Page_Width_mm10
+                Report.PageHeight = .Page_Height_mm10
+                Report.Margins = New Printing.Margins(.Border_Left_mm10, .Border_Right_mm10, .Border_Top_mm10, .Border_Bottom_mm10)
+            End With
+        End If
+        Using Helper = NewReport(Of PriviNixReports.ReportBase)(), Tool As New DevExpress.XtraReports.UI.ReportPrintTool(Report, True)
+            Tool.PreviewForm.Text = $"Etiketten - {Row.LabelName}"
+            Tool.ShowPreviewDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A report helper that, while it lives, answers the reports' questions with the current project,
+    ''' the settings and the program's database.
+    ''' </summary>
+    Private Function NewReport(Of T As {PriviNixReports.ReportBase, New})() As T
+        Dim Report As New T With {.Owner = Me, .FormText = Text, .OptiOnlineProject = Project, .SettingsDraw = Settings.Draw, .UnitFormats = Settings.Formate.UnitFormats}
+        Report.ConnectionStringColl(ProgramDatabase.DataKey) = Database.ConnectionString
+        Dim Designer = TryCast(Report, PriviNixReports.ReportDesigner)
+        If Designer IsNot Nothing Then Designer.FilenameLastFilesReports = IO.Path.Combine(IO.Path.GetDirectoryName(ProgramDatabase.DefaultFilename), "BerichteZuletzt.xml")
+        Return Report
+    End Function
+
+    ''' <summary>
+    ''' A report of the menu, filled from the current project: previewed, or exported to CSV in the
+    ''' CSV format of the settings.
+    ''' </summary>
+    Public Sub ShowReport(Row As MenueReport)
+        Using Viewer = NewReport(Of PriviNixReports.ReportViewer)()
+            Viewer.Filename = Row.Filename
+            Viewer.CurrentProject = Project
+            If Row.TypMenuReport = PriviNixDatabase.En.TypMenuReportEnum.ExportCsv Then
+                Dim Csv = Settings.Formate.CsvFormat
+                Viewer.DoExportCsv(New DevExpress.XtraPrinting.CsvExportOptions With {.Separator = Csv.Separator, .Encoding = System.Text.Encoding.GetEncoding(Csv.EncodingName), .QuoteStringsWithSeparators = Csv.QuoteStringsWithSeparators})
+            Else
+                Viewer.DoShowPreview()
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The report designer on the reports stored in the program's database (tbReports).
+    ''' </summary>
+    Public Sub ShowReportDesignerDatabase()
+        Using Helper = NewReport(Of PriviNixReports.ReportBase)(), Form As New DorraLor.Reports.DesignerDatabase.fReportDesignerDatabase With {.Text = "Berichte"}
+            Form.ShowDialog(Me)
+        End Using
+    End Sub
 
     Public Sub ShowConnections()
         Using Form As New fEditConnectionsXpo

@@ -15,6 +15,8 @@ Public Class ProgramSettings
     Public Property Parameter As SettingsParameter
     Public Property Etiketten As SettingsEtiketten
     Public Property Import As OptionsImport
+    Public Property Formate As SettingsFormate
+    Public Property Library As SettingsLibrary
 
     Public Sub New(Session As Session)
         MyBase.New(Session)
@@ -23,6 +25,8 @@ Public Class ProgramSettings
         Parameter = Load(Of SettingsParameter)()
         Etiketten = Load(Of SettingsEtiketten)()
         Import = Load(Of OptionsImport)()
+        Formate = Load(Of SettingsFormate)()
+        Library = Load(Of SettingsLibrary)()
     End Sub
 
     ' Only name the rows and give their type to VarsUserXpo: Load and Save read and write the rows.
@@ -31,11 +35,13 @@ Public Class ProgramSettings
     Private Property SettingsParameter As Byte()
     Private Property SettingsEtiketten As Byte()
     Private Property OptionsImport As Byte()
+    Private Property SettingsFormate As Byte()
+    Private Property SettingsLibrary As Byte()
 
     ''' <summary>
     ''' The stored object, or a new one when none is stored yet.
     ''' </summary>
-    Private Function Load(Of T As New)() As T
+    Public Function Load(Of T As New)() As T
         Return DorraLor.FktBlob.ObjectFromBlob(Of T)(GetValue(Of Byte())(GetType(T).Name), True, DorraLor.En.ModeError.NewInstanz)
     End Function
 

@@ -5,6 +5,7 @@ Public Module Startup
 
     Public Sub Init(Database As ProgramDatabase)
         DorraLor.AutoLayoutProvider.GlobalSettings.DatabaseHelper = New UserLayoutStore(Database)
+        DorraLor.Reports.GlobalEventHandlers.Init()
         AddHandler DorraLor.Xpo.GlobalEvents.NeedSessionForType, Sub(s, e) e.Session = Database.Session
     End Sub
 

@@ -20,6 +20,8 @@ Public Class ProjectJobsTests
 
     ''' <summary>Errors the program reported (kept from showing), texts of the message boxes (answered Yes or OK) and dialogs left open.</summary>
     Private ReadOnly Errors As New List(Of String), Messages As New List(Of String), Opened As New Dictionary(Of Form, Date)
+    ''' <summary>The answer the message boxes get.</summary>
+    Private Answer As String = "Yes"
     Private ReadOnly Guard As New Timer With {.Interval = 100}
     Private ReadOnly Dir As String = Path.GetDirectoryName(DatabaseTests.TempDatabase())
 
@@ -28,7 +30,7 @@ Public Class ProjectJobsTests
         AddHandler Global.DorraLor.GlobalEvents.Exception, AddressOf OnError
         AddHandler Guard.Tick, Sub()
                                    For Each F In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).Reverse.ToList
-                                       If TypeOf F Is Global.DorraLor.Dx.Forms.fMessageBoxForm Then Messages.Add(FrameworkDxTests.Click(F, "Yes")) : Continue For
+                                       If TypeOf F Is Global.DorraLor.Dx.Forms.fMessageBoxForm Then Messages.Add(FrameworkDxTests.Click(F, Answer)) : Continue For
                                        If Not Opened.ContainsKey(F) Then Opened(F) = Date.Now
                                        If Date.Now > Opened(F).AddSeconds(20) Then Errors.Add("left open: " & FrameworkDxTests.Click(F))
                                    Next
@@ -62,6 +64,8 @@ Public Class ProjectJobsTests
                                                                 If f.Visible Then f.Close()
                                                             End Sub)
         Dim Top = Main.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Menu)
+        Top.ShowDropDown()
+        Top.HideDropDown()
         Top.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Command).PerformClick()
     End Sub
 
@@ -319,13 +323,13 @@ Public Class ProjectJobsTests
         Dim Cuts As String() = Nothing, Rests As String() = Nothing
         Using Main = Start()
             Calculated(Main)
-            Run(Main, "Ausgabe", "Etiketten-Einstellungen",
+            Run(Main, "Einstellungen", "Etiketten",
                 Sub(F)
                     DirectCast(AllControls(F).OfType(Of PropertyGrid).Single.SelectedObject, DorviNix.SettingsEtiketten).OptionenErmitteln.Filter = CutOptiOnlineObjects.En.TypLabelDetectFilter.AlleEtiketten
                     Click(F, "btn_OK")
                 End Sub)
-            Run(Main, "Ausgabe", "Etiketten Zuschnitte", Sub(F) Cuts = Rows(View(F), "TextNumberCount", "ItemName"))
-            Run(Main, "Ausgabe", "Etiketten Reste", Sub(F) Rests = Rows(View(F), "ItemName"))
+            Run(Main, "Etiketten", "Zuschnitte", Sub(F) Cuts = Rows(View(F), "TextNumberCount", "ItemName"))
+            Run(Main, "Etiketten", "Reste", Sub(F) Rests = Rows(View(F), "ItemName"))
             Assert.Empty(Errors)
             Dim Pgs = Main.Project.CalcProject.Result.Packages
             Dim PerPiece = Pgs.SelectMany(Function(p) Enumerable.Repeat(p.Cuts.SelectMany(Function(c) c.Positions.Select(Function(x) "Teil" & c.SourceCutId)), p.Count).SelectMany(Function(x) x)).ToList
@@ -333,6 +337,75 @@ Public Class ProjectJobsTests
             Assert.Equal(Enumerable.Range(1, PerPiece.Count).Select(Function(i) $"{i}/{PerPiece.Count}"), Cuts.Select(Function(x) x.Split(" "c)(0)))
             Dim PerRest = Pgs.SelectMany(Function(p) Enumerable.Repeat(p.RestsAccordingToParameters.Select(Function(x) $"Rest {x.Id}"), p.Count).SelectMany(Function(x) x))
             Assert.Equal(PerRest.OrderBy(Function(x) x), Rests.OrderBy(Function(x) x))
+        End Using
+    End Sub
+
+    ''' <summary>In the file dialog: types the file name and clicks the button (Save or Open).</summary>
+    Private Shared Sub FileDialog(F As Form, Filename$, Button$)
+        AllControls(F).OfType(Of ComboBox).Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Filename
+        FrameworkDxTests.Click(F, Button)
+    End Sub
+
+    ''' <summary>A report layout whose detail band prints one row per item of the data member, with a label bound to the column.</summary>
+    Private Shared Function Layout(DataSource As Object, DataMember$, Column$) As DevExpress.XtraReports.UI.XtraReport
+        Dim Label As New DevExpress.XtraReports.UI.XRLabel With {.Name = Column}
+        Label.DataBindings.Add(New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, Column))
+        Dim Detail As New DevExpress.XtraReports.UI.DetailBand
+        Detail.Controls.Add(Label)
+        Layout = New DevExpress.XtraReports.UI.XtraReport With {.DataSource = DataSource, .DataMember = DataMember}
+        Layout.Bands.Add(Detail)
+    End Function
+
+    <Fact>
+    Public Sub MenuReportsArePreviewedAndExportedToCsvWithTheCurrentProject()
+        Dim Repx = Path.Combine(Dir, "Positionen.repx"), Csv = Path.Combine(Dir, "Positionen.csv")
+        Layout(New DevExpress.DataAccess.ObjectBinding.ObjectDataSource With {.DataSource = GetType(CutOptiOnlineObjects.Reports.ReportProject)}, "TotalLists.TotalPositions", "TextSourceCut").SaveLayout(Repx)
+        Using Main = Start()
+            Calculated(Main)
+            For Each R In {(PriviNixDatabase.En.TypMenuReportEnum.Print, 1), (PriviNixDatabase.En.TypMenuReportEnum.ExportCsv, 2)}
+                Call New MenueReport(Main.Database.Session) With {.Filename = Repx, .MenuText = R.Item1.ToString, .MenuPosition = R.Item2, .ShowInMenu = True, .TypMenuReport = R.Item1}.Save()
+            Next
+            Run(Main, "Berichte", "Print")
+            Dim Preview = Application.OpenForms.OfType(Of DevExpress.XtraPrinting.Preview.PrintPreviewFormEx).Single
+            Dim Printed = Preview.Viewer.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("TextSourceCut").Value)).ToList
+            Preview.Close()
+            Answer = "No"
+            Run(Main, "Berichte", "ExportCsv", Sub(F) FileDialog(F, Csv, "Save"))
+            Dim Names = Main.Project.CalcProject.Result.Packages.SelectMany(Function(p) p.Cuts.SelectMany(Function(c) c.Positions.Select(Function(x) x.TextSourceCut))).ToList
+            Assert.Equal(Names, Printed)
+            Assert.Empty(Errors)
+            Assert.Contains($"Datei '{Csv}' wurde erzeugt.", Messages.Single)
+            Dim Lines = File.ReadAllLines(Csv)
+            Assert.Equal(Names.Count + 1, Lines.Length)
+            Assert.Contains("TextSourceCut", Lines(0).Split(";"c))
+            Assert.Equal(Names, Lines.Skip(1).Select(Function(l) l.Split(";"c)(Array.IndexOf(Lines(0).Split(";"c), "TextSourceCut"))))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LabelReportsPrintTheCutOrRestLabelsOnThePageOfTheirLabelFormat()
+        Dim Printed As New Dictionary(Of String, String()), Pages As New List(Of String)
+        Using Main = Start()
+            Calculated(Main)
+            Main.Settings.Etiketten.OptionenErmitteln.Filter = CutOptiOnlineObjects.En.TypLabelDetectFilter.AlleEtiketten
+            Dim Format As New LabelFormat(Main.Database.Session) With {.LabelFormatName = "A4", .Page_Width_mm = 210, .Page_Height_mm = 297, .Border_Left_mm = 5, .Border_Right_mm = 6, .Border_Top_mm = 7, .Border_Bottom_mm = 8}
+            For Each Typ In {PriviNixDatabase.En.TypLabelEnum.Cut, PriviNixDatabase.En.TypLabelEnum.Rest}
+                Using Xml As New MemoryStream
+                    Layout(Nothing, "", "ItemName").SaveLayoutToXml(Xml)
+                    Call New LabelReport(Main.Database.Session) With {.LabelName = Typ.ToString, .TypLabel = Typ, .LabelFormat = Format, .ReportLayoutXml = Global.DorraLor.FktBlob.Stream_To_Text(Xml)}.Save()
+                End Using
+                Run(Main, "Etiketten", Typ.ToString,
+                    Sub(F)
+                        Dim Preview = DirectCast(F, DevExpress.XtraPrinting.Preview.PrintPreviewFormEx), R = DirectCast(Preview.DocumentSource, DevExpress.XtraReports.UI.XtraReport)
+                        Printed(Typ.ToString) = Preview.Viewer.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("ItemName").Value)).ToArray
+                        Pages.Add($"{R.ReportUnit} {R.PageWidth}x{R.PageHeight} {R.Margins.Left} {R.Margins.Right} {R.Margins.Top} {R.Margins.Bottom}")
+                    End Sub)
+            Next
+            Assert.Empty(Errors)
+            Assert.Equal(Main.Labels.GetResultCutLabelList.Select(Function(x) x.ItemName), Printed("Cut"))
+            Assert.Equal(Main.Labels.GetRestLabelList.Select(Function(x) x.ItemName), Printed("Rest"))
+            Assert.NotEmpty(Printed("Rest"))
+            Assert.Equal({"TenthsOfAMillimeter 2100x2970 50 60 70 80"}, Pages.Distinct)
         End Using
     End Sub
 
