@@ -40,4 +40,28 @@ Public Class LayoutTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SplitterPlaceIsSavedOnClosingAndRestored()
+        Startup.Init(New ProgramDatabase(DatabaseTests.TempDatabase()))
+        Dim Open = Function() As (Form, SplitContainer)
+                       Dim F As New Form With {.Name = "Teilen", .Size = New Size(600, 400)}, Split As New SplitContainer With {.Name = "Split", .Dock = DockStyle.Fill}
+                       Dim Provider As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
+                       Provider.BeginInit()
+                       F.Controls.Add(Split)
+                       Provider.ContainerControl = F
+                       Provider.SetAutoLayout(Split, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout("Teilen.Split", True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Key, "Teiler", True))
+                       Provider.EndInit()
+                       F.Show() : Pump()
+                       Return (F, Split)
+                   End Function
+        Dim First = Open()
+        Dim Standard = First.Item2.SplitterDistance
+        First.Item2.SplitterDistance = 333 : Pump()
+        First.Item1.Close() : First.Item1.Dispose()
+        Dim Second = Open()
+        Assert.NotEqual(333, Standard)
+        Assert.Equal(333, Second.Item2.SplitterDistance)
+        Second.Item1.Dispose()
+    End Sub
+
 End Class
