@@ -269,7 +269,7 @@ Public Class MainForm
             Form.ArgsIn.SettingsExportDxf = Settings.ExportDxf.Clone
             Form.ArgsIn.OptiOnlineProject = Project
             Form.ArgsIn.ReplacePaths = New DorraLor.Helpers.ReplaceValueList
-            Form.ArgsIn.ReplacePaths.Add(DorraLor.Co.AppDataPath, IO.Path.GetDirectoryName(ProgramDatabase.DefaultFilename))
+            Form.ArgsIn.ReplacePaths.Add(DorraLor.Co.AppDataPath, Database.Folder)
             Form.ArgsIn.CurrentPackage = CurrentPackage
             AddHandler Form.Action, Sub()
                                         Settings.ExportDxf = Form.ArgsIn.SettingsExportDxf.Clone
@@ -343,7 +343,7 @@ Public Class MainForm
         Dim Report As New T With {.Owner = Me, .FormText = Text, .OptiOnlineProject = Project, .SettingsDraw = Settings.Draw, .UnitFormats = Settings.Formate.UnitFormats}
         Report.ConnectionStringColl(ProgramDatabase.DataKey) = Database.ConnectionString
         Dim Designer = TryCast(Report, PriviNixReports.ReportDesigner)
-        If Designer IsNot Nothing Then Designer.FilenameLastFilesReports = IO.Path.Combine(IO.Path.GetDirectoryName(ProgramDatabase.DefaultFilename), "BerichteZuletzt.xml")
+        If Designer IsNot Nothing Then Designer.FilenameLastFilesReports = IO.Path.Combine(Database.Folder, "BerichteZuletzt.xml")
         Return Report
     End Function
 

@@ -26,6 +26,11 @@ Public Class ProgramDatabase
     End Class
 
     Public ReadOnly Property ConnectionString As String
+
+    ''' <summary>
+    ''' The folder of the database file; the program's other files are kept there too.
+    ''' </summary>
+    Public ReadOnly Property Folder As String
     Public ReadOnly Property Connections As ProgramConnections
 
     Public Sub New(Filename As String)
@@ -34,6 +39,7 @@ Public Class ProgramDatabase
             File.WriteAllBytes(Filename, {})
         End If
         ConnectionString = $"XpoProvider=SQLite;Data Source={Filename}"
+        Folder = Path.GetDirectoryName(Path.GetFullPath(Filename))
         Using Uow = FktDataLayer.GetUnitOfWork(ConnectionString, AutoCreateOption.DatabaseAndSchema)
             If Uow.FindObject(Of tbConnections)(CriteriaOperator.Parse("ConnectionKey = ?", DataKey)) Is Nothing Then
                 Dim Row As New tbConnections(Uow) With {.ConnectionKey = DataKey, .ShortInfo = "Daten des Programms", .ConnectionString = ConnectionString}

@@ -142,11 +142,11 @@ namespace DevExpress.XtraEditors
                 }
             };
         }
-        // An empty editor holds DBNull; written back to a reference-typed property of an object it is Nothing
+        // An empty editor holds DBNull; written back to a reference-typed or nullable property of an object it is Nothing
         // (Mono's Binding hands DBNull on as it is).
         static void ParseDbNull(object sender, ConvertEventArgs e)
         {
-            if (e.Value is DBNull && e.DesiredType != null && !e.DesiredType.IsValueType && e.DesiredType != typeof(object)
+            if (e.Value is DBNull && e.DesiredType != null && (!e.DesiredType.IsValueType || Nullable.GetUnderlyingType(e.DesiredType) != null) && e.DesiredType != typeof(object)
                 && !(((Binding)sender).BindingManagerBase?.Current is System.Data.DataRowView)) e.Value = null;
         }
         protected virtual void CreateRepositoryItem()

@@ -902,8 +902,12 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void AddNewRow()
         {
             if (source == null || !source.AllowNew) return;
-            Grid?.EndEdit();
-            var added = source.AddNew();
+            var g = Grid; var allow = g != null && g.AllowUserToAddRows;
+            g?.EndEdit();
+            // Without the new-item row while adding: the grid would take the new position (first row of an empty list) for the user entering that row and add again.
+            if (allow) g.AllowUserToAddRows = false;
+            object added;
+            try { added = source.AddNew(); } finally { if (allow) g.AllowUserToAddRows = true; }
             var h = source.IndexOf(added);
             if (h >= 0 && source.Position != h) source.Position = h;
             FocusedRowHandle = h;
