@@ -25,7 +25,7 @@ namespace DatabaseSchemaReader
                 var type = Text(r, "TABLE_TYPE");
                 // views and the database's own system tables (e.g. sqlite_sequence) are no tables of the model
                 if (type != null && (type.IndexOf("VIEW", StringComparison.OrdinalIgnoreCase) >= 0 || type.IndexOf("SYSTEM", StringComparison.OrdinalIgnoreCase) >= 0)) continue;
-                var t = new DatabaseTable { Name = Text(r, "TABLE_NAME"), SchemaOwner = Text(r, "TABLE_SCHEMA") };
+                var t = new DatabaseTable { Name = Text(r, "TABLE_NAME") };
                 schema.Tables.Add(t);
                 byName[t.Name] = t;
             }
@@ -38,7 +38,7 @@ namespace DatabaseSchemaReader
             {
                 DatabaseTable t;
                 if (!byName.TryGetValue(Text(r, "TABLE_NAME") ?? "", out t)) continue;
-                t.Columns.Add(new DatabaseColumn { Name = Text(r, "COLUMN_NAME"), TableName = t.Name, DbDataType = Text(r, "DATA_TYPE") });
+                t.Columns.Add(new DatabaseColumn { Name = Text(r, "COLUMN_NAME") });
             }
             return schema;
         }
@@ -61,16 +61,11 @@ namespace DatabaseSchemaReader.DataSchema
     public class DatabaseTable
     {
         public string Name { get; set; }
-        public string SchemaOwner { get; set; }
         public List<DatabaseColumn> Columns { get; } = new List<DatabaseColumn>();
-        public override string ToString() => Name;
     }
 
     public class DatabaseColumn
     {
         public string Name { get; set; }
-        public string TableName { get; set; }
-        public string DbDataType { get; set; }
-        public override string ToString() => Name;
     }
 }

@@ -1,9 +1,8 @@
 // Stand-in for DevExpress XPO's criteria language (DevExpress.Data.Filtering), written from the
-// callers in this repository: criteria trees (BinaryOperator, GroupOperator, UnaryOperator,
-// InOperator, operands) are evaluated on objects in memory; criteria strings are handed on to NCalc
+// callers in this repository: criteria trees (BinaryOperator, GroupOperator, operands) are
+// evaluated on objects in memory; criteria strings are handed on to NCalc
 // after a minimal translation of the [Prop] = ? / 'text' / #date# syntax.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Globalization;
@@ -21,9 +20,6 @@ namespace DevExpress.Data.Filtering
         internal abstract object Eval(CriteriaPropertyResolver resolve);
 
         public static CriteriaOperator And(params CriteriaOperator[] operands) => Group(GroupOperatorType.And, operands);
-        public static CriteriaOperator And(IEnumerable<CriteriaOperator> operands) => Group(GroupOperatorType.And, operands);
-        public static CriteriaOperator Or(params CriteriaOperator[] operands) => Group(GroupOperatorType.Or, operands);
-        public static CriteriaOperator Or(IEnumerable<CriteriaOperator> operands) => Group(GroupOperatorType.Or, operands);
 
         static CriteriaOperator Group(GroupOperatorType t, IEnumerable<CriteriaOperator> operands)
         {
@@ -38,14 +34,6 @@ namespace DevExpress.Data.Filtering
             if (string.IsNullOrWhiteSpace(criteria)) return null;
             return new ParsedCriteria(criteria, parameters ?? new object[0]);
         }
-
-        public static bool TryParse(string criteria, out CriteriaOperator result)
-        {
-            try { result = Parse(criteria); if (result is ParsedCriteria p) p.Check(); return true; }
-            catch { result = null; return false; }
-        }
-
-        public static string ToString(CriteriaOperator criteria) => ReferenceEquals(criteria, null) ? string.Empty : criteria.ToString();
 
         /// <summary>True when the object fits the criteria (Nothing criteria fit every object).</summary>
         public static bool Fit(CriteriaOperator criteria, CriteriaPropertyResolver resolve)
@@ -69,7 +57,6 @@ namespace DevExpress.Data.Filtering
 
     public class OperandProperty : CriteriaOperator
     {
-        public OperandProperty() { }
         public OperandProperty(string propertyName) { PropertyName = propertyName; }
         public string PropertyName { get; set; }
         internal override object Eval(CriteriaPropertyResolver resolve) => resolve(PropertyName);
@@ -78,23 +65,14 @@ namespace DevExpress.Data.Filtering
 
     public class OperandValue : CriteriaOperator
     {
-        public OperandValue() { }
         public OperandValue(object value) { Value = value; }
         public virtual object Value { get; set; }
         internal override object Eval(CriteriaPropertyResolver resolve) => Value;
         public override string ToString() => Quote(Value);
     }
 
-    public class ConstantValue : OperandValue
-    {
-        public ConstantValue() { }
-        public ConstantValue(object value) : base(value) { }
-    }
-
     public class OperandParameter : OperandValue
     {
-        public OperandParameter() { }
-        public OperandParameter(string parameterName) { ParameterName = parameterName; }
         public OperandParameter(string parameterName, object value) : base(value) { ParameterName = parameterName; }
         public string ParameterName { get; set; }
         public override string ToString() => "?" + ParameterName;
@@ -102,13 +80,11 @@ namespace DevExpress.Data.Filtering
 
     public enum BinaryOperatorType
     {
-        Equal, NotEqual, Greater, Less, LessOrEqual, GreaterOrEqual,
-        BitwiseAnd, BitwiseOr, BitwiseXor, Divide, Modulo, Multiply, Plus, Minus
+        Equal, NotEqual, Greater, Less, LessOrEqual, GreaterOrEqual
     }
 
     public class BinaryOperator : CriteriaOperator
     {
-        public BinaryOperator() { }
         public BinaryOperator(CriteriaOperator leftOperand, CriteriaOperator rightOperand, BinaryOperatorType type)
         { LeftOperand = leftOperand; RightOperand = rightOperand; OperatorType = type; }
         public BinaryOperator(string propertyName, object value, BinaryOperatorType type)
@@ -129,8 +105,7 @@ namespace DevExpress.Data.Filtering
                 case BinaryOperatorType.Greater: return CriteriaHelper.Compare(l, r) is int g && g > 0;
                 case BinaryOperatorType.GreaterOrEqual: return CriteriaHelper.Compare(l, r) is int ge && ge >= 0;
                 case BinaryOperatorType.Less: return CriteriaHelper.Compare(l, r) is int s && s < 0;
-                case BinaryOperatorType.LessOrEqual: return CriteriaHelper.Compare(l, r) is int se && se <= 0;
-                default: return CriteriaHelper.Arithmetic(OperatorType, l, r);
+                default: return CriteriaHelper.Compare(l, r) is int se && se <= 0;
             }
         }
 
@@ -138,9 +113,6 @@ namespace DevExpress.Data.Filtering
         {
             { BinaryOperatorType.Equal, "=" }, { BinaryOperatorType.NotEqual, "<>" }, { BinaryOperatorType.Greater, ">" },
             { BinaryOperatorType.Less, "<" }, { BinaryOperatorType.LessOrEqual, "<=" }, { BinaryOperatorType.GreaterOrEqual, ">=" },
-            { BinaryOperatorType.BitwiseAnd, "&" }, { BinaryOperatorType.BitwiseOr, "|" }, { BinaryOperatorType.BitwiseXor, "^" },
-            { BinaryOperatorType.Divide, "/" }, { BinaryOperatorType.Modulo, "%" }, { BinaryOperatorType.Multiply, "*" },
-            { BinaryOperatorType.Plus, "+" }, { BinaryOperatorType.Minus, "-" },
         };
 
         public override string ToString()
@@ -156,9 +128,6 @@ namespace DevExpress.Data.Filtering
 
     public class GroupOperator : CriteriaOperator
     {
-        public GroupOperator() { }
-        public GroupOperator(params CriteriaOperator[] operands) : this(GroupOperatorType.And, operands) { }
-        public GroupOperator(GroupOperatorType type, params CriteriaOperator[] operands) : this(type, (IEnumerable<CriteriaOperator>)operands) { }
         public GroupOperator(GroupOperatorType type, IEnumerable<CriteriaOperator> operands)
         {
             OperatorType = type;
@@ -166,9 +135,6 @@ namespace DevExpress.Data.Filtering
         }
         public GroupOperatorType OperatorType { get; set; }
         public CriteriaOperatorCollection Operands { get; } = new CriteriaOperatorCollection();
-
-        public static CriteriaOperator Combine(GroupOperatorType type, params CriteriaOperator[] operands)
-            => type == GroupOperatorType.And ? And(operands) : Or(operands);
 
         internal override object Eval(CriteriaPropertyResolver resolve)
         {
@@ -181,66 +147,7 @@ namespace DevExpress.Data.Filtering
             => string.Join(OperatorType == GroupOperatorType.And ? " And " : " Or ", Operands.Select(o => "(" + o + ")"));
     }
 
-    public class CriteriaOperatorCollection : List<CriteriaOperator>
-    {
-        public CriteriaOperatorCollection() { }
-        public CriteriaOperatorCollection(IEnumerable<CriteriaOperator> items) : base(items) { }
-    }
-
-    public enum UnaryOperatorType { Not, IsNull, Minus, Plus, BitwiseNot }
-
-    public class UnaryOperator : CriteriaOperator
-    {
-        public UnaryOperator() { }
-        public UnaryOperator(UnaryOperatorType type, CriteriaOperator operand) { OperatorType = type; Operand = operand; }
-        public UnaryOperator(UnaryOperatorType type, string propertyName) : this(type, new OperandProperty(propertyName)) { }
-        public UnaryOperatorType OperatorType { get; set; }
-        public CriteriaOperator Operand { get; set; }
-
-        internal override object Eval(CriteriaPropertyResolver resolve)
-        {
-            var v = Operand?.Eval(resolve);
-            switch (OperatorType)
-            {
-                case UnaryOperatorType.Not: return !CriteriaHelper.IsTrue(v);
-                case UnaryOperatorType.IsNull: return v == null || v is DBNull;
-                case UnaryOperatorType.Minus: return v == null ? null : CriteriaHelper.Arithmetic(BinaryOperatorType.Minus, 0, v);
-                case UnaryOperatorType.Plus: return v;
-                default: return v == null ? null : (object)~Convert.ToInt64(v, CultureInfo.InvariantCulture);
-            }
-        }
-
-        public override string ToString()
-        {
-            switch (OperatorType)
-            {
-                case UnaryOperatorType.Not: return "Not (" + Operand + ")";
-                case UnaryOperatorType.IsNull: return Operand + " Is Null";
-                case UnaryOperatorType.Minus: return "-" + Operand;
-                case UnaryOperatorType.Plus: return "+" + Operand;
-                default: return "~" + Operand;
-            }
-        }
-    }
-
-    public class InOperator : CriteriaOperator
-    {
-        public InOperator() { }
-        public InOperator(string propertyName, IEnumerable values)
-        {
-            LeftOperand = new OperandProperty(propertyName);
-            foreach (var v in values) Operands.Add(v as CriteriaOperator ?? new OperandValue(v));
-        }
-        public InOperator(CriteriaOperator leftOperand, params CriteriaOperator[] operands) { LeftOperand = leftOperand; Operands.AddRange(operands); }
-        public CriteriaOperator LeftOperand { get; set; }
-        public CriteriaOperatorCollection Operands { get; } = new CriteriaOperatorCollection();
-        internal override object Eval(CriteriaPropertyResolver resolve)
-        {
-            var l = LeftOperand?.Eval(resolve);
-            return Operands.Any(o => CriteriaHelper.AreEqual(l, o.Eval(resolve)));
-        }
-        public override string ToString() => LeftOperand + " In (" + string.Join(", ", Operands) + ")";
-    }
+    public class CriteriaOperatorCollection : List<CriteriaOperator> { }
 
     /// <summary>A criteria string, evaluated through NCalc.</summary>
     internal sealed class ParsedCriteria : CriteriaOperator
@@ -248,7 +155,6 @@ namespace DevExpress.Data.Filtering
         readonly string text;
         readonly NCalcBridge bridge;
         public ParsedCriteria(string text, object[] positional) { this.text = text; bridge = new NCalcBridge(text, positional); }
-        internal void Check() => bridge.Check();
         internal override object Eval(CriteriaPropertyResolver resolve) => bridge.Evaluate(resolve);
         public override string ToString() => text;
     }
@@ -374,12 +280,6 @@ namespace DevExpress.Data.Filtering
             return e;
         }
 
-        internal void Check()
-        {
-            var e = Create(_ => null);
-            if (e.HasErrors()) throw new CriteriaParserException(e.Error?.Message ?? "Syntax error");
-        }
-
         public object Evaluate(CriteriaPropertyResolver resolve)
         {
             try { return Create(resolve).Evaluate(); }
@@ -461,44 +361,6 @@ namespace DevExpress.Data.Filtering
             return null;
         }
 
-        internal static object Arithmetic(BinaryOperatorType t, object a, object b)
-        {
-            a = Norm(a); b = Norm(b);
-            if (a == null || b == null) return null;
-            if (t == BinaryOperatorType.Plus && (a is string || b is string)) return Convert.ToString(a, CultureInfo.InvariantCulture) + Convert.ToString(b, CultureInfo.InvariantCulture);
-            if (a is double || a is float || b is double || b is float)
-            {
-                double x = Convert.ToDouble(a, CultureInfo.InvariantCulture), y = Convert.ToDouble(b, CultureInfo.InvariantCulture);
-                switch (t)
-                {
-                    case BinaryOperatorType.Plus: return x + y;
-                    case BinaryOperatorType.Minus: return x - y;
-                    case BinaryOperatorType.Multiply: return x * y;
-                    case BinaryOperatorType.Divide: return x / y;
-                    case BinaryOperatorType.Modulo: return x % y;
-                }
-            }
-            else
-            {
-                decimal x = Convert.ToDecimal(a, CultureInfo.InvariantCulture), y = Convert.ToDecimal(b, CultureInfo.InvariantCulture);
-                switch (t)
-                {
-                    case BinaryOperatorType.Plus: return x + y;
-                    case BinaryOperatorType.Minus: return x - y;
-                    case BinaryOperatorType.Multiply: return x * y;
-                    case BinaryOperatorType.Divide: return x / y;
-                    case BinaryOperatorType.Modulo: return x % y;
-                }
-            }
-            long la = Convert.ToInt64(a, CultureInfo.InvariantCulture), lb = Convert.ToInt64(b, CultureInfo.InvariantCulture);
-            switch (t)
-            {
-                case BinaryOperatorType.BitwiseAnd: return la & lb;
-                case BinaryOperatorType.BitwiseOr: return la | lb;
-                default: return la ^ lb;
-            }
-        }
-
         /// <summary>Resolver over a property descriptor collection (e.g. a DataRowView's columns).</summary>
         public static CriteriaPropertyResolver ForDescriptors(PropertyDescriptorCollection props, object row)
             => name =>
@@ -531,7 +393,5 @@ namespace DevExpress.Data.Filtering.Helpers
 
         public object Evaluate(object row)
             => ReferenceEquals(criteria, null) ? null : criteria.Eval(CriteriaHelper.ForDescriptors(properties, row));
-
-        public bool Fit(object row) => CriteriaOperator.Fit(criteria, CriteriaHelper.ForDescriptors(properties, row));
     }
 }

@@ -15,9 +15,8 @@ namespace DevExpress.Data
     public partial class SelectionChangedEventArgs : EventArgs
     {
         public SelectionChangedEventArgs() : this(CollectionChangeAction.Refresh, -1) { }
-        public SelectionChangedEventArgs(CollectionChangeAction action, int controllerRow) { Action = action; ControllerRow = controllerRow; }
+        public SelectionChangedEventArgs(CollectionChangeAction action, int controllerRow) { Action = action; }
         public CollectionChangeAction Action { get; }
-        public int ControllerRow { get; }
     }
     public delegate void SelectionChangedEventHandler(object sender, SelectionChangedEventArgs e);
 
@@ -28,7 +27,6 @@ namespace DevExpress.Data
         internal XtraGrid.Views.Base.BaseView View;
         internal CurrencyManager CurrencyManager => (View as XtraGrid.Views.Base.ColumnView)?.source?.CurrencyManager;
         public bool IsCurrentRowModified => (View as XtraGrid.Views.Base.ColumnView)?.FocusedRowModified ?? false;
-        public object DataSource { get; internal set; }
     }
     public partial class CurrencyDataController : BaseListSourceDataController { }
 }
@@ -65,7 +63,6 @@ namespace DevExpress.Data.Controls.ExpressionEditor
         readonly TextBox text = new TextBox { Multiline = true, Dock = DockStyle.Fill, ScrollBars = ScrollBars.Vertical };
         public ExpressionEditorView(LookAndFeel.UserLookAndFeel lookAndFeel, ExpressionEditorControl control)
         {
-            Control = control;
             Text = "Expression";
             Size = new Size(600, 400);
             var list = new ListBox { Dock = DockStyle.Right, Width = 200, IntegralHeight = false };
@@ -80,7 +77,6 @@ namespace DevExpress.Data.Controls.ExpressionEditor
             buttons.Controls.Add(cancel); buttons.Controls.Add(ok);
             Controls.Add(text); Controls.Add(list); Controls.Add(buttons);
         }
-        public ExpressionEditorControl Control { get; }
         public event EventHandler Ok;
         public event EventHandler Cancel;
     }

@@ -42,7 +42,6 @@ namespace DevExpress.DataAccess.Native.Sql
 {
     public partial class ResultColumn
     {
-        public ResultColumn() { }
         public ResultColumn(string name, Type propertyType) { Name = name; PropertyType = propertyType; }
         public string Name { get; set; }
         public Type PropertyType { get; set; }

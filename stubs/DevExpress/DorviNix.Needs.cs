@@ -9,13 +9,13 @@ using System.Windows.Forms;
 
 namespace DevExpress.Utils
 {
-    public enum GroupElementLocation { Default, BeforeText, AfterText }
+    public enum GroupElementLocation { Default, BeforeText }
 }
 
 namespace DevExpress.XtraLayout
 {
     /// <summary>Text alignment of a layout control (the groups have TextAlignModeGroup).</summary>
-    public enum TextAlignMode { AlignInLayoutControl, AlignInGroups, AutoSize, CustomSize }
+    public enum TextAlignMode { AlignInLayoutControl, AlignInGroups, AutoSize }
 
     public partial class OptionsFocus { public bool AllowFocusControlOnActivatedTabPage { get; set; } }
 
@@ -57,14 +57,13 @@ namespace DevExpress.XtraLayout
 
 namespace DevExpress.XtraEditors.ButtonPanel
 {
-    public interface IButtonProperties { object Tag { get; } string Caption { get; } }
+    public interface IButtonProperties { object Tag { get; } }
     public interface IBaseButton { IButtonProperties Properties { get; } }
 
     public partial class BaseButton : IBaseButton, IButtonProperties
     {
         public IButtonProperties Properties => this;
         object IButtonProperties.Tag => Tag;
-        string IButtonProperties.Caption => Caption;
     }
 
     public partial class BaseButtonCollection
@@ -85,7 +84,6 @@ namespace DevExpress.XtraEditors.ButtonsPanelControl
     /// <summary>A header button of a group (caption, image, tool tip, tag).</summary>
     public partial class GroupBoxButton : ButtonPanel.BaseButton
     {
-        public GroupBoxButton() { }
         public GroupBoxButton(string caption, bool useCaption, ButtonImageOptions imageOptions, XtraBars.Docking2010.ButtonStyle style, string toolTip,
                               int width, bool enabled, Utils.SuperToolTip superTip, bool visible, bool isChecked, bool useImage, object tag)
         {

@@ -4,8 +4,8 @@ using System.Drawing;
 
 namespace DevExpress.LookAndFeel
 {
-    public enum LookAndFeelStyle { Flat, UltraFlat, Style3D, Office2003, Skin }
-    public enum ActiveLookAndFeelStyle { Flat, UltraFlat, Style3D, Office2003, WindowsXP, Skin }
+    public enum LookAndFeelStyle { Flat, UltraFlat, Skin }
+    public enum ActiveLookAndFeelStyle { Flat, UltraFlat, WindowsXP, Skin }
 
     public partial class UserLookAndFeel : Skins.ISkinProvider
     {
@@ -14,11 +14,10 @@ namespace DevExpress.LookAndFeel
         public object Owner { get; }
         string skinName = "DevExpress Style";
         public string SkinName { get => skinName; set { skinName = value; OnStyleChanged(); } }
-        public string ActiveSkinName => UseDefaultLookAndFeel && this != Default ? Default.ActiveSkinName : skinName;
+        public string ActiveSkinName => this != Default ? Default.ActiveSkinName : skinName;
         public LookAndFeelStyle Style { get; set; } = LookAndFeelStyle.Skin;
         public ActiveLookAndFeelStyle ActiveStyle => UseWindowsXPTheme ? ActiveLookAndFeelStyle.WindowsXP : (ActiveLookAndFeelStyle)Enum.Parse(typeof(ActiveLookAndFeelStyle), Style.ToString());
-        public UserLookAndFeel ActiveLookAndFeel => UseDefaultLookAndFeel && this != Default ? Default : this;
-        public bool UseDefaultLookAndFeel { get; set; } = true;
+        public UserLookAndFeel ActiveLookAndFeel => this != Default ? Default : this;
         public bool UseWindowsXPTheme { get; set; }
         public Color SkinMaskColor { get; set; }
         public Color SkinMaskColor2 { get; set; }
@@ -27,14 +26,6 @@ namespace DevExpress.LookAndFeel
         public void ResetSkinMaskColors() => SetSkinMaskColors(Color.Empty, Color.Empty);
         protected virtual void OnStyleChanged() => StyleChanged?.Invoke(this, EventArgs.Empty);
         public void SetSkinStyle(string skinName) { Style = LookAndFeelStyle.Skin; UseWindowsXPTheme = false; SkinName = skinName; }
-        public void SetSkinStyle(string skinName, string paletteName) => SetSkinStyle(skinName);
-        public void Assign(UserLookAndFeel source) { if (source == null) return; skinName = source.skinName; Style = source.Style; UseDefaultLookAndFeel = source.UseDefaultLookAndFeel; UseWindowsXPTheme = source.UseWindowsXPTheme; OnStyleChanged(); }
         string Skins.ISkinProvider.SkinName => ActiveSkinName;
-    }
-    public partial class DefaultLookAndFeel : System.ComponentModel.Component
-    {
-        public DefaultLookAndFeel() { }
-        public DefaultLookAndFeel(System.ComponentModel.IContainer container) { container?.Add(this); }
-        public UserLookAndFeel LookAndFeel => UserLookAndFeel.Default;
     }
 }

@@ -9,13 +9,13 @@ namespace DevExpress.Skins
 {
     public interface ISkinProvider { string SkinName { get; } }
     public partial class SkinImage { public Image Image { get; set; } public Utils.ImageCollection GetImages() { var c = new Utils.ImageCollection(); if (Image != null) c.AddImage(Image); return c; } }
-    public partial class SkinElement { public SkinElement(string name) { ElementName = name; } public string ElementName { get; } public SkinImage Image { get; set; } }
+    public partial class SkinElement { public SkinImage Image { get; set; } }
     public partial class Skin
     {
         readonly Dictionary<string, SkinElement> elements = new Dictionary<string, SkinElement>();
         public Skin(string name) { Name = name; }
         public string Name { get; }
-        public SkinElement this[string elementName] => elements.TryGetValue(elementName, out var e) ? e : (elements[elementName] = new SkinElement(elementName));
+        public SkinElement this[string elementName] => elements.TryGetValue(elementName, out var e) ? e : (elements[elementName] = new SkinElement());
     }
     public static partial class EditorsSkins { public static Skin GetSkin(ISkinProvider provider) => new Skin(provider?.SkinName); }
     public partial class SkinContainer { public SkinContainer(string name) { SkinName = name; } public string SkinName { get; } }
@@ -28,7 +28,7 @@ namespace DevExpress.Skins
 
 namespace DevExpress.Skins.XtraForm
 {
-    [Flags] public enum FormCaptionButtonKind { None = 0, Minimize = 1, Maximize = 2, Close = 4, Help = 8, Pin = 16, FullScreen = 32, Custom = 64 }
+    [Flags] public enum FormCaptionButtonKind { None = 0, Minimize = 1, Maximize = 2, Close = 4, Custom = 64 }
 
     public partial class FormCaptionButton
     {

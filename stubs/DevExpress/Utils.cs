@@ -15,13 +15,13 @@ namespace DevExpress.Utils
     public enum DefaultBoolean { True = 0, False = 1, Default = 2 }
     public enum HorzAlignment { Default, Near, Center, Far }
     public enum VertAlignment { Default, Top, Center, Bottom }
-    public enum WordWrap { Default, Wrap, NoWrap }
-    public enum Trimming { Default, None, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
+    public enum WordWrap { Default, Wrap }
+    public enum Trimming { Default, None, Character, Word, EllipsisCharacter }
     public enum FormatType { None, Numeric, DateTime, Custom }
     public enum ToolTipAnchor { Default, Object, Cursor }
     public enum Locations { Default, Top, Left, Right, Bottom }
-    public enum EditorShowMode { Default, MouseDown, MouseUp, Click, MouseDownFocused }
-    public enum ImageAlignToText { None, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom, TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight }
+    public enum EditorShowMode { Default, MouseDown, MouseUp, Click }
+    public enum ImageAlignToText { None, LeftTop, RightBottom, TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight }
 
     public partial class FormatInfo
     {
@@ -64,20 +64,18 @@ namespace DevExpress.Utils
         public event EventHandler Changed;
         protected void OnChanged() => Changed?.Invoke(this, EventArgs.Empty);
         public Color BackColor { get => backColor; set { backColor = value; Options.UseBackColor = true; OnChanged(); } }
-        public Color BackColor2 { get; set; }
         public Color ForeColor { get => foreColor; set { foreColor = value; Options.UseForeColor = true; OnChanged(); } }
         public Color BorderColor { get; set; }
         public Font Font { get => font ?? Control.DefaultFont; set { font = value; Options.UseFont = true; OnChanged(); } }
         public int FontSizeDelta { get; set; }
-        public FontStyle FontStyleDelta { get; set; }
         public Image Image { get; set; }
         public AppearanceOptions Options { get; } = new AppearanceOptions();
         public TextOptions TextOptions { get; } = new TextOptions();
         public virtual void Assign(AppearanceObject source)
         {
             if (source == null) return;
-            backColor = source.backColor; foreColor = source.foreColor; font = source.font; BackColor2 = source.BackColor2; BorderColor = source.BorderColor;
-            FontSizeDelta = source.FontSizeDelta; FontStyleDelta = source.FontStyleDelta; Image = source.Image;
+            backColor = source.backColor; foreColor = source.foreColor; font = source.font; BorderColor = source.BorderColor;
+            FontSizeDelta = source.FontSizeDelta; Image = source.Image;
             Options.UseFont = source.Options.UseFont; Options.UseBackColor = source.Options.UseBackColor; Options.UseForeColor = source.Options.UseForeColor; Options.UseTextOptions = source.Options.UseTextOptions;
             TextOptions.HAlignment = source.TextOptions.HAlignment; TextOptions.VAlignment = source.TextOptions.VAlignment; TextOptions.WordWrap = source.TextOptions.WordWrap;
             OnChanged();
@@ -117,7 +115,6 @@ namespace DevExpress.Utils
         public ImageList ImageList => list;
         public Size ImageSize { get => list.ImageSize; set => list.ImageSize = value; }
         public void AddImage(Image image) => list.Images.Add(image);
-        public void AddImage(Image image, string name) => list.Images.Add(name, image);
         public void Clear() => list.Images.Clear();
         public void BeginInit() { }
         public void EndInit() { }
@@ -212,17 +209,14 @@ namespace DevExpress.Utils.Serializing
             }
         }
     }
-    public enum XtraSerializationVisibility { Hidden, Visible, Content, Collection, Reference, SimpleCollection, NameCollection }
-    [Flags] public enum XtraSerializationFlags { None = 0, DefaultValue = 1, Cached = 2, UseAssign = 4, AutoScaleX = 8, AutoScaleY = 16, LoadOnly = 32, DeserializeCollectionItemBeforeCallSetIndex = 64, SuppressDefaultValue = 128 }
+    public enum XtraSerializationVisibility { Hidden, Visible, Content, Collection, Reference, SimpleCollection }
+    [Flags] public enum XtraSerializationFlags { None = 0, DefaultValue = 1, Cached = 2 }
     [AttributeUsage(AttributeTargets.Property)]
     public partial class XtraSerializablePropertyAttribute : Attribute
     {
         public XtraSerializablePropertyAttribute() { }
-        public XtraSerializablePropertyAttribute(bool serialize) { }
         public XtraSerializablePropertyAttribute(XtraSerializationVisibility visibility) { Visibility = visibility; }
         public XtraSerializablePropertyAttribute(XtraSerializationVisibility visibility, XtraSerializationFlags flags) { Visibility = visibility; Flags = flags; }
-        public XtraSerializablePropertyAttribute(XtraSerializationVisibility visibility, bool useCreateItem) { Visibility = visibility; }
-        public XtraSerializablePropertyAttribute(int order) { }
         public XtraSerializationVisibility Visibility { get; }
         public XtraSerializationFlags Flags { get; }
     }
@@ -230,7 +224,7 @@ namespace DevExpress.Utils.Serializing
 
 namespace DevExpress.Utils.Drawing.Helpers
 {
-    public static partial class NativeVista { public static bool IsWindows8 => true; public static bool IsVista => true; }
+    public static partial class NativeVista { public static bool IsWindows8 => true; }
     public static partial class StockIconHelper { public static Icon GetWindows8AssociatedIcon(Icon icon) => icon; }
 }
 
@@ -248,7 +242,7 @@ namespace DevExpress.Utils.Drawing
         public void DrawString(string s, Font f, Brush b, Rectangle r, StringFormat sf) => Graphics.DrawString(s, f, b, r, sf);
         public void Dispose() { }
     }
-    public enum ObjectState { Normal = 0, Hot = 1, Pressed = 2, Disabled = 4, Selected = 8 }
+    public enum ObjectState { Normal = 0, Pressed = 2, Disabled = 4, Selected = 8 }
     public partial class ObjectInfoArgs { public Rectangle Bounds { get; set; } public ObjectState State { get; set; } public GraphicsCache Cache { get; set; } }
     public interface IHeightAdaptable : Controls.IXtraResizableControl { int CalcHeight(GraphicsCache cache, int width); }
 }
@@ -282,8 +276,8 @@ namespace DevExpress.Utils.Controls
 
 namespace DevExpress.Utils.Menu
 {
-    public enum MenuViewType { Standard, Menu, Toolbar, RibbonMiniToolbar }
-    public interface IDXMenuManager { void ShowPopupMenu(DXPopupMenu menu, Control control, Point pos); }
+    public enum MenuViewType { Standard, Menu, Toolbar }
+    public interface IDXMenuManager { }
     public interface IDXDropDownControl { void Show(IDXMenuManager manager, Control control, Point pos); void Hide(); bool Visible { get; } }
 
     public partial class DXMenuItemEventArgs : EventArgs { public DXMenuItemEventArgs(DXMenuItem item) { Item = item; } public DXMenuItem Item { get; } }
@@ -295,8 +289,6 @@ namespace DevExpress.Utils.Menu
         public DXMenuItem(string caption) { Caption = caption; }
         public DXMenuItem(string caption, EventHandler click) : this(caption) { if (click != null) Click += click; }
         public DXMenuItem(string caption, EventHandler click, Image image) : this(caption, click) { Image = image; }
-        public DXMenuItem(string caption, EventHandler click, Image image, Image imageDisabled) : this(caption, click, image) { }
-        public DXMenuItem(string caption, EventHandler click, Svg.SvgImage svgImage, DXMenuItemPriority priority) : this(caption, click) { SvgImage = svgImage; }
         public string Caption { get; set; }
         public Image Image { get; set; }
         public Svg.SvgImage SvgImage { get; set; }
@@ -322,15 +314,12 @@ namespace DevExpress.Utils.Menu
         }
         static bool IsValidShortcut(Keys k) { try { return k != Keys.None && ToolStripManager.IsValidShortcut(k); } catch { return false; } }
     }
-    public enum DXMenuItemPriority { Low, Normal, High }
     public partial class DXMenuItemImageOptions : ImageOptionsBase { }
 
     public partial class DXMenuCheckItem : DXMenuItem
     {
         bool check;
-        public DXMenuCheckItem() { }
         public DXMenuCheckItem(string caption) : base(caption) { }
-        public DXMenuCheckItem(string caption, bool check) : base(caption) { this.check = check; }
         public DXMenuCheckItem(string caption, bool check, Image image, EventHandler checkedChanged) : base(caption, null, image) { this.check = check; if (checkedChanged != null) CheckedChanged += checkedChanged; }
         public bool Checked { get => check; set { if (check == value) return; check = value; CheckedChanged?.Invoke(this, EventArgs.Empty); } }
         public event EventHandler CheckedChanged;
@@ -345,9 +334,7 @@ namespace DevExpress.Utils.Menu
         public DXSubMenuItem(string caption, EventHandler beforePopup) : this(caption) { if (beforePopup != null) BeforePopup += beforePopup; }
         public DXMenuItemCollection Items { get; }
         public event EventHandler BeforePopup;
-        public event EventHandler CloseUp;
         protected internal void OnBeforePopup() => BeforePopup?.Invoke(this, EventArgs.Empty);
-        protected internal void OnCloseUp() => CloseUp?.Invoke(this, EventArgs.Empty);
         internal override ToolStripItem ToToolStrip()
         {
             OnBeforePopup();
@@ -370,7 +357,6 @@ namespace DevExpress.Utils.Menu
     {
         ContextMenuStrip strip;
         public DXPopupMenu() { }
-        public DXPopupMenu(EventHandler beforePopup) : base("", beforePopup) { }
         public MenuViewType MenuViewType { get; set; }
         public event DXMenuItemEventHandler ItemClick;
         internal void RaiseItemClick(DXMenuItem item) => ItemClick?.Invoke(this, new DXMenuItemEventArgs(item));
@@ -382,7 +368,6 @@ namespace DevExpress.Utils.Menu
             strip = new ContextMenuStrip();
             AddItems(strip.Items, Items);
             strip.ItemClicked += (s, e) => { if (e.ClickedItem.Tag is DXMenuItem m && !(m is DXSubMenuItem)) RaiseItemClick(m); };
-            strip.Closed += (s, e) => OnCloseUp();
             strip.Show(control, pos);
         }
         public void ShowPopup(Point screenPos) { OnBeforePopup(); strip?.Dispose(); strip = new ContextMenuStrip(); AddItems(strip.Items, Items); strip.Show(screenPos); }
@@ -412,7 +397,6 @@ namespace DevExpress.Utils.Menu
     {
         public SkinMenuManager(LookAndFeel.UserLookAndFeel lookAndFeel) { LookAndFeel = lookAndFeel; }
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; }
-        public void ShowPopupMenu(DXPopupMenu menu, Control control, Point pos) => menu.ShowPopup(control, pos);
     }
 }
 

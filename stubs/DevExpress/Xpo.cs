@@ -32,7 +32,6 @@ namespace DevExpress.Xpo.DB
     public class QueryParameterCollection : List<OperandValue>
     {
         public QueryParameterCollection() { }
-        public QueryParameterCollection(params OperandValue[] parameters) : base(parameters) { }
     }
 
     public partial class SelectStatementResultRow
@@ -57,14 +56,12 @@ namespace DevExpress.Xpo.DB
 
     public partial class DBColumn
     {
-        public DBColumn() { }
-        public DBColumn(string name, bool isKey, string dbTypeName, int size, DBColumnType type)
-        { Name = name; IsKey = isKey; DBTypeName = dbTypeName; Size = size; ColumnType = type; }
+        public DBColumn(string name, bool isKey, int size, DBColumnType type)
+        { Name = name; IsKey = isKey; Size = size; ColumnType = type; }
         public string Name { get; set; }
         public bool IsKey { get; set; }
         public bool IsIdentity { get; set; }
         public bool IsNullable { get; set; } = true;
-        public string DBTypeName { get; set; }
         public int Size { get; set; }
         public DBColumnType ColumnType { get; set; }
         public override string ToString() => Name;
@@ -100,29 +97,19 @@ namespace DevExpress.Xpo.DB
 
     public partial class DBIndex
     {
-        public DBIndex() { }
         public DBIndex(string name, IEnumerable<string> columns, bool isUnique) { Name = name; Columns.AddRange(columns); IsUnique = isUnique; }
         public string Name { get; set; }
         public List<string> Columns { get; } = new List<string>();
         public bool IsUnique { get; set; }
     }
 
-    public partial class DBPrimaryKey : DBIndex
-    {
-        public DBPrimaryKey() { }
-        public DBPrimaryKey(IEnumerable<string> columns) : base(null, columns, true) { }
-    }
-
     public partial class DBTable
     {
-        public DBTable() { }
         public DBTable(string name) { Name = name; }
         public string Name { get; set; }
         public List<DBColumn> Columns { get; } = new List<DBColumn>();
-        public DBPrimaryKey PrimaryKey { get; set; }
         public List<DBIndex> Indexes { get; } = new List<DBIndex>();
         public DBColumn GetColumn(string name) => Columns.FirstOrDefault(c => string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase));
-        public void AddColumn(DBColumn column) => Columns.Add(column);
         public override string ToString() => Name;
     }
 
@@ -131,11 +118,7 @@ namespace DevExpress.Xpo.DB
         AutoCreateOption AutoCreateOption { get; }
     }
 
-    public interface IDataStoreSchemaExplorer
-    {
-        string[] GetStorageTablesList(bool includeViews);
-        DBTable[] GetStorageTables(params string[] tables);
-    }
+    public interface IDataStoreSchemaExplorer { }
 
     /// <summary>ADO.NET based store: runs SQL on its connection and keeps table schemas in step.</summary>
     public abstract partial class ConnectionProviderSql : IDataStore, IDataStoreSchemaExplorer, IDisposable
@@ -175,7 +158,6 @@ namespace DevExpress.Xpo.DB
                 case Enum e: return Convert.ChangeType(e, Enum.GetUnderlyingType(e.GetType()), CultureInfo.InvariantCulture);
                 case char c: return c.ToString();
                 case TimeSpan ts: return ts.TotalSeconds;
-                case ConstantValue cv: return ToDb(cv.Value);
                 default: return v;
             }
         }
@@ -338,12 +320,10 @@ namespace DevExpress.Xpo.DB
                 foreach (var r in ExecuteQuery("PRAGMA table_info(" + Q(name) + ")", null, out _))
                 {
                     var typeName = Convert.ToString(r[2], CultureInfo.InvariantCulture) ?? "";
-                    var col = new DBColumn((string)r[1], Convert.ToInt64(r[5], CultureInfo.InvariantCulture) > 0, typeName, 0, ColumnTypeFromSql(typeName));
+                    var col = new DBColumn((string)r[1], Convert.ToInt64(r[5], CultureInfo.InvariantCulture) > 0, 0, ColumnTypeFromSql(typeName));
                     col.IsNullable = Convert.ToInt64(r[3], CultureInfo.InvariantCulture) == 0;
                     t.Columns.Add(col);
                 }
-                var keys = t.Columns.Where(c => c.IsKey).Select(c => c.Name).ToList();
-                if (keys.Count > 0) t.PrimaryKey = new DBPrimaryKey(keys);
                 result.Add(t);
             }
             return result.ToArray();
@@ -367,7 +347,6 @@ namespace DevExpress.Xpo.DB
 
     public static partial class AccessConnectionProvider
     {
-        public const string XpoProviderTypeString = "MSAccess";
         public static string GetConnectionString(string database) => GetConnectionString(database, "Admin", "");
         public static string GetConnectionString(string database, string userId, string password)
             => "XpoProvider=MSAccess;Provider=Microsoft.Jet.OLEDB.4.0;Mode=Share Deny None;data source=" + database + ";user id=" + userId + ";password=" + password + ";";
@@ -383,7 +362,6 @@ namespace DevExpress.Xpo.DB.Helpers
         private readonly System.Collections.Specialized.OrderedDictionary propertyTable =
             new System.Collections.Specialized.OrderedDictionary(StringComparer.OrdinalIgnoreCase);
 
-        public ConnectionStringParser() { }
         public ConnectionStringParser(string connectionString)
         {
             foreach (var part in (connectionString ?? "").Split(';'))
@@ -400,8 +378,6 @@ namespace DevExpress.Xpo.DB.Helpers
         public string GetPartByName(string partName) => propertyTable.Contains(partName) ? (string)propertyTable[partName] : string.Empty;
         public bool PartExists(string partName) => propertyTable.Contains(partName);
         public void RemovePartByName(string partName) => propertyTable.Remove(partName);
-        public void UpdatePartByName(string partName, string value) => propertyTable[partName] = value;
-        public void AddPart(string partName, string value) => propertyTable[partName] = value;
 
         public string GetConnectionString()
         {
@@ -426,11 +402,6 @@ namespace DevExpress.Xpo.DB.Exceptions
         public UnableToOpenDatabaseException(string connectionString, Exception innerException)
             : base("Unable to open database. " + innerException?.Message, innerException) { ConnectionString = connectionString; }
         public string ConnectionString { get; }
-    }
-
-    public class SchemaCorrectionNeededException : Exception
-    {
-        public SchemaCorrectionNeededException(string message) : base(message) { }
     }
 }
 
@@ -484,7 +455,6 @@ namespace DevExpress.Xpo.Metadata
             }
         }
 
-        public DBTable[] GetDataStoreSchema(params Type[] types) => GetDataStoreSchema((IEnumerable<Type>)types);
         public DBTable[] GetDataStoreSchema(IEnumerable<Type> types)
             => types.Select(QueryClassInfo).Where(c => c != null && c.IsPersistent).Select(c => c.Table).ToArray();
     }
@@ -531,8 +501,6 @@ namespace DevExpress.Xpo.Metadata
         public IEnumerable<XPMemberInfo> PersistentProperties => Members.Where(m => m.IsPersistent);
         public IEnumerable<XPMemberInfo> CollectionProperties => Members.Where(m => m.IsCollection);
         public IEnumerable<XPMemberInfo> AssociationListProperties => Members.Where(m => m.IsAssociationList);
-        public IEnumerable<XPMemberInfo> ObjectProperties => Members.Where(m => m.ReferenceType != null);
-        public XPClassInfo BaseClass => Dictionary.QueryClassInfo(ClassType.BaseType);
 
         public XPMemberInfo FindMember(string memberName) => Members.FirstOrDefault(m => m.Name == memberName)
             ?? Members.FirstOrDefault(m => string.Equals(m.Name, memberName, StringComparison.OrdinalIgnoreCase));
@@ -542,12 +510,9 @@ namespace DevExpress.Xpo.Metadata
             var m = Members.FirstOrDefault(x => x.IsPersistent && (x.Name == memberName || x.MappingField == memberName));
             return m ?? throw new PropertyMissingException(ClassType.FullName, memberName);
         }
-        public bool HasAttribute(Type attributeType) => Attributes.Any(attributeType.IsInstanceOfType);
-        public Attribute FindAttributeInfo(Type attributeType) => Attributes.FirstOrDefault(attributeType.IsInstanceOfType);
 
         public object CreateNewObject(Session session)
             => Activator.CreateInstance(ClassType, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic, null, new object[] { session }, null);
-        public object CreateObject(Session session) => CreateNewObject(session);
 
         DBTable table;
         public DBTable Table
@@ -558,7 +523,7 @@ namespace DevExpress.Xpo.Metadata
                 var t = new DBTable(TableName);
                 foreach (var m in PersistentProperties)
                 {
-                    var c = new DBColumn(m.MappingField, m.IsKey, null, m.MappingFieldSize, DBColumn.GetColumnType(m.StorageType));
+                    var c = new DBColumn(m.MappingField, m.IsKey, m.MappingFieldSize, DBColumn.GetColumnType(m.StorageType));
                     c.IsIdentity = m.IsKey && m.IsAutoGenerate && c.ColumnType == DBColumnType.Int32 || m.IsKey && m.IsAutoGenerate && c.ColumnType == DBColumnType.Int64;
                     c.IsNullable = !m.IsKey && !(m.FindAttribute<NullableAttribute>()?.IsNullable == false);
                     t.Columns.Add(c);
@@ -566,7 +531,6 @@ namespace DevExpress.Xpo.Metadata
                     if (ix != null && !m.IsKey)
                         t.Indexes.Add(new DBIndex(ix.Name ?? "i" + m.MappingField + "_" + TableName, new[] { m.MappingField }, ix.Unique));
                 }
-                if (KeyProperty != null) t.PrimaryKey = new DBPrimaryKey(new[] { KeyProperty.MappingField });
                 return table = t;
             }
         }
@@ -604,8 +568,6 @@ namespace DevExpress.Xpo.Metadata
         public abstract object GetValue(object theObject);
         public abstract void SetValue(object theObject, object theValue);
         public T FindAttribute<T>() where T : Attribute => Attributes.OfType<T>().FirstOrDefault();
-        public bool HasAttribute(Type attributeType) => Attributes.Any(attributeType.IsInstanceOfType);
-        public Attribute FindAttributeInfo(Type attributeType) => Attributes.FirstOrDefault(attributeType.IsInstanceOfType);
 
         /// <summary>The reference member at the other end of an association list.</summary>
         public XPMemberInfo GetAssociatedMember()
@@ -747,7 +709,6 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.Class | AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
     public sealed class PersistentAttribute : Attribute
     {
-        public PersistentAttribute() { }
         public PersistentAttribute(string mapTo) { MapTo = mapTo; }
         public string MapTo { get; }
     }
@@ -787,11 +748,8 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
     public sealed class AssociationAttribute : Attribute
     {
-        public AssociationAttribute() { }
         public AssociationAttribute(string name) { Name = name; }
-        public AssociationAttribute(string name, Type elementType) { Name = name; ElementType = elementType; }
         public string Name { get; }
-        public Type ElementType { get; }
     }
 
     [AttributeUsage(AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
@@ -800,17 +758,12 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
     public sealed class DelayedAttribute : Attribute
     {
-        public DelayedAttribute() { }
-        public DelayedAttribute(bool updateModifiedOnly) { UpdateModifiedOnly = updateModifiedOnly; }
-        public DelayedAttribute(string groupName) { GroupName = groupName; }
-        public bool UpdateModifiedOnly { get; }
-        public string GroupName { get; }
+        public DelayedAttribute(bool updateModifiedOnly) { }
     }
 
     [AttributeUsage(AttributeTargets.Class, Inherited = true)]
     public sealed class DeferredDeletionAttribute : Attribute
     {
-        public DeferredDeletionAttribute() : this(true) { }
         public DeferredDeletionAttribute(bool enabled) { Enabled = enabled; }
         public bool Enabled { get; }
     }
@@ -818,7 +771,6 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.Class, Inherited = true)]
     public sealed class OptimisticLockingAttribute : Attribute
     {
-        public OptimisticLockingAttribute() : this(true) { }
         public OptimisticLockingAttribute(bool enabled) { Enabled = enabled; }
         public bool Enabled { get; }
     }
@@ -826,9 +778,7 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.All, Inherited = true)]
     public sealed class MemberDesignTimeVisibilityAttribute : Attribute
     {
-        public MemberDesignTimeVisibilityAttribute() : this(true) { }
-        public MemberDesignTimeVisibilityAttribute(bool isVisible) { IsVisible = isVisible; }
-        public bool IsVisible { get; }
+        public MemberDesignTimeVisibilityAttribute(bool isVisible) { }
     }
 
     [AttributeUsage(AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
@@ -841,8 +791,7 @@ namespace DevExpress.Xpo
     [AttributeUsage(AttributeTargets.Property | AttributeTargets.Field, Inherited = true)]
     public sealed class ValueConverterAttribute : Attribute
     {
-        public ValueConverterAttribute(Type converterType) { ConverterType = converterType; Converter = (ValueConverter)Activator.CreateInstance(converterType); }
-        public Type ConverterType { get; }
+        public ValueConverterAttribute(Type converterType) { Converter = (ValueConverter)Activator.CreateInstance(converterType); }
         public ValueConverter Converter { get; }
     }
     #endregion
@@ -957,9 +906,7 @@ namespace DevExpress.Xpo
         public Session() { }
         /// <summary>The session over XpoDefault's data layer.</summary>
         public static Session DefaultSession => XpoDefault.Session;
-        public Session(IContainer container) : this() { container?.Add(this); }
         public Session(IDataLayer layer) { SetLayer(layer); }
-        public Session(IDataLayer layer, params IDisposable[] disposeOnDisconnect) : this(layer) { }
 
         void SetLayer(IDataLayer layer) => dataLayer = layer == null ? null : layer as DataLayerWrapperS18452 ?? new DataLayerWrapperS18452(layer);
 
@@ -972,7 +919,6 @@ namespace DevExpress.Xpo
         public string ConnectionString => Connection?.ConnectionString;
         public AutoCreateOption AutoCreateOption => DataLayer.AutoCreateOption;
         public LockingOption LockingOption { get; set; } = LockingOption.Optimistic;
-        public bool IsConnected => dataLayer != null;
 
         SimpleDataLayer Layer
         {
@@ -987,7 +933,6 @@ namespace DevExpress.Xpo
 
         public event ObjectManipulationEventHandler ObjectLoading, ObjectLoaded, ObjectSaving, ObjectSaved, ObjectDeleting, ObjectDeleted;
 
-        public void Connect() { _ = DataLayer; }
         public void Disconnect() { }
 
         protected override void Dispose(bool disposing)
@@ -999,10 +944,8 @@ namespace DevExpress.Xpo
         #region metadata, keys
         public XPClassInfo GetClassInfo(Type classType) => Dictionary.GetClassInfo(classType);
         public XPClassInfo GetClassInfo(object theObject) => Dictionary.GetClassInfo(theObject);
-        public XPClassInfo GetClassInfo<T>() => Dictionary.GetClassInfo(typeof(T));
 
         public object GetKeyValue(object theObject) => theObject is XPBaseObject o ? o.ClassInfo.KeyProperty.GetValue(o) : null;
-        public bool IsNewObject(object theObject) => theObject is XPBaseObject o && o.isNew;
 
         static XPMemberInfo Key(XPClassInfo ci) => ci.KeyProperty ?? throw new KeyPropertyAbsentException(ci.ClassType);
 
@@ -1049,9 +992,6 @@ namespace DevExpress.Xpo
                 if (ci != null && ci.IsPersistent) EnsureSchema(ci);
             }
         }
-        public void UpdateSchema(params Assembly[] assemblies)
-            => UpdateSchema(assemblies.SelectMany(a => a.GetTypes()).Where(t => typeof(PersistentBase).IsAssignableFrom(t)).ToArray());
-        public void CreateObjectTypeRecords() { }
         #endregion
 
         #region loading
@@ -1121,23 +1061,11 @@ namespace DevExpress.Xpo
             var found = Select(classInfo, Q(classInfo.KeyProperty.MappingField) + " = @k", new[] { new KeyValuePair<string, object>("@k", key) });
             return found.FirstOrDefault(x => !x.IsDeleted);
         }
-        public object GetObjectByKey(Type classType, object id) => GetObjectByKey(GetClassInfo(classType), id);
         public T GetObjectByKey<T>(object id) => (T)GetObjectByKey(GetClassInfo(typeof(T)), id);
-        public object GetLoadedObjectByKey(XPClassInfo classInfo, object id)
-            => Map(classInfo).TryGetValue(NormKey(classInfo, id), out var o) ? o : null;
 
         public object FindObject(XPClassInfo classInfo, CriteriaOperator criteria)
             => LoadAll(classInfo).FirstOrDefault(o => o.Fit(criteria));
-        public object FindObject(Type classType, CriteriaOperator criteria) => FindObject(GetClassInfo(classType), criteria);
         public T FindObject<T>(CriteriaOperator criteria) => (T)FindObject(GetClassInfo(typeof(T)), criteria);
-
-        public ICollection GetObjects(XPClassInfo classInfo, CriteriaOperator criteria, SortingCollection sorting, int topSelectedRecords, bool selectDeleted, bool force)
-        {
-            IEnumerable<XPBaseObject> r = LoadAll(classInfo).Where(o => o.Fit(criteria));
-            r = XPBaseCollection.Sort(r.Cast<object>(), sorting).Cast<XPBaseObject>();
-            if (topSelectedRecords > 0) r = r.Take(topSelectedRecords);
-            return r.ToList();
-        }
 
         public XPQuery<T> Query<T>() => new XPQuery<T>(this);
 
@@ -1289,10 +1217,7 @@ namespace DevExpress.Xpo
         public SelectedData ExecuteQuery(string sql) => ExecuteQuery(sql, (QueryParameterCollection)null);
         public SelectedData ExecuteQuery(string sql, QueryParameterCollection parameters) => Result(Store.ExecuteQuery(sql, Pars(null, parameters), out _));
         public SelectedData ExecuteQuery(string sql, string[] parameterNames, object[] parameterValues) => Result(Store.ExecuteQuery(sql, Pars(parameterNames, parameterValues), out _));
-        public SelectedData ExecuteQuery(string sql, QueryParameterCollection parameters, string[] parameterNames) => Result(Store.ExecuteQuery(sql, Pars(parameterNames, parameters), out _));
 
-        public SelectedData ExecuteQueryWithMetadata(string sql) => ExecuteQueryWithMetadata(sql, null, null);
-        public SelectedData ExecuteQueryWithMetadata(string sql, QueryParameterCollection parameters) => WithMeta(sql, Pars(null, parameters));
         public SelectedData ExecuteQueryWithMetadata(string sql, string[] parameterNames, object[] parameterValues) => WithMeta(sql, Pars(parameterNames, parameterValues));
         SelectedData WithMeta(string sql, IEnumerable<KeyValuePair<string, object>> pars)
         {
@@ -1301,15 +1226,9 @@ namespace DevExpress.Xpo
         }
 
         public int ExecuteNonQuery(string sql) => Store.ExecuteNonQuery(sql);
-        public int ExecuteNonQuery(string sql, QueryParameterCollection parameters) => Store.ExecuteNonQuery(sql, Pars(null, parameters));
-        public int ExecuteNonQuery(string sql, string[] parameterNames, object[] parameterValues) => Store.ExecuteNonQuery(sql, Pars(parameterNames, parameterValues));
         public int ExecuteNonQuery(string sql, string[] parameterNames, QueryParameterCollection parameters) => Store.ExecuteNonQuery(sql, Pars(parameterNames, parameters));
-        public int ExecuteNonQuery(string sql, QueryParameterCollection parameters, string[] parameterNames) => Store.ExecuteNonQuery(sql, Pars(parameterNames, parameters));
 
-        public object ExecuteScalar(string sql) => Store.ExecuteScalar(sql);
         public object ExecuteScalar(string sql, QueryParameterCollection parameters) => Store.ExecuteScalar(sql, Pars(null, parameters));
-        public object ExecuteScalar(string sql, string[] parameterNames, object[] parameterValues) => Store.ExecuteScalar(sql, Pars(parameterNames, parameterValues));
-        public object ExecuteScalar(string sql, QueryParameterCollection parameters, string[] parameterNames) => Store.ExecuteScalar(sql, Pars(parameterNames, parameters));
         #endregion
     }
 
@@ -1319,10 +1238,7 @@ namespace DevExpress.Xpo
         readonly List<XPBaseObject> toSave = new List<XPBaseObject>();
         readonly List<XPBaseObject> toDelete = new List<XPBaseObject>();
 
-        public UnitOfWork() { }
-        public UnitOfWork(IContainer container) : base(container) { }
         public UnitOfWork(IDataLayer layer) : base(layer) { }
-        public UnitOfWork(IDataLayer layer, params IDisposable[] disposeOnDisconnect) : base(layer) { }
 
         void Mark(XPBaseObject o) { lock (toSave) if (!toSave.Contains(o)) toSave.Add(o); }
 
@@ -1380,9 +1296,6 @@ namespace DevExpress.Xpo
                 return list.Where(o => !o.IsDeleted).ToList();
             }
         }
-
-        public void RollbackTransaction() { lock (toSave) { toSave.Clear(); toDelete.Clear(); } }
-        public void DropChanges() => RollbackTransaction();
     }
     #endregion
 
@@ -1529,7 +1442,6 @@ namespace DevExpress.Xpo
             PropertyChanged?.Invoke(this, new PropertyChangedEventArgs(propertyName));
         }
         protected void OnChanged(string propertyName) => OnChanged(propertyName, null, null);
-        protected void OnChanged() => OnChanged(string.Empty);
 
         protected bool SetPropertyValue<T>(string propertyName, ref T propertyValueHolder, T newValue)
         {
@@ -1539,16 +1451,7 @@ namespace DevExpress.Xpo
             OnChanged(propertyName, old, newValue);
             return true;
         }
-        protected bool SetPropertyValue(string propertyName, object newValue)
-        {
-            values.TryGetValue(propertyName, out var old);
-            if (values.ContainsKey(propertyName) && Equals(old, newValue)) return false;
-            values[propertyName] = newValue;
-            OnChanged(propertyName, old, newValue);
-            return true;
-        }
         protected object GetPropertyValue(string propertyName) => values.TryGetValue(propertyName, out var v) ? v : null;
-        protected T GetPropertyValue<T>(string propertyName) => values.TryGetValue(propertyName, out var v) && v is T t ? t : default(T);
 
         internal bool HasDelayedValue(string name) => values.ContainsKey(name);
         internal void ClearDelayed()
@@ -1595,15 +1498,6 @@ namespace DevExpress.Xpo
             collections[propertyName] = coll;
             return coll;
         }
-        protected XPCollection GetCollection(string propertyName)
-        {
-            if (collections == null) collections = new Dictionary<string, XPBaseCollection>();
-            if (collections.TryGetValue(propertyName, out var c)) return (XPCollection)c;
-            var m = ClassInfo.GetMember(propertyName);
-            var coll = new XPCollection(AttachedSession, this, m);
-            collections[propertyName] = coll;
-            return coll;
-        }
 
         protected virtual void BeginEdit() { }
         /// <summary>In a Session (not a UnitOfWork) a new or changed object is saved when its edit ends (a grid row is posted).</summary>
@@ -1623,7 +1517,6 @@ namespace DevExpress.Xpo
     #region collections
     public class SortProperty
     {
-        public SortProperty() { }
         public SortProperty(string propertyName, SortingDirection direction) : this(new OperandProperty(propertyName), direction) { }
         public SortProperty(CriteriaOperator property, SortingDirection direction) { Property = property; Direction = direction; }
         public CriteriaOperator Property { get; set; }
@@ -1640,7 +1533,6 @@ namespace DevExpress.Xpo
         internal Action Changed;
         public SortingCollection() { }
         public SortingCollection(params SortProperty[] sortProperties) { foreach (var s in sortProperties) Add(s); }
-        public SortingCollection(object owner, params SortProperty[] sortProperties) : this(sortProperties) { }
         protected override void InsertItem(int index, SortProperty item) { base.InsertItem(index, item); Changed?.Invoke(); }
         protected override void RemoveItem(int index) { base.RemoveItem(index); Changed?.Invoke(); }
         protected override void SetItem(int index, SortProperty item) { base.SetItem(index, item); Changed?.Invoke(); }
@@ -1681,7 +1573,6 @@ namespace DevExpress.Xpo
         }
         protected void SetClassInfo(XPClassInfo ci) { classInfo = ci; Invalidate(); }
         public XPClassInfo GetObjectClassInfo() => classInfo;
-        public XPClassInfo ObjectClassInfo => classInfo;
         public CriteriaOperator Criteria { get => criteria; set { criteria = value; Invalidate(); } }
         public string CriteriaString { get => criteria?.ToString(); set => Criteria = CriteriaOperator.Parse(value); }
         public CriteriaOperator Filter { get => filter; set { filter = value; view = null; Reset(); } }
@@ -1691,7 +1582,6 @@ namespace DevExpress.Xpo
             set { sorting = value; if (sorting != null) sorting.Changed = () => { view = null; Reset(); }; view = null; Reset(); }
         }
         public bool DeleteObjectOnRemove { get; set; }
-        public bool LoadingEnabled { get; set; } = true;
         public bool IsLoaded => loaded;
 
         public event XPCollectionChangedEventHandler CollectionChanged;
@@ -1702,7 +1592,7 @@ namespace DevExpress.Xpo
 
         public void Load()
         {
-            if (loaded || !LoadingEnabled || classInfo == null) return;
+            if (loaded || classInfo == null) return;
             loaded = true;
             IEnumerable<object> candidates;
             if (source != null) candidates = source.Cast<object>();
@@ -1874,20 +1764,11 @@ namespace DevExpress.Xpo
 
     public partial class XPCollection : XPBaseCollection
     {
-        public XPCollection() { }
         public XPCollection(IContainer container) { container?.Add(this); }
         public XPCollection(Type objType) : base(null, XPDictionary.Default.GetClassInfo(objType)) { }
         public XPCollection(Type objType, CriteriaOperator theCriteria, params SortProperty[] sortProperties) : this(objType)
         { Criteria = theCriteria; foreach (var s in sortProperties) Sorting.Add(s); }
-        public XPCollection(Session session, Type objType) : base(session, XPDictionary.Default.GetClassInfo(objType)) { }
         public XPCollection(Session session, XPClassInfo objInfo) : base(session, objInfo) { }
-        public XPCollection(Session session, Type objType, CriteriaOperator theCriteria, params SortProperty[] sortProperties) : this(session, objType)
-        { Criteria = theCriteria; foreach (var s in sortProperties) Sorting.Add(s); }
-        public XPCollection(Session session, XPClassInfo objInfo, CriteriaOperator theCriteria, params SortProperty[] sortProperties) : this(session, objInfo)
-        { Criteria = theCriteria; foreach (var s in sortProperties) Sorting.Add(s); }
-        public XPCollection(XPBaseCollection originalCollection, CriteriaOperator filter) : base(originalCollection, filter) { }
-        public XPCollection(Session session, object theOwner, XPMemberInfo refProperty)
-            : base(session, refProperty.CollectionElementType ?? refProperty.Owner, theOwner, refProperty) { }
 
         public Type ObjectType
         {
@@ -1902,7 +1783,6 @@ namespace DevExpress.Xpo
     public partial class XPCollection<T> : XPBaseCollection, IList<T>
     {
         public XPCollection() : this(XpoDefault.Session) { }
-        public XPCollection(IContainer container) : this() { container?.Add(this); }
         public XPCollection(Session session) : base(session, XPDictionary.Default.GetClassInfo(typeof(T))) { }
         public XPCollection(Session session, CriteriaOperator theCriteria, params SortProperty[] sortProperties) : this(session)
         { Criteria = theCriteria; foreach (var s in sortProperties) Sorting.Add(s); }
@@ -1918,7 +1798,6 @@ namespace DevExpress.Xpo
         public int IndexOf(T theObject) => BaseIndexOf(theObject);
         public bool Contains(T theObject) => BaseIndexOf(theObject) >= 0;
         public void AddRange(IEnumerable<T> objects) { foreach (var o in objects) Add(o); }
-        public T Lookup(object key) => this.FirstOrDefault(o => CriteriaHelper.AreEqual(Session.GetKeyValue(o), key));
 
         T IList<T>.this[int index] { get => this[index]; set => throw new NotSupportedException(); }
         void IList<T>.Insert(int index, T item) => Add(item);

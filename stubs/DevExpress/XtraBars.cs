@@ -16,25 +16,22 @@ using DevExpress.XtraBars.ViewInfo;
 namespace DevExpress.XtraBars
 {
     public enum BarItemPaintStyle { Standard, Caption, CaptionInMenu, CaptionGlyph }
-    public enum BarItemVisibility { Always, Never, OnlyInCustomizing, OnlyInRuntime }
+    public enum BarItemVisibility { Always, Never, OnlyInRuntime }
     public enum BarDockStyle { None, Left, Top, Right, Bottom, Standalone }
-    [Flags] public enum BarCanDockStyle { None = 0, Floating = 1, Left = 2, Top = 4, Right = 8, Bottom = 16, Standalone = 32, All = 63 }
+    [Flags] public enum BarCanDockStyle { Floating = 1, Top = 4, Bottom = 16, Standalone = 32, All = 63 }
     public enum BarItemLinkAlignment { Default, Left, Right, Near = Left, Far = Right }
-    public enum BarButtonStyle { Default, Check, DropDown, CheckDropDown }
+    public enum BarButtonStyle { Default, Check, DropDown }
     public enum BarStaticItemSize { None, Content, Spring }
-    public enum CheckBoxVisibility { None, BeforeText, AfterText }
-    [Flags] public enum BarLinkUserDefines { None = 0, Caption = 1, Glyph = 2, PaintStyle = 4, Width = 8, KeyTip = 16, DropDownKeyTip = 32 }
+    public enum CheckBoxVisibility { None, BeforeText }
+    [Flags] public enum BarLinkUserDefines { PaintStyle = 4, Width = 8, KeyTip = 16 }
 
     public interface IPopup { }
 
     public partial class BarShortcut
     {
         public static readonly BarShortcut Empty = new BarShortcut(Keys.None);
-        public BarShortcut() : this(Keys.None) { }
         public BarShortcut(Keys key) { Key = key; }
-        public BarShortcut(Keys key1, Keys key2) { Key = key1; SecondKey = key2; }
         public Keys Key { get; set; }
-        public Keys SecondKey { get; set; }
         public bool IsExist => Key != Keys.None;
         public override string ToString() => IsExist ? new KeysConverter().ConvertToString(Key) : "";
     }
@@ -42,7 +39,6 @@ namespace DevExpress.XtraBars
     public partial class BarItemImageOptions : ImageOptionsBase
     {
         public Image LargeImage { get; set; }
-        public DefaultBoolean AllowGlyphSkinning { get; set; }
         internal Action Changed;
         public new Image Image { get => base.Image; set { base.Image = value; Changed?.Invoke(); } }
     }
@@ -99,7 +95,6 @@ namespace DevExpress.XtraBars
         public BarItemLinkAlignment Alignment { get; set; }
         public BarItemImageOptions ImageOptions { get; } = new BarItemImageOptions();
         public Image Glyph { get => ImageOptions.Image; set => ImageOptions.Image = value; }
-        public int ImageIndex { get => ImageOptions.ImageIndex; set => ImageOptions.ImageIndex = value; }
         public BarShortcut ItemShortcut { get; set; } = BarShortcut.Empty;
         public SuperToolTip SuperTip { get; set; }
         public string KeyTip { get; set; } = "";
@@ -108,16 +103,13 @@ namespace DevExpress.XtraBars
         public BarItemAppearances ItemAppearance { get; } = new BarItemAppearances();
         public int Width { get; set; }
         public Size Size { get; set; }
-        public bool CausesValidation { get; set; }
         public bool IsLoading => manager?.IsLoading ?? false;
         public BarItemLinkReadOnlyCollection Links => new BarItemLinkReadOnlyCollection(links);
-        public event ItemClickEventHandler ItemClick, ItemPress, ItemDoubleClick;
+        public event ItemClickEventHandler ItemClick;
         /// <summary>Called when a link of this item is clicked: raises ItemClick here and at the manager.</summary>
         protected virtual void OnClick(BarItemLink link) => RaiseItemClick(new ItemClickEventArgs(this, link));
-        protected virtual void RaiseItemClick(ItemClickEventArgs e) { ItemPress?.Invoke(this, e); ItemClick?.Invoke(this, e); manager?.OnItemClick(e); }
+        protected virtual void RaiseItemClick(ItemClickEventArgs e) { ItemClick?.Invoke(this, e); manager?.OnItemClick(e); }
         internal void DoClick(BarItemLink link) => OnClick(link);
-        public void PerformClick() => OnClick(links.FirstOrDefault());
-        public void PerformClick(BarItemLink link) => OnClick(link);
         public void Refresh() => UpdateViews();
         public void Reset() { }
         internal readonly Dictionary<ToolStripItem, bool> views = new Dictionary<ToolStripItem, bool>();
@@ -162,17 +154,15 @@ namespace DevExpress.XtraBars
         protected override void Dispose(bool disposing) { if (disposing) foreach (var l in links.ToArray()) l.Remove(); base.Dispose(disposing); }
         public override string ToString() => Caption;
     }
-    public partial class BarItemAppearances { public AppearanceObject Normal { get; } = new AppearanceObject(); public AppearanceObject Pressed { get; } = new AppearanceObject(); public AppearanceObject Disabled { get; } = new AppearanceObject(); }
+    public partial class BarItemAppearances { public AppearanceObject Normal { get; } = new AppearanceObject(); }
 
     public partial class BarBaseButtonItem : BarItem
     {
         bool down;
         public BarBaseButtonItem() { }
         public BarBaseButtonItem(BarManager manager, string caption) : base(manager, caption) { }
-        public bool AllowAllUp { get; set; }
         public int GroupIndex { get; set; }
-        public virtual bool Down { get => down; set { down = value; UpdateViews(); DownChanged?.Invoke(this, new ItemClickEventArgs(this, null)); } }
-        public event ItemClickEventHandler DownChanged;
+        public virtual bool Down { get => down; set { down = value; UpdateViews(); } }
         public BarButtonStyle ButtonStyle { get; set; }
         internal override void ApplyView(ToolStripItem t, BarItemLink link, bool inMenu)
         {
@@ -186,26 +176,14 @@ namespace DevExpress.XtraBars
     {
         public BarButtonItem() { }
         public BarButtonItem(BarManager manager, string caption) : base(manager, caption) { }
-        public BarButtonItem(BarManager manager, string caption, int imageIndex) : base(manager, caption) { ImageIndex = imageIndex; }
-        public BarButtonItem(BarManager manager, string caption, int imageIndex, BarShortcut shortcut) : this(manager, caption, imageIndex) { ItemShortcut = shortcut; }
-        public PopupControl DropDownControl { get; set; }
         public SuperToolTip DropDownSuperTip { get; set; }
         public bool ActAsDropDown { get; set; }
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
-            if (ButtonStyle == BarButtonStyle.DropDown && DropDownControl is PopupMenu pm)
-            {
-                ToolStripDropDownItem d = inMenu ? (ToolStripDropDownItem)new ToolStripMenuItem() : new ToolStripSplitButton();
-                d.DropDownItems.Add(new ToolStripMenuItem("…") { Enabled = false });
-                d.DropDownOpening += (s, e) => { pm.RaisePopup(); d.DropDownItems.Clear(); BarLinksHolderHelper.Fill(d.DropDownItems, pm.ItemLinks); };
-                if (d is ToolStripSplitButton sb) sb.ButtonClick += (s, e) => { if (ActAsDropDown) sb.ShowDropDown(); else DoClick(link); };
-                else d.Click += (s, e) => DoClick(link);
-                return d;
-            }
             if (ButtonStyle == BarButtonStyle.Check)
             {
                 ToolStripItem c = inMenu ? (ToolStripItem)new ToolStripMenuItem() : new ToolStripButton();
-                c.Click += (s, e) => { if (!(AllowAllUp == false && GroupIndex != 0 && Down)) Down = !Down; DoClick(link); };
+                c.Click += (s, e) => { if (!(GroupIndex != 0 && Down)) Down = !Down; DoClick(link); };
                 return c;
             }
             return base.CreateView(link, inMenu);
@@ -215,12 +193,9 @@ namespace DevExpress.XtraBars
     public partial class BarCheckItem : BarBaseButtonItem
     {
         public BarCheckItem() { }
-        public BarCheckItem(BarManager manager) : base(manager, "") { }
-        public BarCheckItem(BarManager manager, bool check) : base(manager, "") { Checked = check; }
         public bool Checked { get => Down; set { if (Down == value) return; Down = value; CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null)); BindableCheckedChanged?.Invoke(this, EventArgs.Empty); } }
         public bool BindableChecked { get => Checked; set => Checked = value; }
         public CheckBoxVisibility CheckBoxVisibility { get; set; }
-        public CheckStyles CheckStyle { get; set; }
         public event ItemClickEventHandler CheckedChanged;
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
@@ -229,25 +204,21 @@ namespace DevExpress.XtraBars
             return c;
         }
     }
-    public enum CheckStyles { Standard, Radio }
 
     public partial class BarStaticItem : BarItem
     {
         public BarStaticItem() { }
-        public BarStaticItem(BarManager manager, string caption) : base(manager, caption) { }
         public BarStaticItemSize AutoSize { get; set; } = BarStaticItemSize.Content;
         public StringAlignment TextAlignment { get; set; }
         public int LeftIndent { get; set; }
         public int RightIndent { get; set; }
-        public DefaultBoolean AllowHtmlText { get; set; }
-        public bool ShowImageInToolbar { get; set; } = true;
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
             var l = new ToolStripStatusLabel { Spring = AutoSize == BarStaticItemSize.Spring, TextAlign = TextAlignment == StringAlignment.Center ? ContentAlignment.MiddleCenter : TextAlignment == StringAlignment.Far ? ContentAlignment.MiddleRight : ContentAlignment.MiddleLeft };
             l.Click += (s, e) => DoClick(link);
             return l;
         }
-        internal override void ApplyView(ToolStripItem t, BarItemLink link, bool inMenu) { base.ApplyView(t, link, inMenu); t.DisplayStyle = t.Image != null && ShowImageInToolbar ? ToolStripItemDisplayStyle.ImageAndText : ToolStripItemDisplayStyle.Text; }
+        internal override void ApplyView(ToolStripItem t, BarItemLink link, bool inMenu) { base.ApplyView(t, link, inMenu); t.DisplayStyle = t.Image != null ? ToolStripItemDisplayStyle.ImageAndText : ToolStripItemDisplayStyle.Text; }
     }
 
     /// <summary>An edit in a bar: hosts an editor made from the Edit repository item; EditValue goes both ways.</summary>
@@ -255,8 +226,6 @@ namespace DevExpress.XtraBars
     {
         object editValue;
         public BarEditItem() { }
-        public BarEditItem(BarManager manager) : base(manager, "") { }
-        public BarEditItem(BarManager manager, XtraEditors.Repository.RepositoryItem edit) : base(manager, "") { Edit = edit; }
         public XtraEditors.Repository.RepositoryItem Edit { get; set; }
         public int EditWidth { get; set; } = 100;
         public int EditHeight { get; set; } = -1;
@@ -271,7 +240,7 @@ namespace DevExpress.XtraBars
                 EditValueChanged?.Invoke(this, EventArgs.Empty);
             }
         }
-        public event EventHandler EditValueChanged, ShownEditor, HiddenEditor;
+        public event EventHandler EditValueChanged, ShownEditor;
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
             var edit = Edit != null ? Edit.CreateEditor() : new XtraEditors.TextEdit();
@@ -289,49 +258,30 @@ namespace DevExpress.XtraBars
         public BarCustomContainerItem() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
         public BarItemLinkCollection ItemLinks { get; }
         public LinksInfo LinksPersistInfo { get; }
-        public MenuDrawing MenuDrawing { get; set; }
-        public event EventHandler GetItemData, Popup, CloseUp;
+        public event EventHandler GetItemData, Popup;
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public BarItemLink InsertItem(BarItemLink before, BarItem item) => ItemLinks.Insert(before, item);
-        public void ClearLinks() => ItemLinks.Clear();
         protected virtual void OnGetItemData() => GetItemData?.Invoke(this, EventArgs.Empty);
         internal void RaiseOpening() { OnGetItemData(); Popup?.Invoke(this, EventArgs.Empty); }
-        internal void RaiseCloseUp() => CloseUp?.Invoke(this, EventArgs.Empty);
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
             ToolStripDropDownItem d = inMenu ? (ToolStripDropDownItem)new ToolStripMenuItem() : new ToolStripDropDownButton();
             BarLinksHolderHelper.Fill(d.DropDownItems, ItemLinks);
             if (d.DropDownItems.Count == 0) d.DropDownItems.Add(new ToolStripMenuItem("") { Enabled = false });
             d.DropDownOpening += (s, e) => { RaiseOpening(); d.DropDownItems.Clear(); BarLinksHolderHelper.Fill(d.DropDownItems, ItemLinks); if (d.DropDownItems.Count == 0) d.DropDownItems.Add(new ToolStripMenuItem("") { Enabled = false }); };
-            d.DropDownClosed += (s, e) => RaiseCloseUp();
             return d;
         }
         void BarLinksHolder.OnLinksChanged() { }
     }
-    public enum MenuDrawing { Default, Office2000, Office2003 }
     public partial class BarSubItem : BarCustomContainerItem
     {
         public BarSubItem() { }
         public BarSubItem(BarManager manager, string caption) { Manager = manager; Caption = caption; }
-        public BarSubItem(BarManager manager, string caption, int imageIndex) : this(manager, caption) { ImageIndex = imageIndex; }
-        public BarSubItem(BarManager manager, string caption, int imageIndex, bool allowDrawArrow) : this(manager, caption, imageIndex) { }
     }
     public partial class BarLinkContainerItem : BarCustomContainerItem
     {
         /// <summary>Its links stand in place of the item.</summary>
         internal IEnumerable<BarItemLink> Expand() => ItemLinks.Cast<BarItemLink>();
     }
-    public partial class BarListItem : BarLinkContainerItem
-    {
-        public System.Collections.Specialized.StringCollection Strings { get; } = new System.Collections.Specialized.StringCollection();
-        public int ItemIndex { get; set; } = -1;
-        public bool ShowChecks { get; set; }
-        public event ListItemClickEventHandler ListItemClick;
-        internal void RaiseListItemClick(int index) { ItemIndex = index; ListItemClick?.Invoke(this, new ListItemClickEventArgs(index)); }
-    }
-    public partial class ListItemClickEventArgs : EventArgs { public ListItemClickEventArgs(int index) { Index = index; } public int Index { get; } }
-    public delegate void ListItemClickEventHandler(object sender, ListItemClickEventArgs e);
 
     public interface BarLinksHolder { void OnLinksChanged(); }
     internal static partial class BarLinksHolderHelper
@@ -342,12 +292,7 @@ namespace DevExpress.XtraBars
             foreach (BarItemLink l in links)
             {
                 if (l.Item == null) continue;
-                if (l.Item is BarListItem li && li.Strings.Count > 0)
-                {
-                    for (int i = 0; i < li.Strings.Count; i++) { var idx = i; var m = new ToolStripMenuItem(li.Strings[i]) { Checked = li.ShowChecks && li.ItemIndex == i }; m.Click += (s, e) => li.RaiseListItemClick(idx); target.Add(m); }
-                    continue;
-                }
-                if (l.Item is BarLinkContainerItem lc && !(l.Item is BarListItem)) { Fill(target, lc.ItemLinks); continue; }
+                if (l.Item is BarLinkContainerItem lc) { Fill(target, lc.ItemLinks); continue; }
                 if (l.BeginGroup && target.Count > 0) target.Add(new ToolStripSeparator());
                 target.Add(l.Item.MakeView(l, true));
             }
@@ -364,7 +309,6 @@ namespace DevExpress.XtraBars
         internal BarItemLink(BarItem item) { Item = item; }
         public BarItem Item { get; internal set; }
         public BarItemLinkCollection Collection { get; internal set; }
-        public BarLinksHolder Holder => Collection?.Owner;
         public BarManager Manager => Item?.Manager;
         bool beginGroup, visible = true;
         public bool BeginGroup { get => beginGroup; set { beginGroup = value; Collection?.Changed(); } }
@@ -382,7 +326,6 @@ namespace DevExpress.XtraBars
         public void Focus() => view?.Select();
         public void Remove() { Collection?.Remove(this); }
         public void ShowPopup() { (view as ToolStripDropDownItem)?.ShowDropDown(); }
-        public void HidePopup() { (view as ToolStripDropDownItem)?.HideDropDown(); }
     }
     public partial class BarInListItemLink : BarItemLink { public BarInListItemLink() { } internal BarInListItemLink(BarItem item) : base(item) { } }
 
@@ -410,7 +353,7 @@ namespace DevExpress.XtraBars
             return link;
         }
         internal bool skinList;
-        BarManager FindManager() => Owner is Bar b ? b.Manager : Owner is BarItem bi ? bi.Manager : Owner is PopupMenu pm ? pm.Manager : null;
+        BarManager FindManager() => Owner is Bar b ? b.Manager : Owner is BarItem bi ? bi.Manager : null;
         public void AddRange(BarItem[] items) { foreach (var i in items) Add(i); }
         public void Remove(BarItemLink link) { if (!List.Contains(link)) return; List.Remove(link); link.Item?.links.Remove(link); link.Collection = null; Changed(); }
         public int IndexOf(BarItemLink link) => List.IndexOf(link);
@@ -426,10 +369,8 @@ namespace DevExpress.XtraBars
     /// <summary>Designer link list: adding a LinkPersistInfo adds a link.</summary>
     public partial class LinkPersistInfo
     {
-        public LinkPersistInfo() { }
         public LinkPersistInfo(BarItem item) { Item = item; }
         public LinkPersistInfo(BarItem item, bool beginGroup) : this(item) { BeginGroup = beginGroup; }
-        public LinkPersistInfo(BarLinkUserDefines userDefines, BarItem item, bool beginGroup) : this(item, beginGroup) { UserDefine = userDefines; }
         public LinkPersistInfo(BarLinkUserDefines userDefines, BarItem item, string userCaption, bool beginGroup, bool visible, bool mostRecentlyUsed, int userWidth, Image userGlyph, BarItemPaintStyle userPaintStyle, string keyTip, string dropDownKeyTip)
             : this(item, beginGroup) { UserDefine = userDefines; UserCaption = userCaption; Visible = visible; UserPaintStyle = userPaintStyle; KeyTip = keyTip; }
         public BarItem Item { get; set; }
@@ -479,8 +420,6 @@ namespace DevExpress.XtraBars
         public BarCanDockStyle CanDockStyle { get; set; } = BarCanDockStyle.All;
         public int DockCol { get; set; }
         public int DockRow { get; set; }
-        public Point FloatLocation { get; set; }
-        public Size FloatSize { get; set; }
         public int Offset { get; set; }
         public bool Visible { get => visible; set { visible = value; if (barControl != null) barControl.Visible = value; } }
         public DefaultBoolean AutoUpdateMergedBars { get; set; }
@@ -491,8 +430,6 @@ namespace DevExpress.XtraBars
         public LinksInfo LinksPersistInfo { get; }
         public bool IsMainMenu => manager?.MainMenu == this;
         public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public BarItemLink InsertItem(BarItemLink before, BarItem item) => ItemLinks.Insert(before, item);
         public void Reset() { }
         void BarLinksHolder.OnLinksChanged() => manager?.Rebuild();
         /// <summary>Rebuilds the ToolStrip and places it into the dock control.</summary>
@@ -548,7 +485,7 @@ namespace DevExpress.XtraBars
     public partial class StandaloneBarDockControl : BarDockControl { }
 
     public partial class BarManagerOptionsLayout { public bool AllowAddNewItems { get; set; } = true; }
-    public partial class BarManagerOptions { public bool ShowFullMenus { get; set; } public bool ShowFullMenusAfterDelay { get; set; } }
+    public partial class BarManagerOptions { public bool ShowFullMenusAfterDelay { get; set; } }
 
     public partial class Bars : CollectionBase
     {
@@ -619,22 +556,18 @@ namespace DevExpress.XtraBars
         public bool AllowQuickCustomization { get; set; } = true;
         public bool AllowShowToolbarsPopup { get; set; } = true;
         public bool CloseButtonAffectAllTabs { get; set; } = true;
-        public bool ShowFullMenus { get; set; }
         public object Images { get; set; }
         public XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new XtraEditors.Repository.RepositoryItemCollection();
-        public BarAndDockingController Controller { get; set; }
         public BarManagerOptionsLayout OptionsLayout { get; } = new BarManagerOptionsLayout();
         public BarManagerOptions Options { get; } = new BarManagerOptions();
         public bool IsLoading => initCount > 0;
-        public bool IsDesignMode => DesignMode;
         public BarSelectionInfo SelectionInfo => selectionInfo ?? (selectionInfo = CreateSelectionInfo());
         BarSelectionInfo selectionInfo;
         protected virtual BarSelectionInfo CreateSelectionInfo() => new BarSelectionInfo(this);
-        public event ItemClickEventHandler ItemClick, ItemPress, ItemDoubleClick;
+        public event ItemClickEventHandler ItemClick;
         public event EventHandler Load;
         public event ShowToolbarsContextMenuEventHandler ShowToolbarsContextMenu;
-        public event HighlightedLinkChangedEventHandler HighlightedLinkChanged;
-        internal void OnItemClick(ItemClickEventArgs e) { ItemPress?.Invoke(this, e); RaiseItemClick(e); }
+        internal void OnItemClick(ItemClickEventArgs e) => RaiseItemClick(e);
         protected virtual void RaiseItemClick(ItemClickEventArgs e) => ItemClick?.Invoke(this, e);
         public void BeginUpdate() => updateCount++;
         public void EndUpdate() { if (--updateCount <= 0) { updateCount = 0; Rebuild(); } }
@@ -642,8 +575,6 @@ namespace DevExpress.XtraBars
         public void EndInit() { if (--initCount <= 0) { initCount = 0; Rebuild(); } }
         public void ForceInitialize() => Rebuild();
         public void ForceLinkCreate() => Rebuild();
-        public void HideCustomization() { }
-        public void Customize() { }
         /// <summary>Places each bar's ToolStrip into the dock control of its DockStyle (creating one on the form if needed).</summary>
         internal void Rebuild()
         {
@@ -664,10 +595,8 @@ namespace DevExpress.XtraBars
         // layout persistence: bars' visibility, dock style and row/column
         public virtual void SaveLayoutToXml(string xmlFile) => SaveLayoutToXElement().Save(xmlFile);
         public virtual void SaveLayoutToStream(Stream stream) => SaveLayoutToXElement().Save(stream);
-        public virtual void SaveLayoutToRegistry(string path) { }
         public virtual void RestoreLayoutFromXml(string xmlFile) { if (File.Exists(xmlFile)) RestoreLayoutFromXElement(XElement.Load(xmlFile)); }
         public virtual void RestoreLayoutFromStream(Stream stream) { try { RestoreLayoutFromXElement(XElement.Load(stream)); } catch (System.Xml.XmlException) { } }
-        public virtual void RestoreLayoutFromRegistry(string path) { }
         XElement SaveLayoutToXElement() => new XElement("BarManager", Bars.Cast<Bar>().Select(b => new XElement("Bar", new XAttribute("Name", b.BarName), new XAttribute("Visible", b.Visible), new XAttribute("DockStyle", b.DockStyle), new XAttribute("DockRow", b.DockRow), new XAttribute("DockCol", b.DockCol))));
         void RestoreLayoutFromXElement(XElement x)
         {
@@ -681,56 +610,8 @@ namespace DevExpress.XtraBars
             }
             Rebuild();
         }
-        internal void RaiseShowToolbarsContextMenu(ShowToolbarsContextMenuEventArgs e) => ShowToolbarsContextMenu?.Invoke(this, e);
-        internal void RaiseHighlightedLinkChanged(HighlightedLinkChangedEventArgs e) => HighlightedLinkChanged?.Invoke(this, e);
     }
-    public partial class HighlightedLinkChangedEventArgs : EventArgs { public HighlightedLinkChangedEventArgs(BarItemLink link, BarItemLink prevLink) { Link = link; PrevLink = prevLink; } public BarItemLink Link { get; } public BarItemLink PrevLink { get; } }
-    public delegate void HighlightedLinkChangedEventHandler(object sender, HighlightedLinkChangedEventArgs e);
 
-    public partial class PopupControl : Component, IPopup
-    {
-        public BarManager Manager { get; set; }
-        public event EventHandler Popup, CloseUp;
-        public event CancelEventHandler BeforePopup;
-        internal bool RaiseBeforePopup() { var e = new CancelEventArgs(); BeforePopup?.Invoke(this, e); return !e.Cancel; }
-        internal void RaisePopup() => Popup?.Invoke(this, EventArgs.Empty);
-        internal void RaiseCloseUp() => CloseUp?.Invoke(this, EventArgs.Empty);
-    }
-    /// <summary>A context menu of bar items, shown as a ContextMenuStrip.</summary>
-    public partial class PopupMenuBase : PopupControl, BarLinksHolder
-    {
-        ContextMenuStrip strip;
-        public PopupMenuBase() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
-        public PopupMenuBase(IContainer container) : this() { container?.Add(this); }
-        public PopupMenuBase(BarManager manager) : this() { Manager = manager; }
-        public BarItemLinkCollection ItemLinks { get; }
-        public LinksInfo LinksPersistInfo { get; }
-        public string Name { get; set; } = "";
-        public MenuDrawing MenuDrawing { get; set; }
-        public bool Opened => strip != null && strip.Visible;
-        public BarItemLink AddItem(BarItem item) => ItemLinks.Add(item);
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public void ClearLinks() => ItemLinks.Clear();
-        public void ShowPopup(Point screenPos)
-        {
-            if (!RaiseBeforePopup()) return;
-            RaisePopup();
-            strip?.Dispose();
-            strip = new ContextMenuStrip();
-            BarLinksHolderHelper.Fill(strip.Items, ItemLinks);
-            strip.Closed += (s, e) => RaiseCloseUp();
-            if (strip.Items.Count > 0) strip.Show(screenPos);
-        }
-        public void ShowPopup(BarManager manager, Point screenPos) { if (Manager == null) Manager = manager; ShowPopup(screenPos); }
-        public void HidePopup() => strip?.Close();
-        void BarLinksHolder.OnLinksChanged() { }
-    }
-    public partial class PopupMenu : PopupMenuBase
-    {
-        public PopupMenu() { }
-        public PopupMenu(IContainer container) : base(container) { }
-        public PopupMenu(BarManager manager) : base(manager) { }
-    }
     /// <summary>A panel shown as a drop-down (its child controls).</summary>
     public partial class PopupControlContainer : Panel, IPopup
     {
@@ -747,8 +628,6 @@ namespace DevExpress.XtraBars
             Visible = true;
             dd.Show(screenPos);
         }
-        public void ShowPopup(BarManager manager, Point screenPos) => ShowPopup(screenPos);
-        public void HidePopup() => dd?.Close();
     }
 
     public partial class BarAndDockingController : Component
@@ -756,7 +635,6 @@ namespace DevExpress.XtraBars
         public static BarAndDockingController Default { get; } = new BarAndDockingController();
         public BarManagerPaintStyleCollection PaintStyles { get; } = new BarManagerPaintStyleCollection { new BarManagerPaintStyle("Skin") };
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
-        public string PaintStyleName { get; set; } = "Skin";
     }
     public partial class BarManagerPaintStyleCollection : List<BarManagerPaintStyle> { }
     public partial class BarManagerPaintStyle
@@ -769,8 +647,8 @@ namespace DevExpress.XtraBars
     public partial class BarItemInfo
     {
         public BarItemInfo(string name, string caption, int imageIndex, Type itemType, Type linkType, Type viewInfoType, BarLinkPainter linkPainter, bool designTimeVisible, bool visibleInRibbon)
-        { Name = name; Caption = caption; ImageIndex = imageIndex; ItemType = itemType; LinkType = linkType; ViewInfoType = viewInfoType; LinkPainter = linkPainter; DesignTimeVisible = designTimeVisible; }
-        public string Name { get; } public string Caption { get; } public int ImageIndex { get; } public Type ItemType { get; } public Type LinkType { get; } public Type ViewInfoType { get; } public BarLinkPainter LinkPainter { get; } public bool DesignTimeVisible { get; }
+        { Name = name; Caption = caption; LinkType = linkType; LinkPainter = linkPainter; }
+        public string Name { get; } public string Caption { get; } public Type LinkType { get; } public BarLinkPainter LinkPainter { get; }
     }
     public partial class BarItemInfoCollection : List<BarItemInfo>
     {
@@ -836,44 +714,31 @@ namespace DevExpress.XtraBars.Commands
     /// <summary>A bar whose items are the commands of a control (the items are added by the designer).</summary>
     public partial class ControlCommandBasedBar<TControl, TCommandId> : Bar where TCommandId : struct
     {
-        public ControlCommandBasedBar() { }
-        public ControlCommandBasedBar(BarManager manager) : base(manager) { }
-        public ControlCommandBasedBar(BarManager manager, string name) : base(manager, name) { }
         public TControl Control { get; set; }
     }
     public partial class ControlCommandBarButtonItem<TControl, TCommandId> : BarButtonItem where TCommandId : struct
     {
-        public ControlCommandBarButtonItem() { }
-        public ControlCommandBarButtonItem(BarManager manager) { Manager = manager; }
         public TControl Control { get; set; }
     }
     public partial class ControlCommandBarCheckItem<TControl, TCommandId> : BarCheckItem where TCommandId : struct
     {
-        public ControlCommandBarCheckItem() { }
-        public ControlCommandBarCheckItem(BarManager manager) { Manager = manager; }
         public TControl Control { get; set; }
     }
     public partial class ControlCommandBarSubItem<TControl, TCommandId> : BarSubItem where TCommandId : struct
     {
-        public ControlCommandBarSubItem() { }
-        public ControlCommandBarSubItem(BarManager manager) { Manager = manager; }
         public TControl Control { get; set; }
     }
     public partial class ControlCommandBarEditItem<TControl, TCommandId> : BarEditItem where TCommandId : struct
     {
-        public ControlCommandBarEditItem() { }
-        public ControlCommandBarEditItem(BarManager manager) { Manager = manager; }
         public TControl Control { get; set; }
     }
 }
 
 namespace DevExpress.XtraBars.Ribbon
 {
-    [Flags] public enum RibbonItemStyles { Default = 0, Large = 1, SmallWithText = 2, SmallWithoutText = 4, All = 7 }
+    [Flags] public enum RibbonItemStyles { Default = 0, Large = 1, SmallWithText = 2, SmallWithoutText = 4 }
     public partial class GalleryItem
     {
-        public GalleryItem() { }
-        public GalleryItem(Image image, string caption, string hint) { Image = image; Caption = caption; Hint = hint; }
         public string Caption { get; set; } = "";
         public string Hint { get; set; } = "";
         public string Description { get; set; } = "";
@@ -920,17 +785,14 @@ namespace DevExpress.XtraBars.Ribbon
     }
     public partial class RibbonGalleryBarItem : BarItem
     {
-        public RibbonGalleryBarItem() { }
-        public RibbonGalleryBarItem(BarManager manager) { Manager = manager; }
         public InRibbonGallery Gallery { get; } = new InRibbonGallery();
-        public event GalleryItemClickEventHandler GalleryItemClick;
         internal override ToolStripItem CreateView(BarItemLink link, bool inMenu)
         {
             var d = inMenu ? (ToolStripDropDownItem)new ToolStripMenuItem() : new ToolStripDropDownButton();
             d.DropDownOpening += (s, e) =>
             {
                 d.DropDownItems.Clear();
-                foreach (var g in Gallery.Groups) foreach (var i in g.Items) { var gi = i; var m = new ToolStripMenuItem(i.Caption, i.Image) { Checked = i.Checked }; m.Click += (o, a) => { Gallery.RaiseItemClick(gi); GalleryItemClick?.Invoke(this, new GalleryItemClickEventArgs(gi)); }; d.DropDownItems.Add(m); }
+                foreach (var g in Gallery.Groups) foreach (var i in g.Items) { var gi = i; var m = new ToolStripMenuItem(i.Caption, i.Image) { Checked = i.Checked }; m.Click += (o, a) => Gallery.RaiseItemClick(gi); d.DropDownItems.Add(m); }
             };
             d.DropDownItems.Add(new ToolStripMenuItem("") { Enabled = false });
             return d;
@@ -940,7 +802,6 @@ namespace DevExpress.XtraBars.Ribbon
     public partial class RibbonPageGroup : Component, BarLinksHolder
     {
         public RibbonPageGroup() { ItemLinks = new BarItemLinkCollection(this); }
-        public RibbonPageGroup(string text) : this() { Text = text; }
         public string Text { get; set; } = "";
         public string Name { get; set; } = "";
         public bool Visible { get; set; } = true;
@@ -966,7 +827,6 @@ namespace DevExpress.XtraBars.Ribbon
     public partial class RibbonPage : Component
     {
         public RibbonPage() { Groups = new RibbonPageGroupCollection(this); }
-        public RibbonPage(string text) : this() { Text = text; }
         public string Text { get; set; } = "";
         public string Name { get; set; } = "";
         public bool Visible { get; set; } = true;
@@ -986,8 +846,8 @@ namespace DevExpress.XtraBars.Ribbon
         public bool Contains(RibbonPage page) => List.Contains(page);
     }
     public partial class RibbonBarManager : BarManager { public RibbonBarManager(RibbonControl ribbon) { Ribbon = ribbon; } public RibbonControl Ribbon { get; } }
-    public enum RibbonControlStyle { Default, Office2007, Office2010, Office2013, Office2019, MacOffice, OfficeUniversal, TabletOffice }
-    public enum ShowPageHeadersMode { Default, Show, Hide, ShowOnMultiplePages }
+    public enum RibbonControlStyle { Default }
+    public enum ShowPageHeadersMode { Default, Show }
 
     /// <summary>Ribbon: one tab per page, each a ToolStrip of its groups' links.</summary>
     public partial class RibbonControl : Control, ISupportInitialize
@@ -1060,15 +920,13 @@ namespace DevExpress.XtraBars.Docking
         public Guid ID { get; set; } = Guid.NewGuid();
         public DockPanelOptions Options { get; } = new DockPanelOptions();
         public DockVisibility Visibility { get => Visible ? DockVisibility.Visible : DockVisibility.Hidden; set => Visible = value != DockVisibility.Hidden; }
-        public Size FloatSize { get; set; }
-        public Point FloatLocation { get; set; }
         public ImageOptionsBase ImageOptions { get; } = new ImageOptionsBase();
     }
-    public enum DockVisibility { Visible, Hidden, AutoHide }
-    public partial class DockPanelOptions { public bool ShowCloseButton { get; set; } = true; public bool FloatOnDblClick { get; set; } = true; }
+    public enum DockVisibility { Visible, Hidden }
+    public partial class DockPanelOptions { public bool ShowCloseButton { get; set; } = true; }
     public partial class DockPanelCollection : List<DockPanel> { public DockPanel this[string name] => this.FirstOrDefault(p => p.Name == name); }
     public partial class DockingEventArgs : EventArgs { public DockingEventArgs(DockPanel panel) { Panel = panel; } public DockPanel Panel { get; } }
-    public partial class EndDockingEventArgs : DockingEventArgs { public EndDockingEventArgs(DockPanel panel) : base(panel) { } public bool Canceled { get; set; } }
+    public partial class EndDockingEventArgs : DockingEventArgs { public EndDockingEventArgs(DockPanel panel) : base(panel) { } }
     public delegate void EndDockingEventHandler(object sender, EndDockingEventArgs e);
     public partial class PopupMenuShowingEventArgs : EventArgs { public PopupMenuShowingEventArgs(Utils.Menu.DXPopupMenu menu) { Menu = menu; } public Utils.Menu.DXPopupMenu Menu { get; set; } public bool Allow { get; set; } = true; public Point Point { get; set; } }
     public delegate void PopupMenuShowingEventHandler(object sender, PopupMenuShowingEventArgs e);
@@ -1077,7 +935,6 @@ namespace DevExpress.XtraBars.Docking
     /// <summary>Owns the dock panels of a form; their sizes and visibility are saved as layout.</summary>
     public partial class DockManager : Component, ISupportInitialize
     {
-        public DockManager() { }
         public DockManager(IContainer container) { container?.Add(this); }
         public ContainerControl Form { get; set; }
         public DockPanelCollection Panels { get; } = new DockPanelCollection();
@@ -1086,8 +943,6 @@ namespace DevExpress.XtraBars.Docking
         public event EndDockingEventHandler EndDocking;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
         public event EndSizingEventHandler EndSizing;
-        internal void RaiseEndDocking(DockPanel p) => EndDocking?.Invoke(this, new EndDockingEventArgs(p));
-        internal void RaiseEndSizing(DockPanel p) => EndSizing?.Invoke(this, new EndSizingEventArgs(p));
         public void BeginInit() { }
         public void EndInit() { }
         public void BeginUpdate() { }
@@ -1107,8 +962,6 @@ namespace DevExpress.XtraBars.Docking2010
     public partial class DocumentManager : Component, ISupportInitialize
     {
         public DocumentManager() { }
-        public DocumentManager(IContainer container) { container?.Add(this); }
-        public Form MdiParent { get; set; }
         public ContainerControl ContainerControl { get; set; }
         public Views.BaseView View { get; set; } = new Views.Tabbed.TabbedView();
         public Docking.DockManager DockManager { get; set; }
@@ -1131,7 +984,6 @@ namespace DevExpress.XtraBars.Docking2010.Views
     {
         public BaseDocumentCollection Documents { get; } = new BaseDocumentCollection();
         public event PopupMenuShowingEventHandler PopupMenuShowing;
-        internal void Raise(DocumentEventHandler h, BaseDocument d) => h?.Invoke(this, new DocumentEventArgs(d));
         public virtual void SaveLayoutToXml(string xmlFile) => new XElement("View").Save(xmlFile);
         public virtual void RestoreLayoutFromXml(string xmlFile) { }
         public virtual void SaveLayoutToStream(Stream s) => new XElement("View").Save(s);
@@ -1149,7 +1001,7 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed { public partial class Ta
 namespace DevExpress.XtraBars.Navigation
 {
     public enum ElementStyle { Group, Item }
-    public enum ScrollBarMode { Default, Auto, Fluent, Hidden, Touch }
+    public enum ScrollBarMode { Default, Touch }
     public enum AccordionControlViewType { Standard, HamburgerMenu }
     public partial class AccordionControlElement : Component
     {
@@ -1273,8 +1125,8 @@ namespace DevExpress.XtraBars
 
 namespace DevExpress.XtraBars.Ribbon
 {
-    public enum RibbonQuickAccessToolbarLocation { Default, Above, Below, Hidden }
-    public enum RibbonPageGroupState { Auto, Expanded, Collapsed }
+    public enum RibbonQuickAccessToolbarLocation { Default, Hidden }
+    public enum RibbonPageGroupState { Auto, Expanded }
     public partial class RibbonPageGroup
     {
         public DefaultBoolean CaptionButtonVisible { get; set; }

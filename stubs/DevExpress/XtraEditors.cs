@@ -18,11 +18,11 @@ namespace DevExpress.XtraEditors
 {
     public interface IStyleController { }
     public enum LabelAutoSizeMode { Default, None, Horizontal, Vertical }
-    public enum FilterEditorViewMode { Visual, Text, VisualAndText, TextAndVisual }
+    public enum FilterEditorViewMode { Visual, Text, VisualAndText }
     public enum NavigatorButtonType { Custom, First, PrevPage, Prev, Next, NextPage, Last, Append, Remove, Edit, EndEdit, CancelEdit }
     public enum PopupFilterMode { Default, StartsWith, Contains }
 
-    public partial class NavigatorButtonBase { public bool Visible { get; set; } = true; public bool Enabled { get; set; } = true; public string Hint { get; set; } = ""; public int ImageIndex { get; set; } = -1; public object Tag { get; set; } }
+    public partial class NavigatorButtonBase { public bool Visible { get; set; } = true; public bool Enabled { get; set; } = true; public string Hint { get; set; } = ""; public object Tag { get; set; } }
     public partial class NavigatorButton : NavigatorButtonBase { public NavigatorButton(NavigatorButtonType type) { ButtonType = type; } public NavigatorButtonType ButtonType { get; } }
     public partial class NavigatorCustomButton : NavigatorButtonBase { }
     public partial class NavigatorButtonsBase
@@ -102,16 +102,7 @@ namespace DevExpress.XtraEditors
         public string ToolTip { get; set; }
         public ToolTipAnchor ToolTipAnchor { get; set; }
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
-        public virtual bool IsDesignMode => DesignMode;
     }
-
-    public partial class ChangingEventArgs : CancelEventArgs
-    {
-        public ChangingEventArgs(object oldValue, object newValue) { OldValue = oldValue; NewValue = newValue; }
-        public object OldValue { get; }
-        public object NewValue { get; set; }
-    }
-    public delegate void ChangingEventHandler(object sender, ChangingEventArgs e);
 
     /// <summary>An edit: holds EditValue, shows it in an inner control and raises EditValueChanged.</summary>
     public partial class BaseEdit : BaseControl, ISupportInitialize
@@ -164,10 +155,7 @@ namespace DevExpress.XtraEditors
             set
             {
                 if (Equals(editValue, value)) { if (!updating) UpdateDisplay(); return; }
-                var ch = new ChangingEventArgs(editValue, value);
-                properties.RaiseEditValueChanging(this, ch);
-                if (ch.Cancel) { UpdateDisplay(); return; }
-                editValue = ch.NewValue;
+                editValue = value;
                 IsModified = true;
                 if (!updating) UpdateDisplay();
                 OnEditValueChanged();
@@ -182,10 +170,8 @@ namespace DevExpress.XtraEditors
         protected internal virtual void OnPropertiesChanged() => UpdateDisplay();
 
         public event EventHandler EditValueChanged { add => properties.EditValueChanged += value; remove => properties.EditValueChanged -= value; }
-        public event ChangingEventHandler EditValueChanging { add => properties.EditValueChanging += value; remove => properties.EditValueChanging -= value; }
         public event ConvertEditValueEventHandler FormatEditValue { add => properties.FormatEditValue += value; remove => properties.FormatEditValue -= value; }
         public event ConvertEditValueEventHandler ParseEditValue { add => properties.ParseEditValue += value; remove => properties.ParseEditValue -= value; }
-        public event CustomDisplayTextEventHandler CustomDisplayText { add => properties.CustomDisplayText += value; remove => properties.CustomDisplayText -= value; }
 
         [Browsable(false)] public virtual string DisplayText => properties.GetDisplayText(EditValue);
         public override string Text { get => DisplayText; set => EditValue = value; }
@@ -195,10 +181,8 @@ namespace DevExpress.XtraEditors
         string errorText = "";
         static readonly ErrorProvider errorProviderShared = new ErrorProvider();
         ErrorProvider ErrorIcon => errorProviderShared;
-        public ErrorIconAlignment ErrorIconAlignment { get; set; }
         public bool AutoSizeInLayoutControl { get; set; }
         public virtual bool DoValidate() { var e = new CancelEventArgs(); OnValidating(e); if (!e.Cancel) OnValidated(EventArgs.Empty); return !e.Cancel; }
-        public virtual bool DoValidate(PopupCloseMode mode) => DoValidate();
         public virtual void SelectAll() { }
         public virtual void Reset() => EditValue = null;
         public AppearanceObject Appearance => properties.Appearance;
@@ -274,7 +258,6 @@ namespace DevExpress.XtraEditors
             {
                 maskBox.PasswordChar = p.UseSystemPasswordChar ? '•' : p.PasswordChar;
                 maskBox.MaxLength = p.MaxLength > 0 ? p.MaxLength : 32767;
-                maskBox.CharacterCasing = p.CharacterCasing;
             }
             maskBox.ReadOnly = base.Properties.ReadOnly;
             UpdateDisplay();
@@ -295,10 +278,6 @@ namespace DevExpress.XtraEditors
         internal void RaiseInnerKeyPress(KeyPressEventArgs e) => OnKeyPress(e);
         internal void RaiseInnerKeyUp(KeyEventArgs e) => OnKeyUp(e);
         public override void SelectAll() => maskBox.SelectAll();
-        public int SelectionStart { get => maskBox.SelectionStart; set => maskBox.SelectionStart = value; }
-        public int SelectionLength { get => maskBox.SelectionLength; set => maskBox.SelectionLength = value; }
-        public string SelectedText { get => maskBox.SelectedText; set => maskBox.SelectedText = value; }
-        public void DeselectAll() => maskBox.DeselectAll();
         public void Copy() => maskBox.Copy();
         public void Paste() => maskBox.Paste();
         public void Cut() => maskBox.Cut();
@@ -320,7 +299,6 @@ namespace DevExpress.XtraEditors
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemButtonEdit Properties => (RepositoryItemButtonEdit)base.Properties;
         public event ButtonPressedEventHandler ButtonClick { add => Properties.ButtonClick += value; remove => Properties.ButtonClick -= value; }
-        public event ButtonPressedEventHandler ButtonPressed { add => Properties.ButtonPressed += value; remove => Properties.ButtonPressed -= value; }
         /// <summary>One small Button per visible EditorButton, at the right (or left) edge.</summary>
         protected internal void CreateButtons()
         {
@@ -335,7 +313,6 @@ namespace DevExpress.XtraEditors
                 x += w;
                 btn.FlatAppearance.BorderSize = 0;
                 var eb = b;
-                btn.MouseDown += (s, e) => Properties.RaiseButtonPressed(this, new ButtonPressedEventArgs(eb));
                 btn.Click += (s, e) => PerformClick(eb);
                 buttonPanel.Controls.Add(btn);
             }
@@ -365,7 +342,6 @@ namespace DevExpress.XtraEditors
         public new RepositoryItemPopupBase Properties => (RepositoryItemPopupBase)base.Properties;
         public event CancelEventHandler QueryPopUp { add => Properties.QueryPopUp += value; remove => Properties.QueryPopUp -= value; }
         public event EventHandler Popup { add => Properties.Popup += value; remove => Properties.Popup -= value; }
-        public event CloseUpEventHandler CloseUp { add => Properties.CloseUp += value; remove => Properties.CloseUp -= value; }
         public event ClosedEventHandler Closed { add => Properties.Closed += value; remove => Properties.Closed -= value; }
         protected override void OnClickButton(EditorButton button)
         {
@@ -375,7 +351,7 @@ namespace DevExpress.XtraEditors
         /// <summary>The control shown in the drop-down; null for none.</summary>
         protected virtual Control CreatePopupControl() => null;
         /// <summary>Value chosen in the drop-down (called by the popup control).</summary>
-        protected internal void AcceptPopupValue(object value) { var e = new CloseUpEventArgs(value, true); Properties.RaiseCloseUp(this, e); if (e.AcceptValue) EditValue = e.Value; ClosePopup(); }
+        protected internal void AcceptPopupValue(object value) { EditValue = value; ClosePopup(); }
         /// <summary>The drop-down's form (sized like the drop-down; the drop-down itself is a ToolStripDropDown).</summary>
         public Popup.PopupBaseForm GetPopupEditForm() => popupForm ?? (popupForm = CreatePopupForm());
         Popup.PopupBaseForm PopupForm => GetPopupEditForm();
@@ -392,7 +368,7 @@ namespace DevExpress.XtraEditors
             dropDown?.Dispose();
             dropDown = new ToolStripDropDown { AutoClose = true, Padding = Padding.Empty };
             dropDown.Items.Add(new ToolStripControlHost(content) { Padding = Padding.Empty, Margin = Padding.Empty, AutoSize = true });
-            dropDown.Closed += (s, e) => Properties.RaiseClosed(this, new ClosedEventArgs(PopupCloseMode.Normal));
+            dropDown.Closed += (s, e) => Properties.RaiseClosed(this, new ClosedEventArgs());
             dropDown.Show(this, new Point(0, Height));
             content.Focus();
             Properties.RaisePopup(this, EventArgs.Empty);
@@ -434,7 +410,6 @@ namespace DevExpress.XtraEditors
         protected override Control CreatePopupControl() => MakeList(Properties.GetRows(), r => Properties.GetRowDisplayText(r), Properties.GetRowByKeyValue(EditValue), r => AcceptPopupValue(Properties.GetRowValue(r)));
         public object GetSelectedDataRow() => Properties.GetRowByKeyValue(EditValue);
         public object GetColumnValue(string fieldName) { var r = GetSelectedDataRow(); return r == null ? null : RepositoryItemLookUpEditBase.GetMember(r, fieldName); }
-        public int ItemIndex { get => Properties.GetRows().ToList().IndexOf(GetSelectedDataRow()); set { var rows = Properties.GetRows().ToList(); EditValue = value >= 0 && value < rows.Count ? Properties.GetRowValue(rows[value]) : null; } }
     }
     public partial class LookUpEdit : LookUpEditBase
     {
@@ -549,7 +524,6 @@ namespace DevExpress.XtraEditors
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemCheckEdit Properties => (RepositoryItemCheckEdit)base.Properties;
         public bool Checked { get => Equals(EditValue, Properties.ValueChecked) || (EditValue is bool b && b); set => EditValue = value ? Properties.ValueChecked : Properties.ValueUnchecked; }
-        public CheckState CheckState { get => Checked ? CheckState.Checked : (EditValue == null || EditValue is DBNull ? CheckState.Indeterminate : CheckState.Unchecked); set => Checked = value == CheckState.Checked; }
         public event EventHandler CheckedChanged { add => Properties.CheckedChanged += value; remove => Properties.CheckedChanged -= value; }
         protected override void OnEditValueChanged() { base.OnEditValueChanged(); Properties.RaiseCheckedChanged(this); }
         protected internal override void UpdateDisplay() { if (box == null) return; settingBox = true; try { box.Checked = Checked; } finally { settingBox = false; } }
@@ -565,8 +539,6 @@ namespace DevExpress.XtraEditors
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemToggleSwitch Properties => (RepositoryItemToggleSwitch)base.Properties;
         public bool IsOn { get => Checked; set => Checked = value; }
-        public event EventHandler Toggled { add => Properties.Toggled += value; remove => Properties.Toggled -= value; }
-        protected override void OnEditValueChanged() { base.OnEditValueChanged(); Properties.RaiseToggled(this); }
         protected internal override void UpdateDisplay() { base.UpdateDisplay(); if (box != null && base.Properties is RepositoryItemToggleSwitch p) box.Text = IsOn ? p.OnText : p.OffText; }
         protected internal override void OnPropertiesChanged() { base.OnPropertiesChanged(); UpdateDisplay(); }
     }
@@ -620,7 +592,6 @@ namespace DevExpress.XtraEditors
         public new LabelAutoSizeMode AutoSizeMode { get => autoSizeMode; set { autoSizeMode = value; AutoSize = value != LabelAutoSizeMode.None; } }
         LabelAutoSizeMode autoSizeMode;
         public IStyleController StyleController { get; set; }
-        public bool AllowHtmlString { get; set; }
         public ImageOptions ImageOptions { get; } = new ImageOptions();
         protected override void OnPaint(PaintEventArgs e) { ApplyAppearance(); base.OnPaint(e); }
         void ApplyAppearance()
@@ -669,7 +640,6 @@ namespace DevExpress.XtraEditors
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public IStyleController StyleController { get; set; }
         public bool ItemAutoHeight { get; set; }
-        public int ItemCount => Items.Count;
         public object GetItem(int index) => index >= 0 && index < Items.Count ? Items[index] : null;
         public void BeginInit() { }
         public void EndInit() { }
@@ -681,7 +651,6 @@ namespace DevExpress.XtraEditors
         public string CheckMember { get; set; } = "";
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public IStyleController StyleController { get; set; }
-        public int ItemCount => Items.Count;
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -721,7 +690,7 @@ namespace DevExpress.XtraEditors
         public XtraMessageBoxArgs() { }
         public XtraMessageBoxArgs(IWin32Window owner, string text, string caption) { Owner = owner; Text = text; Caption = caption; }
         public XtraMessageBoxArgs(LookAndFeel.UserLookAndFeel lookAndFeel, IWin32Window owner, string text, string caption, DialogResult[] buttons, Icon icon, MessageBoxDefaultButton defaultButton, DefaultBoolean allowHtml, MessageBeepSound beep)
-        { LookAndFeel = lookAndFeel; Owner = owner; Text = text; Caption = caption; Buttons = buttons; Icon = icon; DefaultButtonIndex = (int)defaultButton >> 8; AllowHtmlText = allowHtml; }
+        { LookAndFeel = lookAndFeel; Owner = owner; Text = text; Caption = caption; Buttons = buttons; Icon = icon; DefaultButtonIndex = (int)defaultButton >> 8; }
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; set; }
         public IWin32Window Owner { get; set; }
         public string Text { get; set; }
@@ -729,7 +698,6 @@ namespace DevExpress.XtraEditors
         public DialogResult[] Buttons { get; set; } = { DialogResult.OK };
         public Icon Icon { get; set; }
         public int DefaultButtonIndex { get; set; }
-        public DefaultBoolean AllowHtmlText { get; set; }
     }
 
     /// <summary>Message box: icon, text and one SimpleButton per DialogResult in the args.</summary>
@@ -852,11 +820,9 @@ namespace DevExpress.XtraEditors.Controls
 {
     public enum ButtonPredefines { Ellipsis, Glyph, Close, Right, Left, Up, Down, OK, Plus, Minus, Redo, Undo, Delete, Clear, Combo, DropDown, SpinUp, SpinDown, SpinRight, SpinLeft, Search, Separator }
     public enum TextEditStyles { Standard, DisableTextEditor, HideTextEditor }
-    public enum BorderStyles { Default, NoBorder, Simple, Flat, HotFlat, UltraFlat, Style3D, Office2003 }
-    public enum EditValueChangedFiringMode { Default, Buffered }
-    public enum PopupCloseMode { Normal, Cancel, Immediate, ButtonClick, CloseUpKey }
-    public enum BestFitMode { None, BestFit, BestFitResizePopup }
-    public enum CheckStyles { Standard, Radio, UserDefined }
+    public enum BorderStyles { Default, NoBorder, Simple, Flat, UltraFlat }
+    public enum EditValueChangedFiringMode { Default }
+    public enum BestFitMode { None, BestFit }
     // ImageLocation: see DevExpress.XtraEditors (013 names it there).
 
     public partial class EditorButtonImageOptions : ImageOptionsBase { public ImageLocation Location { get; set; } }
@@ -927,7 +893,6 @@ namespace DevExpress.XtraEditors.Controls
         public bool Contains(EditorButton button) => List.Contains(button);
         protected override void OnClearComplete() => Changed();
         protected override void OnRemoveComplete(int index, object value) => Changed();
-        public int VisibleCount => InnerList.Cast<EditorButton>().Count(b => b.Visible);
     }
 
     public partial class ButtonPressedEventArgs : EventArgs { public ButtonPressedEventArgs(EditorButton button) { Button = button; } public EditorButton Button { get; } }
@@ -941,18 +906,8 @@ namespace DevExpress.XtraEditors.Controls
     }
     public delegate void ConvertEditValueEventHandler(object sender, ConvertEditValueEventArgs e);
 
-    public partial class CustomDisplayTextEventArgs : EventArgs { public CustomDisplayTextEventArgs(object value, string text) { Value = value; DisplayText = text; } public object Value { get; } public string DisplayText { get; set; } }
-    public delegate void CustomDisplayTextEventHandler(object sender, CustomDisplayTextEventArgs e);
 
-    public partial class CloseUpEventArgs : EventArgs
-    {
-        public CloseUpEventArgs(object value, bool acceptValue) { Value = value; AcceptValue = acceptValue; }
-        public object Value { get; set; }
-        public bool AcceptValue { get; set; }
-        public PopupCloseMode CloseMode { get; set; }
-    }
-    public delegate void CloseUpEventHandler(object sender, CloseUpEventArgs e);
-    public partial class ClosedEventArgs : EventArgs { public ClosedEventArgs(PopupCloseMode mode) { CloseMode = mode; } public PopupCloseMode CloseMode { get; } }
+    public partial class ClosedEventArgs : EventArgs { }
     public delegate void ClosedEventHandler(object sender, ClosedEventArgs e);
 
     public partial class BeforeShowMenuEventArgs : EventArgs
@@ -1003,7 +958,6 @@ namespace DevExpress.XtraEditors.Controls
         public LookUpColumnInfo this[string fieldName] => InnerList.Cast<LookUpColumnInfo>().FirstOrDefault(c => c.FieldName == fieldName);
         public int Add(LookUpColumnInfo column) => List.Add(column);
         public void AddRange(LookUpColumnInfo[] columns) { foreach (var c in columns) List.Add(c); }
-        public int VisibleCount => InnerList.Cast<LookUpColumnInfo>().Count(c => c.Visible);
     }
 
     public partial class RadioGroupItem
@@ -1029,7 +983,7 @@ namespace DevExpress.XtraEditors.Controls
 
 namespace DevExpress.XtraEditors.Mask
 {
-    public enum MaskType { None, DateTime, DateTimeAdvancingCaret, Numeric, RegEx, Regular, Simple, Custom, TimeSpan, TimeSpanAdvancingCaret }
+    public enum MaskType { None, DateTime, DateTimeAdvancingCaret, Numeric, RegEx, Regular, Simple, Custom, TimeSpan }
     public partial class MaskProperties
     {
         public MaskType MaskType { get; set; }
@@ -1038,7 +992,7 @@ namespace DevExpress.XtraEditors.Mask
         public char PlaceHolder { get; set; } = '_';
         public AutoCompleteType AutoComplete { get; set; }
     }
-    public enum AutoCompleteType { Default, None, Strong, Optimistic }
+    public enum AutoCompleteType { Default, None, Optimistic }
     public partial class MaskSettings
     {
         readonly Dictionary<string, object> values = new Dictionary<string, object>();
@@ -1077,12 +1031,10 @@ namespace DevExpress.XtraEditors.Repository
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
         public bool IsLoading { get; private set; }
-        public bool IsDesignMode => DesignMode;
         public virtual void BeginInit() { IsLoading = true; }
         public virtual void EndInit() { IsLoading = false; OnPropertiesChanged(); }
         public virtual void BeginUpdate() { }
         public virtual void EndUpdate() { OnPropertiesChanged(); }
-        public virtual void CancelUpdate() { }
         protected internal virtual void OnPropertiesChanged() { if (!IsLoading) ownerEdit?.OnPropertiesChanged(); }
 
         /// <summary>Copies the settings and handlers of item.</summary>
@@ -1110,18 +1062,14 @@ namespace DevExpress.XtraEditors.Repository
             RaiseFormatEditValue(ownerEdit ?? (object)this, e);
             var v = e.Handled ? e.Value : editValue;
             string text = v == null || v is DBNull ? NullText ?? "" : (format ?? DisplayFormat).GetDisplayText(v);
-            var c = new CustomDisplayTextEventArgs(editValue, text);
-            (Events[evCustomDisplayText] as CustomDisplayTextEventHandler)?.Invoke(ownerEdit ?? (object)this, c);
-            return c.DisplayText;
+            return text;
         }
 
-        internal static readonly object evEditValueChanged = new object(), evEditValueChanging = new object(), evFormat = new object(), evParse = new object(), evCustomDisplayText = new object(),
+        internal static readonly object evEditValueChanged = new object(), evFormat = new object(), evParse = new object(),
             evValidating = new object(), evClick = new object(), evDoubleClick = new object(), evKeyDown = new object(), evMouseDown = new object(), evEnter = new object(), evLeave = new object();
         public event EventHandler EditValueChanged { add => Events.AddHandler(evEditValueChanged, value); remove => Events.RemoveHandler(evEditValueChanged, value); }
-        public event ChangingEventHandler EditValueChanging { add => Events.AddHandler(evEditValueChanging, value); remove => Events.RemoveHandler(evEditValueChanging, value); }
         public event ConvertEditValueEventHandler FormatEditValue { add => Events.AddHandler(evFormat, value); remove => Events.RemoveHandler(evFormat, value); }
         public event ConvertEditValueEventHandler ParseEditValue { add => Events.AddHandler(evParse, value); remove => Events.RemoveHandler(evParse, value); }
-        public event CustomDisplayTextEventHandler CustomDisplayText { add => Events.AddHandler(evCustomDisplayText, value); remove => Events.RemoveHandler(evCustomDisplayText, value); }
         public event CancelEventHandler Validating { add => Events.AddHandler(evValidating, value); remove => Events.RemoveHandler(evValidating, value); }
         public event EventHandler Click { add => Events.AddHandler(evClick, value); remove => Events.RemoveHandler(evClick, value); }
         public event EventHandler DoubleClick { add => Events.AddHandler(evDoubleClick, value); remove => Events.RemoveHandler(evDoubleClick, value); }
@@ -1129,9 +1077,7 @@ namespace DevExpress.XtraEditors.Repository
         public event MouseEventHandler MouseDown { add => Events.AddHandler(evMouseDown, value); remove => Events.RemoveHandler(evMouseDown, value); }
         public event EventHandler Enter { add => Events.AddHandler(evEnter, value); remove => Events.RemoveHandler(evEnter, value); }
         public event EventHandler Leave { add => Events.AddHandler(evLeave, value); remove => Events.RemoveHandler(evLeave, value); }
-        internal EventHandlerList EventList => Events;
         protected internal void RaiseEditValueChanged(object sender, EventArgs e) => (Events[evEditValueChanged] as EventHandler)?.Invoke(sender, e);
-        protected internal void RaiseEditValueChanging(object sender, ChangingEventArgs e) => (Events[evEditValueChanging] as ChangingEventHandler)?.Invoke(sender, e);
         protected internal void RaiseFormatEditValue(object sender, ConvertEditValueEventArgs e) => (Events[evFormat] as ConvertEditValueEventHandler)?.Invoke(sender, e);
         protected internal void RaiseParseEditValue(object sender, ConvertEditValueEventArgs e) => (Events[evParse] as ConvertEditValueEventHandler)?.Invoke(sender, e);
         internal void Raise<T>(object key, object sender, T e) where T : EventArgs => (Events[key] as Delegate)?.DynamicInvoke(sender, e);
@@ -1144,10 +1090,7 @@ namespace DevExpress.XtraEditors.Repository
         public char PasswordChar { get => passwordChar; set { passwordChar = value; OnPropertiesChanged(); } }
         public bool UseSystemPasswordChar { get; set; }
         public int MaxLength { get; set; }
-        public CharacterCasing CharacterCasing { get; set; }
         public bool ValidateOnEnterKey { get; set; }
-        public string NullValuePrompt { get; set; } = "";
-        public bool HideSelection { get; set; } = true;
         public MaskProperties Mask { get; } = new MaskProperties();
         public MaskSettings MaskSettings { get; } = new MaskSettings();
         public string EditMask { get => Mask.EditMask; set => Mask.EditMask = value ?? ""; }
@@ -1159,7 +1102,7 @@ namespace DevExpress.XtraEditors.Repository
         public override void Assign(RepositoryItem item)
         {
             base.Assign(item);
-            if (item is RepositoryItemTextEdit t) { passwordChar = t.PasswordChar; UseSystemPasswordChar = t.UseSystemPasswordChar; MaxLength = t.MaxLength; CharacterCasing = t.CharacterCasing; ValidateOnEnterKey = t.ValidateOnEnterKey; NullValuePrompt = t.NullValuePrompt; Mask.MaskType = t.Mask.MaskType; Mask.EditMask = t.Mask.EditMask; }
+            if (item is RepositoryItemTextEdit t) { passwordChar = t.PasswordChar; UseSystemPasswordChar = t.UseSystemPasswordChar; MaxLength = t.MaxLength; ValidateOnEnterKey = t.ValidateOnEnterKey; Mask.MaskType = t.Mask.MaskType; Mask.EditMask = t.Mask.EditMask; }
         }
     }
 
@@ -1176,11 +1119,9 @@ namespace DevExpress.XtraEditors.Repository
         /// <summary>Designer code adds its own button list; the default one goes then.</summary>
         public override void BeginInit() { base.BeginInit(); if (defaultCreated) { Buttons.Clear(); defaultCreated = false; } }
         public override void EndInit() { if (Buttons.Count == 0) CreateDefaultButton(); base.EndInit(); }
-        internal static readonly object evButtonClick = new object(), evButtonPressed = new object();
+        internal static readonly object evButtonClick = new object();
         public event ButtonPressedEventHandler ButtonClick { add => Events.AddHandler(evButtonClick, value); remove => Events.RemoveHandler(evButtonClick, value); }
-        public event ButtonPressedEventHandler ButtonPressed { add => Events.AddHandler(evButtonPressed, value); remove => Events.RemoveHandler(evButtonPressed, value); }
         protected internal void RaiseButtonClick(object sender, ButtonPressedEventArgs e) => (Events[evButtonClick] as ButtonPressedEventHandler)?.Invoke(sender, e);
-        protected internal void RaiseButtonPressed(object sender, ButtonPressedEventArgs e) => (Events[evButtonPressed] as ButtonPressedEventHandler)?.Invoke(sender, e);
         public override void Assign(RepositoryItem item)
         {
             base.Assign(item);
@@ -1198,20 +1139,16 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "PopupBaseEdit";
         public override void CreateDefaultButton() => Buttons.Add(new EditorButton(ButtonPredefines.Combo) { IsDefaultButton = true });
         public Size PopupFormSize { get; set; }
-        public ShowDropDown ShowDropDown { get; set; }
-        internal static readonly object evQueryPopUp = new object(), evPopup = new object(), evCloseUp = new object(), evClosed = new object(), evBeforePopup = new object();
+        internal static readonly object evQueryPopUp = new object(), evPopup = new object(), evClosed = new object(), evBeforePopup = new object();
         public event CancelEventHandler QueryPopUp { add => Events.AddHandler(evQueryPopUp, value); remove => Events.RemoveHandler(evQueryPopUp, value); }
         public event EventHandler Popup { add => Events.AddHandler(evPopup, value); remove => Events.RemoveHandler(evPopup, value); }
         public event EventHandler BeforePopup { add => Events.AddHandler(evBeforePopup, value); remove => Events.RemoveHandler(evBeforePopup, value); }
-        public event CloseUpEventHandler CloseUp { add => Events.AddHandler(evCloseUp, value); remove => Events.RemoveHandler(evCloseUp, value); }
         public event ClosedEventHandler Closed { add => Events.AddHandler(evClosed, value); remove => Events.RemoveHandler(evClosed, value); }
         internal void RaiseQueryPopUp(object s, CancelEventArgs e) => (Events[evQueryPopUp] as CancelEventHandler)?.Invoke(s, e);
         internal void RaisePopup(object s, EventArgs e) => (Events[evPopup] as EventHandler)?.Invoke(s, e);
         internal void RaiseBeforePopup(object s, EventArgs e) => (Events[evBeforePopup] as EventHandler)?.Invoke(s, e);
-        internal void RaiseCloseUp(object s, CloseUpEventArgs e) => (Events[evCloseUp] as CloseUpEventHandler)?.Invoke(s, e);
         internal void RaiseClosed(object s, ClosedEventArgs e) => (Events[evClosed] as ClosedEventHandler)?.Invoke(s, e);
     }
-    public enum ShowDropDown { SingleClick, DoubleClick, Never }
 
     public partial class RepositoryItemComboBox : RepositoryItemPopupBase
     {
@@ -1260,7 +1197,6 @@ namespace DevExpress.XtraEditors.Repository
         internal object GetRowByKeyValue(object key) => key == null ? null : GetRows().FirstOrDefault(r => Equals(GetRowValue(r), key) || string.Equals(Convert.ToString(GetRowValue(r)), Convert.ToString(key)));
         public object GetDataSourceValue(string fieldName, int rowIndex) { var r = GetRows().ElementAtOrDefault(rowIndex); return GetMember(r, fieldName); }
         public object GetKeyValue(int rowIndex) => GetDataSourceValue(ValueMember, rowIndex);
-        public int GetDataSourceRowIndex(string fieldName, object value) { int i = 0; foreach (var r in GetRows()) { if (Equals(GetMember(r, fieldName), value)) return i; i++; } return -1; }
         public override string GetDisplayText(FormatInfo format, object editValue)
         {
             var row = GetRowByKeyValue(editValue);
@@ -1279,14 +1215,11 @@ namespace DevExpress.XtraEditors.Repository
         public LookUpColumnInfoCollection Columns { get; } = new LookUpColumnInfoCollection();
         public bool ShowHeader { get; set; } = true;
         public bool ShowFooter { get; set; } = true;
-        public bool ShowLines { get; set; } = true;
         public int DropDownItemHeight { get; set; }
         public int PopupWidth { get; set; }
         public int SortColumnIndex { get; set; } = -1;
         public new LookUpEdit OwnerEdit => base.OwnerEdit as LookUpEdit;
-        public SearchMode SearchMode { get; set; }
         public DefaultBoolean AllowNullInput { get; set; }
-        public void PopulateColumns() { var r = GetRows().FirstOrDefault(); if (r == null) return; foreach (PropertyDescriptor p in TypeDescriptor.GetProperties(r)) if (Columns[p.Name] == null) Columns.Add(new LookUpColumnInfo(p.Name, p.DisplayName)); }
         public void ForceInitialize() { }
         public override void Assign(RepositoryItem item)
         {
@@ -1294,7 +1227,6 @@ namespace DevExpress.XtraEditors.Repository
             if (item is RepositoryItemLookUpEdit l && !ReferenceEquals(l, this)) { Columns.Clear(); foreach (LookUpColumnInfo c in l.Columns) Columns.Add(c); ShowHeader = l.ShowHeader; ShowFooter = l.ShowFooter; }
         }
     }
-    public enum SearchMode { OnlyInPopup, AutoComplete, AutoFilter, AutoSearch }
 
     public partial class RepositoryItemGridLookUpEditBase : RepositoryItemLookUpEditBase
     {
@@ -1330,18 +1262,13 @@ namespace DevExpress.XtraEditors.Repository
     public partial class RepositoryItemMemoEdit : RepositoryItemTextEdit
     {
         public override string EditorTypeName => "MemoEdit";
-        public ScrollBars ScrollBars { get; set; } = ScrollBars.Vertical;
         public bool WordWrap { get; set; } = true;
-        public bool AcceptsReturn { get; set; } = true;
-        public bool AcceptsTab { get; set; }
     }
     public partial class RepositoryItemBlobBaseEdit : RepositoryItemPopupBase { public override string EditorTypeName => "BlobBaseEdit"; public bool ShowIcon { get; set; } = true; }
     public partial class RepositoryItemMemoExEdit : RepositoryItemBlobBaseEdit
     {
         public override string EditorTypeName => "MemoExEdit";
-        public ScrollBars ScrollBars { get; set; } = ScrollBars.Both;
         public bool WordWrap { get; set; } = true;
-        public bool AcceptsReturn { get; set; } = true;
     }
 
     public partial class RepositoryItemBaseSpinEdit : RepositoryItemButtonEdit
@@ -1376,9 +1303,6 @@ namespace DevExpress.XtraEditors.Repository
         public string Caption { get => caption; set { caption = value ?? ""; OnPropertiesChanged(); } }
         public object ValueChecked { get; set; } = true;
         public object ValueUnchecked { get; set; } = false;
-        public object ValueGrayed { get; set; }
-        public bool AllowGrayed { get; set; }
-        public CheckStyles CheckStyle { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
         public bool AutoWidth { get; set; }
         internal static readonly object evCheckedChanged = new object();
@@ -1388,7 +1312,7 @@ namespace DevExpress.XtraEditors.Repository
         public override void Assign(RepositoryItem item)
         {
             base.Assign(item);
-            if (item is RepositoryItemCheckEdit c) { caption = c.Caption; ValueChecked = c.ValueChecked; ValueUnchecked = c.ValueUnchecked; ValueGrayed = c.ValueGrayed; AllowGrayed = c.AllowGrayed; }
+            if (item is RepositoryItemCheckEdit c) { caption = c.Caption; ValueChecked = c.ValueChecked; ValueUnchecked = c.ValueUnchecked; }
         }
     }
     public partial class RepositoryItemToggleSwitch : RepositoryItemCheckEdit
@@ -1397,9 +1321,6 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "ToggleSwitch";
         public string OnText { get => onText; set { onText = value ?? ""; OnPropertiesChanged(); } }
         public string OffText { get => offText; set { offText = value ?? ""; OnPropertiesChanged(); } }
-        internal static readonly object evToggled = new object();
-        public event EventHandler Toggled { add => Events.AddHandler(evToggled, value); remove => Events.RemoveHandler(evToggled, value); }
-        internal void RaiseToggled(object s) => (Events[evToggled] as EventHandler)?.Invoke(s, EventArgs.Empty);
         public override string GetDisplayText(FormatInfo format, object editValue) => Equals(editValue, ValueChecked) ? onText : offText;
         public override void Assign(RepositoryItem item) { base.Assign(item); if (item is RepositoryItemToggleSwitch t) { onText = t.OnText; offText = t.OffText; } }
     }
@@ -1421,7 +1342,6 @@ namespace DevExpress.XtraEditors.Repository
         public override string EditorTypeName => "SearchControl";
         public object Client { get; set; }
         public override void CreateDefaultButton() { }
-        public bool ShowClearButton { get; set; } = true;
     }
     public partial class RepositoryItemColorEdit : RepositoryItemPopupBase { public override string EditorTypeName => "ColorEdit"; public HorzAlignment ColorAlignment { get; set; } }
     public partial class RepositoryItemImageComboBox : RepositoryItemComboBox { public override string EditorTypeName => "ImageComboBoxEdit"; }
@@ -1460,32 +1380,25 @@ namespace DevExpress.Accessibility
 
 namespace DevExpress.XtraEditors.Registrator
 {
-    public enum EditImageIndexes { TextEdit, ButtonEdit, CheckEdit, ComboBoxEdit, LookUpEdit, MemoEdit, SpinEdit, DateEdit, PopupContainerEdit, MemoExEdit, GridLookUpEdit }
+    public enum EditImageIndexes { TextEdit, ButtonEdit, CheckEdit, ComboBoxEdit, LookUpEdit, MemoEdit, SpinEdit, DateEdit, MemoExEdit, GridLookUpEdit }
 
     [AttributeUsage(AttributeTargets.Class)]
-    public partial class UserRepositoryItemAttribute : Attribute { public UserRepositoryItemAttribute(string registerMethodName) { RegisterMethodName = registerMethodName; } public string RegisterMethodName { get; } }
+    public partial class UserRepositoryItemAttribute : Attribute { public UserRepositoryItemAttribute(string registerMethodName) { } }
 
     /// <summary>Which editor and settings class belong to an editor name.</summary>
     public partial class EditorClassInfo
     {
         public EditorClassInfo(string name, Type editorType, Type propertiesType, Type viewInfoType, Drawing.BaseEditPainter painter, bool designTimeVisible)
-        { Name = name; EditorType = editorType; PropertiesType = propertiesType; ViewInfoType = viewInfoType; Painter = painter; DesignTimeVisible = designTimeVisible; }
+        { Name = name; EditorType = editorType; PropertiesType = propertiesType; Painter = painter; }
         public EditorClassInfo(string name, Type editorType, Type propertiesType, Type viewInfoType, Drawing.BaseEditPainter painter, bool designTimeVisible, Image image)
             : this(name, editorType, propertiesType, viewInfoType, painter, designTimeVisible) { Image = image; }
-        public EditorClassInfo(string name, Type editorType, Type propertiesType, Type viewInfoType, Drawing.BaseEditPainter painter, bool designTimeVisible, EditImageIndexes imageIndex)
-            : this(name, editorType, propertiesType, viewInfoType, painter, designTimeVisible) { }
         public EditorClassInfo(string name, Type editorType, Type propertiesType, Type viewInfoType, Drawing.BaseEditPainter painter, bool designTimeVisible, EditImageIndexes imageIndex, Type accessibleType)
-            : this(name, editorType, propertiesType, viewInfoType, painter, designTimeVisible) { AccessibleType = accessibleType; }
-        public EditorClassInfo(string name, Type editorType, Type propertiesType, Type viewInfoType, Drawing.BaseEditPainter painter, bool designTimeVisible, Image image, Type accessibleType)
-            : this(name, editorType, propertiesType, viewInfoType, painter, designTimeVisible) { Image = image; AccessibleType = accessibleType; }
+            : this(name, editorType, propertiesType, viewInfoType, painter, designTimeVisible) { }
         public string Name { get; }
         public Type EditorType { get; }
         public Type PropertiesType { get; }
         public Type RepositoryType => PropertiesType;
-        public Type ViewInfoType { get; }
-        public Type AccessibleType { get; }
         public Drawing.BaseEditPainter Painter { get; }
-        public bool DesignTimeVisible { get; }
         public Image Image { get; }
         public virtual RepositoryItem CreateRepositoryItem() => (RepositoryItem)Activator.CreateInstance(PropertiesType);
         public virtual BaseEdit CreateEditor() => (BaseEdit)Activator.CreateInstance(EditorType);
@@ -1539,7 +1452,6 @@ namespace DevExpress.XtraEditors.ViewInfo
     public partial class PopupBaseEditViewInfo : ButtonEditViewInfo { public PopupBaseEditViewInfo(RepositoryItem item) : base(item) { } }
     public partial class LookUpEditViewInfo : PopupBaseEditViewInfo { public LookUpEditViewInfo(RepositoryItem item) : base(item) { } }
     public partial class GridLookUpEditBaseViewInfo : LookUpEditViewInfo { public GridLookUpEditBaseViewInfo(RepositoryItem item) : base(item) { } }
-    public partial class MemoExEditViewInfo : PopupBaseEditViewInfo { public MemoExEditViewInfo(RepositoryItem item) : base(item) { } }
 }
 
 namespace DevExpress.XtraEditors.Drawing
@@ -1550,9 +1462,8 @@ namespace DevExpress.XtraEditors.Drawing
     public partial class LookUpEditPainter : ButtonEditPainter { public LookUpEditPainter() { } }
     public partial class EditorButtonObjectInfoArgs : Utils.Drawing.ObjectInfoArgs
     {
-        public EditorButtonObjectInfoArgs(EditorButton button, AppearanceObject backAppearance) { Button = button; BackAppearance = backAppearance; }
+        public EditorButtonObjectInfoArgs(EditorButton button, AppearanceObject backAppearance) { Button = button; }
         public EditorButton Button { get; }
-        public AppearanceObject BackAppearance { get; }
         public Graphics Graphics { get; set; }
     }
     public partial class EditorButtonPainter

@@ -65,8 +65,7 @@ namespace DevExpress.XtraGrid
     public partial class GridGroupSummaryItem : GridSummaryItem
     {
         public GridGroupSummaryItem() { }
-        public GridGroupSummaryItem(Data.SummaryItemType summaryType, string fieldName, GridColumn showInColumn, string displayFormat) : base(summaryType, fieldName, displayFormat) { ShowInGroupColumnFooter = showInColumn; }
-        public GridColumn ShowInGroupColumnFooter { get; set; }
+        public GridGroupSummaryItem(Data.SummaryItemType summaryType, string fieldName, GridColumn showInColumn, string displayFormat) : base(summaryType, fieldName, displayFormat) { }
     }
     public partial class GridGroupSummaryItemCollection : List<GridGroupSummaryItem> { public GridGroupSummaryItem Add(Data.SummaryItemType t, string field, GridColumn col, string fmt) { var i = new GridGroupSummaryItem(t, field, col, fmt); Add(i); return i; } }
 
@@ -109,7 +108,6 @@ namespace DevExpress.XtraGrid
         {
             collection.Add(new GridInfoRegistrator());
             collection.Add(new BandedGridInfoRegistrator());
-            collection.Add(new AdvBandedGridInfoRegistrator());
         }
         protected virtual BaseView CreateDefaultView() => CreateView("GridView");
         /// <summary>A new view of a registered kind, initialized as the designer would.</summary>
@@ -139,7 +137,6 @@ namespace DevExpress.XtraGrid
         public ViewRepositoryCollection ViewCollection { get; } = new ViewRepositoryCollection();
         public BaseViewCollection Views => new BaseViewCollection(ViewCollection.Cast<BaseView>());
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
-        public PersistentRepository ExternalRepository { get; set; }
         public GridLevelTree LevelTree { get; } = new GridLevelTree();
         public bool UseEmbeddedNavigator { get => navigator.Visible; set => navigator.Visible = value; }
         readonly XtraEditors.ControlNavigator navigator = new XtraEditors.ControlNavigator { Dock = DockStyle.Bottom, Visible = false };
@@ -216,11 +213,6 @@ namespace DevExpress.XtraGrid.Registrator
         public override BaseView CreateView(GridControl grid) => new Views.BandedGrid.BandedGridView(grid);
         public override Views.Base.ViewInfo.BaseViewInfo CreateViewInfo(BaseView view) => new Views.BandedGrid.ViewInfo.BandedGridViewInfo((Views.BandedGrid.BandedGridView)view);
     }
-    public partial class AdvBandedGridInfoRegistrator : BandedGridInfoRegistrator
-    {
-        public override string ViewName => "AdvBandedGridView";
-        public override BaseView CreateView(GridControl grid) => new Views.BandedGrid.AdvBandedGridView(grid);
-    }
     public partial class InfoCollection : CollectionBase
     {
         public BaseInfoRegistrator this[int index] => (BaseInfoRegistrator)List[index];
@@ -237,7 +229,6 @@ namespace DevExpress.XtraGrid.Views.Base.Handler
 namespace DevExpress.XtraGrid.Views.Base.ViewInfo
 {
     public partial class BaseViewInfo { public BaseViewInfo(BaseView view) { View = view; } public BaseView View { get; } public Rectangle Bounds => View.GridControl?.ClientRectangle ?? Rectangle.Empty; }
-    public partial class ColumnViewInfo : BaseViewInfo { public ColumnViewInfo(ColumnView view) : base(view) { } }
 }
 
 namespace DevExpress.XtraGrid.Columns
@@ -251,21 +242,12 @@ namespace DevExpress.XtraGrid.Columns
         public bool FixedWidth { get; set; }
         public bool AllowFocus { get; set; } = true;
         public bool AllowMove { get; set; } = true;
-        public bool AllowSize { get; set; } = true;
         public DefaultBoolean AllowSort { get; set; }
         public DefaultBoolean AllowGroup { get; set; }
         public bool ShowCaption { get; set; } = true;
-        public bool ShowInCustomizationForm { get; set; } = true;
         public bool TabStop { get; set; } = true;
         public DefaultBoolean Printable { get; set; }
     }
-    public partial class OptionsColumnFilter
-    {
-        public bool AllowFilter { get; set; } = true;
-        public bool AllowAutoFilter { get; set; } = true;
-        public AutoFilterCondition AutoFilterCondition { get; set; }
-    }
-    public enum AutoFilterCondition { Default, Like, Equals, Contains, BeginsWith, EndsWith }
     public partial class GridColumnSummaryItemCollection : List<GridColumnSummaryItem>
     {
         public GridColumnSummaryItem Add(Data.SummaryItemType t) { var i = new GridColumnSummaryItem(t, "", ""); Add(i); return i; }
@@ -294,14 +276,12 @@ namespace DevExpress.XtraGrid.Columns
         public RepositoryItem ColumnEdit { get => columnEdit; set { columnEdit = value; Changed(); } }
         RepositoryItem columnEdit;
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
-        public FormatInfo GroupFormat { get; } = new FormatInfo();
         public Data.ColumnSortOrder SortOrder { get => sortOrder; set { sortOrder = value; Changed(); } }
         Data.ColumnSortOrder sortOrder;
         public virtual int SortIndex { get; set; } = -1;
         public ColumnSortMode SortMode { get; set; }
         public int GroupIndex { get; set; } = -1;
         public Data.UnboundColumnType UnboundType { get; set; }
-        public string UnboundExpression { get; set; } = "";
         /// <summary>The type of an unbound column's values (sets UnboundType).</summary>
         public Type UnboundDataType { get => unboundDataType; set { unboundDataType = value; UnboundType = value == null ? Data.UnboundColumnType.Bound : value == typeof(int) || value == typeof(long) || value == typeof(short) ? Data.UnboundColumnType.Integer : value == typeof(decimal) || value == typeof(double) || value == typeof(float) ? Data.UnboundColumnType.Decimal : value == typeof(DateTime) ? Data.UnboundColumnType.DateTime : value == typeof(string) ? Data.UnboundColumnType.String : value == typeof(bool) ? Data.UnboundColumnType.Boolean : Data.UnboundColumnType.Object; } }
         Type unboundDataType;
@@ -310,7 +290,6 @@ namespace DevExpress.XtraGrid.Columns
         public ColumnFilterMode FilterMode { get; set; }
         public int GetBestWidth() { var dc = View?.Grid?.Columns.Cast<DataGridViewColumn>().FirstOrDefault(x => x.Tag == this); return dc == null ? Width : dc.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, true); }
         public OptionsColumn OptionsColumn { get; } = new OptionsColumn();
-        public OptionsColumnFilter OptionsFilter { get; } = new OptionsColumnFilter();
         public AppearanceObject AppearanceCell { get; } = new AppearanceObject();
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
         public GridColumnSummaryItemCollection Summary { get; } = new GridColumnSummaryItemCollection();
@@ -320,7 +299,6 @@ namespace DevExpress.XtraGrid.Columns
         public FixedStyle Fixed { get; set; }
         public ImageOptionsBase ImageOptions { get; } = new ImageOptionsBase();
         public int AbsoluteIndex => View?.Columns.IndexOf(this) ?? -1;
-        public int ColumnHandle => AbsoluteIndex;
         public Type ColumnType => View?.GetColumnType(this) ?? typeof(object);
         public virtual string GetCaption() => caption != "" ? caption : SplitName(fieldName);
         public string GetTextCaption() => GetCaption();
@@ -342,9 +320,6 @@ namespace DevExpress.XtraGrid.Columns
         protected virtual GridColumn CreateColumn() => View?.CreateColumnInstance() ?? new GridColumn();
         public GridColumn Add() { var c = CreateColumn(); Add(c); return c; }
         public void Add(GridColumn column) { column.View = View; List.Add(column); View?.OnColumnChanged(column); }
-        public GridColumn AddField(string fieldName) { var c = CreateColumn(); c.FieldName = fieldName; Add(c); return c; }
-        public GridColumn AddVisible(string fieldName) { var c = AddField(fieldName); c.Visible = true; return c; }
-        public GridColumn AddVisible(string fieldName, string caption) { var c = AddVisible(fieldName); c.Caption = caption; return c; }
         public void AddRange(GridColumn[] columns) { foreach (var c in columns) { c.View = View; List.Add(c); } View?.OnColumnChanged(null); }
         public void Insert(int index, GridColumn column) { column.View = View; List.Insert(index, column); View?.OnColumnChanged(column); }
         public void Remove(GridColumn column) { List.Remove(column); View?.OnColumnChanged(null); }
@@ -391,38 +366,21 @@ namespace DevExpress.XtraGrid.Views.Base
     public partial class RowEventArgs : EventArgs { public RowEventArgs(int rowHandle) { RowHandle = rowHandle; } public int RowHandle { get; } }
     public partial class RowObjectEventArgs : RowEventArgs { public RowObjectEventArgs(int rowHandle, object row) : base(rowHandle) { Row = row; } public object Row { get; } }
     public delegate void RowObjectEventHandler(object sender, RowObjectEventArgs e);
-    public partial class FocusedRowChangedEventArgs : EventArgs { public FocusedRowChangedEventArgs(int prevFocusedRowHandle, int focusedRowHandle) { PrevFocusedRowHandle = prevFocusedRowHandle; FocusedRowHandle = focusedRowHandle; } public int PrevFocusedRowHandle { get; } public int FocusedRowHandle { get; } }
-    public delegate void FocusedRowChangedEventHandler(object sender, FocusedRowChangedEventArgs e);
     public partial class FocusedRowObjectChangedEventArgs : EventArgs { public FocusedRowObjectChangedEventArgs(int focusedRowHandle, object row) { FocusedRowHandle = focusedRowHandle; Row = row; } public int FocusedRowHandle { get; } public object Row { get; } }
     public delegate void FocusedRowObjectChangedEventHandler(object sender, FocusedRowObjectChangedEventArgs e);
-    public partial class FocusedColumnChangedEventArgs : EventArgs { public FocusedColumnChangedEventArgs(GridColumn prevFocusedColumn, GridColumn focusedColumn) { PrevFocusedColumn = prevFocusedColumn; FocusedColumn = focusedColumn; } public GridColumn PrevFocusedColumn { get; } public GridColumn FocusedColumn { get; } }
-    public delegate void FocusedColumnChangedEventHandler(object sender, FocusedColumnChangedEventArgs e);
     public partial class CellValueChangedEventArgs : EventArgs { public CellValueChangedEventArgs(int rowHandle, GridColumn column, object value) { RowHandle = rowHandle; Column = column; Value = value; } public int RowHandle { get; } public GridColumn Column { get; } public object Value { get; } }
     public delegate void CellValueChangedEventHandler(object sender, CellValueChangedEventArgs e);
     public partial class ValidateRowEventArgs : RowObjectEventArgs { public ValidateRowEventArgs(int rowHandle, object row) : base(rowHandle, row) { } public bool Valid { get; set; } = true; public string ErrorText { get; set; } = ""; }
     public delegate void ValidateRowEventHandler(object sender, ValidateRowEventArgs e);
-    public enum ExceptionMode { DisplayError, ThrowException, NoAction, Ignore }
-    public partial class ExceptionEventArgs : EventArgs { public ExceptionEventArgs(string errorText, Exception exception) { ErrorText = errorText; Exception = exception; } public string ErrorText { get; set; } public Exception Exception { get; } public ExceptionMode ExceptionMode { get; set; } }
-    public partial class InvalidRowExceptionEventArgs : ExceptionEventArgs { public InvalidRowExceptionEventArgs(string errorText, Exception exception, int rowHandle, object row) : base(errorText, exception) { RowHandle = rowHandle; Row = row; } public int RowHandle { get; } public object Row { get; } }
-    public delegate void InvalidRowExceptionEventHandler(object sender, InvalidRowExceptionEventArgs e);
-    public partial class BaseContainerValidateEditorEventArgs : EventArgs { public BaseContainerValidateEditorEventArgs(object value) { Value = value; } public object Value { get; set; } public bool Valid { get; set; } = true; public string ErrorText { get; set; } = ""; }
-    public delegate void BaseContainerValidateEditorEventHandler(object sender, BaseContainerValidateEditorEventArgs e);
     public partial class CustomColumnDataEventArgs : EventArgs
     {
-        public CustomColumnDataEventArgs(GridColumn column, int listSourceRowIndex, object value, bool isGetAction, object row) { Column = column; ListSourceRowIndex = listSourceRowIndex; Value = value; IsGetData = isGetAction; Row = row; }
+        public CustomColumnDataEventArgs(GridColumn column, object value, bool isGetAction, object row) { Column = column; Value = value; IsGetData = isGetAction; Row = row; }
         public GridColumn Column { get; }
-        public int ListSourceRowIndex { get; }
         public object Value { get; set; }
         public bool IsGetData { get; }
         public object Row { get; }
     }
     public delegate void CustomColumnDataEventHandler(object sender, CustomColumnDataEventArgs e);
-    public partial class CustomColumnDisplayTextEventArgs : EventArgs
-    {
-        public CustomColumnDisplayTextEventArgs(int rowHandle, GridColumn column, object value, string text) { RowHandle = rowHandle; ListSourceRowIndex = rowHandle; Column = column; Value = value; DisplayText = text; }
-        public int RowHandle { get; } public int ListSourceRowIndex { get; } public GridColumn Column { get; } public object Value { get; } public string DisplayText { get; set; }
-    }
-    public delegate void CustomColumnDisplayTextEventHandler(object sender, CustomColumnDisplayTextEventArgs e);
     public partial class CustomRowCellEventArgs : EventArgs { public CustomRowCellEventArgs(int rowHandle, GridColumn column) { RowHandle = rowHandle; Column = column; } public int RowHandle { get; } public GridColumn Column { get; } }
     public partial class RowCellCustomDrawEventArgs : CustomRowCellEventArgs
     {
@@ -438,7 +396,6 @@ namespace DevExpress.XtraGrid.Views.Base
     }
     public delegate void RowCellCustomDrawEventHandler(object sender, RowCellCustomDrawEventArgs e);
 
-    public enum FindMode { Default, Always, FindClick }
 
     public partial class ViewBaseOptions { }
     public partial class ColumnViewOptionsBehavior : ViewBaseOptions
@@ -448,30 +405,22 @@ namespace DevExpress.XtraGrid.Views.Base
         public DefaultBoolean AllowAddRows { get; set; }
         public DefaultBoolean AllowDeleteRows { get; set; }
         public bool AutoPopulateColumns { get; set; } = true;
-        public bool AutoSelectAllInEditor { get; set; } = true;
         public bool ImmediateUpdateRowPosition { get; set; } = true;
         public EditorShowMode EditorShowMode { get; set; }
-        public bool AllowIncrementalSearch { get; set; }
-        public DefaultBoolean AllowPixelScrolling { get; set; }
         public bool AllowMultipleRowsWithValue { get; set; }
     }
     public partial class ColumnViewOptionsSelection : ViewBaseOptions
     {
         public bool MultiSelect { get; set; }
         public bool EnableAppearanceFocusedCell { get; set; } = true;
-        public bool EnableAppearanceFocusedRow { get; set; } = true;
         public GridMultiSelectMode MultiSelectMode { get; set; }
-        public bool InvertSelection { get; set; }
-        public bool UseIndicatorForSelection { get; set; } = true;
     }
     public partial class ColumnViewOptionsView : ViewBaseOptions
     {
         public bool ShowViewCaption { get; set; }
-        public ShowFilterPanelMode ShowFilterPanelMode { get; set; }
         public bool EnableAppearanceEvenRow { get; set; }
         public bool EnableAppearanceOddRow { get; set; }
     }
-    public enum ShowFilterPanelMode { Default, ShowAlways, Never }
     public partial class ColumnViewOptionsFilter : ViewBaseOptions
     {
         public XtraEditors.FilterEditorViewMode DefaultFilterEditorView { get; set; }
@@ -481,10 +430,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool AlwaysVisible { get; set; }
         public bool AllowFindPanel { get; set; } = true;
         public bool ShowCloseButton { get; set; } = true;
-        public bool ShowFindButton { get; set; } = true;
-        public bool ShowClearButton { get; set; } = true;
-        public FindMode FindMode { get; set; }
-        public string FindNullPrompt { get; set; } = "";
     }
     public partial class OptionsColumnLayout { public bool StoreAllOptions { get; set; } public bool StoreLayout { get; set; } = true; public bool StoreAppearance { get; set; } }
     public partial class OptionsLayoutBase { public bool StoreAllOptions { get; set; } public bool StoreAppearance { get; set; } public bool StoreLayout { get; set; } = true; }
@@ -495,14 +440,11 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool StoreVisualOptions { get; set; } = true;
         public bool StoreFormatRules { get; set; }
     }
-    public partial class ViewPrintOptionsBase : ViewBaseOptions { public bool AutoWidth { get; set; } = true; public bool UsePrintStyles { get; set; } = true; public bool ExpandAllGroups { get; set; } = true; public bool ShowPrintExportProgress { get; set; } = true; public bool EnableAppearanceEvenRow { get; set; } public bool PrintHorzLines { get; set; } = true; public bool PrintVertLines { get; set; } = true; public bool AllowMultilineHeaders { get; set; } public bool PrintSelectedRowsOnly { get; set; } }
+    public partial class ViewPrintOptionsBase : ViewBaseOptions { public bool AutoWidth { get; set; } = true; public bool EnableAppearanceEvenRow { get; set; } public bool PrintSelectedRowsOnly { get; set; } }
     public partial class ViewMenuOptions : ViewBaseOptions
     {
-        public bool EnableColumnMenu { get; set; } = true;
-        public bool EnableFooterMenu { get; set; } = true;
         public bool ShowConditionalFormattingItem { get; set; }
         public bool ShowGroupSummaryEditorItem { get; set; }
-        public bool ShowAutoFilterRowItem { get; set; } = true;
     }
     public partial class ColumnViewOptionsLayout : OptionsLayoutGrid { }
 
@@ -526,11 +468,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public Data.BaseListSourceDataController DataController => dataController ?? (dataController = new Data.CurrencyDataController { View = this });
         Data.BaseListSourceDataController dataController;
         public XtraEditors.Controls.BorderStyles BorderStyle { get; set; }
-        public string PaintStyleName { get; set; } = "Default";
         public bool IsLoading => initCount > 0 || (gridControl?.IsLoading ?? false);
         public bool IsInitialized => initCount == 0;
-        public bool IsDisposing { get; private set; }
-        public bool IsVisible => gridControl != null && gridControl.Visible;
         public BaseView SourceView => null;
         internal void InitializeNewCore() => InitializeNew();
         /// <summary>Called once when the grid creates this view (designer defaults).</summary>
@@ -540,13 +479,10 @@ namespace DevExpress.XtraGrid.Views.Base
         protected virtual void OnEndInit() { }
         public virtual void BeginUpdate() => updateCount++;
         public virtual void EndUpdate() { if (--updateCount <= 0) { updateCount = 0; LayoutChanged(); } }
-        public void CancelUpdate() { if (updateCount > 0) updateCount--; }
-        public bool IsUpdateLocked => updateCount > 0;
         public virtual void BeginDataUpdate() => BeginUpdate();
         public virtual void EndDataUpdate() { EndUpdate(); RefreshData(); }
         public virtual void LayoutChanged() { }
         public virtual void RefreshData() { }
-        public void Invalidate() => gridControl?.Invalidate(true);
         public void Focus() => gridControl?.Focus();
         public virtual bool PostEditor() => true;
         public virtual bool UpdateCurrentRow() => true;
@@ -554,15 +490,14 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void Assign(BaseView v, bool copyEvents) { if (v == null || v == this) return; Name = v.Name; ViewCaption = v.ViewCaption; RestoreLayoutFromXElement(v.SaveLayoutToXElement()); }
         public Views.Base.ViewInfo.BaseViewInfo GetViewInfo() => viewInfo ?? (viewInfo = (gridControl?.AvailableViews[ViewName] ?? new GridInfoRegistrator()).CreateViewInfo(this));
         Views.Base.ViewInfo.BaseViewInfo viewInfo;
-        protected Views.Base.ViewInfo.BaseViewInfo ViewInfoCore => GetViewInfo();
 
         public event EventHandler DataSourceChanged;
         public event EventHandler Click;
         public event EventHandler DoubleClick;
-        public event MouseEventHandler MouseDown, MouseUp, MouseMove, MouseWheel;
-        public event KeyEventHandler KeyDown, KeyUp;
+        public event MouseEventHandler MouseDown, MouseUp, MouseMove;
+        public event KeyEventHandler KeyDown;
         public event KeyPressEventHandler KeyPress;
-        public event EventHandler GotFocus, LostFocus, Layout;
+        public event EventHandler LostFocus, Layout;
         internal void RaiseDataSourceChanged() => DataSourceChanged?.Invoke(this, EventArgs.Empty);
         internal void RaiseClick(EventArgs e) => Click?.Invoke(this, e);
         internal void RaiseDoubleClick(EventArgs e) => DoubleClick?.Invoke(this, e);
@@ -570,18 +505,14 @@ namespace DevExpress.XtraGrid.Views.Base
         internal void RaiseMouseUp(MouseEventArgs e) => MouseUp?.Invoke(this, e);
         internal void RaiseMouseMove(MouseEventArgs e) => MouseMove?.Invoke(this, e);
         internal void RaiseKeyDown(KeyEventArgs e) => KeyDown?.Invoke(this, e);
-        internal void RaiseKeyUp(KeyEventArgs e) => KeyUp?.Invoke(this, e);
         internal void RaiseKeyPress(KeyPressEventArgs e) => KeyPress?.Invoke(this, e);
-        internal void RaiseGotFocus() => GotFocus?.Invoke(this, EventArgs.Empty);
         internal void RaiseLostFocus() => LostFocus?.Invoke(this, EventArgs.Empty);
-        protected override void Dispose(bool disposing) { IsDisposing = true; base.Dispose(disposing); }
 
         // layout persistence: the columns' visibility, order, width and sort as XML
         public virtual void SaveLayoutToXml(string xmlFile) => File.WriteAllText(xmlFile, SaveLayoutToXElement().ToString());
         public virtual void SaveLayoutToXml(string xmlFile, OptionsLayoutBase options) => SaveLayoutToXml(xmlFile);
         public virtual void SaveLayoutToStream(Stream stream) { var b = System.Text.Encoding.UTF8.GetBytes(SaveLayoutToXElement().ToString()); stream.Write(b, 0, b.Length); }
         public virtual void SaveLayoutToStream(Stream stream, OptionsLayoutBase options) => SaveLayoutToStream(stream);
-        public virtual void SaveLayoutToRegistry(string path) { }
         public virtual void RestoreLayoutFromXml(string xmlFile) { if (File.Exists(xmlFile)) RestoreLayoutFromXElement(XElement.Load(xmlFile)); }
         public virtual void RestoreLayoutFromXml(string xmlFile, OptionsLayoutBase options) => RestoreLayoutFromXml(xmlFile);
         public virtual void RestoreLayoutFromStream(Stream stream) { try { RestoreLayoutFromXElement(XElement.Load(stream)); } catch (System.Xml.XmlException) { } }
@@ -726,8 +657,6 @@ namespace DevExpress.XtraGrid.Views.Base
                 c.View = this; columns.InnerAdd(c);
             }
         }
-        public virtual void PopulateColumns() { columns.Clear(); PopulateColumnsQuiet(); LayoutChanged(); }
-        public void PopulateColumns(object dataSource) => PopulateColumns();
         internal void OnColumnChanged(GridColumn c) { if (!binding && updateCount == 0 && !IsLoading) LayoutChanged(); }
         public override void LayoutChanged() { if (updateCount == 0) Bind(); }
         protected override void OnEndInit() => Bind();
@@ -772,10 +701,7 @@ namespace DevExpress.XtraGrid.Views.Base
         }
         public object GetFocusedRow() => GetRow(FocusedRowHandle);
         public DataRow GetDataRow(int rowHandle) => (GetRow(rowHandle) as DataRowView)?.Row;
-        public int GetDataSourceRowIndex(int rowHandle) { var r = GetRow(rowHandle); if (r == null || source == null) return -1; var l = source.List; var i = l.IndexOf(r); return i; }
         public int FindRow(object row) { for (int h = 0; h < DataRowCount; h++) if (Equals(GetRow(h), row)) return h; return GridControl.InvalidRowHandle; }
-        public int LocateByValue(string fieldName, object value) { var c = columns.ColumnByFieldName(fieldName); for (int h = 0; h < DataRowCount; h++) if (Equals(c != null ? GetRowCellValue(h, c) : GetMemberValue(GetRow(h), fieldName), value)) return h; return GridControl.InvalidRowHandle; }
-        public int LocateByValue(int startRowHandle, GridColumn column, object value) { for (int h = Math.Max(0, startRowHandle); h < DataRowCount; h++) if (Equals(GetRowCellValue(h, column), value)) return h; return GridControl.InvalidRowHandle; }
         internal static object GetMemberValue(object row, string path)
         {
             if (row == null || string.IsNullOrEmpty(path)) return null;
@@ -797,7 +723,7 @@ namespace DevExpress.XtraGrid.Views.Base
             object v = column.UnboundType == Data.UnboundColumnType.Bound ? GetMemberValue(row, column.FieldName) : null;
             if (column.UnboundType != Data.UnboundColumnType.Bound || (v == null && TypeDescriptor.GetProperties(row).Find(column.FieldName, true) == null))
             {
-                var e = new CustomColumnDataEventArgs(column, GetDataSourceRowIndex(rowHandle), v, true, row);
+                var e = new CustomColumnDataEventArgs(column, v, true, row);
                 RaiseCustomUnboundColumnData(e);
                 v = e.Value;
             }
@@ -812,9 +738,7 @@ namespace DevExpress.XtraGrid.Views.Base
             edit = edit ?? column.ColumnEdit;
             if (edit != null) text = edit.GetDisplayText(column.DisplayFormat.FormatType != FormatType.None ? column.DisplayFormat : edit.DisplayFormat, value);
             else text = column.DisplayFormat.GetDisplayText(value);
-            var e = new CustomColumnDisplayTextEventArgs(rowHandle, column, value, text);
-            RaiseCustomColumnDisplayText(e);
-            return e.DisplayText;
+            return text;
         }
         public void SetRowCellValue(int rowHandle, GridColumn column, object value)
         {
@@ -827,7 +751,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 try { if (v != null && !(v is DBNull) && !p.PropertyType.IsInstanceOfType(v)) v = Convert.ChangeType(v, Nullable.GetUnderlyingType(p.PropertyType) ?? p.PropertyType, CultureInfo.CurrentCulture); } catch (Exception) { }
                 p.SetValue(row, v);
             }
-            else RaiseCustomUnboundColumnData(new CustomColumnDataEventArgs(column, GetDataSourceRowIndex(rowHandle), value, false, row));
+            else RaiseCustomUnboundColumnData(new CustomColumnDataEventArgs(column, value, false, row));
             RefreshRow(rowHandle);
             RaiseCellValueChanged(new CellValueChangedEventArgs(rowHandle, column, value));
         }
@@ -835,9 +759,7 @@ namespace DevExpress.XtraGrid.Views.Base
         public object GetFocusedRowCellValue(GridColumn column) => GetRowCellValue(FocusedRowHandle, column);
         public object GetFocusedRowCellValue(string fieldName) => GetRowCellValue(FocusedRowHandle, fieldName);
         public string GetFocusedRowCellDisplayText(GridColumn column) => GetRowCellDisplayText(FocusedRowHandle, column);
-        public string GetFocusedRowCellDisplayText(string fieldName) => GetRowCellDisplayText(FocusedRowHandle, fieldName);
         public void SetFocusedRowCellValue(GridColumn column, object value) => SetRowCellValue(FocusedRowHandle, column, value);
-        public void SetFocusedRowCellValue(string fieldName, object value) => SetRowCellValue(FocusedRowHandle, fieldName, value);
         public object FocusedValue => FocusedColumn == null ? null : GetFocusedRowCellValue(FocusedColumn);
         public object GetFocusedValue() => FocusedValue;
         public void SetFocusedValue(object value) { if (FocusedColumn != null) SetFocusedRowCellValue(FocusedColumn, value); }
@@ -867,10 +789,9 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             var h = FocusedRowHandle;
             var c = FocusedColumn;
-            if (!ReferenceEquals(c, lastFocusedColumn)) { var pc = lastFocusedColumn; lastFocusedColumn = c; RaiseFocusedColumnChanged(new FocusedColumnChangedEventArgs(pc, c)); }
+            lastFocusedColumn = c;
             if (h == lastFocused) return;
-            var prev = lastFocused; lastFocused = h;
-            RaiseFocusedRowChanged(new FocusedRowChangedEventArgs(prev, h));
+            lastFocused = h;
             RaiseFocusedRowObjectChanged(new FocusedRowObjectChangedEventArgs(h, GetRow(h)));
         }
         public void MoveFirst() => FocusedRowHandle = 0;
@@ -878,7 +799,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public void MoveNext() { if (FocusedRowHandle < DataRowCount - 1) FocusedRowHandle++; }
         public void MovePrev() { if (FocusedRowHandle > 0) FocusedRowHandle--; }
         public void MoveTo(int rowHandle) => FocusedRowHandle = rowHandle;
-        public bool IsLastRow => FocusedRowHandle == DataRowCount - 1;
 
         // ---- selection ----
         public int[] GetSelectedRows()
@@ -935,7 +855,6 @@ namespace DevExpress.XtraGrid.Views.Base
             if (deleting.Cancel) return;
             var i = source.IndexOf(row);
             if (i >= 0) source.RemoveAt(i);
-            RaiseRowDeleted(new RowDeletedEventArgs(rowHandle, row));
             RaiseRowCountChanged();
             CheckFocusedRowChanged();
         }
@@ -956,10 +875,7 @@ namespace DevExpress.XtraGrid.Views.Base
             RaiseValidateRow(e);
             var g = Grid;
             if (g != null && IsDataRow(h)) g.Rows[h].ErrorText = e.Valid ? "" : e.ErrorText;
-            if (e.Valid) return true;
-            var ie = new InvalidRowExceptionEventArgs(e.ErrorText, null, h, e.Row) { ExceptionMode = ExceptionMode.DisplayError };
-            RaiseInvalidRowException(ie);
-            return ie.ExceptionMode == ExceptionMode.Ignore;
+            return e.Valid;
         }
         public virtual void CancelUpdateCurrentRow() { Grid?.CancelEdit(); source?.CancelEdit(); }
         public void CloseEditor() => Grid?.EndEdit();
@@ -1001,48 +917,30 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         // ---- events ----
-        public event FocusedRowChangedEventHandler FocusedRowChanged;
         public event FocusedRowObjectChangedEventHandler FocusedRowObjectChanged;
-        public event FocusedColumnChangedEventHandler FocusedColumnChanged;
-        public event CellValueChangedEventHandler CellValueChanged, CellValueChanging;
+        public event CellValueChangedEventHandler CellValueChanged;
         public event ValidateRowEventHandler ValidateRow;
-        public event InvalidRowExceptionEventHandler InvalidRowException;
         public event RowObjectEventHandler RowUpdated;
-        public event RowDeletedEventHandler RowDeleted;
         public event Data.RowDeletingEventHandler RowDeleting;
         public event Grid.InitNewRowEventHandler InitNewRow;
         public event CustomColumnDataEventHandler CustomUnboundColumnData;
-        public event CustomColumnDisplayTextEventHandler CustomColumnDisplayText;
-        public event EventHandler ShownEditor, HiddenEditor, RowCountChanged, ColumnFilterChanged, StartSorting, EndSorting, ColumnChanged, ColumnPositionChanged;
-        public event CancelEventHandler ShowingEditor;
-        public event BaseContainerValidateEditorEventHandler ValidatingEditor;
+        public event EventHandler ShownEditor, RowCountChanged, EndSorting, ColumnChanged, ColumnPositionChanged;
         public event Data.SelectionChangedEventHandler SelectionChanged;
         public event ColumnEventHandler ColumnWidthChanged;
-        internal void RaiseFocusedRowChanged(FocusedRowChangedEventArgs e) => FocusedRowChanged?.Invoke(this, e);
         internal void RaiseFocusedRowObjectChanged(FocusedRowObjectChangedEventArgs e) => FocusedRowObjectChanged?.Invoke(this, e);
-        internal void RaiseFocusedColumnChanged(FocusedColumnChangedEventArgs e) => FocusedColumnChanged?.Invoke(this, e);
         internal void RaiseCellValueChanged(CellValueChangedEventArgs e) => CellValueChanged?.Invoke(this, e);
         internal void RaiseValidateRow(ValidateRowEventArgs e) => ValidateRow?.Invoke(this, e);
-        internal void RaiseInvalidRowException(InvalidRowExceptionEventArgs e) => InvalidRowException?.Invoke(this, e);
         protected internal virtual void RaiseRowUpdated(RowObjectEventArgs e) => RowUpdated?.Invoke(this, e);
-        internal void RaiseRowDeleted(RowDeletedEventArgs e) => RowDeleted?.Invoke(this, e);
         internal void RaiseInitNewRow(Grid.InitNewRowEventArgs e) => InitNewRow?.Invoke(this, e);
         internal void RaiseCustomUnboundColumnData(CustomColumnDataEventArgs e) => CustomUnboundColumnData?.Invoke(this, e);
-        internal void RaiseCustomColumnDisplayText(CustomColumnDisplayTextEventArgs e) => CustomColumnDisplayText?.Invoke(this, e);
         internal void RaiseShownEditor() => ShownEditor?.Invoke(this, EventArgs.Empty);
-        internal void RaiseHiddenEditor() => HiddenEditor?.Invoke(this, EventArgs.Empty);
-        internal void RaiseShowingEditor(CancelEventArgs e) => ShowingEditor?.Invoke(this, e);
-        internal void RaiseValidatingEditor(BaseContainerValidateEditorEventArgs e) => ValidatingEditor?.Invoke(this, e);
         internal void RaiseSelectionChanged(Data.SelectionChangedEventArgs e) => SelectionChanged?.Invoke(this, e);
         int lastRowCount = -1;
         internal void RaiseRowCountChanged() { var n = DataRowCount; if (n == lastRowCount) return; lastRowCount = n; RowCountChanged?.Invoke(this, EventArgs.Empty); }
         internal void RaiseColumnWidthChanged(GridColumn c) => ColumnWidthChanged?.Invoke(this, new ColumnEventArgs(c));
         internal void RaiseColumnPositionChanged(GridColumn c) { ColumnPositionChanged?.Invoke(c, EventArgs.Empty); ColumnChanged?.Invoke(c, EventArgs.Empty); }
         internal void RaiseEndSorting() => EndSorting?.Invoke(this, EventArgs.Empty);
-        internal void RaiseStartSorting() => StartSorting?.Invoke(this, EventArgs.Empty);
     }
-    public partial class RowDeletedEventArgs : RowObjectEventArgs { public RowDeletedEventArgs(int rowHandle, object row) : base(rowHandle, row) { } }
-    public delegate void RowDeletedEventHandler(object sender, RowDeletedEventArgs e);
 }
 
 namespace DevExpress.XtraGrid.Columns
@@ -1055,9 +953,9 @@ namespace DevExpress.XtraGrid.Views.Grid
     using DevExpress.XtraGrid.Views.Grid.ViewInfo;
     public enum NewItemRowPosition { None, Top, Bottom }
     public enum GridMultiSelectMode { RowSelect, CellSelect, CheckBoxRowSelect }
-    public enum GridMenuType { User, Summary, Column, Group, Row, AutoFilter, Footer }
+    public enum GridMenuType { User, Column, Row }
     public enum DrawFocusRectStyle { None, CellFocus, RowFocus, RowFullFocus }
-    public enum RowVisibleState { Hidden, Visible, Partially }
+    public enum RowVisibleState { Hidden, Visible }
 
     public partial class InitNewRowEventArgs : Base.RowEventArgs { public InitNewRowEventArgs(int rowHandle) : base(rowHandle) { } }
     public delegate void InitNewRowEventHandler(object sender, InitNewRowEventArgs e);
@@ -1071,7 +969,7 @@ namespace DevExpress.XtraGrid.Views.Grid
     public delegate void RowCellStyleEventHandler(object sender, RowCellStyleEventArgs e);
     public partial class RowStyleEventArgs : Base.RowEventArgs { public RowStyleEventArgs(int rowHandle, AppearanceObject appearance, GridRowCellState state) : base(rowHandle) { Appearance = appearance; State = state; } public AppearanceObject Appearance { get; } public GridRowCellState State { get; } }
     public delegate void RowStyleEventHandler(object sender, RowStyleEventArgs e);
-    [Flags] public enum GridRowCellState { Default = 0, Dirty = 1, Focused = 2, Selected = 4, FocusedAndGridFocused = 8, GridFocused = 16, FocusedCell = 32, Even = 64, Odd = 128 }
+    [Flags] public enum GridRowCellState { Default = 0, Selected = 4 }
     public partial class CustomRowCellEditEventArgs : Base.CustomRowCellEventArgs { public CustomRowCellEditEventArgs(int rowHandle, GridColumn column, RepositoryItem repositoryItem) : base(rowHandle, column) { RepositoryItem = repositoryItem; } public RepositoryItem RepositoryItem { get; set; } }
     public delegate void CustomRowCellEditEventHandler(object sender, CustomRowCellEditEventArgs e);
 
@@ -1109,15 +1007,10 @@ namespace DevExpress.XtraGrid.Views.Grid
     {
         public bool AllowColumnMoving { get; set; } = true;
         public bool AllowColumnResizing { get; set; } = true;
-        public bool AllowFilter { get; set; } = true;
         public bool AllowGroup { get; set; } = true;
         public bool AllowSort { get; set; } = true;
-        public bool AllowQuickHideColumns { get; set; } = true;
         public bool AllowRowSizing { get; set; }
-        public bool ShowBandsInCustomizationForm { get; set; } = true;
-        public CustomizationFormSearchBoxVisibility CustomizationFormSearchBoxVisibility { get; set; }
     }
-    public enum CustomizationFormSearchBoxVisibility { Default, Visible, Hidden }
     public enum DetailMode { Default, Embedded }
     public partial class GridOptionsDetail
     {
@@ -1126,23 +1019,16 @@ namespace DevExpress.XtraGrid.Views.Grid
         public DetailMode DetailMode { get; set; }
         public DevExpress.Utils.DefaultBoolean ShowEmbeddedDetailIndent { get; set; } = DevExpress.Utils.DefaultBoolean.Default;
     }
-    public partial class GridOptionsPrint : Base.ViewPrintOptionsBase { public bool AutoResetPrintDocument { get; set; } = true; public bool PrintBandHeader { get; set; } = true; }
+    public partial class GridOptionsPrint : Base.ViewPrintOptionsBase { }
     public partial class GridOptionsMenu : Base.ViewMenuOptions { }
     public partial class GridViewAppearances
     {
         public AppearanceObject Row { get; } = new AppearanceObject();
-        public AppearanceObject EvenRow { get; } = new AppearanceObject();
-        public AppearanceObject OddRow { get; } = new AppearanceObject();
         public AppearanceObject FocusedRow { get; } = new AppearanceObject();
         public AppearanceObject FocusedCell { get; } = new AppearanceObject();
-        public AppearanceObject SelectedRow { get; } = new AppearanceObject();
-        public AppearanceObject HeaderPanel { get; } = new AppearanceObject();
-        public AppearanceObject GroupPanel { get; } = new AppearanceObject();
-        public AppearanceObject FooterPanel { get; } = new AppearanceObject();
         public AppearanceObject ViewCaption { get; } = new AppearanceObject();
         public AppearanceObject Empty { get; } = new AppearanceObject();
         public AppearanceObject Preview { get; } = new AppearanceObject();
-        public AppearanceObject BandPanel { get; } = new AppearanceObject();
     }
 
     /// <summary>The table view over the inner DataGridView.</summary>
@@ -1167,8 +1053,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public new GridOptionsPrint OptionsPrint => (GridOptionsPrint)base.OptionsPrint;
         public GridViewAppearances Appearance { get; } = new GridViewAppearances();
         public GridGroupSummaryItemCollection GroupSummary { get; } = new GridGroupSummaryItemCollection();
-        public string GroupFormat { get; set; } = "";
-        public string PreviewFieldName { get; set; } = "";
         public int RowHeight { get => rowHeight; set { rowHeight = value; var g = Grid; if (g != null && value > 0) g.RowTemplate.Height = value; } }
         int rowHeight = -1;
         public int ColumnPanelRowHeight { get; set; } = -1;
@@ -1176,9 +1060,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public bool IsFindPanelVisible { get; private set; }
         public void ShowFindPanel() => IsFindPanelVisible = true;
         public void HideFindPanel() => IsFindPanelVisible = false;
-        public void ShowCustomization() { }
-        public void HideCustomization() { }
-        public void ExpandAllGroups() { }
         public void ExpandGroupRow(int rowHandle) { }
         public int GetChildRowHandle(int rowHandle, int childIndex) => GridControl.InvalidRowHandle;
         public int GetVisibleIndex(int rowHandle) => IsDataRow(rowHandle) ? rowHandle : -1;
@@ -1252,7 +1133,7 @@ namespace DevExpress.XtraGrid.Views.Grid
 
 namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
 {
-    public enum GridHitTest { None, Row, RowCell, RowIndicator, RowEdge, Column, ColumnEdge, ColumnButton, ColumnPanel, EmptyRow, GroupPanel, GroupPanelColumn, FilterPanel, Footer, FooterPanel, RowFooter, VScrollBar, HScrollBar, ViewCaption, Band, BandEdge, BandPanel, RowPreview, RowDetail, FixedLeftDiv, FixedRightDiv, MasterTabPageHeader, CustomizationForm }
+    public enum GridHitTest { None, Row, RowCell, RowIndicator, Column, ColumnButton, ColumnPanel, EmptyRow }
     public partial class GridHitInfo
     {
         public GridView View { get; internal set; }
@@ -1263,7 +1144,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public bool InRow => HitTest == GridHitTest.Row || HitTest == GridHitTest.RowCell || HitTest == GridHitTest.RowIndicator;
         public bool InRowCell => HitTest == GridHitTest.RowCell;
         public bool InDataRow => InRow && RowHandle >= 0;
-        public bool InColumn => HitTest == GridHitTest.Column;
         public bool InColumnPanel => HitTest == GridHitTest.Column || HitTest == GridHitTest.ColumnPanel || HitTest == GridHitTest.ColumnButton;
         public bool IsValid => HitTest != GridHitTest.None;
         public Views.BandedGrid.GridBand Band { get; internal set; }
@@ -1272,7 +1152,7 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
     public partial class GridCellInfo { public GridColumn Column { get; set; } public int RowHandle { get; set; } public Rectangle Bounds { get; set; } }
     public partial class GridRowInfoCollection : List<GridRowInfo> { }
     /// <summary>Layout figures of a GridView (row heights).</summary>
-    public partial class GridViewInfo : Base.ViewInfo.ColumnViewInfo
+    public partial class GridViewInfo : Base.ViewInfo.BaseViewInfo
     {
         public GridViewInfo(GridView gridView) : base(gridView) { }
         public new GridView View => (GridView)base.View;
@@ -1294,25 +1174,21 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public bool Visible { get; set; } = true;
         public int VisibleIndex { get; set; }
         public int Width { get; set; } = 75;
-        public int MinWidth { get; set; }
         public int RowCount { get; set; } = 1;
         public object Tag { get; set; }
         public Columns.FixedStyle Fixed { get; set; }
         public GridBandColumnCollection Columns { get; }
         public GridBandCollection Children { get; }
-        public GridBand ParentBand { get; internal set; }
         public BandedGridView View { get; internal set; }
         public GridBandCollection Collection { get; internal set; }
         public int Index => Collection?.IndexOf(this) ?? -1;
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
-        public OptionsBand OptionsBand { get; } = new OptionsBand();
         public ImageOptionsBase ImageOptions { get; } = new ImageOptionsBase();
         public string ToolTip { get; set; } = "";
         public bool HasChildren => Children.Count > 0;
         public string GetCaption() => caption;
         public override string ToString() => caption;
     }
-    public partial class OptionsBand { public bool AllowMove { get; set; } = true; public bool AllowSize { get; set; } = true; public bool ShowCaption { get; set; } = true; public bool FixedWidth { get; set; } public bool AllowHotTrack { get; set; } = true; public bool ShowInCustomizationForm { get; set; } = true; }
     public partial class GridBandCollection : CollectionBase
     {
         public GridBandCollection(BandedGridView view, GridBand owner) { View = view; OwnerBand = owner; }
@@ -1321,7 +1197,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public GridBand this[int index] => (GridBand)List[index];
         public GridBand this[string name] => InnerList.Cast<GridBand>().FirstOrDefault(b => b.Name == name);
         public GridBand Add() { var b = new GridBand(); Add(b); return b; }
-        public int Add(GridBand band) { band.Collection = this; band.ParentBand = OwnerBand; band.View = View ?? OwnerBand?.View; return List.Add(band); }
+        public int Add(GridBand band) { band.Collection = this; band.View = View ?? OwnerBand?.View; return List.Add(band); }
         public void AddRange(GridBand[] bands) { foreach (var b in bands) Add(b); }
         public void Remove(GridBand band) => List.Remove(band);
         public int IndexOf(GridBand band) => List.IndexOf(band);
@@ -1353,9 +1229,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         protected override GridColumn CreateColumn() => new BandedGridColumn();
         public new BandedGridColumn this[int index] => (BandedGridColumn)base[index];
         public new BandedGridColumn this[string fieldName] => (BandedGridColumn)base[fieldName];
-        public new BandedGridColumn AddField(string fieldName) => (BandedGridColumn)base.AddField(fieldName);
-        public new BandedGridColumn AddVisible(string fieldName) => (BandedGridColumn)base.AddVisible(fieldName);
-        public new BandedGridColumn AddVisible(string fieldName, string caption) => (BandedGridColumn)base.AddVisible(fieldName, caption);
         public new BandedGridColumn ColumnByFieldName(string fieldName) => (BandedGridColumn)base.ColumnByFieldName(fieldName);
         public new BandedGridColumn ColumnByName(string name) => (BandedGridColumn)base.ColumnByName(name);
         public void AddRange(BandedGridColumn[] columns) => base.AddRange(columns);
@@ -1373,12 +1246,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public GridBandCollection Bands { get; }
     }
     public partial class GridBandCollection { internal void InnerAdd(GridBand b) => List.Add(b); }
-    public partial class AdvBandedGridView : BandedGridView
-    {
-        public AdvBandedGridView() { }
-        public AdvBandedGridView(GridControl ownerGrid) : base(ownerGrid) { }
-        protected override string ViewName => "AdvBandedGridView";
-    }
 }
 
 namespace DevExpress.XtraGrid.Views.BandedGrid.ViewInfo
@@ -1434,21 +1301,12 @@ namespace DevExpress.XtraGrid
                 if (grid.Columns[e.ColumnIndex].Tag is GridColumn c) CV.RaiseCellValueChanged(new CellValueChangedEventArgs(e.RowIndex, c, grid[e.ColumnIndex, e.RowIndex].Value));
             };
             grid.CurrentCellDirtyStateChanged += (s, e) => { if (grid.CurrentCell != null && grid.IsCurrentCellDirty) dirtyRow = grid.CurrentCell.RowIndex; };
-            grid.CellBeginEdit += (s, e) => { var c = new CancelEventArgs(); CV?.RaiseShowingEditor(c); e.Cancel = c.Cancel; };
             grid.EditingControlShowing += (s, e) => CV?.RaiseShownEditor();
             grid.CellEndEdit += (s, e) =>
             {
-                CV?.RaiseHiddenEditor();
                 var dc = e.ColumnIndex >= 0 ? grid.Columns[e.ColumnIndex] : null;
                 if (dc != null && dc.DataPropertyName == "" && dc.Tag is GridColumn c && CV != null && e.RowIndex >= 0)
-                    CV.RaiseCustomUnboundColumnData(new CustomColumnDataEventArgs(c, CV.GetDataSourceRowIndex(e.RowIndex), grid[e.ColumnIndex, e.RowIndex].Value, false, CV.GetRow(e.RowIndex)));
-            };
-            grid.CellValidating += (s, e) =>
-            {
-                if (!grid.IsCurrentCellInEditMode || CV == null) return;
-                var a = new BaseContainerValidateEditorEventArgs(e.FormattedValue);
-                CV.RaiseValidatingEditor(a);
-                if (!a.Valid) { e.Cancel = true; grid.Rows[e.RowIndex].ErrorText = a.ErrorText; }
+                    CV.RaiseCustomUnboundColumnData(new CustomColumnDataEventArgs(c, grid[e.ColumnIndex, e.RowIndex].Value, false, CV.GetRow(e.RowIndex)));
             };
             grid.RowValidating += (s, e) =>
             {
@@ -1469,9 +1327,7 @@ namespace DevExpress.XtraGrid
             grid.MouseMove += (s, e) => mainView?.RaiseMouseMove(DXMouseEventArgs.GetMouseArgs(e));
             grid.MouseUp += (s, e) => { mainView?.RaiseMouseUp(DXMouseEventArgs.GetMouseArgs(e)); if (e.Button == MouseButtons.Right) ShowGridMenu(e.Location); };
             grid.KeyDown += (s, e) => { RaiseProcessGridKey(e); if (!e.Handled) mainView?.RaiseKeyDown(e); };
-            grid.KeyUp += (s, e) => mainView?.RaiseKeyUp(e);
             grid.KeyPress += (s, e) => mainView?.RaiseKeyPress(e);
-            grid.Enter += (s, e) => mainView?.RaiseGotFocus();
             grid.Leave += (s, e) => mainView?.RaiseLostFocus();
             grid.ColumnWidthChanged += (s, e) => { if (CV != null && !CV.IsBinding && e.Column.Tag is GridColumn c) { c.SetWidthQuiet(e.Column.Width); CV.RaiseColumnWidthChanged(c); } };
             grid.ColumnDisplayIndexChanged += (s, e) =>

@@ -17,8 +17,7 @@ using DevExpress.XtraLayout.Utils;
 
 namespace DevExpress.XtraLayout.Utils
 {
-    public enum LayoutVisibility { Always, Never, OnlyInCustomization, OnlyInRuntime }
-    public enum InsertType { Left, Right, Top, Bottom }
+    public enum LayoutVisibility { Always, Never, OnlyInRuntime }
     [TypeConverter(typeof(ExpandableObjectConverter))]
     public struct Padding
     {
@@ -39,26 +38,21 @@ namespace DevExpress.XtraLayout.Utils
 
 namespace DevExpress.XtraLayout.HitInfo
 {
-    public enum LayoutItemHitTest { None, Item, TextArea, ControlsArea, Text, CustomizationHandle, HSizing, VSizing, HorzSplitter, VertSplitter, GroupCaption, TabHeader, Expand }
+    public enum LayoutItemHitTest { None, Item, TextArea, ControlsArea, Text, CustomizationHandle, GroupCaption, TabHeader, Expand }
     public partial class BaseLayoutItemHitInfo
     {
         public BaseLayoutItem Item { get; internal set; }
         public LayoutItemHitTest HitType { get; internal set; }
         public Point HitPoint { get; internal set; }
-        public bool IsGroup => Item is LayoutGroup;
-        public bool IsLastRow => false;
     }
 }
 
 namespace DevExpress.XtraLayout
 {
-    public enum SizeConstraintsType { Default, SupportHorzAlignment, Custom }
-    public enum TextAlignModeItem { UseParentOptions, AutoSize, CustomSize, AutoSizeInGroup }
-    public enum TextAlignModeGroup { UseParentOptions, AlignLocal, AlignWithChildren, AutoSize, CustomSize }
+    public enum SizeConstraintsType { Default, Custom }
+    public enum TextAlignModeItem { UseParentOptions, AutoSize }
+    public enum TextAlignModeGroup { UseParentOptions, AlignLocal, AutoSize }
     public enum SplitterItemFixedStyles { None, LeftTop, RightBottom }
-    public enum ExpandButtonMode { Normal, Inverted }
-    public enum GroupStyle { Inherited, Light, Card, Title, Default }
-    public enum LayoutMode { Regular, Flow, Table }
 
     public interface ILayoutControl
     {
@@ -73,11 +67,8 @@ namespace DevExpress.XtraLayout
         Control Control { get; }
     }
 
-    public partial class OptionsToolTip { public string ToolTip { get; set; } = ""; public ToolTipIconType ToolTipIconType { get; set; } public SuperToolTip SuperTip { get; set; } public DefaultBoolean AllowHtmlString { get; set; } public bool EnableIconToolTip { get; set; } = true; }
-    public enum ToolTipIconType { None, Application, Asterisk, Error, Exclamation, Hand, Information, Question, Warning, WindLogo }
+    public partial class OptionsToolTip { public string ToolTip { get; set; } = ""; public SuperToolTip SuperTip { get; set; } }
     public partial class LayoutItemImageOptions : ImageOptionsBase { public ImageAlignToText Alignment { get; set; } }
-    public partial class BaseLayoutItemCustomizationOptions { public ItemDragDropMode AllowDrop { get; set; } }
-    public enum ItemDragDropMode { Default, Allow, Disable }
 
     /// <summary>An item of a layout: its place (Location/Size in the parent group), caption and visibility.</summary>
     [DesignTimeVisible(false), ToolboxItem(false)]
@@ -129,14 +120,10 @@ namespace DevExpress.XtraLayout
         public bool Visible => visibility == LayoutVisibility.Always || visibility == LayoutVisibility.OnlyInRuntime;
         public bool IsHidden => Owner?.HiddenItems.Contains(this) ?? false;
         public bool AllowHotTrack { get; set; } = true;
-        public bool ShowInCustomizationForm { get; set; } = true;
         public OptionsToolTip OptionsToolTip { get; } = new OptionsToolTip();
         public LayoutItemImageOptions ImageOptions { get; } = new LayoutItemImageOptions();
         public Image Image { get => ImageOptions.Image; set => ImageOptions.Image = value; }
-        public int ImageIndex { get; set; } = -1;
         public AppearanceObject AppearanceItemCaption { get; } = new AppearanceObject();
-        public BaseLayoutItemCustomizationOptions OptionsCustomization { get; } = new BaseLayoutItemCustomizationOptions();
-        public virtual bool IsGroup => false;
         public string TypeName => GetType().Name;
         /// <summary>Enables/disables the item's control(s).</summary>
         public bool Enabled { get => enabled; set { enabled = value; ApplyEnabled(value); Owner?.Invalidate(); } }
@@ -149,20 +136,6 @@ namespace DevExpress.XtraLayout
         public virtual void BeginUpdate() => Owner?.BeginUpdate();
         public virtual void EndUpdate() => Owner?.EndUpdate();
         public void Invalidate() => Owner?.Invalidate();
-        public void RestoreFromCustomization() { Owner?.HiddenItems.Remove(this); Visibility = LayoutVisibility.Always; }
-        public void RestoreFromCustomization(BaseLayoutItem baseItem, InsertType insertType) { RestoreFromCustomization(); if (baseItem?.Parent != null && Parent != baseItem.Parent) Parent = baseItem.Parent; }
-        /// <summary>Puts this item next to target in target's group (after it for Right/Bottom).</summary>
-        public virtual bool Move(BaseLayoutItem target, InsertType insertType)
-        {
-            var g = target?.Parent;
-            if (g == null) return false;
-            parent?.Items.Remove(this);
-            var idx = g.Items.IndexOf(target);
-            if (insertType == InsertType.Right || insertType == InsertType.Bottom) idx++;
-            hasDesignPosition = false;
-            g.Items.Insert(Math.Min(idx, g.Items.Count), this);
-            return true;
-        }
         public virtual string GetDisplayText() => text;
         public override string ToString() => Name;
         internal virtual void Arrange(Rectangle r, bool show) { bounds = r; }
@@ -189,7 +162,6 @@ namespace DevExpress.XtraLayout
                 Changed();
             }
         }
-        public bool ContentVisible { get; set; } = true;
         internal override void SetShown(bool show)
         {
             if (control == null) return;
@@ -228,7 +200,7 @@ namespace DevExpress.XtraLayout
                     else { textBounds = new Rectangle(inner.X, inner.Y, lw, Math.Min(inner.Height, 24)); inner.X += lw; inner.Width -= lw; }
                 }
             }
-            if (control != null && !ControlHiddenByApp && ContentVisible)
+            if (control != null && !ControlHiddenByApp)
             {
                 var h = inner.Height;
                 if (!hasDesignPosition && !LayoutGroup.IsStretchable(this)) h = Math.Min(h, Math.Max(control.Height, 1));
@@ -258,7 +230,6 @@ namespace DevExpress.XtraLayout
         public EmptySpaceItem(LayoutControlGroup parent) : this() { parent?.Items.Add(this); }
         internal override int PreferredHeight => Size.Height > 0 ? Size.Height : 10;
     }
-    public partial class SimpleLabelItem : LayoutControlItem { public SimpleLabelItem() { } internal override int PreferredHeight => 20; }
     public partial class SimpleSeparator : BaseLayoutItem
     {
         internal override int PreferredHeight => 2;
@@ -273,7 +244,6 @@ namespace DevExpress.XtraLayout
         /// <summary>A splitter lying across (wider than high) moves vertically.</summary>
         public bool IsHorizontal => Size.Width >= Size.Height;
         public event EventHandler PositionChanged;
-        internal void RaisePositionChanged() => PositionChanged?.Invoke(this, EventArgs.Empty);
         internal override int PreferredHeight => 6;
     }
 
@@ -298,19 +268,15 @@ namespace DevExpress.XtraLayout
         bool expanded = true;
         public LayoutGroup() { Items = new LayoutGroupItemCollection(this as LayoutControlGroup); Padding = new Utils.Padding(5); }
         public LayoutGroupItemCollection Items { get; }
-        public override bool IsGroup => true;
         public bool GroupBordersVisible { get => borders; set { borders = value; Changed(); } }
         bool borders = true;
         public bool ExpandButtonVisible { get; set; }
-        public ExpandButtonMode ExpandButtonMode { get; set; }
         public bool Expanded { get => expanded; set { expanded = value; Changed(); } }
         public bool ExpandOnDoubleClick { get; set; }
         public DefaultBoolean EnableIndentsWithoutBorders { get; set; }
         public AppearanceObject AppearanceGroup { get; } = new AppearanceObject();
         public LayoutItemImageOptions CaptionImageOptions { get; } = new LayoutItemImageOptions();
-        public LayoutMode LayoutMode { get; set; }
         public bool AllowDrawBackground { get; set; } = true;
-        public GroupStyle GroupStyle { get; set; }
         public XtraEditors.ButtonPanel.BaseButtonCollection CustomHeaderButtons { get; } = new XtraEditors.ButtonPanel.BaseButtonCollection();
         public OptionsItemText OptionsItemText { get; } = new OptionsItemText();
         public int Count => Items.Count;
@@ -324,9 +290,6 @@ namespace DevExpress.XtraLayout
         public LayoutControlItem AddItem(string text) { var i = new LayoutControlItem { Text = text }; Items.Add(i); return i; }
         public LayoutControlItem AddItem(string text, Control control) { var i = new LayoutControlItem { Text = text, Name = control?.Name ?? "" }; Items.Add(i); i.Control = control; return i; }
         public BaseLayoutItem AddItem(BaseLayoutItem item) { Items.Add(item); return item; }
-        public BaseLayoutItem AddItem(BaseLayoutItem item, BaseLayoutItem baseItem, InsertType insertType) { if (baseItem != null && Items.Contains(baseItem)) { var idx = Items.IndexOf(baseItem) + (insertType == InsertType.Bottom || insertType == InsertType.Right ? 1 : 0); Items.Insert(idx, item); } else Items.Add(item); return item; }
-        public LayoutControlGroup AddGroup() { var g = new LayoutControlGroup(); Items.Add(g); return g; }
-        public LayoutControlGroup AddGroup(string text) { var g = new LayoutControlGroup { Text = text }; Items.Add(g); return g; }
         public void Add(BaseLayoutItem item) => Items.Add(item);
         public void AddRange(BaseLayoutItem[] items) => Items.AddRange(items);
         public void Remove(BaseLayoutItem item) => Items.Remove(item);
@@ -456,13 +419,9 @@ namespace DevExpress.XtraLayout
         internal readonly List<Rectangle> headers = new List<Rectangle>();
         public TabbedGroup() { TabPages = new TabbedGroupPageCollection(this); }
         public TabbedGroupPageCollection TabPages { get; }
-        public override bool IsGroup => true;
-        public int SelectedTabPageIndex { get => selected; set { if (selected == value) return; var prev = SelectedTabPage; selected = value; Changed(); SelectedPageChanged?.Invoke(this, new LayoutTabPageChangedEventArgs(prev, SelectedTabPage)); } }
+        public int SelectedTabPageIndex { get => selected; set { if (selected == value) return; selected = value; Changed(); } }
         public LayoutGroup SelectedTabPage { get => selected >= 0 && selected < TabPages.Count ? TabPages[selected] : null; set { var i = TabPages.IndexOf(value); if (i >= 0) SelectedTabPageIndex = i; } }
         public DefaultBoolean ShowTabHeader { get; set; }
-        public event LayoutTabPageChangedEventHandler SelectedPageChanged;
-        public LayoutControlGroup AddTabPage() { var g = new LayoutControlGroup(); TabPages.Add(g); return g; }
-        public LayoutControlGroup AddTabPage(string text) { var g = new LayoutControlGroup { Text = text }; TabPages.Add(g); return g; }
         internal void PagesChanged() { var o = Owner; if (o != null && !o.IsUpdateLocked) o.PerformLayout(); }
         internal override int PreferredHeight => Math.Max(Size.Height, 24 + (SelectedTabPage?.PreferredHeight ?? 0));
         internal override void Arrange(Rectangle r, bool show)
@@ -508,15 +467,11 @@ namespace DevExpress.XtraLayout
         public TabbedControlGroup() { }
         public new LayoutControlGroup SelectedTabPage { get => (LayoutControlGroup)base.SelectedTabPage; set => base.SelectedTabPage = value; }
     }
-    public partial class LayoutTabPageChangedEventArgs : EventArgs { public LayoutTabPageChangedEventArgs(LayoutGroup prevPage, LayoutGroup page) { PrevPage = prevPage; Page = page; } public LayoutGroup PrevPage { get; } public LayoutGroup Page { get; } }
-    public delegate void LayoutTabPageChangedEventHandler(object sender, LayoutTabPageChangedEventArgs e);
-    public partial class LayoutTabPageChangingEventArgs : CancelEventArgs { public LayoutGroup PrevPage { get; set; } public LayoutGroup Page { get; set; } }
 
     public partial class ReadOnlyItemCollection : List<BaseLayoutItem>
     {
         public ReadOnlyItemCollection(IEnumerable<BaseLayoutItem> items) : base(items) { }
         public BaseLayoutItem FindByName(string name) => this.FirstOrDefault(i => i.Name == name);
-        public int ItemCount => Count;
     }
     public partial class HiddenItemsCollection : List<BaseLayoutItem>
     {
@@ -539,14 +494,11 @@ namespace DevExpress.XtraLayout
     public delegate void PopupMenuShowingEventHandler(object sender, PopupMenuShowingEventArgs e);
     public partial class ItemDraggingEventArgs : CancelEventArgs { public ItemDraggingEventArgs(BaseLayoutItem item) { Item = item; } public BaseLayoutItem Item { get; } public bool Allow { get; set; } = true; }
     public delegate void ItemDraggingEventHandler(object sender, ItemDraggingEventArgs e);
-    public partial class LayoutGroupEventArgs : EventArgs { public LayoutGroupEventArgs(LayoutGroup group) { Group = group; } public LayoutGroup Group { get; } }
-    public delegate void LayoutGroupEventHandler(object sender, LayoutGroupEventArgs e);
 
     public partial class LayoutControlOptionsView
     {
         public bool AllowHotTrack { get; set; }
         public bool UseDefaultDragAndDropRendering { get; set; } = true;
-        public DefaultBoolean AllowGlyphSkinning { get; set; }
         public DefaultBoolean IsReadOnly { get; set; }
     }
     public partial class OptionsCustomizationForm
@@ -561,11 +513,9 @@ namespace DevExpress.XtraLayout
         public DefaultBoolean StoreAppearance { get; set; }
         public DefaultBoolean StoreText { get; set; }
         public bool RestoreLayoutItemText { get; set; } = true;
-        public bool RestoreTabbedGroupSelectedPageIndex { get; set; } = true;
         public bool RestoreLayoutItemCustomizationFormText { get; set; } = true;
     }
-    public partial class OptionsFocus { public MoveFocusDirection MoveFocusDirection { get; set; } public bool AllowFocusTabbedGroups { get; set; } = true; public bool AllowFocusReadonlyEditors { get; set; } = true; public bool AllowFocusControlOnLabelClick { get; set; } }
-    public enum MoveFocusDirection { AcrossThenDown, DownThenAcross }
+    public partial class OptionsFocus { public bool AllowFocusControlOnLabelClick { get; set; } }
 
     /// <summary>The layout control: places the items of Root (see LayoutGroup.Arrange) and paints captions/frames.</summary>
     public partial class LayoutControl : ContainerControl, ILayoutControl, XtraEditors.IStyleController, ISupportInitialize
@@ -592,10 +542,9 @@ namespace DevExpress.XtraLayout
         public Customization.UndoManager UndoManager { get; } = new Customization.UndoManager();
         public object Images { get; set; }
         public Control Control => this;
-        public event EventHandler Changed, Updated, ItemAdded, ItemRemoved, LayoutUpgrade, ShowCustomization, HideCustomization;
+        public event EventHandler Changed, Updated, ItemAdded, ItemRemoved, LayoutUpgrade;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
         public event ItemDraggingEventHandler ItemDragging;
-        public event LayoutGroupEventHandler GroupExpandChanged;
         public void BeginUpdate() => updateCount++;
         public void EndUpdate() { if (--updateCount <= 0) { updateCount = 0; PerformLayout(); Invalidate(); Changed?.Invoke(this, EventArgs.Empty); } }
         public void BeginInit() => initCount++;
@@ -605,8 +554,6 @@ namespace DevExpress.XtraLayout
         public LayoutControlItem GetItemByControl(Control control, LayoutControlGroup group) => GetItemByControl(control);
         public LayoutControlItem AddItem(string text, Control control) => root.AddItem(text, control);
         public LayoutControlItem AddItem() => root.AddItem();
-        public LayoutControlGroup AddGroup(string text) => root.AddGroup(text);
-        public LayoutControlGroup AddGroup() => root.AddGroup();
         public void Clear() { root?.Clear(); HiddenItems.Clear(); }
         public void Clear(bool clearHiddenItems, bool disposeControls) => Clear();
         public void BestFit() { }
@@ -648,7 +595,7 @@ namespace DevExpress.XtraLayout
             {
                 if (hi.HitType == LayoutItemHitTest.TabHeader && hi.Item is TabbedGroup tg) { tg.SelectedTabPageIndex = tabIndex; }
                 else if (hi.HitType == LayoutItemHitTest.GroupCaption && hi.Item is LayoutGroup hg && hg.HeaderButtonAt(e.Location) is XtraEditors.ButtonPanel.BaseButton hb) hg.RaiseCustomButtonClick(hb);
-                else if (hi.HitType == LayoutItemHitTest.GroupCaption && hi.Item is LayoutGroup g && g.ExpandButtonVisible) { g.Expanded = !g.Expanded; GroupExpandChanged?.Invoke(this, new LayoutGroupEventArgs(g)); }
+                else if (hi.HitType == LayoutItemHitTest.GroupCaption && hi.Item is LayoutGroup g && g.ExpandButtonVisible) g.Expanded = !g.Expanded;
             }
             else if (e.Button == MouseButtons.Right) ShowContextMenu(e.Location, hi);
         }
@@ -686,7 +633,6 @@ namespace DevExpress.XtraLayout
         // layout persistence: item placement, visibility, text, expanded/selected states
         public virtual void SaveLayoutToXml(string xmlFile) => SaveToXElement().Save(xmlFile);
         public virtual void SaveLayoutToStream(Stream stream) => SaveToXElement().Save(stream);
-        public virtual void SaveLayoutToRegistry(string path) { }
         public string SaveLayoutToXmlString() => SaveToXElement().ToString();
         public virtual void RestoreLayoutFromXml(string xmlFile) => RestoreFromXElement(XElement.Load(xmlFile));
         public virtual void RestoreLayoutFromStream(Stream stream) => RestoreFromXElement(XElement.Load(stream));
@@ -725,14 +671,13 @@ namespace DevExpress.XtraLayout
                     if (e.Attribute("Text") != null && OptionsSerialization.RestoreLayoutItemText) i.Text = (string)e.Attribute("Text");
                     if ((bool)e.Attribute("Hidden")) { if (!HiddenItems.Contains(i)) HiddenItems.Add(i); } else if (HiddenItems.Contains(i)) HiddenItems.Remove(i);
                     if (i is LayoutGroup g && e.Attribute("Expanded") != null) g.Expanded = (bool)e.Attribute("Expanded");
-                    if (i is TabbedGroup t && e.Attribute("Selected") != null && OptionsSerialization.RestoreTabbedGroupSelectedPageIndex) t.SelectedTabPageIndex = (int)e.Attribute("Selected");
+                    if (i is TabbedGroup t && e.Attribute("Selected") != null) t.SelectedTabPageIndex = (int)e.Attribute("Selected");
                 }
             }
             finally { EndUpdate(); }
         }
-        internal void RaiseItemDragging(ItemDraggingEventArgs e) => ItemDragging?.Invoke(this, e);
     }
-    public partial class LayoutAppearanceCollection { public AppearanceObject Control { get; } = new AppearanceObject(); public AppearanceObject DisabledLayoutItem { get; } = new AppearanceObject(); public AppearanceObject DisabledLayoutGroupCaption { get; } = new AppearanceObject(); }
+    public partial class LayoutAppearanceCollection { public AppearanceObject Control { get; } = new AppearanceObject(); }
 }
 
 namespace DevExpress.XtraLayout.Customization
@@ -753,7 +698,6 @@ namespace DevExpress.XtraLayout.Customization
         public UserCustomizationForm() { }
         public ILayoutControl OwnerControl { get; set; }
     }
-    public partial class CustomizationForm : UserCustomizationForm { }
 }
 
 namespace DevExpress.XtraLayout.Customization.Controls
@@ -812,6 +756,5 @@ namespace DevExpress.XtraLayout
     {
         // Raised when the group is clicked (013 subscribes to it).
         public event EventHandler Click;
-        internal void RaiseClick() => Click?.Invoke(this, EventArgs.Empty);
     }
 }

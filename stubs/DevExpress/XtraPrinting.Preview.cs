@@ -13,7 +13,7 @@ using DevExpress.XtraReports.UI;
 
 namespace DevExpress.XtraPrinting.Preview
 {
-    public enum PrintPreviewRibbonPageGroupKind { Document, Print, PageSetup, Navigation, Zoom, Background, Export, Close }
+    public enum PrintPreviewRibbonPageGroupKind { Document, Print, PageSetup, Navigation, Zoom, Background, Export }
 
     public partial class PrintPreviewBarItem : BarButtonItem
     {
@@ -76,8 +76,6 @@ namespace DevExpress.XtraPrinting.Preview
         // The grid that shows the printed rows.
         [Browsable(false)]
         public DataGridView Grid => grid;
-
-        public void InitiateDocumentCreation() { if (documentSource is XtraReport r) r.CreateDocument(); ShowDocument(); }
 
         internal void ShowMessage(string text)
         {

@@ -157,7 +157,6 @@ namespace DevExpress.XtraReports.UserDesigner
     public partial class XRDesignPanelListener
     {
         public XRDesignPanelListener() { }
-        public XRDesignPanelListener(object designControl) { DesignControl = designControl; }
         public object DesignControl { get; set; }
     }
     public partial class XRDesignPanelListenerCollection : List<XRDesignPanelListener> { }
@@ -257,7 +256,6 @@ namespace DevExpress.XtraReports.UserDesigner
         public void EndInit() => AttachListeners();
 
         public void AddService(Type serviceType, object serviceInstance) => services[serviceType] = serviceInstance;
-        public void RemoveService(Type serviceType) => services.Remove(serviceType);
         public object GetService(Type serviceType)
         {
             if (services.TryGetValue(serviceType, out var s)) return s;
@@ -267,7 +265,6 @@ namespace DevExpress.XtraReports.UserDesigner
 
         // A handler added while a panel loads serves that panel; any other serves all panels.
         public void AddCommandHandler(ICommandHandler handler) => handlers.Add(new KeyValuePair<ICommandHandler, XRDesignPanel>(handler, loadingPanel));
-        public void RemoveCommandHandler(ICommandHandler handler) => handlers.RemoveAll(kv => kv.Key == handler);
 
         internal IEnumerable<XRDesignPanel> Panels => XtraTabbedMdiManager.View.Documents.Select(d => (d.Control as XRDesignPanelContainerControl)?.DesignPanel).Where(p => p != null);
 
@@ -438,7 +435,6 @@ namespace DevExpress.XtraReports.UserDesigner
         string fileName = "";
         bool filling;
 
-        public XRDesignPanel() : this(null) { }
         internal XRDesignPanel(XRDesignMdiController controller)
         {
             this.controller = controller;
@@ -493,8 +489,6 @@ namespace DevExpress.XtraReports.UserDesigner
         internal void RaiseDeactivated() => Deactivated?.Invoke(this, EventArgs.Empty);
 
         public object[] GetSelectedComponents() => (object[])selection.Clone();
-
-        public void SelectComponents(ICollection components) => SetSelection(components.Cast<object>().ToArray());
 
         void SetSelection(object[] components)
         {
@@ -925,7 +919,6 @@ namespace DevExpress.XtraReports.UserDesigner
     public partial class XRDesignRibbonController : Component, ISupportInitialize, IDesignPanelListener
     {
         XRDesignMdiController controller;
-        public XRDesignRibbonController() { }
         public XRDesignRibbonController(IContainer container) { container?.Add(this); }
         public XtraBars.Ribbon.RibbonControl RibbonControl { get; set; }
         public XtraBars.Ribbon.RibbonStatusBar RibbonStatusBar { get; set; }
@@ -947,7 +940,6 @@ namespace DevExpress.XtraReports.UserDesigner
 
     public partial class XRDesignDockManager : DockManager, IDesignPanelListener
     {
-        public XRDesignDockManager() { }
         public XRDesignDockManager(IContainer container) : base(container) { }
         public Utils.ImageCollectionStreamer ImageStream { get; set; }
         void IDesignPanelListener.Attach(XRDesignMdiController c) { }
@@ -1067,7 +1059,6 @@ namespace DevExpress.XtraReports.UserDesigner.Native
     // The document control of a design panel (the panel is its only child).
     public partial class XRDesignPanelContainerControl : ContainerControl
     {
-        public XRDesignPanelContainerControl() { }
         public XRDesignPanelContainerControl(XRDesignPanel designPanel)
         {
             DesignPanel = designPanel;

@@ -4,9 +4,9 @@
 // controls (a table's are its rows, a row's its cells); each control keeps its bounds, texts, colours,
 // borders, bindings and BeforePrint event; a report keeps its data source and component storage.
 // There is no rendering engine:
-// - CreateDocument walks the bands over the data rows of the data source (and data member): headers and
-//   footers once, the detail band once per row; for every printed control it applies the data and
-//   expression bindings and fires BeforePrint; the printed texts are kept for the preview.
+// - CreateDocument walks the bands over the data rows of the data source (and data member): the detail
+//   band once per row; for every printed control it applies the data and expression bindings and fires
+//   BeforePrint; the printed texts are kept for the preview.
 // - SaveLayoutToXml/LoadLayoutFromXml write and read an XML of the bands and controls with their
 //   properties and bindings (SaveLayout/LoadLayout, the .repx files, use the same XML).
 // - ExportToCsv writes the data rows of the data source as CSV.
@@ -31,18 +31,18 @@ using DevExpress.XtraReports.Native.Presenters;
 
 namespace DevExpress.XtraReports
 {
-    public enum ScriptLanguage { CSharp, VisualBasic, JScript }
+    public enum ScriptLanguage { CSharp, VisualBasic }
 }
 
 namespace DevExpress.XtraReports.UI
 {
-    public enum ReportUnit { HundredthsOfAnInch, TenthsOfAMillimeter, Pixels }
+    public enum ReportUnit { HundredthsOfAnInch, TenthsOfAMillimeter }
 
-    public enum BandKind { TopMargin, ReportHeader, PageHeader, GroupHeader, Detail, DetailReport, GroupFooter, ReportFooter, PageFooter, BottomMargin }
+    public enum BandKind { Detail }
 
-    public enum DataBindingMode { Bindings, Expressions, ExpressionsAdvanced }
+    public enum DataBindingMode { Bindings, Expressions }
 
-    public enum PromptBoolean { False, True, Default }
+    public enum PromptBoolean { True, Default }
 
     // Whether a control's own setting wins over a report style (all on by default).
     public partial class StylePriority
@@ -87,12 +87,11 @@ namespace DevExpress.XtraReports.UI
     // named event ("BeforePrint") is printed.
     public partial class ExpressionBinding
     {
-        public ExpressionBinding() { }
         public ExpressionBinding(string eventName, string propertyName, string expression)
         {
             EventName = eventName; PropertyName = propertyName; Expression = expression;
         }
-        public string EventName { get; set; } = "BeforePrint";
+        public string EventName { get; set; }
         public string PropertyName { get; set; }
         public string Expression { get; set; }
     }
@@ -136,7 +135,6 @@ namespace DevExpress.XtraReports.UI
             foreach (var item in this) if (item != null && item.Parent == owner) item.Parent = null;
             base.ClearItems();
         }
-        public void AddRange(XRControl[] controls) { foreach (var c in controls) Add(c); }
     }
 
     // A typed view of the child controls of one kind (a report's bands, a table's rows, a row's cells).
@@ -148,7 +146,6 @@ namespace DevExpress.XtraReports.UI
         public int Count => Items.Count;
         public T this[int index] => Items[index];
         public void Add(T item) => owner.Controls.Add(item);
-        public void AddRange(T[] items) { foreach (var i in items) owner.Controls.Add(i); }
         public void Insert(int index, T item)
         {
             var items = Items;
@@ -196,8 +193,6 @@ namespace DevExpress.XtraReports.UI
         public PointF LocationF { get => BoundsF.Location; set => BoundsF = new RectangleF(value, BoundsF.Size); }
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public SizeF SizeF { get => BoundsF.Size; set => BoundsF = new RectangleF(BoundsF.Location, value); }
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        public float LeftF { get => BoundsF.X; set => LocationF = new PointF(value, BoundsF.Y); }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public float TopF { get => BoundsF.Y; set => LocationF = new PointF(BoundsF.X, value); }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -398,17 +393,7 @@ namespace DevExpress.XtraReports.UI
     }
 
     public partial class Band : XRControl { }
-    public partial class TopMarginBand : Band { }
-    public partial class BottomMarginBand : Band { }
-    public partial class ReportHeaderBand : Band { }
-    public partial class ReportFooterBand : Band { }
-    public partial class PageHeaderBand : Band { }
-    public partial class PageFooterBand : Band { }
-    public partial class GroupHeaderBand : Band { }
-    public partial class GroupFooterBand : Band { }
     public partial class DetailBand : Band { }
-    // A nested report over a data member of the current row (or its own data source).
-    public partial class DetailReportBand : XtraReportBase { }
 
     // The bands of a report (a typed view of its Controls).
     public partial class BandCollection : XRTypedControlCollection<Band>
@@ -434,35 +419,18 @@ namespace DevExpress.XtraReports.UI
                 switch (ReportUnit)
                 {
                     case ReportUnit.TenthsOfAMillimeter: return 254f;
-                    case ReportUnit.Pixels: return GraphicsDpi.Pixel;
                     default: return 100f;
                 }
             }
             set { }
         }
 
-        public static Band CreateBand(BandKind kind)
-        {
-            switch (kind)
-            {
-                case BandKind.TopMargin: return new TopMarginBand();
-                case BandKind.BottomMargin: return new BottomMarginBand();
-                case BandKind.ReportHeader: return new ReportHeaderBand();
-                case BandKind.ReportFooter: return new ReportFooterBand();
-                case BandKind.PageHeader: return new PageHeaderBand();
-                case BandKind.PageFooter: return new PageFooterBand();
-                case BandKind.GroupHeader: return new GroupHeaderBand();
-                case BandKind.GroupFooter: return new GroupFooterBand();
-                case BandKind.DetailReport: return new DetailReportBand();
-                default: return new DetailBand();
-            }
-        }
+        public static Band CreateBand(BandKind kind) => new DetailBand();
 
         // The data row being printed (null outside printing).
         internal object CurrentRow;
         public object GetCurrentRow() => CurrentRow;
         public object GetCurrentColumnValue(string columnName) => ReportData.GetValue(CurrentRow, columnName, DataMember);
-        public T GetCurrentColumnValue<T>(string columnName) => (T)ReportData.ChangeType(GetCurrentColumnValue(columnName), typeof(T));
 
         // Raised before the data rows are read (printing, CSV export).
         public event EventHandler DataSourceDemanded;
@@ -483,7 +451,6 @@ namespace DevExpress.XtraReports.UI
     // The non-visual components of a report (data sources, markers).
     public partial class ComponentStorageCollection : Collection<IComponent>
     {
-        public void AddRange(IComponent[] components) { foreach (var c in components) Add(c); }
         public void RemoveItems(IComponent[] components) { foreach (var c in components) Remove(c); }
     }
 
@@ -503,7 +470,6 @@ namespace DevExpress.XtraReports.UI
         public int PageWidth { get; set; } = 850;
         public int PageHeight { get; set; } = 1100;
         public PaperKind PaperKind { get; set; } = PaperKind.Letter;
-        public bool Landscape { get; set; }
         public float SnapGridSize { get; set; } = 12.5f;
         public bool DrawGrid { get; set; } = true;
         public ScriptLanguage ScriptLanguage { get; set; } = ScriptLanguage.CSharp;
@@ -536,15 +502,12 @@ namespace DevExpress.XtraReports.UI
 
         // loadState: kept for the callers; the layout is always read as a whole.
         public void LoadLayoutFromXml(Stream stream, bool loadState) => ReportLayoutXml.Load(this, stream);
-        public void LoadLayoutFromXml(Stream stream) => LoadLayoutFromXml(stream, false);
         public void LoadLayoutFromXml(string fileName) { using (var fs = File.OpenRead(fileName)) LoadLayoutFromXml(fs, false); }
         public void LoadLayout(Stream stream) => LoadLayoutFromXml(stream, false);
         public void LoadLayout(string fileName) => LoadLayoutFromXml(fileName);
 
         // A report of the type the layout names (XtraReport when it can't be created) with the layout.
         public static XtraReport FromXmlStream(Stream stream, bool loadState) => ReportLayoutXml.Create(stream);
-        public static XtraReport FromXmlFile(string fileName, bool loadState) { using (var fs = File.OpenRead(fileName)) return FromXmlStream(fs, loadState); }
-        public static XtraReport FromFile(string fileName, bool loadState) => FromXmlFile(fileName, loadState);
         #endregion
 
         #region Document (printing without rendering)
@@ -553,7 +516,6 @@ namespace DevExpress.XtraReports.UI
         public List<PrintedBand> PrintedBands { get; private set; }
 
         public void CreateDocument() => PrintedBands = ReportPrinter.Print(this);
-        public void CreateDocument(bool buildPagesInBackground) => CreateDocument();
 
         // Writes the data rows of the data source (and data member): a header line with the column
         // names, then one line per row.
@@ -563,7 +525,6 @@ namespace DevExpress.XtraReports.UI
             if (!string.IsNullOrEmpty(dir)) Directory.CreateDirectory(dir);
             using (var fs = File.Create(path)) ExportToCsv(fs, options);
         }
-        public void ExportToCsv(string path) => ExportToCsv(path, new CsvExportOptions());
         public void ExportToCsv(Stream stream, CsvExportOptions options)
         {
             options = options ?? new CsvExportOptions();
@@ -609,7 +570,6 @@ namespace DevExpress.XtraReports.UI
             Report = report;
             if (createDocument) report.CreateDocument();
         }
-        public ReportPrintTool(XtraReport report) : this(report, false) { }
         public XtraReport Report { get; }
         public XtraPrinting.Preview.PrintPreviewFormEx PreviewForm => previewForm ?? (previewForm = new XtraPrinting.Preview.PrintPreviewFormEx { DocumentSource = Report });
         public XtraPrinting.Preview.PrintPreviewRibbonFormEx PreviewRibbonForm => previewRibbonForm ?? (previewRibbonForm = new XtraPrinting.Preview.PrintPreviewRibbonFormEx { DocumentSource = Report });
@@ -619,11 +579,8 @@ namespace DevExpress.XtraReports.UI
             ((XtraPrinting.Preview.IDocumentViewerHost)form).Viewer.DocumentSource = Report;
         }
         public void ShowPreview() { Prepare(PreviewForm); PreviewForm.Show(); }
-        public void ShowPreview(System.Windows.Forms.IWin32Window owner) { Prepare(PreviewForm); PreviewForm.Show(owner); }
-        public System.Windows.Forms.DialogResult ShowPreviewDialog() { Prepare(PreviewForm); return PreviewForm.ShowDialog(); }
         public System.Windows.Forms.DialogResult ShowPreviewDialog(System.Windows.Forms.IWin32Window owner) { Prepare(PreviewForm); return PreviewForm.ShowDialog(owner); }
         public void ShowRibbonPreview() { Prepare(PreviewRibbonForm); PreviewRibbonForm.Show(); }
-        public System.Windows.Forms.DialogResult ShowRibbonPreviewDialog() { Prepare(PreviewRibbonForm); return PreviewRibbonForm.ShowDialog(); }
         public void Dispose() { previewForm?.Dispose(); previewRibbonForm?.Dispose(); }
     }
 }
@@ -870,59 +827,31 @@ namespace DevExpress.XtraReports.Native
         }
     }
 
-    // Prints a report without rendering: headers once, the detail band per data row; every printed
-    // control gets its bindings applied and its BeforePrint fired; the texts are collected.
+    // Prints a report without rendering: its bands once per data row; every printed control gets its
+    // bindings applied and its BeforePrint fired; the texts are collected.
     internal static class ReportPrinter
     {
-        static readonly Type[] Order =
-        {
-            typeof(TopMarginBand), typeof(ReportHeaderBand), typeof(PageHeaderBand), typeof(GroupHeaderBand), typeof(DetailBand),
-            typeof(DetailReportBand), typeof(GroupFooterBand), typeof(ReportFooterBand), typeof(PageFooterBand), typeof(BottomMarginBand)
-        };
-
         public static List<PrintedBand> Print(XtraReport report)
         {
             var output = new List<PrintedBand>();
-            PrintReport(report, null, output, "", 0);
+            PrintReport(report, output, "", 0);
             return output;
         }
 
-        static int Rank(Band b) { for (int i = 0; i < Order.Length; i++) if (Order[i].IsInstanceOfType(b)) return i; return 4; }
-
-        static void PrintReport(XtraReportBase report, IList rows, List<PrintedBand> output, string prefix, int depth)
+        static void PrintReport(XtraReportBase report, List<PrintedBand> output, string prefix, int depth)
         {
             if (depth > 10) return;
             report.RaiseDataSourceDemanded();
-            // Without a data source the detail band prints once (with no row).
-            if (rows == null) rows = report.DataSource == null ? new List<object> { null } : report.GetDataRows();
-            var bands = report.Bands.OrderBy(Rank).ToList();
-            var detailRank = Rank(new DetailBand());
+            // Without a data source the bands print once (with no row).
+            var rows = report.DataSource == null ? new List<object> { null } : report.GetDataRows();
+            var bands = report.Bands.ToList();
             object saved = report.CurrentRow;
             try
             {
-                foreach (var group in bands.GroupBy(b => Rank(b) == detailRank || b is DetailReportBand ? 1 : Rank(b) < detailRank ? 0 : 2))
+                foreach (var row in rows)
                 {
-                    if (group.Key == 1)
-                    {
-                        foreach (var row in rows)
-                        {
-                            report.CurrentRow = row;
-                            foreach (var band in group)
-                            {
-                                if (band is DetailReportBand sub)
-                                {
-                                    var subRows = sub.DataSource != null ? null : ReportData.GetRows(row, sub.DataMember);
-                                    PrintReport(sub, subRows, output, prefix + (sub.Name ?? "") + ".", depth + 1);
-                                }
-                                else PrintBand(band, output, prefix, depth);
-                            }
-                        }
-                    }
-                    else
-                    {
-                        report.CurrentRow = rows.Count > 0 ? rows[0] : null;
-                        foreach (var band in group) PrintBand(band, output, prefix, depth);
-                    }
+                    report.CurrentRow = row;
+                    foreach (var band in bands) PrintBand(band, output, prefix, depth);
                 }
             }
             finally { report.CurrentRow = saved; }
@@ -955,7 +884,7 @@ namespace DevExpress.XtraReports.Native
                 if (sr.ReportSource != null)
                 {
                     sr.ReportSource.OwnerSubreport = sr;
-                    PrintReport(sr.ReportSource, null, output, prefix + (string.IsNullOrEmpty(sr.Name) ? "Subreport" : sr.Name) + ".", depth + 1);
+                    PrintReport(sr.ReportSource, output, prefix + (string.IsNullOrEmpty(sr.Name) ? "Subreport" : sr.Name) + ".", depth + 1);
                 }
                 return;
             }
@@ -987,7 +916,7 @@ namespace DevExpress.XtraReports.Native
         static readonly HashSet<string> Skip = new HashSet<string>
         {
             "Parent", "Report", "RootReport", "Site", "Container", "Controls", "Bands", "Rows", "Cells", "Table", "Row",
-            "DataBindings", "ExpressionBindings", "ComponentStorage", "LocationF", "SizeF", "LeftF", "TopF", "WidthF", "HeightF",
+            "DataBindings", "ExpressionBindings", "ComponentStorage", "LocationF", "SizeF", "TopF", "WidthF", "HeightF",
             "ReportSource", "Tag", "PrintedBands", "Result", "Connection"
         };
         static readonly HashSet<string> CollectionProperties = new HashSet<string> { "Queries", "Parameters" };

@@ -19,32 +19,17 @@ using DevExpress.XtraBars.Commands;
 
 namespace DevExpress.XtraRichEdit
 {
-    public enum DocumentFormat { Undefined, PlainText, Rtf, Html, OpenXml, Mht, WordML, OpenDocument, Doc, ePub }
-    public enum PrintPreviewFormKind { Bars, Ribbon }
+    public enum DocumentFormat { Undefined, PlainText, Rtf, Html }
+    public enum PrintPreviewFormKind { Bars }
     public partial class PrintingOptions { public PrintPreviewFormKind PrintPreviewFormKind { get; set; } }
     public partial class RichEditControlOptions { public PrintingOptions Printing { get; } = new PrintingOptions(); }
-
-    /// <summary>The document of a RichEditControl: its text in the three forms.</summary>
-    public partial class Document
-    {
-        readonly RichEditControl owner;
-        internal Document(RichEditControl owner) { this.owner = owner; }
-        public string Text { get => owner.Text; set => owner.Text = value; }
-        public string RtfText { get => owner.RtfText; set => owner.RtfText = value; }
-        public string HtmlText { get => owner.HtmlText; set => owner.HtmlText = value; }
-        public void AppendText(string text) => owner.AppendText(text);
-        public void BeginUpdate() { }
-        public void EndUpdate() { }
-    }
 
     /// <summary>Rich text editor over a RichTextBox: RtfText, HtmlText and Text give/take the content.</summary>
     public partial class RichEditControl : RichTextBox
     {
-        public RichEditControl() { Document = new Document(this); AcceptsTab = true; }
-        public Document Document { get; }
+        public RichEditControl() { AcceptsTab = true; }
         public RichEditControlOptions Options { get; } = new RichEditControlOptions();
         public object MenuManager { get; set; }
-        public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
         public string FileName { get; set; } = "";
         public string RtfText { get => Rtf; set { if (string.IsNullOrEmpty(value)) Clear(); else if (value.TrimStart().StartsWith("{\\rtf")) { Rtf = value; rtfBeforeHandle = IsHandleCreated ? null : value; } else Text = value; } }
         /// <summary>The text as simple HTML (paragraphs as &lt;p&gt;); set: the markup's text.</summary>
@@ -63,9 +48,9 @@ namespace DevExpress.XtraRichEdit
             s = Regex.Replace(s, "<[^>]+>", "");
             return WebUtility.HtmlDecode(s).TrimEnd('\n');
         }
-        public event EventHandler ContentChanged, DocumentLoaded, EmptyDocumentCreated;
+        public event EventHandler ContentChanged;
         protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); if (reapplying) return; rtfBeforeHandle = null; ContentChanged?.Invoke(this, e); }
-        public void CreateNewDocument() { Clear(); FileName = ""; Modified = false; EmptyDocumentCreated?.Invoke(this, EventArgs.Empty); }
+        public void CreateNewDocument() { Clear(); FileName = ""; Modified = false; }
         public bool LoadDocument(string fileName) => LoadDocument(fileName, FormatOf(fileName));
         public bool LoadDocument(string fileName, DocumentFormat format) { using (var s = File.OpenRead(fileName)) LoadDocument(s, format); FileName = fileName; return true; }
         public void LoadDocument(Stream stream, DocumentFormat format)
@@ -73,7 +58,6 @@ namespace DevExpress.XtraRichEdit
             var text = new StreamReader(stream, Encoding.UTF8).ReadToEnd();
             if (format == DocumentFormat.Html) HtmlText = text; else if (format == DocumentFormat.Rtf) RtfText = text; else Text = text;
             Modified = false;
-            DocumentLoaded?.Invoke(this, EventArgs.Empty);
         }
         public void SaveDocument(string fileName, DocumentFormat format) { using (var s = File.Create(fileName)) SaveDocument(s, format); FileName = fileName; Modified = false; }
         public void SaveDocument(Stream stream, DocumentFormat format) { var b = Encoding.UTF8.GetBytes(format == DocumentFormat.Html ? HtmlText : format == DocumentFormat.Rtf ? RtfText : Text); stream.Write(b, 0, b.Length); }
@@ -183,31 +167,26 @@ namespace DevExpress.XtraRichEdit.UI
     public partial class RichEditBar : ControlCommandBasedBar<RichEditControl, Commands.RichEditCommandId>
     {
         public RichEditBar() { var n = RichEditItems.CaptionOf(GetType()); BarName = n; Text = n; }
-        public RichEditBar(BarManager manager) : this() { Manager = manager; }
     }
     public partial class RichEditButtonItem : ControlCommandBarButtonItem<RichEditControl, Commands.RichEditCommandId>, IRichEditItem
     {
         public RichEditButtonItem() { Caption = RichEditItems.CaptionOf(GetType()); Enabled = RichEditControl.Supports(GetType().Name); }
-        public RichEditButtonItem(BarManager manager) : this() { Manager = manager; }
         protected override void OnClick(BarItemLink link) { base.OnClick(link); RichEditItems.Find(this, Control)?.ExecuteCommand(GetType().Name, null, true); }
     }
     public partial class RichEditDropDownButtonItem : RichEditButtonItem { }
     public partial class RichEditCheckItem : ControlCommandBarCheckItem<RichEditControl, Commands.RichEditCommandId>, IRichEditItem
     {
         public RichEditCheckItem() { Caption = RichEditItems.CaptionOf(GetType()); Enabled = RichEditControl.Supports(GetType().Name); }
-        public RichEditCheckItem(BarManager manager) : this() { Manager = manager; }
         protected override void OnClick(BarItemLink link) { base.OnClick(link); var c = RichEditItems.Find(this, Control); if (c == null) return; c.ExecuteCommand(GetType().Name, null, true); Checked = c.IsChecked(GetType().Name); }
         internal void UpdateState(RichEditControl c) => Checked = c.IsChecked(GetType().Name);
     }
     public partial class RichEditSubItem : ControlCommandBarSubItem<RichEditControl, Commands.RichEditCommandId>, IRichEditItem
     {
         public RichEditSubItem() { Caption = RichEditItems.CaptionOf(GetType()); }
-        public RichEditSubItem(BarManager manager) : this() { Manager = manager; }
     }
     public partial class RichEditEditItem : ControlCommandBarEditItem<RichEditControl, Commands.RichEditCommandId>, IRichEditItem
     {
         public RichEditEditItem() { Caption = RichEditItems.CaptionOf(GetType()); EditValueChanged += (s, e) => RichEditItems.Find(this, Control)?.ExecuteCommand(GetType().Name, EditValue, true); }
-        public RichEditEditItem(BarManager manager) : this() { Manager = manager; }
     }
     public partial class SetParagraphHeadingLevelItem : RichEditButtonItem { public int OutlineLevel { get; set; } }
     public partial class GalleryChangeTableStyleItem : XtraBars.Ribbon.RibbonGalleryBarItem, IRichEditItem
@@ -227,7 +206,6 @@ namespace DevExpress.XtraRichEdit.UI
     public partial class RichEditBarController : Component, ISupportInitialize
     {
         RichEditControl control;
-        public RichEditBarController() { }
         public RichEditBarController(IContainer container) { container?.Add(this); }
         public RichEditBarItemCollection BarItems { get; } = new RichEditBarItemCollection();
         public RichEditControl Control

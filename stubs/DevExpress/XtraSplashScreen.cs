@@ -27,40 +27,30 @@ namespace DevExpress.XtraWaitForm
         public AppearanceObject AppearanceDescription { get; } = new AppearanceObject();
         public int ImageHorzOffset { get; set; }
         public bool AutoHeight { get; set; }
-        public bool ShowCaption { get; set; } = true;
-        public bool ShowDescription { get; set; } = true;
-        public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
         protected override void OnPaint(PaintEventArgs e)
         {
             base.OnPaint(e);
             int x = ImageHorzOffset + 4;
             var capFont = AppearanceCaption.Options.UseFont ? AppearanceCaption.Font : new Font(Font.FontFamily, 12);
             var desFont = AppearanceDescription.Options.UseFont ? AppearanceDescription.Font : Font;
-            int h = 0;
-            if (ShowCaption) { TextRenderer.DrawText(e.Graphics, caption, capFont, new Point(x, 2), ForeColor); h = capFont.Height + 2; }
-            if (ShowDescription) TextRenderer.DrawText(e.Graphics, description, desFont, new Point(x, 2 + h), ForeColor);
+            TextRenderer.DrawText(e.Graphics, caption, capFont, new Point(x, 2), ForeColor);
+            TextRenderer.DrawText(e.Graphics, description, desFont, new Point(x, 4 + capFont.Height), ForeColor);
         }
     }
 }
 
 namespace DevExpress.XtraSplashScreen
 {
-    public enum SplashFormStartPosition { Default, Manual, CenterScreen }
     /// <summary>Opens one wait/splash form at a time.</summary>
     public partial class SplashScreenManager : System.ComponentModel.Component
     {
         static Form current;
-        public static SplashScreenManager Default { get; } = new SplashScreenManager();
-        public SplashScreenManager() { }
         public SplashScreenManager(Form parentForm, Type splashFormType, bool useFadeIn, bool useFadeOut) { ParentForm = parentForm; SplashFormType = splashFormType; }
         public SplashScreenManager(Form parentForm, Type splashFormType, bool useFadeIn, bool useFadeOut, bool allowGlowEffect) : this(parentForm, splashFormType, useFadeIn, useFadeOut) { }
         public int ClosingDelay { get; set; }
         public Form ParentForm { get; set; }
         public Type SplashFormType { get; set; }
         public static bool IsSplashFormVisible => current != null && !current.IsDisposed && current.Visible;
-        public static void ShowForm(Type type) => ShowForm(null, type, false, false, false);
-        public static void ShowForm(Form parentForm, Type type) => ShowForm(parentForm, type, false, false, false);
-        public static void ShowForm(Form parentForm, Type type, bool useFadeIn, bool useFadeOut) => ShowForm(parentForm, type, useFadeIn, useFadeOut, false);
         public static void ShowForm(Form parentForm, Type type, bool useFadeIn, bool useFadeOut, bool throwExceptionIfAlreadyOpened)
         {
             if (IsSplashFormVisible) { if (throwExceptionIfAlreadyOpened) throw new InvalidOperationException("Splash form has already been opened."); return; }
@@ -69,15 +59,13 @@ namespace DevExpress.XtraSplashScreen
             else { current.StartPosition = FormStartPosition.CenterScreen; current.Show(); }
             current.Refresh();
         }
-        public static void ShowForm(Form parentForm, Type type, bool useFadeIn, bool useFadeOut, SplashFormStartPosition startPos, Point location) => ShowForm(parentForm, type, useFadeIn, useFadeOut, false);
         public static void CloseForm() => CloseForm(false);
         public static void CloseForm(bool throwExceptionIfAlreadyClosed)
         {
             if (current == null || current.IsDisposed) { if (throwExceptionIfAlreadyClosed) throw new InvalidOperationException("Splash form is not opened."); return; }
             current.Close(); current.Dispose(); current = null;
         }
-        public static void CloseForm(bool throwExceptionIfAlreadyClosed, int closingDelay, Form parentForm) => CloseForm(throwExceptionIfAlreadyClosed);
-        public void ShowWaitForm() => ShowForm(ParentForm, SplashFormType ?? typeof(XtraWaitForm.WaitForm));
+        public void ShowWaitForm() => ShowForm(ParentForm, SplashFormType ?? typeof(XtraWaitForm.WaitForm), false, false, false);
         public void CloseWaitForm() => CloseForm();
         public void SetWaitFormCaption(string caption) => (current as XtraWaitForm.WaitForm)?.SetCaption(caption);
         public void SetWaitFormDescription(string description) => (current as XtraWaitForm.WaitForm)?.SetDescription(description);

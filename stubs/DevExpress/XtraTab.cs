@@ -8,18 +8,13 @@ namespace DevExpress.XtraTab
     public partial class XtraTabPage : TabPage
     {
         public XtraTabPage() { }
-        public XtraTabPage(string text) : base(text) { }
     }
 
     public partial class XtraTabPageCollection
     {
         readonly TabControl owner;
         internal XtraTabPageCollection(TabControl owner) { this.owner = owner; }
-        public int Count => owner.TabPages.Count;
-        public XtraTabPage this[int index] => (XtraTabPage)owner.TabPages[index];
-        public void Add(XtraTabPage page) => owner.TabPages.Add(page);
         public void AddRange(XtraTabPage[] pages) { foreach (var p in pages) owner.TabPages.Add(p); }
-        public void Remove(XtraTabPage page) => owner.TabPages.Remove(page);
         public System.Collections.IEnumerator GetEnumerator() => owner.TabPages.GetEnumerator();
     }
 

@@ -27,13 +27,9 @@ namespace DevExpress.XtraTreeList.Columns
         public bool FixedWidth { get; set; }
         public bool AllowFocus { get; set; } = true;
         public bool AllowMove { get; set; } = true;
-        public bool AllowSize { get; set; } = true;
         public bool AllowSort { get; set; } = true;
-        public bool ShowInCustomizationForm { get; set; } = true;
-        public bool ShowCaption { get; set; } = true;
         public DefaultBoolean Printable { get; set; }
     }
-    public partial class TreeListOptionsColumnFilter { public bool AllowFilter { get; set; } = true; public bool AllowAutoFilter { get; set; } = true; }
     [DesignTimeVisible(false), ToolboxItem(false)]
     public partial class TreeListColumn : Component
     {
@@ -50,19 +46,14 @@ namespace DevExpress.XtraTreeList.Columns
         public bool Visible { get => visible; set { visible = value; if (value && visibleIndex < 0) visibleIndex = TreeList?.Columns.Cast<TreeListColumn>().Count(c => c.visible && c != this) ?? 0; if (!value) visibleIndex = -1; Changed(); } }
         public int VisibleIndex { get => visible ? visibleIndex : -1; set { visibleIndex = value; visible = value >= 0; Changed(); } }
         public int Width { get; set; } = 75;
-        public int MinWidth { get; set; } = 20;
         public int AbsoluteIndex => TreeList?.Columns.IndexOf(this) ?? -1;
-        public int ColumnHandle => AbsoluteIndex;
         public RepositoryItem ColumnEdit { get; set; }
         public FormatInfo Format { get; } = new FormatInfo();
         public Data.ColumnSortOrder SortOrder { get; set; }
         public int SortIndex { get; set; } = -1;
         public XtraGrid.ColumnSortMode SortMode { get; set; }
         public XtraGrid.ColumnFilterMode FilterMode { get; set; }
-        public Data.UnboundColumnType UnboundType { get; set; }
-        public string UnboundExpression { get; set; } = "";
         public TreeListOptionsColumn OptionsColumn { get; } = new TreeListOptionsColumn();
-        public TreeListOptionsColumnFilter OptionsFilter { get; } = new TreeListOptionsColumnFilter();
         public AppearanceObject AppearanceCell { get; } = new AppearanceObject();
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
         public object Tag { get; set; }
@@ -84,9 +75,6 @@ namespace DevExpress.XtraTreeList.Columns
         public TreeListColumn ColumnByName(string name) => InnerList.Cast<TreeListColumn>().FirstOrDefault(c => c.Name == name);
         public TreeListColumn Add() { var c = new TreeListColumn(); Add(c); return c; }
         public void Add(TreeListColumn column) { column.TreeList = treeList; List.Add(column); treeList.RefreshTexts(); }
-        public TreeListColumn AddField(string fieldName) { var c = new TreeListColumn { FieldName = fieldName }; Add(c); return c; }
-        public TreeListColumn AddVisible(string fieldName) { var c = AddField(fieldName); c.Visible = true; return c; }
-        public TreeListColumn AddVisible(string fieldName, string caption) { var c = AddVisible(fieldName); c.Caption = caption; return c; }
         public void AddRange(TreeListColumn[] columns) { foreach (var c in columns) { c.TreeList = treeList; List.Add(c); } treeList.RefreshTexts(); }
         public void Remove(TreeListColumn column) { List.Remove(column); treeList.RefreshTexts(); }
         public bool Contains(TreeListColumn column) => List.Contains(column);
@@ -120,21 +108,15 @@ namespace DevExpress.XtraTreeList.Nodes
         bool expanded;
         public bool Checked { get => view?.Checked ?? check; set { check = value; if (view != null) view.Checked = value; } }
         bool check;
-        public CheckState CheckState { get => Checked ? CheckState.Checked : CheckState.Unchecked; set => Checked = value == CheckState.Checked; }
         public bool Visible { get; set; } = true;
         public bool Selected { get => TreeList?.Selection.Contains(this) ?? false; set { var t = TreeList; if (t == null) return; if (value) t.Selection.Add(this); else t.Selection.Remove(this); } }
         public bool Focused => TreeList?.FocusedNode == this;
-        public int StateImageIndex { get; set; } = -1;
-        public int ImageIndex { get; set; } = -1;
-        public int SelectImageIndex { get; set; } = -1;
         public object this[object columnOrField] { get => GetValue(columnOrField); set => SetValue(columnOrField, value); }
         public object GetValue(object columnOrField) => TreeList?.GetNodeValue(this, columnOrField);
         public void SetValue(object columnOrField, object value) => TreeList?.SetNodeValue(this, columnOrField, value);
         public string GetDisplayText(object columnOrField) => TreeList?.GetNodeDisplayText(this, columnOrField) ?? "";
         public void ExpandAll() { Expanded = true; foreach (TreeListNode n in Nodes) n.ExpandAll(); }
         public void CollapseAll() { Expanded = false; foreach (TreeListNode n in Nodes) n.CollapseAll(); }
-        public TreeListNode FirstNode => Nodes.FirstNode;
-        public TreeListNode LastNode => Nodes.LastNode;
         public int Index => Owner?.IndexOf(this) ?? -1;
     }
     public partial class TreeListNodes : IEnumerable<TreeListNode>, IEnumerable
@@ -146,14 +128,11 @@ namespace DevExpress.XtraTreeList.Nodes
         public TreeListNode ParentNode { get; }
         public int Count => list.Count;
         public TreeListNode this[int index] => list[index];
-        public TreeListNode FirstNode => list.FirstOrDefault();
-        public TreeListNode LastNode => list.LastOrDefault();
         public TreeListNode Add() => Add((object)null);
         public TreeListNode Add(object nodeData) => TreeList.AppendNode(nodeData, ParentNode);
         public TreeListNode Add(params object[] nodeData) => TreeList.AppendNode(nodeData, ParentNode);
         internal void InnerAdd(TreeListNode n) { n.Owner = this; list.Add(n); }
         internal void InnerRemove(TreeListNode n) => list.Remove(n);
-        internal void InnerInsert(int i, TreeListNode n) { n.Owner = this; list.Insert(i, n); }
         public void Remove(TreeListNode node) => TreeList.DeleteNode(node);
         public void Clear() { foreach (var n in list.ToArray()) TreeList.DeleteNode(n); }
         public int IndexOf(TreeListNode node) => list.IndexOf(node);
@@ -162,14 +141,6 @@ namespace DevExpress.XtraTreeList.Nodes
         public IEnumerator<TreeListNode> GetEnumerator() => list.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => list.GetEnumerator();
     }
-    public partial class TreeListNodesIterator
-    {
-        readonly TreeList tree;
-        public TreeListNodesIterator(TreeList tree) { this.tree = tree; }
-        public void DoOperation(TreeListOperation op) { void Walk(TreeListNodes ns) { foreach (var n in ns.ToArray()) { op.Execute(n); if (op.NeedsVisitChildren(n)) Walk(n.Nodes); } } Walk(tree.Nodes); }
-        public void DoOperation(Action<TreeListNode> op) { void Walk(TreeListNodes ns) { foreach (var n in ns.ToArray()) { op(n); Walk(n.Nodes); } } Walk(tree.Nodes); }
-    }
-    public abstract partial class TreeListOperation { public abstract void Execute(TreeListNode node); public virtual bool NeedsVisitChildren(TreeListNode node) => true; }
 }
 
 namespace DevExpress.XtraTreeList.Menu
@@ -179,37 +150,27 @@ namespace DevExpress.XtraTreeList.Menu
 
 namespace DevExpress.XtraTreeList
 {
-    public enum TreeListMenuType { User, Column, Node, Summary, AutoFilter, Footer, RowFooter }
+    public enum TreeListMenuType { User, Column, Node }
     public enum TreeListMultiSelectMode { RowSelect, CellSelect }
-    public enum HitInfoType { None, Empty, Cell, Column, ColumnEdge, Row, RowIndicator, RowIndicatorEdge, Button, StateImage, SelectImage, HScrollBar, VScrollBar, Caption, FilterPanel, RowFooter, SummaryFooter, AutoFilterRow, CheckBox }
-    public enum TreeListState { Regular, Editing, NodePressed }
-    public enum NodeChangeTypeEnum { Add, Remove, Expanded, Collapsed, Tag, CheckedState, ImageIndex, SelectImageIndex, StateImageIndex, MoveNode, Value }
+    public enum HitInfoType { None, Empty, Cell, Column, Row, RowIndicator, Button, CheckBox }
+    public enum TreeListState { Regular }
 
-    public partial class FocusedNodeChangedEventArgs : EventArgs { public FocusedNodeChangedEventArgs(TreeListNode oldNode, TreeListNode node) { OldNode = oldNode; Node = node; } public TreeListNode OldNode { get; } public TreeListNode Node { get; } }
+    public partial class FocusedNodeChangedEventArgs : EventArgs { public FocusedNodeChangedEventArgs(TreeListNode oldNode, TreeListNode node) { Node = node; } public TreeListNode Node { get; } }
     public delegate void FocusedNodeChangedEventHandler(object sender, FocusedNodeChangedEventArgs e);
     public partial class NodeEventArgs : EventArgs { public NodeEventArgs(TreeListNode node) { Node = node; } public TreeListNode Node { get; } }
-    public delegate void NodeEventHandler(object sender, NodeEventArgs e);
-    public partial class NodeChangedEventArgs : NodeEventArgs { public NodeChangedEventArgs(TreeListNode node, NodeChangeTypeEnum type) : base(node) { ChangeType = type; } public NodeChangeTypeEnum ChangeType { get; } }
-    public delegate void NodeChangedEventHandler(object sender, NodeChangedEventArgs e);
     public partial class ColumnChangedEventArgs : EventArgs { public ColumnChangedEventArgs(TreeListColumn column) { Column = column; } public TreeListColumn Column { get; } }
     public delegate void ColumnChangedEventHandler(object sender, ColumnChangedEventArgs e);
     public partial class CellValueChangedEventArgs : NodeEventArgs { public CellValueChangedEventArgs(TreeListColumn column, TreeListNode node, object value) : base(node) { Column = column; Value = value; } public TreeListColumn Column { get; } public object Value { get; } }
     public delegate void CellValueChangedEventHandler(object sender, CellValueChangedEventArgs e);
-    public partial class ValidateNodeEventArgs : NodeEventArgs { public ValidateNodeEventArgs(TreeListNode node) : base(node) { } public bool Valid { get; set; } = true; public string ErrorText { get; set; } = ""; }
-    public partial class GetCustomNodeCellEditEventArgs : NodeEventArgs { public GetCustomNodeCellEditEventArgs(TreeListColumn column, TreeListNode node) : base(node) { Column = column; } public TreeListColumn Column { get; } public RepositoryItem RepositoryItem { get; set; } }
-    public partial class CustomColumnDisplayTextEventArgs : EventArgs { public CustomColumnDisplayTextEventArgs(TreeListNode node, TreeListColumn column, object value, string text) { Node = node; Column = column; Value = value; DisplayText = text; } public TreeListNode Node { get; } public TreeListColumn Column { get; } public object Value { get; } public string DisplayText { get; set; } }
-    public delegate void CustomColumnDisplayTextEventHandler(object sender, CustomColumnDisplayTextEventArgs e);
 
     public partial class TreeListHitInfo
     {
         public TreeListNode Node { get; internal set; }
         public TreeListColumn Column { get; internal set; }
         public HitInfoType HitInfoType { get; internal set; }
-        public Point MousePoint { get; internal set; }
         public bool InRow => HitInfoType == HitInfoType.Cell || HitInfoType == HitInfoType.Row;
         public bool InRowCell => HitInfoType == HitInfoType.Cell;
         public bool InRowIndicator => HitInfoType == HitInfoType.RowIndicator;
-        public bool InColumn => HitInfoType == HitInfoType.Column;
         public bool InColumnPanel => HitInfoType == HitInfoType.Column;
     }
     public partial class PopupMenuShowingEventArgs : EventArgs
@@ -230,9 +191,6 @@ namespace DevExpress.XtraTreeList
         public bool AutoPopulateColumns { get; set; } = true;
         public bool AutoNodeHeight { get; set; } = true;
         public bool PopulateServiceColumns { get; set; }
-        public bool AllowIncrementalSearch { get; set; }
-        public bool AutoSelectAllInEditor { get; set; } = true;
-        public DefaultBoolean AllowPixelScrolling { get; set; }
         public EditorShowMode EditorShowMode { get; set; }
     }
     public partial class TreeListOptionsView
@@ -241,21 +199,20 @@ namespace DevExpress.XtraTreeList
         public bool ShowIndicator { get; set; } = true;
         public bool ShowCheckBoxes { get; set; }
         public bool ShowAutoFilterRow { get; set; }
-        public bool ShowCaption { get; set; }
         public bool ShowPreview { get; set; }
         public bool EnableAppearanceEvenRow { get; set; }
         public bool EnableAppearanceOddRow { get; set; }
         public DefaultBoolean ColumnHeaderAutoHeight { get; set; }
     }
-    public partial class TreeListOptionsSelection { public bool MultiSelect { get; set; } public TreeListMultiSelectMode MultiSelectMode { get; set; } public bool EnableAppearanceFocusedCell { get; set; } = true; public bool EnableAppearanceFocusedRow { get; set; } = true; public bool InvertSelection { get; set; } public bool UseIndicatorForSelection { get; set; } = true; }
-    public partial class TreeListOptionsFind { public bool AlwaysVisible { get; set; } public bool AllowFindPanel { get; set; } = true; public bool ShowCloseButton { get; set; } = true; public XtraGrid.Views.Base.FindMode FindMode { get; set; } public string FindNullPrompt { get; set; } = ""; public bool ShowFindButton { get; set; } = true; public bool ShowClearButton { get; set; } = true; }
-    public partial class TreeListOptionsCustomization { public bool AllowColumnMoving { get; set; } = true; public bool AllowColumnResizing { get; set; } = true; public bool AllowSort { get; set; } = true; public bool AllowFilter { get; set; } = true; public bool AllowQuickHideColumns { get; set; } = true; public bool ShowBandsInCustomizationForm { get; set; } = true; }
+    public partial class TreeListOptionsSelection { public bool MultiSelect { get; set; } public TreeListMultiSelectMode MultiSelectMode { get; set; } public bool EnableAppearanceFocusedCell { get; set; } = true; }
+    public partial class TreeListOptionsFind { public bool AlwaysVisible { get; set; } public bool AllowFindPanel { get; set; } = true; public bool ShowCloseButton { get; set; } = true; }
+    public partial class TreeListOptionsCustomization { public bool AllowSort { get; set; } = true; }
     public partial class TreeListOptionsLayout : XtraGrid.Views.Base.OptionsLayoutGrid { }
-    public partial class TreeListOptionsMenu { public bool EnableColumnMenu { get; set; } = true; public bool EnableFooterMenu { get; set; } = true; public bool ShowAutoFilterRowItem { get; set; } = true; public bool ShowConditionalFormattingItem { get; set; } }
-    public partial class TreeListOptionsPrint { public bool AutoWidth { get; set; } = true; public bool PrintHorzLines { get; set; } = true; public bool PrintVertLines { get; set; } = true; }
+    public partial class TreeListOptionsMenu { public bool ShowConditionalFormattingItem { get; set; } }
+    public partial class TreeListOptionsPrint { public bool AutoWidth { get; set; } = true; }
     public partial class TreeListOptionsDragAndDrop { public DragNodesMode DragNodesMode { get; set; } public bool AcceptOuterNodes { get; set; } }
-    public enum DragNodesMode { None, Single, Multiple, Standard, Advanced }
-    public partial class TreeListAppearanceCollection { public AppearanceObject Row { get; } = new AppearanceObject(); public AppearanceObject FocusedRow { get; } = new AppearanceObject(); public AppearanceObject FocusedCell { get; } = new AppearanceObject(); public AppearanceObject SelectedRow { get; } = new AppearanceObject(); public AppearanceObject HeaderPanel { get; } = new AppearanceObject(); public AppearanceObject EvenRow { get; } = new AppearanceObject(); public AppearanceObject OddRow { get; } = new AppearanceObject(); public AppearanceObject Empty { get; } = new AppearanceObject(); }
+    public enum DragNodesMode { None, Single, Multiple }
+    public partial class TreeListAppearanceCollection { public AppearanceObject Row { get; } = new AppearanceObject(); public AppearanceObject FocusedRow { get; } = new AppearanceObject(); public AppearanceObject FocusedCell { get; } = new AppearanceObject(); public AppearanceObject Empty { get; } = new AppearanceObject(); }
     public partial class TreeListMultiSelection : List<TreeListNode> { public new void Add(TreeListNode n) { if (!Contains(n)) base.Add(n); } public void Set(TreeListNode n) { Clear(); if (n != null) Add(n); } }
 
     /// <summary>The tree: nodes in an inner TreeView; the API over them.</summary>
@@ -275,9 +232,6 @@ namespace DevExpress.XtraTreeList
             Controls.Add(tree);
             Size = new Size(300, 200);
             tree.AfterSelect += (s, e) => { if (!rebuilding) FocusedNode = e.Node?.Tag as TreeListNode; };
-            tree.AfterExpand += (s, e) => { if (e.Node.Tag is TreeListNode n) AfterExpand?.Invoke(this, new NodeEventArgs(n)); };
-            tree.AfterCollapse += (s, e) => { if (e.Node.Tag is TreeListNode n) AfterCollapse?.Invoke(this, new NodeEventArgs(n)); };
-            tree.AfterCheck += (s, e) => { if (e.Node.Tag is TreeListNode n) AfterCheckNode?.Invoke(this, new NodeEventArgs(n)); };
             tree.MouseDown += (s, e) => { var n = tree.GetNodeAt(e.Location); if (n != null && e.Button == MouseButtons.Right) tree.SelectedNode = n; OnMouseDown(e); };
             tree.MouseUp += (s, e) => { OnMouseUp(e); if (e.Button == MouseButtons.Right) ShowMenu(e.Location); };
             tree.MouseMove += (s, e) => OnMouseMove(e);
@@ -288,7 +242,6 @@ namespace DevExpress.XtraTreeList
             tree.KeyUp += (s, e) => OnKeyUp(e);
             tree.KeyPress += (s, e) => OnKeyPress(e);
         }
-        public TreeView InnerTree => tree;
         public TreeListColumnCollection Columns { get; }
         public TreeListColumnVisibleCollection VisibleColumns => new TreeListColumnVisibleCollection(Columns.Cast<TreeListColumn>().Where(c => c.Visible).OrderBy(c => c.VisibleIndex));
         public TreeListNodes Nodes { get; }
@@ -304,12 +257,10 @@ namespace DevExpress.XtraTreeList
         public TreeListOptionsDragAndDrop OptionsDragAndDrop { get; } = new TreeListOptionsDragAndDrop();
         public TreeListAppearanceCollection Appearance { get; } = new TreeListAppearanceCollection();
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
-        public PersistentRepository ExternalRepository { get; set; }
         public LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new LookAndFeel.UserLookAndFeel(null);
         public int RowHeight { get; set; } = -1;
         public int ColumnPanelRowHeight { get; set; } = -1;
         public string Caption { get; set; } = "";
-        public string PreviewFieldName { get; set; } = "";
         public bool IsFindPanelVisible { get; private set; }
         public void ShowFindPanel() => IsFindPanelVisible = true;
         public void HideFindPanel() => IsFindPanelVisible = false;
@@ -340,18 +291,14 @@ namespace DevExpress.XtraTreeList
         }
         public event FocusedNodeChangedEventHandler FocusedNodeChanged;
         public event PopupMenuShowingEventHandler PopupMenuShowing;
-        public event EventHandler DataSourceChanged, Load, SelectionChanged, ColumnPositionChanged, ShownEditor, HiddenEditor, StateChanged;
+        public event EventHandler DataSourceChanged, Load, SelectionChanged, ColumnPositionChanged, ShownEditor;
         public event ColumnChangedEventHandler ColumnWidthChanged, ColumnChanged;
-        public event NodeEventHandler AfterExpand, AfterCollapse, AfterCheckNode, AfterFocusNode;
-        public event NodeChangedEventHandler NodeChanged;
-        public event CellValueChangedEventHandler CellValueChanged, CellValueChanging;
-        public event CustomColumnDisplayTextEventHandler CustomColumnDisplayText;
+        public event CellValueChangedEventHandler CellValueChanged;
         protected override void OnCreateControl() { base.OnCreateControl(); if (!loaded) { loaded = true; Load?.Invoke(this, EventArgs.Empty); } }
         public void BeginInit() => initCount++;
         public void EndInit() { if (--initCount <= 0) { initCount = 0; Rebind(); } }
         public void BeginUpdate() { updateCount++; tree.BeginUpdate(); }
         public void EndUpdate() { tree.EndUpdate(); if (--updateCount <= 0) { updateCount = 0; if (needsRebuild) { needsRebuild = false; RebuildView(); } else RefreshTexts(); } }
-        public void LayoutChanged() => RefreshTexts();
         public void ForceInitialize() => Rebind();
         public void RefreshDataSource() => Rebind();
         public void RefreshNode(TreeListNode node) { if (node?.view != null) node.view.Text = NodeText(node); }
@@ -472,7 +419,6 @@ namespace DevExpress.XtraTreeList
             var c = ColumnOf(columnOrField);
             var v = GetNodeValue(n, columnOrField);
             string text = c == null ? Convert.ToString(v) : c.ColumnEdit != null ? c.ColumnEdit.GetDisplayText(c.Format.FormatType != FormatType.None ? c.Format : c.ColumnEdit.DisplayFormat, v) : c.Format.GetDisplayText(v);
-            if (c != null && CustomColumnDisplayText != null) { var e = new CustomColumnDisplayTextEventArgs(n, c, v, text); CustomColumnDisplayText(this, e); text = e.DisplayText; }
             return text;
         }
         public object GetRowCellValue(TreeListNode node, TreeListColumn column) => GetNodeValue(node, column);
@@ -501,13 +447,9 @@ namespace DevExpress.XtraTreeList
             owner.InnerAdd(n);
             if (updateCount == 0) { var v = new TreeNode(NodeText(n)) { Tag = n }; n.view = v; (parentNode?.view?.Nodes ?? tree.Nodes).Add(v); }
             else needsRebuild = true;
-            NodeChanged?.Invoke(this, new NodeChangedEventArgs(n, NodeChangeTypeEnum.Add));
             return n;
         }
-        public TreeListNode AppendNode(object nodeData, int parentNodeId) => AppendNode(nodeData, FindNodeByID(parentNodeId));
-        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode, object tag) { var n = AppendNode(nodeData, parentNode); n.Tag = tag; return n; }
         bool needsRebuild;
-        protected void CheckRebuild() { if (needsRebuild && updateCount == 0) { needsRebuild = false; RebuildView(); } }
         public void DeleteNode(TreeListNode node)
         {
             if (node?.Owner == null) return;
@@ -516,7 +458,6 @@ namespace DevExpress.XtraTreeList
             node.view?.Remove();
             Selection.Remove(node);
             if (focused == node || (focused != null && focused.HasAsParent(node))) FocusedNode = tree.SelectedNode?.Tag as TreeListNode;
-            NodeChanged?.Invoke(this, new NodeChangedEventArgs(node, NodeChangeTypeEnum.Remove));
         }
         public void DeleteSelectedNodes() { foreach (var n in Selection.ToArray()) DeleteNode(n); if (Selection.Count == 0 && focused != null && !OptionsSelection.MultiSelect) DeleteNode(focused); }
         public void ClearNodes() { ClearNodesQuiet(); tree.Nodes.Clear(); FocusedNode = null; }
@@ -536,15 +477,12 @@ namespace DevExpress.XtraTreeList
         public void SelectAll() { Selection.Clear(); foreach (var n in GetNodeList()) Selection.Add(n); SelectionChanged?.Invoke(this, EventArgs.Empty); }
         public void ClearSorting() { foreach (TreeListColumn c in Columns) c.SortOrder = Data.ColumnSortOrder.None; }
         public virtual void BestFitColumns() { }
-        public void MoveFirst() => FocusedNode = Nodes.FirstNode;
-        public void MoveLast() => FocusedNode = GetNodeList().LastOrDefault();
         public void MoveNext() { var l = GetNodeList(); var i = l.IndexOf(focused); if (i + 1 < l.Count) FocusedNode = l[i + 1]; }
-        public void MovePrev() { var l = GetNodeList(); var i = l.IndexOf(focused); if (i > 0) FocusedNode = l[i - 1]; }
 
         // ---- hit test / menus ----
         public TreeListHitInfo CalcHitInfo(Point pt)
         {
-            var hi = new TreeListHitInfo { MousePoint = pt };
+            var hi = new TreeListHitInfo();
             var h = tree.HitTest(pt);
             hi.Node = h.Node?.Tag as TreeListNode;
             hi.Column = VisibleColumns.FirstOrDefault();
@@ -574,7 +512,6 @@ namespace DevExpress.XtraTreeList
         public void SaveLayoutToXml(string xmlFile, XtraGrid.Views.Base.OptionsLayoutBase options) => SaveLayoutToXml(xmlFile);
         public void SaveLayoutToStream(Stream s) => LayoutX().Save(s);
         public void SaveLayoutToStream(Stream s, XtraGrid.Views.Base.OptionsLayoutBase options) => SaveLayoutToStream(s);
-        public void SaveLayoutToRegistry(string path) { }
         public void RestoreLayoutFromXml(string xmlFile) { if (File.Exists(xmlFile)) Restore(XElement.Load(xmlFile)); }
         public void RestoreLayoutFromXml(string xmlFile, XtraGrid.Views.Base.OptionsLayoutBase options) => RestoreLayoutFromXml(xmlFile);
         public void RestoreLayoutFromStream(Stream s) { try { Restore(XElement.Load(s)); } catch (System.Xml.XmlException) { } }

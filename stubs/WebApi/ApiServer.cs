@@ -25,7 +25,7 @@ namespace WebApi
             public int Id, ParentId;
             public string Name;
             public DateTime DateUtc;
-            public JsonElement? Project, Blob;
+            public JsonElement? Project;
         }
 
         readonly string secretKey;
@@ -109,7 +109,6 @@ namespace WebApi
             row.Name = GetString(source, "ProjectName");
             row.ParentId = GetInt(source, "FolderId", -1);
             row.Project = Get(source, "OptiOnlineProject");
-            row.Blob = Get(source, "OptiOnlineProjectBlob");
             row.DateUtc = DateTime.UtcNow;
             return new WebServiceResult(new Dictionary<string, object> { ["FolderId"] = row.ParentId, ["ProjectId"] = row.Id });
         }
@@ -123,7 +122,7 @@ namespace WebApi
         WebServiceResult SaveOfflineProject(JsonElement source)
         {
             var id = ++lastId;
-            projects[id] = new Row { Id = id, ParentId = -1, Name = "Offline", DateUtc = DateTime.UtcNow, Project = Get(source, "OptiOnlineProject"), Blob = Get(source, "OptiOnlineProjectBlob") };
+            projects[id] = new Row { Id = id, ParentId = -1, Name = "Offline", DateUtc = DateTime.UtcNow, Project = Get(source, "OptiOnlineProject") };
             return new WebServiceResult(new Dictionary<string, object>());
         }
 

@@ -55,8 +55,8 @@ namespace optimal2dx
             public bool Overlaps(Rect o, int margin) { return X1 < o.X2 + margin && o.X1 - margin < X2 && Y1 < o.Y2 + margin && o.Y1 - margin < Y2; }
             public long Area { get { return (long)(X2 - X1) * (Y2 - Y1); } }
         }
-        private sealed class Sheet { public int Length, Width, TrimTop, TrimLeft, TrimBottom, TrimRight, ExternalID, Priority; public Rect[] Holes = new Rect[0]; }
-        private sealed class Demand { public int Length, Width, CanRotate, ExternalID, Priority; }
+        private sealed class Sheet { public int Length, Width, TrimTop, TrimLeft, TrimBottom, TrimRight, ExternalID; public Rect[] Holes = new Rect[0]; }
+        private sealed class Demand { public int Length, Width, CanRotate, ExternalID; }
         private sealed class Piece { public Rect R; public int Demand; public bool Rotated; }
         private sealed class Cut { public Rect Line; public int Thickness; }
         private sealed class Shelf { public int V, H, Cursor; public readonly List<Piece> Pieces = new List<Piece>(); }
@@ -94,7 +94,7 @@ namespace optimal2dx
 
         public void SetRepositoryPiece(int Index, int Length, int Width, int TrimTop, int TrimLeft, int TrimBottom, int TrimRight, int ExternalID, int Priority, int NumberOfHoles)
         {
-            sheets[Index] = new Sheet { Length = Length, Width = Width, TrimTop = TrimTop, TrimLeft = TrimLeft, TrimBottom = TrimBottom, TrimRight = TrimRight, ExternalID = ExternalID, Priority = Priority, Holes = new Rect[NumberOfHoles] };
+            sheets[Index] = new Sheet { Length = Length, Width = Width, TrimTop = TrimTop, TrimLeft = TrimLeft, TrimBottom = TrimBottom, TrimRight = TrimRight, ExternalID = ExternalID, Holes = new Rect[NumberOfHoles] };
         }
 
         /// <summary>The corners may come in any order.</summary>
@@ -105,7 +105,7 @@ namespace optimal2dx
 
         public void SetDemandPiece(int Index, int Length, int Width, int CanRotate, int ExternalID, int Priority)
         {
-            demands[Index] = new Demand { Length = Length, Width = Width, CanRotate = CanRotate, ExternalID = ExternalID, Priority = Priority };
+            demands[Index] = new Demand { Length = Length, Width = Width, CanRotate = CanRotate, ExternalID = ExternalID };
         }
 
         public void StartGuillotine() { Run(new[] { true, false }); }

@@ -106,10 +106,8 @@ namespace netDxf.Entities
 
     public enum TextAlignment
     {
-        TopLeft, TopCenter, TopRight,
-        MiddleLeft, MiddleCenter, MiddleRight,
-        BottomLeft, BottomCenter, BottomRight,
-        BaselineLeft, BaselineCenter, BaselineRight
+        MiddleCenter,
+        BaselineLeft
     }
 
     public class Text : EntityObject
@@ -130,17 +128,7 @@ namespace netDxf.Entities
             int h, v;
             switch (Alignment)
             {
-                case TextAlignment.TopLeft: h = 0; v = 3; break;
-                case TextAlignment.TopCenter: h = 1; v = 3; break;
-                case TextAlignment.TopRight: h = 2; v = 3; break;
-                case TextAlignment.MiddleLeft: h = 0; v = 2; break;
                 case TextAlignment.MiddleCenter: h = 1; v = 2; break;
-                case TextAlignment.MiddleRight: h = 2; v = 2; break;
-                case TextAlignment.BottomLeft: h = 0; v = 1; break;
-                case TextAlignment.BottomCenter: h = 1; v = 1; break;
-                case TextAlignment.BottomRight: h = 2; v = 1; break;
-                case TextAlignment.BaselineCenter: h = 1; v = 0; break;
-                case TextAlignment.BaselineRight: h = 2; v = 0; break;
                 default: h = 0; v = 0; break;
             }
             w.Pair(0, "TEXT"); w.Pair(8, Layer.Name);
