@@ -1,17 +1,12 @@
 Namespace Attr
 ''' <summary>
-''' Language key of a text property: Key is the key, Typ says how it is used.
+''' Language key of a text property (Key) and how it is used (Typ); nothing reads them back.
 ''' </summary>
 <AttributeUsage(AttributeTargets.Property)>
 Public Class KeySpracheAttribute
     Inherits Attribute
 
-    Public ReadOnly Property Key As String
-    Public ReadOnly Property Typ As EN.TypKeySprache
-
     Public Sub New(Key As String, Typ As EN.TypKeySprache)
-        Me.Key = Key
-        Me.Typ = Typ
     End Sub
 End Class
 End Namespace

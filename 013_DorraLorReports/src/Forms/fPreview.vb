@@ -11,7 +11,6 @@ Public Class fPreview
     Inherits DevExpress.XtraPrinting.Preview.PrintPreviewFormEx
 
     Public Property XtraReport As XtraReport
-    Public Property DrReport As tbReports
 
     Public Event LoadedReport As EventHandler
     Private Sub OnLoadedReport()
@@ -27,7 +26,7 @@ Public Class fPreview
         If XrReport Is Nothing Then
             Throw New Ex.RsException($"Der Bericht '{DrReport.Caption}' hat kein lesbares Layout.")
         End If
-        Dim Form As New fPreview With {.XtraReport = XrReport, .DrReport = DrReport}
+        Dim Form As New fPreview With {.XtraReport = XrReport}
         If LoadedHandler IsNot Nothing Then AddHandler Form.LoadedReport, LoadedHandler
         Form.OnLoadedReport()
         GlobalEvents.OnShowingReport(Owner, OwnerForm, DrReport, XrReport, True)

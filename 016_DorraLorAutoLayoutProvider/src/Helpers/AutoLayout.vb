@@ -5,7 +5,7 @@ Namespace Helpers
 ''' The layout settings of one component, given to it through AutoLayoutProvider's AutoLayout
 ''' extender property (designer: SetAutoLayout(component, New AutoLayout(...))).
 ''' Constructor arguments in the designer's order: Key, Use, ModeKeyReal, Caption,
-''' SaveOnHandleDestroyed, SaveWithSubItems.
+''' SaveOnHandleDestroyed, SaveWithSubItems (False in every designer call; not used).
 ''' </summary>
 Public Class AutoLayout
 
@@ -29,10 +29,6 @@ Public Class AutoLayout
     ''' Saves the layout (if changed) when the control's handle is destroyed.
     ''' </summary>
     Public Property SaveOnHandleDestroyed As Boolean = True
-    ''' <summary>
-    ''' Sixth designer argument (False in every designer call); stored only.
-    ''' </summary>
-    Public Property SaveWithSubItems As Boolean = False
     ''' <summary>
     ''' Appended to the storage key (see cUseComponent.KeyReal).
     ''' </summary>
@@ -65,7 +61,6 @@ Public Class AutoLayout
         Me.ModeKeyReal = ModeKeyReal
         Me.Caption = Caption
         Me.SaveOnHandleDestroyed = SaveOnHandleDestroyed
-        Me.SaveWithSubItems = SaveWithSubItems
     End Sub
 
     ''' <summary>

@@ -54,9 +54,5 @@ Namespace Helpers
             Return IsHorizontal = Seg.IsHorizontal AndAlso Position = Seg.Position AndAlso Seg.Von <= Von AndAlso Bis <= Seg.Bis
         End Function
 
-        Public Overrides Function ToString() As String
-            Return $"{If(IsHorizontal, "H", "V")} {Position}: {Von}-{Bis}"
-        End Function
-
     End Class
 End Namespace

@@ -19,8 +19,6 @@ Public Class ActionBarButtonItemCopyDeepXpo
     Public Class Action
         Inherits ActionBase
 
-        Public RowOriginal As XPBaseObject
-        Public RowCopy As XPBaseObject
         Private ReadOnly DataComponent As Object
 
         Public Sub New(DataComponent As Object)
@@ -28,16 +26,14 @@ Public Class ActionBarButtonItemCopyDeepXpo
         End Sub
 
         Protected Overrides Sub DoActionIntern(Owner As Object, Parameters As ActionParameters)
-            RowOriginal = Nothing
-            RowCopy = Nothing
             Dim View As GridView = TryCast(DataComponent, GridView)
             Dim Row As XPBaseObject = TryCast(View?.GetFocusedRow(), XPBaseObject)
             If Row Is Nothing Then Return
             View.CloseEditor()
+            Dim RowCopy As XPBaseObject
             Using Helper As New CloneHelper(Row.Session, True)
                 RowCopy = Helper.Clone(Row)
             End Using
-            RowOriginal = Row
             TryCast(View.DataSource, IList)?.Add(RowCopy)
         End Sub
     End Class
