@@ -128,6 +128,20 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub DefaultTextsOfPackagesPartsRestsHolesAndCutLinesAreFilled()
+        Dim Prj = Calculated()
+        For Each Pg In Prj.Result.Packages.Where(Function(p) p.Dimension = DimensionEnum.DIM2)
+            Dim Texts = Draw(Prj, EN.Layout.Detail, Pg.Id).OfType(Of OptiText).ToLookup(Function(o) o.Flag, Function(o) o.Text.Split({vbCrLf}, StringSplitOptions.None))
+            Assert.DoesNotContain(Texts.SelectMany(Function(x) x).SelectMany(Function(x) x), Function(t) t.Contains("["))
+            Assert.Equal({$"{Pg.Count}xPM {Pg.Id}, {Format(Pg.GainInfo.GainProz, "0.0")}%, Platte"}, Texts(Flag.PackageHeader).Single)
+            Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) (Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject, p.IsRotated))), Texts(Flag.Cut).Select(Function(t) (t(0), t(1).EndsWith("*"))))
+            Assert.Equal(Pg.RestsAccordingToParameters.Select(Function(r) $"R {r.NumberOnPackage}"), Texts(Flag.Rest).Select(Function(t) t(0)))
+            Assert.Equal({"H 1", "300x200"}, Texts(Flag.Hole).Single)
+            Assert.Equal(Pg.GuillotineSnips.Select(Function(s) s.NumberOnPackage), Texts(Flag.SchnittlinieText).Select(Function(t) CInt(Val(t(0)))))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub CutLabelTemplateIsFilledWithTheResultCutsValues()
         Dim Prj = Calculated(), Pg = Prj.Result.Packages.First(Function(p) p.Dimension = DimensionEnum.DIM2)
         Dim Drawn = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA] [RC_CO]x[$]end").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)

@@ -11,6 +11,7 @@ Namespace Base
         Inherits RensaBex.Base.ObjectBase
         Implements IId
 
+        <VarInfo("ID", TypFormatEnum.Ganzzahl)>
         Public Overridable Property Id As Integer Implements IId.Id
             Get
                 Return _Id

@@ -32,6 +32,7 @@ Namespace OptiObjects
         Public Property Number As Integer Implements IGuillotineSnip.Number
         Public Property Level As Integer Implements IGuillotineSnip.Level
         Public Property Thickness As Double Implements IGuillotineSnip.Thickness
+        <VarInfo("NrPg", TypFormatEnum.Ganzzahl)>
         Public Property NumberOnPackage As Integer Implements IGuillotineSnip.NumberOnPackage
 
         <DisplayAttribute(Name:="Box", ShortName:="Box", description:="die Umrandung der beiden entstehenden Teile des Schnittes")>

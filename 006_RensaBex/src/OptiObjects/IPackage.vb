@@ -33,6 +33,7 @@ Namespace OptiObjects
         ''' SourceBlanc looks this id up in the Blancs of the owning source.
         ''' </summary>
         Public Property SourceBlancId As Integer Implements IPackage.SourceBlancId
+        <VarInfo("CO", TypFormatEnum.Ganzzahl)>
         Public Property Count As Integer Implements IPackage.Count
         Public Property Dimension As DimensionEnum Implements IPackage.Dimension
 

@@ -31,6 +31,7 @@ Namespace OptiObjects
 
         Public Property IsWaste As Boolean Implements IRest.IsWaste
         Public Property IsAccordingToParameters As Boolean Implements IRest.IsAccordingToParameters
+        <VarInfo("NrPg", TypFormatEnum.Ganzzahl)>
         Public Property NumberOnPackage As Integer Implements IRest.NumberOnPackage
 
         ''' <summary>

@@ -34,6 +34,7 @@ Namespace OptiObjects
         Me.SetValue(_Top, Value, "Top")
       End Set
     End Property
+    <VarInfoAttribute("HO", TypFormatEnum.Laenge)>
     Public Property Height() As Double Implements IPosition.Height
       Get
         Return _Height
@@ -52,6 +53,7 @@ Namespace OptiObjects
         Me.SetValue(_Left, Value, "Left")
       End Set
     End Property
+    <VarInfoAttribute("BR", TypFormatEnum.Laenge)>
     Public Property Width() As Double Implements IPosition.Width
       Get
         Return _Width

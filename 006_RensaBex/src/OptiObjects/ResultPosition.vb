@@ -45,6 +45,7 @@ Namespace OptiObjects
 
 #Region "IsRotated As Boolean"
     Private _IsRotated As Boolean
+    <Attributes.VarInfo("R", TypFormatEnum.BoolChr)>
     Public Property IsRotated As Boolean Implements IResultPosition.IsRotated
       Get
         Return _IsRotated
