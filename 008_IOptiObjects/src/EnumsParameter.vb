@@ -1,12 +1,13 @@
 ''' <summary>
-''' Values 0, 1, 3 and 4 are the items of the cut mode radio group; 2 is the default
-''' (DefaultValueInteger(2) in ParameterDim2).
+''' Values 0, 1, 3 and 4 are the items of the cut mode radio group. ManuellerRestschnitt, the
+''' default (DefaultValue in ParameterDim2; its DefaultValueInteger(2) is read by nothing), is the
+''' guillotine cutting of the radio group's first item, which PackDim2 and CreateSnipsTool calculate.
 ''' </summary>
 Public Enum CutModeEnum
     Guillotine = 0
     FreeGuillotine = 0
     Nested = 1
-    ManuellerRestschnitt = 2
+    ManuellerRestschnitt = 0
     MultiStage_LengthDirection_First = 3
     MultiStage_WidthDirection_First = 4
     ConsecutivelyOnly = 5
@@ -31,10 +32,11 @@ Public Enum SnipComingOffModeEnum
 End Enum
 
 ''' <summary>
-''' Values 1 and 2 are the items of the radio group; AutoBreite_AutoHoehe is the default.
+''' Values 1 and 2 are the items of the radio group. AutoBreite_AutoHoehe, the default, is the
+''' first item (horizontal), a direction CreateSnipsTool calculates.
 ''' </summary>
 Public Enum DirectionFirstCutEnum
-    AutoBreite_AutoHoehe = 0
+    AutoBreite_AutoHoehe = 1
     Hor = 1
     Ver = 2
     Max_Length = 3

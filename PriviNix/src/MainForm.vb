@@ -166,7 +166,7 @@ Public Class MainForm
         PackageChoice.Items.Clear()
         If Project.HasResult Then
             PackageChoice.Items.AddRange(Project.CalcProject.Result.Packages.Select(Function(p) CObj($"PM {p.Id}")).ToArray)
-            PackageChoice.SelectedIndex = 0
+            If PackageChoice.Items.Count > 0 Then PackageChoice.SelectedIndex = 0
         End If
         ShowPackage()
     End Sub

@@ -237,6 +237,63 @@ Public Class ProjectJobsTests
         End Using
     End Sub
 
+    ''' <summary>The sheets keep the calculation settings the start gave the project; the settings window shows what each calculation runs with.</summary>
+    <Fact>
+    Public Sub SheetsCalculateOnTheStartsSettingsAndOnTheStandardAsTheSettingsWindowShowsThem()
+        Dim Shown As New List(Of Object), Placed As New List(Of Dictionary(Of Integer, Integer))
+        Using Main = Start()
+            Dim Sheets = T.Sheets()
+            Sheets.Source.Parameter = Main.Project.Source.Parameter
+            Main.Project = Sheets
+            Dim Read = Sub(F As Form) Shown.AddRange({"CutMode", "DirectionFirstCut"}.Select(Function(n) Find(Of RadioGroup)(F, n)).
+                                          Select(Function(g) CObj((If(g.SelectedIndex < 0, "", g.Properties.Items(g.SelectedIndex).Description), g.EditValue))))
+            Dim Calculate = Sub()
+                                Run(Main, "Projekt", "Berechnen")
+                                Placed.Add(T.Placed(Main.Project.CalcProject.Result.Packages))
+                                Shown.AddRange({Main.Project.Source.Parameter.Dim2.CutMode, Main.Project.Source.Parameter.Dim2.DirectionFirstCut})
+                            End Sub
+            Run(Main, "Projekt", "Berechnungsparameter", Read)
+            Calculate()
+            Run(Main, "Projekt", "Berechnungsparameter",
+                Sub(F)
+                    Click(F, "BtnDefault")
+                    Read(F)
+                    Click(F, "btnSave")
+                End Sub)
+            Calculate()
+            Assert.Empty(Errors)
+            Dim Expected = Sheets.Source.Cuts.Where(Function(c) c.Id <> 16).ToDictionary(Function(c) c.Id, Function(c) c.Count)
+            Assert.All(Placed, Sub(x) Assert.Equal(Expected, x))
+        End Using
+        Dim Mode = ("Guillotineschnitte", CObj(CutModeEnum.Guillotine)), First = ("horizontal", CObj(DirectionFirstCutEnum.Hor))
+        Assert.Equal({Mode, First, Mode.Item2, First.Item2, Mode, First, Mode.Item2, First.Item2}, Shown)
+    End Sub
+
+    <Fact>
+    Public Sub ACalculationThatPlacesNothingShowsEmptyResultPages()
+        Using Main = Start()
+            Main.Project = T.Sheets()
+            Main.Project.Source.Cuts.Clear()
+            Main.Project.Source.Cuts.Add(T.Cut(16, "SP", 300, 2500, 1, False))
+            Run(Main, "Projekt", "Berechnen")
+            Assert.Empty(Main.Project.CalcProject.Result.Packages)
+            For Each Name In {"Übersicht", "Packmuster", "Baum", "Reste", "Schnitte", "Positionen"}
+                Page(Main, Name)
+            Next
+            Assert.Equal((0, 1), (View(Page(Main, "Verwendete Rohlinge")).DataRowCount, View(Page(Main, "Nicht verwendete Zuschnitte")).DataRowCount))
+            Assert.Empty(DirectCast(Main.MainMenuStrip.Items("PackageChoice"), ToolStripComboBox).Items)
+            Assert.Empty(Errors)
+        End Using
+    End Sub
+
+    ''' <summary>Opens the main window's page of that name, as the user does, and lets it draw.</summary>
+    Private Shared Function Page(Main As MainForm, Name As String) As Control
+        Dim Pages = Find(Of TabControl)(Main, "Pages")
+        Pages.SelectedTab = Pages.TabPages(Name)
+        For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(10) : Next
+        Return Pages.SelectedTab
+    End Function
+
     ''' <summary>The sheets of CalculationTests plus bars, each part named, calculated through the main window's command.</summary>
     Private Sub Calculated(Main As MainForm)
         Main.Project = T.Sheets()
@@ -252,12 +309,7 @@ Public Class ProjectJobsTests
     Public Sub ResultViewsDrawThePatternsAndListTheRowsOfTheResultAndOfTheChosenPackage()
         Using Main = Start()
             Calculated(Main)
-            Dim R = Main.Project.CalcProject.Result, Pages = Find(Of TabControl)(Main, "Pages")
-            Dim Show = Function(Page As String) As Control
-                           Pages.SelectedTab = Pages.TabPages(Page)
-                           For i = 1 To 20 : Application.DoEvents() : Threading.Thread.Sleep(10) : Next
-                           Return Pages.SelectedTab
-                       End Function
+            Dim R = Main.Project.CalcProject.Result, Show = Function(Name As String) Page(Main, Name)
             Dim Colours = Function(Img As System.Drawing.Bitmap) Enumerable.Range(0, Img.Width \ 4).SelectMany(Function(x) Enumerable.Range(0, Img.Height \ 4).Select(Function(y) Img.GetPixel(x * 4, y * 4).ToArgb)).Distinct.Count
             Dim Drawing = Function(Page As String) DirectCast(AllControls(Show(Page)).OfType(Of PictureBox).Single.Image, System.Drawing.Bitmap)
             Assert.True(Colours(Drawing("Übersicht")) > 2)
@@ -314,7 +366,8 @@ Public Class ProjectJobsTests
             Run(Main, "Ausgabe", "Platzhalter", Sub(F) Listed = Rows(View(F), "Key", "ObjectType"))
         End Using
         Assert.Empty(Errors)
-        Assert.Subset(Listed.ToHashSet, New HashSet(Of String) From {"[$] Allgemein", "[SC_NA] SourceCut", "[RC_CO] ResultCut"})
+        Assert.Subset(Listed.ToHashSet, New HashSet(Of String) From {"[$] Allgemein", "[SC_NA] SourceCut", "[RC_CO] ResultCut", "[PM_CO] Package", "[PM_ID] Package",
+                      "[RPO_R] ResultPosition", "[RE_NrPg] Rest", "[RE_BR] Rest", "[HO_HO] Hole", "[GS_NrPg] GuillotineSnip"})
         Assert.All(Listed, Sub(x) Assert.Matches("^\[[^\]]+\] \w+$", x))
     End Sub
 

@@ -463,7 +463,9 @@ Partial Public Class UcPackagesDetail
                         Show_Rests, Show_BackColors, Show_Texts_in_Cuts_and_Rests, IstLiegend, IstStehend, Show_PartList_on_TopRight,
                         MnuProperties_Bleeds, Show_Protectors, Show_TrimBlancs, MnuRecalc_Snips, MnuRefresh_Image, Ansicht)
 
-        PicImage.Visible = Enable
+        ' Shown only with an image: DoRefreshReal hides it when there is no package to draw, and
+        ' showing it again here would start the next refresh through PicImage_VisibleChanged.
+        PicImage.Visible = Enable AndAlso PicImage.Image IsNot Nothing
 
         ' Mirroring and width scale are offered only for Multi_2 results, and only when a result
         ' and draw settings exist.
