@@ -367,7 +367,8 @@ namespace DevExpress.XtraEditors
             content.MinimumSize = new Size(Math.Max(Width, content.Width), content.Height);
             dropDown?.Dispose();
             dropDown = new ToolStripDropDown { AutoClose = true, Padding = Padding.Empty };
-            dropDown.Items.Add(new ToolStripControlHost(content) { Padding = Padding.Empty, Margin = Padding.Empty, AutoSize = true });
+            // the host keeps the content's font, so a list shows all the rows it was sized for
+            dropDown.Items.Add(new ToolStripControlHost(content) { Font = content.Font, Padding = Padding.Empty, Margin = Padding.Empty, AutoSize = true });
             dropDown.Closed += (s, e) => Properties.RaiseClosed(this, new ClosedEventArgs());
             dropDown.Show(this, new Point(0, Height));
             content.Focus();
@@ -403,7 +404,15 @@ namespace DevExpress.XtraEditors
 
     public partial class LookUpEditBase : PopupBaseEdit
     {
-        public LookUpEditBase() { }
+        public LookUpEditBase()
+        {
+            // A key bound to an enum property goes back as that enum (enum lists hold the members' numbers).
+            DataBindings.CollectionChanged += (s, e) =>
+            {
+                if (e.Action == CollectionChangeAction.Add && e.Element is Binding b)
+                    b.Parse += (o, a) => { var t = Nullable.GetUnderlyingType(a.DesiredType) ?? a.DesiredType; if (t.IsEnum && a.Value != null && !(a.Value is DBNull || a.Value is string || t.IsInstanceOfType(a.Value))) a.Value = Enum.ToObject(t, a.Value); };
+            };
+        }
         public override string EditorTypeName => "LookUpEditBase";
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemLookUpEditBase Properties => (RepositoryItemLookUpEditBase)base.Properties;

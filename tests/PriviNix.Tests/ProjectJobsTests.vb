@@ -284,7 +284,8 @@ Public Class ProjectJobsTests
             Calculated(Main)
             Run(Main, "Ausgabe", "DXF-Export",
                 Sub(F)
-                    Edit(F, "FileJePackage", True)
+                    AllControls(Find(Of CheckEdit)(F, "FileJePackage")).OfType(Of CheckBox).Single.Checked = True ' the user's tick
+                    Assert.True(Find(Of BaseEdit)(F, "Folder").Visible And Not Find(Of BaseEdit)(F, "FullFilename").Visible)
                     Edit(F, "Folder", Folder)
                     Click(F, "BtnDoExport")
                 End Sub)
@@ -304,6 +305,33 @@ Public Class ProjectJobsTests
                 Assert.Equal({$"PM {Pg.Id}"}.Concat(Ps.Select(Function(x) "Teil" & x.SourceCutId)), Ents.Where(Function(e) e(0) = "TEXT").Select(Function(e) e(1)))
             Next
             Assert.Contains($"Es wurden {Pgs.Count} Dateien erzeugt.", Messages.Single)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DxfExportDrawsTheRestsChosenInTheRestsList()
+        Dim Files As New List(Of String)
+        Using Main = Start()
+            Calculated(Main)
+            Run(Main, "Ausgabe", "DXF-Export",
+                Sub(F)
+                    Dim Rests = Find(Of LookUpEdit)(F, "RestsMode")
+                    For i = 0 To DirectCast(Rests.Properties.DataSource, ICollection).Count - 1
+                        Edit(F, "RestsMode", Rests.Properties.GetKeyValue(i)) ' what choosing the list's row i hands on
+                        Files.Add(Path.Combine(Dir, Rests.Text & ".dxf"))
+                        Edit(F, "FullFilename", Files.Last)
+                        Click(F, "BtnDoExport")
+                    Next
+                End Sub)
+            Assert.Empty(Errors)
+            Dim Pgs = Main.Project.CalcProject.Result.Packages
+            Dim Expected = Function(Rsts As Func(Of RensaBex.OptiObjects.Package, IEnumerable(Of RensaBex.OptiObjects.Rest))) Pgs.SelectMany(Function(p) Rsts(p).Select(Function(r) "R: Id=" & r.Id)).ToList
+            Assert.NotEqual(Expected(Function(p) p.RestsAll), Expected(Function(p) p.RestsAccordingToParameters))
+            Assert.Equal({Path.Combine(Dir, "None.dxf"), Path.Combine(Dir, "All.dxf"), Path.Combine(Dir, "Parameter.dxf")}, Files)
+            Dim Drawn = Function(File$) IO.File.ReadAllLines(File).Where(Function(l) l.StartsWith("R: Id=")).ToList
+            Assert.Empty(Drawn(Files(0)))
+            Assert.Equal(Expected(Function(p) p.RestsAll), Drawn(Files(1)))
+            Assert.Equal(Expected(Function(p) p.RestsAccordingToParameters), Drawn(Files(2)))
         End Using
     End Sub
 

@@ -64,7 +64,16 @@ Namespace Settings
 
         <ComponentModel.DataAnnotations.Display(Name:="jedes Packmuster in eine einzelne Datei (Dateiname ist Name des Packmusters)")>
         <ComponentModel.DefaultValue(False)>
-        Public Property FileJePackage As Boolean = False
+        Public Property FileJePackage As Boolean
+            Get
+                Return _FileJePackage
+            End Get
+            Set(value As Boolean)
+                ' The export window shows the folder or the file editor by this change.
+                SetValue(_FileJePackage, value)
+            End Set
+        End Property
+        Private _FileJePackage As Boolean = False
 
         ''' <summary>
         ''' MemberwiseClone makes a shallow copy. Every property here is a value type, an enum or a
