@@ -17,7 +17,7 @@ namespace DevExpress.Utils
     public enum VertAlignment { Default, Top, Center, Bottom }
     public enum WordWrap { Default, Wrap }
     public enum Trimming { Default, None, Character, Word, EllipsisCharacter }
-    public enum FormatType { None, Numeric, DateTime, Custom }
+    public enum FormatType { None, Numeric, DateTime, Custom, DateTimeUtc, DateTime_Binding }  // 020 casts DorraLor.En.Dx.FormatType's numbers to it
     public enum ToolTipAnchor { Default, Object, Cursor }
     public enum Locations { Default, Top, Left, Right, Bottom }
     public enum EditorShowMode { Default, MouseDown, MouseUp, Click }

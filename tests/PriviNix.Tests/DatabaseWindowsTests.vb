@@ -75,6 +75,16 @@ Public Class DatabaseWindowsTests
         Return Enumerable.Range(0, View.DataRowCount).Select(Function(i) CStr(View.GetRowCellValue(i, Field))).ToArray
     End Function
 
+    ''' <summary>Once the basis data window (Main.ShowBasisData) lists the materials, Act runs on the window and its list-and-editor.</summary>
+    Private Sub WhenMaterialsListed(Act As Action(Of Form, ucListAndEditorBase))
+        Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+        WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                  Sub(F)
+                      AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
+                      WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing), Sub() Act(F, Lists(F)))
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub ConnectionAddedAndTestedInTheConnectionsWindowIsThereAfterARestart()
         Dim Db = DatabaseTests.TempDatabase(), LagerFile = Path.Combine(Path.GetDirectoryName(Db), "Lager.sqlite")
@@ -104,28 +114,22 @@ Public Class DatabaseWindowsTests
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
             Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
-            Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
-            WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
-                      Sub(F)
-                          AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
-                          WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing),
-                                    Sub()
-                                        Dim List = Lists(F).ucListBase1, Editor = Lists(F).ucEditorBase1
-                                        Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
-                                        Listed = Cells(List.Grd, "MaterialKey")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                                        Press(Editor, "BtnAllowEdit")
-                                        Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        Press(List, "BtnAddNew")
-                                        Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
-                                        WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
-                                        Press(List, "BtnDeleteCurrentItem")
-                                        F.Close()
-                                    End Sub)
-                      End Sub)
+            WhenMaterialsListed(Sub(F, Lists)
+                                    Dim List = Lists.ucListBase1, Editor = Lists.ucEditorBase1
+                                    Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
+                                    Listed = Cells(List.Grd, "MaterialKey")
+                                    List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                                    Press(Editor, "BtnAllowEdit")
+                                    Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                                    Press(Editor, "BtnSave")
+                                    Press(List, "BtnAddNew")
+                                    Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                                    Press(Editor, "BtnSave")
+                                    List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                                    WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                                    Press(List, "BtnDeleteCurrentItem")
+                                    F.Close()
+                                End Sub)
             Main.ShowBasisData()
         End Using
         AssertNoFailures()
@@ -133,6 +137,44 @@ Public Class DatabaseWindowsTests
         Dim Stored = New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).ToDictionary(Function(m) m.MaterialKey, Function(m) m.CutWidth)
         Assert.Equal({"Buche", "Eiche"}, Stored.Keys.OrderBy(Function(x) x))
         Assert.Equal(3.5, Stored("Eiche"))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnHiddenInTheColumnSettingsFromTheMaterialListsColumnMenuIsGoneFromTheList()
+        Dim Hidden As DevExpress.XtraGrid.Columns.GridColumn = Nothing, Shown As String() = Nothing, Expected As String() = Nothing
+        Dim Unhandled As Threading.ThreadExceptionEventHandler = Sub(s, e) Failures.Add(e.Exception.ToString) ' e.g. thrown while a grid paints
+        AddHandler Application.ThreadException, Unhandled
+        Using Main = Start(DatabaseTests.TempDatabase())
+            Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Eiche", .CutWidth = 4}.Save()
+            WhenMaterialsListed(Sub(F, Lists)
+                                    Dim View = Lists.ucListBase1.View, Grid = AllControls(Lists.ucListBase1.Grd).OfType(Of DataGridView).Single
+                                    Hidden = View.VisibleColumns(1)
+                                    WhenReady("Spalten bearbeiten", AddressOf Modal(Of fSettingsColumnView),
+                                              Sub(S)
+                                                  Application.DoEvents() ' painted
+                                                  Dim Columns = DirectCast(AllControls(S).OfType(Of GridControl).Single.MainView, GridView)
+                                                  Columns.SetRowCellValue(Array.IndexOf(Cells(S, "FieldName"), Hidden.FieldName), "Visible", False)
+                                                  AllControls(S).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
+                                                  S.Close()
+                                              End Sub)
+                                    ' the right click on the first column's header shows the column menu: Spalten → Spalten bearbeiten
+                                    Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing, Header = Grid.GetCellDisplayRectangle(0, -1, False)
+                                    AddHandler View.PopupMenuShowing, Sub(s, e) Menu = e.Menu
+                                    GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New MouseEventArgs(MouseButtons.Right, 1, Header.X + 5, Header.Y + 5, 0)})
+                                    Dim Strip = DirectCast(GetType(DevExpress.Utils.Menu.DXPopupMenu).GetField("strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Menu), ContextMenuStrip)
+                                    Strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten").DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten bearbeiten").PerformClick()
+                                    Strip.Close()
+                                    Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray
+                                    Expected = View.VisibleColumns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(Function(c) c.GetCaption).ToArray
+                                    F.Close()
+                                End Sub)
+            Main.ShowBasisData()
+        End Using
+        RemoveHandler Application.ThreadException, Unhandled
+        AssertNoFailures()
+        Assert.False(Hidden.Visible)
+        Assert.DoesNotContain(Hidden.GetCaption, Shown)
+        Assert.Equal(Expected, Shown)
     End Sub
 
     <Fact>
