@@ -137,7 +137,8 @@ Partial Public Class ucPropertyGridSave
         ' Reads the grid's non-public toolStrip field once and caches it. Every added button
         ' depends on this lookup.
         MTF = GetType(PropertyGrid).GetField("toolStrip", BindingFlags.Instance Or BindingFlags.NonPublic)
-        mToolStrip = MTF.GetValue(Me)
+        ' Mono's PropertyGrid names that field otherwise; its tool strip is the grid's child there.
+        mToolStrip = If(MTF Is Nothing, Controls.OfType(Of ToolStrip).First, MTF.GetValue(Me))
       End If
       Return mToolStrip
     End Get
@@ -201,6 +202,7 @@ Partial Public Class ucPropertyGridSave
     Dim method As MethodInfo = GetType(PropertyGrid).GetMethod("GetPropertyGridView",
                                                               BindingFlags.Instance Or
                                                               BindingFlags.NonPublic)
+    If method Is Nothing Then Return Nothing ' Mono's PropertyGrid has no such view
     Return method.Invoke(Me, Nothing)
   End Function
 
@@ -212,6 +214,7 @@ Partial Public Class ucPropertyGridSave
 
   Public Sub MoveSplitterTo(xpos As Integer)
     Dim view As Object = GetPropertyGridView()
+    If view Is Nothing Then Exit Sub
     Dim method As MethodInfo = view.[GetType]().GetMethod("MoveSplitterTo", BindingFlags.Instance Or BindingFlags.NonPublic)
     method.Invoke(view, New Object() {xpos})
   End Sub
@@ -247,11 +250,19 @@ Partial Public Class ucPropertyGridSave
   End Sub
 
   Protected Overrides Sub OnSelectedObjectsChanged(e As EventArgs)
+    ' Mono's PropertyGrid rebuilds its tool strip on each selection (the own buttons go back on) and
+    ' selects the same objects again on Refresh, which is no new object.
+    For Each Own In New ToolStripItem() {mBtnSave, mBtnCanStandard}.Concat(ItemsVisiblenWieSave).Where(Function(i) i IsNot Nothing AndAlso Not ToolStrip.Items.Contains(i)).ToList
+      ToolStrip.Items.Add(Own)
+    Next
+    Dim Same = LastSelected IsNot Nothing AndAlso LastSelected.SequenceEqual(SelectedObjects)
+    LastSelected = SelectedObjects
     ' Runs before the base raises the event, so handlers already see an unchanged state for the
     ' new object.
-    IsChanged = False
+    If Not Same Then IsChanged = False
     MyBase.OnSelectedObjectsChanged(e)
   End Sub
+  Private LastSelected As Object()
 
   Private Sub ucPropertyGridSave_PropertyValueChanged(s As Object, e As PropertyValueChangedEventArgs) Handles MyBase.PropertyValueChanged
     IsChanged = True
