@@ -111,6 +111,7 @@ namespace DevExpress.XtraEditors
         object editValue;
         internal bool updating;
         Binding pulling;
+        readonly List<Binding> bound = new List<Binding>();
 
         public BaseEdit()
         {
@@ -118,8 +119,14 @@ namespace DevExpress.XtraEditors
             Size = new Size(100, 20);
             DataBindings.CollectionChanged += (s, e) =>
             {
+                // Mono leaves a removed binding hooked to the editor's Validating and EditValueChanged (and to its row):
+                // it writes and reads no more.
+                foreach (var r in bound.Where(x => !DataBindings.Cast<Binding>().Contains(x)).ToList())
+                {
+                    r.DataSourceUpdateMode = DataSourceUpdateMode.Never; r.ControlUpdateMode = ControlUpdateMode.Never; bound.Remove(r);
+                }
                 if (e.Action != CollectionChangeAction.Add || !(e.Element is Binding b)) return;
-                b.Parse += ParseDbNull;
+                bound.Add(b);
                 // Mono's Binding doesn't listen to INotifyPropertyChanged of a plain object: refresh on its event,
                 // except for the change this binding writes itself.
                 if (b.DataSource is INotifyPropertyChanged n && !(b.DataSource is System.Collections.IEnumerable))
@@ -128,7 +135,7 @@ namespace DevExpress.XtraEditors
                     n.PropertyChanged += (o, a) =>
                     {
                         if (a.PropertyName != b.BindingMemberInfo.BindingField) return;
-                        if (pulling != b && b.IsBinding && b.Control == this) b.ReadValue();
+                        if (pulling != b && b.ControlUpdateMode != ControlUpdateMode.Never && b.IsBinding && b.Control == this) b.ReadValue();
                     };
                 }
             };
@@ -169,7 +176,8 @@ namespace DevExpress.XtraEditors
         /// <summary>Called when a setting in Properties changed.</summary>
         protected internal virtual void OnPropertiesChanged() => UpdateDisplay();
 
-        public event EventHandler EditValueChanged { add => properties.EditValueChanged += value; remove => properties.EditValueChanged -= value; }
+        // A binding to EditValue subscribes here before Mono's ControlBindingsCollection.AddCore first pushes and pulls its value.
+        public event EventHandler EditValueChanged { add { if (value.Target is Binding b) b.Parse += ParseDbNull; properties.EditValueChanged += value; } remove => properties.EditValueChanged -= value; }
         public event ConvertEditValueEventHandler FormatEditValue { add => properties.FormatEditValue += value; remove => properties.FormatEditValue -= value; }
         public event ConvertEditValueEventHandler ParseEditValue { add => properties.ParseEditValue += value; remove => properties.ParseEditValue -= value; }
 

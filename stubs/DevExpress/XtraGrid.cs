@@ -85,7 +85,7 @@ namespace DevExpress.XtraGrid
 
         public GridControl()
         {
-            grid = new DataGridView
+            grid = new MonoGrid
             {
                 Dock = DockStyle.Fill, AutoGenerateColumns = false, AllowUserToAddRows = false, AllowUserToDeleteRows = false,
                 SelectionMode = DataGridViewSelectionMode.FullRowSelect, MultiSelect = false, RowHeadersWidth = 24,
@@ -103,6 +103,13 @@ namespace DevExpress.XtraGrid
         }
         BaseView autoView;
         public DataGridView InnerGrid => grid;
+        /// <summary>Mono takes any move onto the new-item row for the user entering it and adds a row to the list, also when the list
+        /// moved it there: another grid on the same list added a row, or the last row was deleted. Only a grid whose rows match the list
+        /// (all of them and the new-item row) is entered by the user.</summary>
+        sealed class MonoGrid : DataGridView
+        {
+            protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(DataSource is BindingSource b) || b.Count == Rows.Count - 1) base.OnUserAddedRow(e); }
+        }
         public InfoCollection AvailableViews { get; }
         protected virtual void RegisterAvailableViewsCore(InfoCollection collection)
         {

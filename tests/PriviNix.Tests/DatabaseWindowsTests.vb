@@ -99,40 +99,75 @@ Public Class DatabaseWindowsTests
         Assert.Equal(Lager, Row?.ConnectionString)
     End Sub
 
+    ''' <summary>Datenbank → Basisdaten, the materials in the tree; once their list and editors are there (and, with Rows, their rows),
+    ''' Act runs on them, then the window is closed.</summary>
+    Private Sub InMaterials(Main As MainForm, Rows As Boolean, Act As Action(Of ucListBase, ucEditorBase))
+        Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+        WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                  Sub(F)
+                      AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
+                      WhenReady("Materialliste", Function() If(Lists(F)?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso (Not Rows OrElse Lists(F).ucListBase1.View.DataRowCount > 0), F, Nothing),
+                                Sub()
+                                    Act(Lists(F).ucListBase1, Lists(F).ucEditorBase1)
+                                    F.Close()
+                                End Sub)
+                  End Sub)
+        Main.ShowBasisData()
+    End Sub
+
     <Fact>
     Public Sub BasisDataWindowListsTheMaterialsAndKeepsWhatIsEditedAddedAndDeleted()
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
             Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
-            Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
-            WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
-                      Sub(F)
-                          AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
-                          WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing),
-                                    Sub()
-                                        Dim List = Lists(F).ucListBase1, Editor = Lists(F).ucEditorBase1
-                                        Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
-                                        Listed = Cells(List.Grd, "MaterialKey")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                                        Press(Editor, "BtnAllowEdit")
-                                        Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        Press(List, "BtnAddNew")
-                                        Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
-                                        WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
-                                        Press(List, "BtnDeleteCurrentItem")
-                                        F.Close()
-                                    End Sub)
-                      End Sub)
-            Main.ShowBasisData()
+            InMaterials(Main, True,
+                        Sub(List, Editor)
+                            Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
+                            Listed = Cells(List.Grd, "MaterialKey")
+                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                            Press(Editor, "BtnAllowEdit")
+                            Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                            Press(Editor, "BtnSave")
+                            Press(List, "BtnAddNew")
+                            Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                            Press(Editor, "BtnSave")
+                            List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                            WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                            Press(List, "BtnDeleteCurrentItem")
+                        End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
         Dim Stored = New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).ToDictionary(Function(m) m.MaterialKey, Function(m) m.CutWidth)
         Assert.Equal({"Buche", "Eiche"}, Stored.Keys.OrderBy(Function(x) x))
         Assert.Equal(3.5, Stored("Eiche"))
+    End Sub
+
+    <Fact>
+    Public Sub MaterialsAddedOneAfterTheOtherInTheBasisDataWindowKeepTheirOwnValues()
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Using Main = Start(Db)
+            InMaterials(Main, False,
+                        Sub(List, Editor)
+                            Dim Type = Sub(Field As String, Value As String)
+                                           Dim Box = AllControls(Editor.ControlsToBind.First(Function(b) b.Name = Field)).OfType(Of TextBox).First
+                                           Box.Text = Value : Box.Parent.Focus() : DirectCast(Box.Parent, BaseEdit).DoValidate()
+                                       End Sub
+                            For Each M In {("Eiche", "4"), ("Kiefer", "3")}
+                                Press(List, "BtnAddNew")
+                                Type("MaterialKey", M.Item1) : Type("CutWidth", M.Item2)
+                                Press(Editor, "BtnSave")
+                            Next
+                            Listed = Cells(List.Grd, "MaterialKey")
+                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                            Press(Editor, "BtnAllowEdit")
+                            Type("CutWidth", "3.5")
+                            Press(Editor, "BtnSave")
+                        End Sub)
+        End Using
+        AssertNoFailures()
+        Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
+        Assert.Equal({"Eiche 3.5", "Kiefer 3"}, New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).Select(Function(m) $"{m.MaterialKey} {m.CutWidth}").OrderBy(Function(x) x))
     End Sub
 
     <Fact>

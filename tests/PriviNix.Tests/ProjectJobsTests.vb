@@ -152,6 +152,77 @@ Public Class ProjectJobsTests
         Assert.Equal(("Zuschnitte CSV", 1), (Saved.NameVorlage, Saved.Felder(0).TextPositionInSource1Base))
     End Sub
 
+    ''' <summary>In the template window: "+" in the template list, then the template's general values.</summary>
+    Private Shared Sub NewTemplate(F As Form, Name$, Source As TypImportSourceEnum, Target As TypImportTargetEnum)
+        Press(Find(Of Control)(F, "UcImportVorlageLst1"), "BtnAddNew")
+        Edit(F, "NameVorlage", Name)
+        Edit(F, "TypImportSource", Source)
+        Edit(F, "TypImportTarget", Target)
+    End Sub
+    ''' <summary>On the template's page of field rows: per row "neue Zeile erzeugen", its target and the value of one editor.</summary>
+    Private Shared Sub AddFieldRows(Fields As Control, ParamArray Rows As (Target$, Editor$, Value As Object)())
+        For Each Row In Rows
+            Press(Fields, "BtnAddNew")
+            Edit(Fields, "TargetFieldName", Row.Target)
+            Edit(Fields, Row.Editor, Row.Value)
+        Next
+    End Sub
+    ''' <summary>The saved field rows of each template: name, target, value type, column, fixed value and formula.</summary>
+    Private Function SavedFields() As String()
+        Return New DevExpress.Xpo.XPCollection(Of ImportVorlageField)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).
+            Select(Function(x) $"{x.ImportVorlageId?.NameVorlage} {x.TargetFieldName} {x.TypFieldValue} {x.TextPositionInSource1Base}{x.DbSourceFieldName} {x.FixValueText}{x.ExpressionString}").OrderBy(Function(x) x).ToArray
+    End Function
+
+    <Fact>
+    Public Sub TextTemplateGetsItsFieldRowsOneByOneInTheTemplateWindowEachWithItsOwnTargetAndValue()
+        Using Main = Start()
+            Run(Main, "Projekt", "Importvorlagen",
+                Sub(F)
+                    NewTemplate(F, "Zuschnitte CSV", TypImportSourceEnum.Text, TypImportTargetEnum.Zuschnitt)
+                    Dim Fields = Find(Of Control)(F, "UcImportVorlageText1")
+                    AddFieldRows(Fields, ("MaterialKey", "TextPositionInSource1Base", 1), ("Height", "TextPositionInSource1Base", 2), ("Text1", "TypFieldValue", TypFieldValueEnum.FesterWert))
+                    Edit(Fields, "FixValueText", "Küche")
+                    View(Fields).UpdateCurrentRow()
+                    NewTemplate(F, "Rohlinge CSV", TypImportSourceEnum.Text, TypImportTargetEnum.Rohling)
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"Zuschnitte CSV Height Datenquelle 2 ", "Zuschnitte CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Text1 FesterWert 1 Küche"}, SavedFields())
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseTemplateGetsItsFieldRowsInTheTemplateWindow()
+        Using Main = Start()
+            Run(Main, "Projekt", "Importvorlagen",
+                Sub(F)
+                    NewTemplate(F, "Teile", TypImportSourceEnum.Datenbank, TypImportTargetEnum.Zuschnitt)
+                    Dim Fields = Find(Of Control)(F, "UcImportVorlageDataBase1")
+                    AddFieldRows(Fields, ("MaterialKey", "DbSourceFieldName", "mat"), ("Height", "DbSourceFieldName", "h"), ("Width", "DbSourceFieldName", "w"))
+                    View(Fields).UpdateCurrentRow()
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"Teile Height Datenquelle 1h ", "Teile MaterialKey Datenquelle 1mat ", "Teile Width Datenquelle 1w "}, SavedFields())
+    End Sub
+
+    <Fact>
+    Public Sub FieldRowDeletedInTheTemplateWindowIsGoneAndTheRowFocusedNextIsEdited()
+        Using Main = Start()
+            Template(Main.Database, "Zuschnitte", TypImportTargetEnum.Zuschnitt, "", Source("MaterialKey", "1"), Source("Height", "2"), Source("Width", "3"))
+            Run(Main, "Projekt", "Importvorlagen",
+                Sub(F)
+                    Dim Fields = Find(Of Control)(F, "UcImportVorlageText1")
+                    View(Fields).FocusedRowHandle = 2
+                    Press(Fields, "BtnDeleteCurrentItem")
+                    View(Fields).FocusedRowHandle = 0
+                    Edit(Fields, "TextPositionInSource1Base", 4)
+                    View(Fields).UpdateCurrentRow()
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"Zuschnitte Height Datenquelle 2 ", "Zuschnitte MaterialKey Datenquelle 4 "}, SavedFields())
+    End Sub
+
     <Fact>
     Public Sub TextFilesReadWithSavedTemplatesFillTheProjectWithAFormulaComputedAndABadRowReported()
         Dim Blancs = Path.Combine(Dir, "rohlinge.csv"), Cuts = Path.Combine(Dir, "zuschnitte.csv")
