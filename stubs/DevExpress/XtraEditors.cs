@@ -317,7 +317,7 @@ namespace DevExpress.XtraEditors
             {
                 if (!b.Visible) continue;
                 var w = b.Width > 0 ? b.Width : Math.Max(18, b.Image != null ? b.Image.Width + 6 : TextRenderer.MeasureText(b.GlyphText, Control.DefaultFont).Width + 4);
-                var btn = new Button { Text = b.Image == null ? b.GlyphText : "", Image = b.Image, Enabled = b.Enabled && Enabled, Bounds = new Rectangle(x, 0, w, 18), Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left, Margin = Padding.Empty, Padding = Padding.Empty, FlatStyle = FlatStyle.Flat, Tag = b, TabStop = false, Font = new Font(Control.DefaultFont.FontFamily, 7f) };
+                var btn = new Button { Text = b.Image == null ? b.GlyphText : "", Image = b.Image, Enabled = b.Enabled, Bounds = new Rectangle(x, 0, w, 18), Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left, Margin = Padding.Empty, Padding = Padding.Empty, FlatStyle = FlatStyle.Flat, Tag = b, TabStop = false, Font = new Font(Control.DefaultFont.FontFamily, 7f) };
                 x += w;
                 btn.FlatAppearance.BorderSize = 0;
                 var eb = b;
