@@ -75,16 +75,6 @@ Public Class DatabaseWindowsTests
         Return Enumerable.Range(0, View.DataRowCount).Select(Function(i) CStr(View.GetRowCellValue(i, Field))).ToArray
     End Function
 
-    ''' <summary>Once the basis data window (Main.ShowBasisData) lists the materials, Act runs on the window and its list-and-editor.</summary>
-    Private Sub WhenMaterialsListed(Act As Action(Of Form, ucListAndEditorBase))
-        Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
-        WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
-                  Sub(F)
-                      AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
-                      WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing), Sub() Act(F, Lists(F)))
-                  End Sub)
-    End Sub
-
     <Fact>
     Public Sub ConnectionAddedAndTestedInTheConnectionsWindowIsThereAfterARestart()
         Dim Db = DatabaseTests.TempDatabase(), LagerFile = Path.Combine(Path.GetDirectoryName(Db), "Lager.sqlite")
@@ -109,28 +99,42 @@ Public Class DatabaseWindowsTests
         Assert.Equal(Lager, Row?.ConnectionString)
     End Sub
 
+    ''' <summary>Datenbank → Basisdaten, the materials in the tree; once their list and editors are there (and, with Rows, their rows),
+    ''' Act runs on them, then the window is closed.</summary>
+    Private Sub InMaterials(Main As MainForm, Rows As Boolean, Act As Action(Of ucListBase, ucEditorBase))
+        Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+        WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                  Sub(F)
+                      AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
+                      WhenReady("Materialliste", Function() If(Lists(F)?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso (Not Rows OrElse Lists(F).ucListBase1.View.DataRowCount > 0), F, Nothing),
+                                Sub()
+                                    Act(Lists(F).ucListBase1, Lists(F).ucEditorBase1)
+                                    F.Close()
+                                End Sub)
+                  End Sub)
+        Main.ShowBasisData()
+    End Sub
+
     <Fact>
     Public Sub BasisDataWindowListsTheMaterialsAndKeepsWhatIsEditedAddedAndDeleted()
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
             Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
-            WhenMaterialsListed(Sub(F, Lists)
-                                    Dim List = Lists.ucListBase1, Editor = Lists.ucEditorBase1
-                                    Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
-                                    Listed = Cells(List.Grd, "MaterialKey")
-                                    List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                                    Press(Editor, "BtnAllowEdit")
-                                    Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
-                                    Press(Editor, "BtnSave")
-                                    Press(List, "BtnAddNew")
-                                    Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
-                                    Press(Editor, "BtnSave")
-                                    List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
-                                    WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
-                                    Press(List, "BtnDeleteCurrentItem")
-                                    F.Close()
-                                End Sub)
-            Main.ShowBasisData()
+            InMaterials(Main, True,
+                        Sub(List, Editor)
+                            Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
+                            Listed = Cells(List.Grd, "MaterialKey")
+                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                            Press(Editor, "BtnAllowEdit")
+                            Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                            Press(Editor, "BtnSave")
+                            Press(List, "BtnAddNew")
+                            Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                            Press(Editor, "BtnSave")
+                            List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                            WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                            Press(List, "BtnDeleteCurrentItem")
+                        End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
@@ -146,35 +150,61 @@ Public Class DatabaseWindowsTests
         AddHandler Application.ThreadException, Unhandled
         Using Main = Start(DatabaseTests.TempDatabase())
             Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Eiche", .CutWidth = 4}.Save()
-            WhenMaterialsListed(Sub(F, Lists)
-                                    Dim View = Lists.ucListBase1.View, Grid = AllControls(Lists.ucListBase1.Grd).OfType(Of DataGridView).Single
-                                    Hidden = View.VisibleColumns(1)
-                                    WhenReady("Spalten bearbeiten", AddressOf Modal(Of fSettingsColumnView),
-                                              Sub(S)
-                                                  Application.DoEvents() ' painted
-                                                  Dim Columns = DirectCast(AllControls(S).OfType(Of GridControl).Single.MainView, GridView)
-                                                  Columns.SetRowCellValue(Array.IndexOf(Cells(S, "FieldName"), Hidden.FieldName), "Visible", False)
-                                                  AllControls(S).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
-                                                  S.Close()
-                                              End Sub)
-                                    ' the right click on the first column's header shows the column menu: Spalten → Spalten bearbeiten
-                                    Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing, Header = Grid.GetCellDisplayRectangle(0, -1, False)
-                                    AddHandler View.PopupMenuShowing, Sub(s, e) Menu = e.Menu
-                                    GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New MouseEventArgs(MouseButtons.Right, 1, Header.X + 5, Header.Y + 5, 0)})
-                                    Dim Strip = DirectCast(GetType(DevExpress.Utils.Menu.DXPopupMenu).GetField("strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Menu), ContextMenuStrip)
-                                    Strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten").DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten bearbeiten").PerformClick()
-                                    Strip.Close()
-                                    Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray
-                                    Expected = View.VisibleColumns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(Function(c) c.GetCaption).ToArray
-                                    F.Close()
-                                End Sub)
-            Main.ShowBasisData()
+            InMaterials(Main, True,
+                        Sub(List, Editor)
+                            Dim View = List.View, Grid = AllControls(List.Grd).OfType(Of DataGridView).Single
+                            Hidden = View.VisibleColumns(1)
+                            WhenReady("Spalten bearbeiten", AddressOf Modal(Of fSettingsColumnView),
+                                      Sub(S)
+                                          Application.DoEvents() ' painted
+                                          Dim Columns = DirectCast(AllControls(S).OfType(Of GridControl).Single.MainView, GridView)
+                                          Columns.SetRowCellValue(Array.IndexOf(Cells(S, "FieldName"), Hidden.FieldName), "Visible", False)
+                                          AllControls(S).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
+                                          S.Close()
+                                      End Sub)
+                            ' the right click on the first column's header shows the column menu: Spalten → Spalten bearbeiten
+                            Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing, Header = Grid.GetCellDisplayRectangle(0, -1, False)
+                            AddHandler View.PopupMenuShowing, Sub(s, e) Menu = e.Menu
+                            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New MouseEventArgs(MouseButtons.Right, 1, Header.X + 5, Header.Y + 5, 0)})
+                            Dim Strip = DirectCast(GetType(DevExpress.Utils.Menu.DXPopupMenu).GetField("strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Menu), ContextMenuStrip)
+                            Strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten").DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten bearbeiten").PerformClick()
+                            Strip.Close()
+                            Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray
+                            Expected = View.VisibleColumns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(Function(c) c.GetCaption).ToArray
+                        End Sub)
         End Using
         RemoveHandler Application.ThreadException, Unhandled
         AssertNoFailures()
         Assert.False(Hidden.Visible)
         Assert.DoesNotContain(Hidden.GetCaption, Shown)
         Assert.Equal(Expected, Shown)
+    End Sub
+
+    <Fact>
+    Public Sub MaterialsAddedOneAfterTheOtherInTheBasisDataWindowKeepTheirOwnValues()
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Using Main = Start(Db)
+            InMaterials(Main, False,
+                        Sub(List, Editor)
+                            Dim Type = Sub(Field As String, Value As String)
+                                           Dim Box = AllControls(Editor.ControlsToBind.First(Function(b) b.Name = Field)).OfType(Of TextBox).First
+                                           Box.Text = Value : Box.Parent.Focus() : DirectCast(Box.Parent, BaseEdit).DoValidate()
+                                       End Sub
+                            For Each M In {("Eiche", "4"), ("Kiefer", "3")}
+                                Press(List, "BtnAddNew")
+                                Type("MaterialKey", M.Item1) : Type("CutWidth", M.Item2)
+                                Press(Editor, "BtnSave")
+                            Next
+                            Listed = Cells(List.Grd, "MaterialKey")
+                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                            Press(Editor, "BtnAllowEdit")
+                            Type("CutWidth", "3.5")
+                            Press(Editor, "BtnSave")
+                        End Sub)
+        End Using
+        AssertNoFailures()
+        Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
+        Assert.Equal({"Eiche 3.5", "Kiefer 3"}, New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).Select(Function(m) $"{m.MaterialKey} {m.CutWidth}").OrderBy(Function(x) x))
     End Sub
 
     <Fact>
