@@ -99,40 +99,79 @@ Public Class DatabaseWindowsTests
         Assert.Equal(Lager, Row?.ConnectionString)
     End Sub
 
+    ''' <summary>Datenbank → Basisdaten on the table of T: once its list shows rows, Act runs on the list, on the editor (and its edit
+    ''' by field name) and on the tree; then the window is closed.</summary>
+    Private Sub InBasisData(Of T)(Main As MainForm, Act As Action(Of ucListBase, ucEditorBase, Func(Of String, BaseEdit), ucBasisDataTree))
+        WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                  Sub(F)
+                      Dim Tree = AllControls(F).OfType(Of ucBasisDataTree).Single, Lists = Function() AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+                      Tree.GotoItemType(Of T)()
+                      WhenReady(GetType(T).Name, Function() If(Lists()?.ucListBase1.View.DataRowCount > 0, F, Nothing),
+                                Sub()
+                                    Dim Editor = Lists().ucEditorBase1
+                                    Act(Lists().ucListBase1, Editor, Function(Field) Editor.ControlsToBind.First(Function(b) b.Name = Field), Tree)
+                                    F.Close()
+                                End Sub)
+                  End Sub)
+        Main.ShowBasisData()
+    End Sub
+
     <Fact>
     Public Sub BasisDataWindowListsTheMaterialsAndKeepsWhatIsEditedAddedAndDeleted()
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
             Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
-            Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
-            WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
-                      Sub(F)
-                          AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
-                          WhenReady("Materialliste", Function() If(Lists(F)?.ucListBase1.View.DataRowCount > 0, F, Nothing),
-                                    Sub()
-                                        Dim List = Lists(F).ucListBase1, Editor = Lists(F).ucEditorBase1
-                                        Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
-                                        Listed = Cells(List.Grd, "MaterialKey")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                                        Press(Editor, "BtnAllowEdit")
-                                        Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        Press(List, "BtnAddNew")
-                                        Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
-                                        Press(Editor, "BtnSave")
-                                        List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
-                                        WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
-                                        Press(List, "BtnDeleteCurrentItem")
-                                        F.Close()
-                                    End Sub)
-                      End Sub)
-            Main.ShowBasisData()
+            InBasisData(Of MaterialDb)(Main,
+                Sub(List, Editor, Edit, Tree)
+                    Listed = Cells(List.Grd, "MaterialKey")
+                    List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                    Press(Editor, "BtnAllowEdit")
+                    Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                    Press(Editor, "BtnSave")
+                    Press(List, "BtnAddNew")
+                    Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                    Press(Editor, "BtnSave")
+                    List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                    WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                    Press(List, "BtnDeleteCurrentItem")
+                End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
         Dim Stored = New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).ToDictionary(Function(m) m.MaterialKey, Function(m) m.CutWidth)
         Assert.Equal({"Buche", "Eiche"}, Stored.Keys.OrderBy(Function(x) x))
         Assert.Equal(3.5, Stored("Eiche"))
+    End Sub
+
+    <Fact>
+    Public Sub BasisDataWindowHasTheLabelAndReportTablesAndALabelReportTakesItsFormatFromTheListAndItsLayoutXml()
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Dim Xml = "<XtraReportsLayoutSerializer><Report ControlType=""DevExpress.XtraReports.UI.XtraReport, DevExpress.Stub""><Bands><Item ControlType=""DevExpress.XtraReports.UI.DetailBand, DevExpress.Stub"" Name=""Detail"">" &
+                  "<Controls><Item ControlType=""DevExpress.XtraReports.UI.XRLabel, DevExpress.Stub"" Name=""ItemName""><DataBindings><Item PropertyName=""Text"" DataMember=""ItemName""/></DataBindings></Item></Controls></Item></Bands></Report></XtraReportsLayoutSerializer>"
+        Using Main = Start(Db)
+            Dim Formats = {"A4", "A5"}.Select(Function(n) New LabelFormat(Main.Database.Session) With {.LabelFormatName = n}).ToArray
+            Array.ForEach(Formats, Sub(x) x.Save())
+            Call New LabelReport(Main.Database.Session) With {.LabelName = "Zuschnitte", .LabelFormat = Formats(0), .Info = ""}.Save()
+            InBasisData(Of LabelReport)(Main,
+                Sub(List, Editor, Edit, Tree)
+                    Listed = {GetType(LabelFormat), GetType(LabelReport), GetType(MenueReport), GetType(Adresse)}.Select(Function(t) Tree.FindButtonForType(t)?.Text).ToArray
+                    Press(Editor, "BtnAllowEdit")
+                    Dim Choice = DirectCast(Edit("LabelFormat"), LookUpEdit)
+                    Choice.EditValue = DirectCast(Choice.Properties.DataSource, IEnumerable).Cast(Of LabelFormat).Single(Function(x) x.LabelFormatName = "A5")
+                    Choice.DoValidate()
+                    For Each Group In AllControls(Editor).OfType(Of DevExpress.XtraLayout.LayoutControl).SelectMany(Function(l) l.Items.OfType(Of DevExpress.XtraLayout.LayoutGroup))
+                        Group.Expanded = True ' opens "Intern", as a click on its caption does
+                    Next
+                    Dim Box = AllControls(Edit("ReportLayoutXml")).OfType(Of TextBoxBase).Single, Key = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    For Each Ch In Xml : Key.Invoke(Box, {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Ch)), IntPtr.Zero)}) : Next ' typed
+                    Edit("ReportLayoutXml").DoValidate()
+                    Press(Editor, "BtnSave")
+                End Sub)
+        End Using
+        AssertNoFailures()
+        Assert.Equal({"Etiketten-Formate", "Etiketten-Report", "Berichte im Menü", "Adresse"}, Listed)
+        Dim Stored = New DevExpress.Xpo.XPCollection(Of LabelReport)(New ProgramDatabase(Db).Session).Single
+        Assert.Equal(("A5", Xml), (Stored.LabelFormat?.LabelFormatName, Stored.ReportLayoutXml))
     End Sub
 
     <Fact>

@@ -12,6 +12,7 @@ Namespace CutOptiData
 ''' Persisted as table tbAdresse. Every field is free text, so postal codes and phone numbers keep
 ''' their leading zeros and separators.
 ''' </summary>
+<BasisData(GroupName:="Basisdaten", SortInfoInGroup:="a1")> _
 <Description("Adresse")> _
 <Persistent("tbAdresse")> _
 Public Class Adresse

@@ -14,6 +14,7 @@ Namespace CutOptiData
 ''' height are derived from these and not entered. LabelReportColl lists the reports that use this
 ''' format.
 ''' </summary>
+<BasisData(GroupName:="Basisdaten", SortInfoInGroup:="a1")> _
 <Description("Etiketten-Formate")> _
 <Persistent("tbLabelFormat")> _
 Public Class LabelFormat
@@ -47,6 +48,7 @@ Public Class LabelFormat
     Res.LookUpInfos.DisplayMember = "Caption"
     Res.LookUpInfos.ValueMember = "This"
     Res.LookUpInfos.LookUpFelder.Add(mType.GetProperty("Caption"), 100)
+    Res.GetDataSourceMode = RepositoryItemAttribute.GetDataSourceModeEnum.Create_by_Attribute
     Return Res
   End Function
 #End Region

@@ -14,6 +14,7 @@ Namespace CutOptiData
 ''' A label report template: a stored report layout xml with a name and a part type, linked to one
 ''' LabelFormat.
 ''' </summary>
+<BasisData(GroupName:="Basisdaten", SortInfoInGroup:="a1")> _
 <Description("Etiketten-Report")> _
 <Persistent("tbLabelReport")> _
 Public Class LabelReport
@@ -150,6 +151,7 @@ Public Class LabelReport
   ''' </summary>
   <Display(Name:="Report-xml", ShortName:="Report-xml", Description:="der xml-Text des Reports", GroupName:="Intern")> _
   <Size(DevExpress.Xpo.SizeAttribute.Unlimited)> _
+  <MaxLength()> _
   Public Property ReportLayoutXml() As String
     Get
       Return _ReportLayoutXml

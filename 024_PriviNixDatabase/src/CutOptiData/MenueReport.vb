@@ -6,6 +6,7 @@ Namespace CutOptiData
 ''' Report entry for the menu. The layout lives in an external .repx file, and user parameters are
 ''' kept as XML in ParameterXml.
 ''' </summary>
+<BasisData(GroupName:="Basisdaten", SortInfoInGroup:="a1")>
 <System.ComponentModel.Description("Berichte im Menü")>
 <DevExpress.Xpo.Persistent("tbMenueReport")>
 Public Class MenueReport
