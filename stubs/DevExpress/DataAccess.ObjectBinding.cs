@@ -1,8 +1,15 @@
 // Stand-in for DevExpress.DataAccess.ObjectBinding (DevExpress libraries can't be had here).
 // Written from the callers: 004's report data source classes carry <HighlightedClass()>; reports (011,
-// 013, 023) read an ObjectDataSource's object: an instance of DataSource when it is a type.
+// 013, 023) read an ObjectDataSource's object: an instance of DataSource when it is a type. In the
+// designer's property grid, DataSource offers the highlighted classes.
 using System;
 using System.Collections;
+using System.ComponentModel;
+using System.Drawing.Design;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using System.Windows.Forms.Design;
 
 namespace DevExpress.DataAccess.ObjectBinding
 {
@@ -10,6 +17,27 @@ namespace DevExpress.DataAccess.ObjectBinding
     [AttributeUsage(AttributeTargets.Class)]
     public partial class HighlightedClassAttribute : Attribute
     {
+    }
+
+    /// <summary>The choice of the data source's type (as the data source wizard offers it): in the property grid, a
+    /// list of the classes of the loaded assemblies that carry HighlightedClass.</summary>
+    internal class HighlightedClassEditor : UITypeEditor
+    {
+        public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context) => UITypeEditorEditStyle.DropDown;
+        public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
+        {
+            var service = (IWindowsFormsEditorService)provider?.GetService(typeof(IWindowsFormsEditorService));
+            if (service == null) return value;
+            var types = AppDomain.CurrentDomain.GetAssemblies().Where(a => !a.IsDynamic)
+                .SelectMany(a => { try { return a.GetTypes(); } catch (ReflectionTypeLoadException e) { return e.Types.Where(t => t != null).ToArray(); } })
+                .Where(t => t.IsDefined(typeof(HighlightedClassAttribute), false)).OrderBy(t => t.Name).ToArray();
+            var list = new ListBox { IntegralHeight = false, Height = 150 };
+            list.Items.AddRange(types.Select(t => (object)t.Name).ToArray());
+            list.SelectedIndex = Array.IndexOf(types, value);
+            list.Click += (s, e) => service.CloseDropDown();
+            service.DropDownControl(list);
+            return list.SelectedIndex >= 0 ? types[list.SelectedIndex] : value;
+        }
     }
 }
 

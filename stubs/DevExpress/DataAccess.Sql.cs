@@ -218,6 +218,7 @@ namespace DevExpress.DataAccess.ObjectBinding
 
     public partial class ObjectDataSource : Component
     {
+        [Editor(typeof(HighlightedClassEditor), typeof(System.Drawing.Design.UITypeEditor))]
         public object DataSource { get; set; }
         /// <summary>The loaded result (read by reflection).</summary>
         internal Native.ObjectBinding.ResultTypedList Result { get; set; }

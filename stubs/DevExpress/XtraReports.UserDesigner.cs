@@ -319,7 +319,9 @@ namespace DevExpress.XtraReports.UserDesigner
             using (var dlg = new OpenFileDialog { Filter = "Xml-Dateien|*.xml|Report-Dateien|*.repx|Alle Dateien|*.*", CheckFileExists = true })
             {
                 if (dlg.ShowDialog(Form ?? ContainerControl?.FindForm()) != DialogResult.OK) return;
-                OpenReportFile(dlg.FileName);
+                // A file that is no report layout is reported; the designer goes on.
+                try { OpenReportFile(dlg.FileName); }
+                catch (Exception ex) { MessageBox.Show(Form ?? ContainerControl?.FindForm(), "Die Datei '" + dlg.FileName + "' kann nicht als Bericht geöffnet werden:\n" + ex.Message, "Öffnen", MessageBoxButtons.OK, MessageBoxIcon.Error); }
             }
         }
 
@@ -994,8 +996,8 @@ namespace DevExpress.XtraReports.UserDesigner
         protected override Control CreateContent() => new XRDesignFieldList();
         protected override void OnPanelChanged(XRDesignPanel oldPanel, XRDesignPanel panel)
         {
-            if (oldPanel != null) oldPanel.SelectionChanged -= Refill;
-            if (panel != null) panel.SelectionChanged += Refill;
+            if (oldPanel != null) { oldPanel.SelectionChanged -= Refill; oldPanel.ChangeService.ComponentChanged -= Refill; }
+            if (panel != null) { panel.SelectionChanged += Refill; panel.ChangeService.ComponentChanged += Refill; }
             (Content as XRDesignFieldList)?.ShowPanel(panel);
         }
         void Refill(object sender, EventArgs e) => (Content as XRDesignFieldList)?.ShowPanel(Panel);

@@ -1,6 +1,9 @@
 Imports System.ComponentModel
+Imports System.Drawing.Design
 Imports System.IO
 Imports System.Windows.Forms
+Imports System.Windows.Forms.Design
+Imports DevExpress.DataAccess.ObjectBinding
 Imports DevExpress.XtraReports.UI
 Imports DorraLor.Reports.DesignerDatabase
 Imports PriviNix
@@ -9,13 +12,17 @@ Imports Xunit
 ''' <summary>Job 16: reports made in the report designer, saved to a file or to the program's database and opened again.</summary>
 Partial Public Class ProjectJobsTests
 
-    ''' <summary>Adds a label from the designer's toolbox (double-click) and types its text, as in the property grid.</summary>
+    ''' <summary>Adds a label from the designer's toolbox and types its text, as in the property grid.</summary>
     Private Shared Sub AddLabel(F As Form, Designer As UcReportDesignerDatabase, Text$)
-        Dim Box = AllControls(F).OfType(Of ListBox).Single
-        Box.SelectedIndex = Box.FindStringExact("XRLabel")
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
+        AddFromToolbox(F, "XRLabel")
         Dim Label = Designer.GetActivePanel.GetSelectedComponents.Single
         TypeDescriptor.GetProperties(Label)("Text").SetValue(Label, Text)
+    End Sub
+    ''' <summary>Double-clicks the toolbox entry whose text ends with Entry: a control goes into the report, a data source becomes its data source.</summary>
+    Private Shared Sub AddFromToolbox(F As Form, Entry$)
+        Dim Box = AllControls(F).OfType(Of ListBox).Single
+        Box.SelectedIndex = Box.Items.Cast(Of Object).ToList.FindIndex(Function(x) x.ToString.EndsWith(Entry))
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
     End Sub
     Private Shared Function Labels(Report As XtraReport) As String()
         Return Report.Bands.SelectMany(Function(b) b.Controls.OfType(Of XRLabel)).Select(Function(l) l.Text).ToArray
@@ -43,6 +50,72 @@ Partial Public Class ProjectJobsTests
         Assert.Empty(Errors)
         Assert.True(File.Exists(Repx))
         Assert.Equal({"Zuschnittliste"}, Reopened)
+    End Sub
+
+    ''' <summary>The property grid's drop-down: takes the editor's list and clicks the entry with that text.</summary>
+    Private Class DropDown
+        Implements IWindowsFormsEditorService, IServiceProvider
+        Public Pick As String, Offered As String()
+        Public Sub DropDownControl(C As Control) Implements IWindowsFormsEditorService.DropDownControl
+            Dim List = DirectCast(C, ListBox)
+            Offered = List.Items.Cast(Of Object).Select(Function(x) x.ToString).ToArray
+            List.SelectedIndex = List.FindStringExact(Pick)
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {EventArgs.Empty})
+        End Sub
+        Public Sub CloseDropDown() Implements IWindowsFormsEditorService.CloseDropDown
+        End Sub
+        Public Function ShowDialog(Dialog As Form) As DialogResult Implements IWindowsFormsEditorService.ShowDialog
+            Return DialogResult.Cancel
+        End Function
+        Public Function GetService(T As Type) As Object Implements IServiceProvider.GetService
+            Return Me
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub DataSourceIsChosenFromTheReportDataClassesAndTheFieldListShowsTheirFields()
+        Dim Chooser As New DropDown With {.Pick = "ProjectResultPositionLst"}, Fields As String() = Nothing, Chosen As Object = Nothing
+        Using Main = Start()
+            Run(Main, "Berichte", "Designer (Datei)",
+                Sub(F)
+                    Press(F, "BtnNewReport")
+                    Dim Designer = DirectCast(F, fReportDesignerFile).UcReportDesignerDatabase1
+                    AddFromToolbox(F, "ObjectDataSource")
+                    Dim Tree = AllControls(Designer.GetActivePanel).OfType(Of TreeView).Single
+                    Tree.SelectedNode = Tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) TypeOf n.Tag Is ObjectDataSource)
+                    Dim Source = Designer.GetActivePanel.GetSelectedComponents.Single, Choice = TypeDescriptor.GetProperties(Source)("DataSource")
+                    Choice.SetValue(Source, DirectCast(Choice.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(Nothing, Chooser, Choice.GetValue(Source)))
+                    TypeDescriptor.GetProperties(Designer.GetActiveReport)("DataMember").SetValue(Designer.GetActiveReport, "ProjectResultPositions")
+                    Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+                    Fields = Nodes(AllControls(F).OfType(Of DevExpress.XtraReports.Design.FieldListTreeView).Single.Nodes).Select(Function(n) n.Text).ToArray
+                    Chosen = Choice.GetValue(Source)
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Subset(Chooser.Offered.ToHashSet, New HashSet(Of String) From {"ReportProject", "ProjectResultPositionLst", "ProjectResultUsedCutLst"})
+        Assert.Equal(GetType(CutOptiOnlineObjects.Reports.ProjectResultPositionLst), Chosen)
+        Assert.Contains("TextSourceCut", Fields)
+    End Sub
+
+    <Fact>
+    Public Sub FileThatIsNoReportLayoutIsReportedAndTheDesignerStaysOpen()
+        Dim Csv = Path.Combine(Dir, "Liste.csv"), Shown = "", Open = False
+        File.WriteAllText(Csv, "Material;Hoehe")
+        Using Main = Start()
+            Run(Main, "Berichte", "Designer (Datei)",
+                Sub(F)
+                    FrameworkDxTests.WhenShown(Function(d) d.Modal AndAlso d IsNot F,
+                                               Sub(d)
+                                                   FrameworkDxTests.WhenShown(Function(m) m.Modal AndAlso m.Text = "Öffnen", Sub(m) Shown = FrameworkDxTests.Click(m, "OK"))
+                                                   FileDialog(d, Csv, "Open")
+                                               End Sub)
+                    Press(F, "BtnOpenFile")
+                    Open = F.Visible
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.StartsWith("Öffnen|", Shown)
+        Assert.True(Open)
     End Sub
 
     <Fact>
