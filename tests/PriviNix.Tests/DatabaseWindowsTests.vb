@@ -99,16 +99,17 @@ Public Class DatabaseWindowsTests
         Assert.Equal(Lager, Row?.ConnectionString)
     End Sub
 
-    ''' <summary>Datenbank → Basisdaten, the materials in the tree; once their list and editors are there (and, with Rows, their rows),
-    ''' Act runs on them, then the window is closed.</summary>
-    Private Sub InMaterials(Main As MainForm, Rows As Boolean, Act As Action(Of ucListBase, ucEditorBase))
-        Dim Lists = Function(F As Form) AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+    ''' <summary>Datenbank → Basisdaten on the table of T: once its list and editors are there, Act runs on the list, on the editor (and its edit
+    ''' by field name) and on the tree; then the window is closed. With Rows it waits for the list's rows too.</summary>
+    Private Sub InBasisData(Of T)(Main As MainForm, Rows As Boolean, Act As Action(Of ucListBase, ucEditorBase, Func(Of String, BaseEdit), ucBasisDataTree))
         WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
                   Sub(F)
-                      AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
-                      WhenReady("Materialliste", Function() If(Lists(F)?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso (Not Rows OrElse Lists(F).ucListBase1.View.DataRowCount > 0), F, Nothing),
+                      Dim Tree = AllControls(F).OfType(Of ucBasisDataTree).Single, Lists = Function() AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
+                      Tree.GotoItemType(Of T)()
+                      WhenReady(GetType(T).Name, Function() If(Lists()?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso (Not Rows OrElse Lists().ucListBase1.View.DataRowCount > 0), F, Nothing),
                                 Sub()
-                                    Act(Lists(F).ucListBase1, Lists(F).ucEditorBase1)
+                                    Dim Editor = Lists().ucEditorBase1
+                                    Act(Lists().ucListBase1, Editor, Function(Field) Editor.ControlsToBind.First(Function(b) b.Name = Field), Tree)
                                     F.Close()
                                 End Sub)
                   End Sub)
@@ -120,21 +121,20 @@ Public Class DatabaseWindowsTests
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
             Array.ForEach({"Eiche", "Kiefer"}, Sub(Key) Call New MaterialDb(Main.Database.Session) With {.MaterialKey = Key, .CutWidth = 4}.Save())
-            InMaterials(Main, True,
-                        Sub(List, Editor)
-                            Dim Edit = Function(Field As String) Editor.ControlsToBind.First(Function(b) b.Name = Field)
-                            Listed = Cells(List.Grd, "MaterialKey")
-                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                            Press(Editor, "BtnAllowEdit")
-                            Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
-                            Press(Editor, "BtnSave")
-                            Press(List, "BtnAddNew")
-                            Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
-                            Press(Editor, "BtnSave")
-                            List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
-                            WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
-                            Press(List, "BtnDeleteCurrentItem")
-                        End Sub)
+            InBasisData(Of MaterialDb)(Main, True,
+                Sub(List, Editor, Edit, Tree)
+                    Listed = Cells(List.Grd, "MaterialKey")
+                    List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                    Press(Editor, "BtnAllowEdit")
+                    Edit("CutWidth").EditValue = 3.5 : Edit("CutWidth").DoValidate()
+                    Press(Editor, "BtnSave")
+                    Press(List, "BtnAddNew")
+                    Edit("MaterialKey").EditValue = "Buche" : Edit("MaterialKey").DoValidate()
+                    Press(Editor, "BtnSave")
+                    List.View.FocusedRowHandle = Array.IndexOf(Cells(List.Grd, "MaterialKey"), "Kiefer")
+                    WhenReady("Wirklich löschen?", AddressOf Modal(Of fMessageBoxForm), Sub(Box) FrameworkDxTests.Click(Box, "Yes"))
+                    Press(List, "BtnDeleteCurrentItem")
+                End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
@@ -150,28 +150,28 @@ Public Class DatabaseWindowsTests
         AddHandler Application.ThreadException, Unhandled
         Using Main = Start(DatabaseTests.TempDatabase())
             Call New MaterialDb(Main.Database.Session) With {.MaterialKey = "Eiche", .CutWidth = 4}.Save()
-            InMaterials(Main, True,
-                        Sub(List, Editor)
-                            Dim View = List.View, Grid = AllControls(List.Grd).OfType(Of DataGridView).Single
-                            Hidden = View.VisibleColumns(1)
-                            WhenReady("Spalten bearbeiten", AddressOf Modal(Of fSettingsColumnView),
-                                      Sub(S)
-                                          Application.DoEvents() ' painted
-                                          Dim Columns = DirectCast(AllControls(S).OfType(Of GridControl).Single.MainView, GridView)
-                                          Columns.SetRowCellValue(Array.IndexOf(Cells(S, "FieldName"), Hidden.FieldName), "Visible", False)
-                                          AllControls(S).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
-                                          S.Close()
-                                      End Sub)
-                            ' the right click on the first column's header shows the column menu: Spalten → Spalten bearbeiten
-                            Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing, Header = Grid.GetCellDisplayRectangle(0, -1, False)
-                            AddHandler View.PopupMenuShowing, Sub(s, e) Menu = e.Menu
-                            GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New MouseEventArgs(MouseButtons.Right, 1, Header.X + 5, Header.Y + 5, 0)})
-                            Dim Strip = DirectCast(GetType(DevExpress.Utils.Menu.DXPopupMenu).GetField("strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Menu), ContextMenuStrip)
-                            Strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten").DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten bearbeiten").PerformClick()
-                            Strip.Close()
-                            Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray
-                            Expected = View.VisibleColumns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(Function(c) c.GetCaption).ToArray
-                        End Sub)
+            InBasisData(Of MaterialDb)(Main, True,
+                Sub(List, Editor, Edit, Tree)
+                    Dim View = List.View, Grid = AllControls(List.Grd).OfType(Of DataGridView).Single
+                    Hidden = View.VisibleColumns(1)
+                    WhenReady("Spalten bearbeiten", AddressOf Modal(Of fSettingsColumnView),
+                              Sub(S)
+                                  Application.DoEvents() ' painted
+                                  Dim Columns = DirectCast(AllControls(S).OfType(Of GridControl).Single.MainView, GridView)
+                                  Columns.SetRowCellValue(Array.IndexOf(Cells(S, "FieldName"), Hidden.FieldName), "Visible", False)
+                                  AllControls(S).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
+                                  S.Close()
+                              End Sub)
+                    ' the right click on the first column's header shows the column menu: Spalten → Spalten bearbeiten
+                    Dim Menu As DevExpress.Utils.Menu.DXPopupMenu = Nothing, Header = Grid.GetCellDisplayRectangle(0, -1, False)
+                    AddHandler View.PopupMenuShowing, Sub(s, e) Menu = e.Menu
+                    GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New MouseEventArgs(MouseButtons.Right, 1, Header.X + 5, Header.Y + 5, 0)})
+                    Dim Strip = DirectCast(GetType(DevExpress.Utils.Menu.DXPopupMenu).GetField("strip", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Menu), ContextMenuStrip)
+                    Strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten").DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Spalten bearbeiten").PerformClick()
+                    Strip.Close()
+                    Shown = Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText).ToArray
+                    Expected = View.VisibleColumns.Cast(Of DevExpress.XtraGrid.Columns.GridColumn).Select(Function(c) c.GetCaption).ToArray
+                End Sub)
         End Using
         RemoveHandler Application.ThreadException, Unhandled
         AssertNoFailures()
@@ -184,27 +184,58 @@ Public Class DatabaseWindowsTests
     Public Sub MaterialsAddedOneAfterTheOtherInTheBasisDataWindowKeepTheirOwnValues()
         Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
         Using Main = Start(Db)
-            InMaterials(Main, False,
-                        Sub(List, Editor)
-                            Dim Type = Sub(Field As String, Value As String)
-                                           Dim Box = AllControls(Editor.ControlsToBind.First(Function(b) b.Name = Field)).OfType(Of TextBox).First
-                                           Box.Text = Value : Box.Parent.Focus() : DirectCast(Box.Parent, BaseEdit).DoValidate()
-                                       End Sub
-                            For Each M In {("Eiche", "4"), ("Kiefer", "3")}
-                                Press(List, "BtnAddNew")
-                                Type("MaterialKey", M.Item1) : Type("CutWidth", M.Item2)
-                                Press(Editor, "BtnSave")
-                            Next
-                            Listed = Cells(List.Grd, "MaterialKey")
-                            List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
-                            Press(Editor, "BtnAllowEdit")
-                            Type("CutWidth", "3.5")
-                            Press(Editor, "BtnSave")
-                        End Sub)
+            InBasisData(Of MaterialDb)(Main, False,
+                Sub(List, Editor, Edit, Tree)
+                    Dim Type = Sub(Field As String, Value As String)
+                                   Dim Box = AllControls(Edit(Field)).OfType(Of TextBox).First
+                                   Box.Text = Value : Box.Parent.Focus() : DirectCast(Box.Parent, BaseEdit).DoValidate()
+                               End Sub
+                    For Each M In {("Eiche", "4"), ("Kiefer", "3")}
+                        Press(List, "BtnAddNew")
+                        Type("MaterialKey", M.Item1) : Type("CutWidth", M.Item2)
+                        Press(Editor, "BtnSave")
+                    Next
+                    Listed = Cells(List.Grd, "MaterialKey")
+                    List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
+                    Press(Editor, "BtnAllowEdit")
+                    Type("CutWidth", "3.5")
+                    Press(Editor, "BtnSave")
+                End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Eiche", "Kiefer"}, Listed.OrderBy(Function(x) x))
         Assert.Equal({"Eiche 3.5", "Kiefer 3"}, New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).Select(Function(m) $"{m.MaterialKey} {m.CutWidth}").OrderBy(Function(x) x))
+    End Sub
+
+    <Fact>
+    Public Sub BasisDataWindowHasTheLabelAndReportTablesAndALabelReportTakesItsFormatFromTheListAndItsLayoutXml()
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Dim Xml = "<XtraReportsLayoutSerializer><Report ControlType=""DevExpress.XtraReports.UI.XtraReport, DevExpress.Stub""><Bands><Item ControlType=""DevExpress.XtraReports.UI.DetailBand, DevExpress.Stub"" Name=""Detail"">" &
+                  "<Controls><Item ControlType=""DevExpress.XtraReports.UI.XRLabel, DevExpress.Stub"" Name=""ItemName""><DataBindings><Item PropertyName=""Text"" DataMember=""ItemName""/></DataBindings></Item></Controls></Item></Bands></Report></XtraReportsLayoutSerializer>"
+        Using Main = Start(Db)
+            Dim Formats = {"A4", "A5"}.Select(Function(n) New LabelFormat(Main.Database.Session) With {.LabelFormatName = n}).ToArray
+            Array.ForEach(Formats, Sub(x) x.Save())
+            Call New LabelReport(Main.Database.Session) With {.LabelName = "Zuschnitte", .LabelFormat = Formats(0), .Info = ""}.Save()
+            InBasisData(Of LabelReport)(Main, True,
+                Sub(List, Editor, Edit, Tree)
+                    Listed = {GetType(LabelFormat), GetType(LabelReport), GetType(MenueReport), GetType(Adresse)}.Select(Function(t) Tree.FindButtonForType(t)?.Text).ToArray
+                    Press(Editor, "BtnAllowEdit")
+                    Dim Choice = DirectCast(Edit("LabelFormat"), LookUpEdit)
+                    Choice.EditValue = DirectCast(Choice.Properties.DataSource, IEnumerable).Cast(Of LabelFormat).Single(Function(x) x.LabelFormatName = "A5")
+                    Choice.DoValidate()
+                    For Each Group In AllControls(Editor).OfType(Of DevExpress.XtraLayout.LayoutControl).SelectMany(Function(l) l.Items.OfType(Of DevExpress.XtraLayout.LayoutGroup))
+                        Group.Expanded = True ' opens "Intern", as a click on its caption does
+                    Next
+                    Dim Box = AllControls(Edit("ReportLayoutXml")).OfType(Of TextBoxBase).Single, Key = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    For Each Ch In Xml : Key.Invoke(Box, {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Ch)), IntPtr.Zero)}) : Next ' typed
+                    Edit("ReportLayoutXml").DoValidate()
+                    Press(Editor, "BtnSave")
+                End Sub)
+        End Using
+        AssertNoFailures()
+        Assert.Equal({"Etiketten-Formate", "Etiketten-Report", "Berichte im Menü", "Adresse"}, Listed)
+        Dim Stored = New DevExpress.Xpo.XPCollection(Of LabelReport)(New ProgramDatabase(Db).Session).Single
+        Assert.Equal(("A5", Xml), (Stored.LabelFormat?.LabelFormatName, Stored.ReportLayoutXml))
     End Sub
 
     <Fact>
