@@ -505,7 +505,13 @@ namespace DevExpress.XtraEditors
     /// <summary>Numeric edit: EditValue is a decimal, changed by typing or by the spin buttons.</summary>
     public partial class SpinEdit : BaseSpinEdit
     {
-        public SpinEdit() { base.EditValue = 0m; }
+        public SpinEdit()
+        {
+            base.EditValue = 0m;
+            maskBox.KeyDown += (s, e) => { if (e.KeyCode == Keys.Up || e.KeyCode == Keys.Down) { Spin(e.KeyCode == Keys.Up ? 1 : -1); e.Handled = true; } };
+            maskBox.MouseWheel += (s, e) => Spin(Math.Sign(e.Delta));
+        }
+        void Spin(int sign) { if (!Properties.ReadOnly) Value += sign * Properties.Increment; }
         public override string EditorTypeName => "SpinEdit";
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
         public new RepositoryItemSpinEdit Properties => (RepositoryItemSpinEdit)base.Properties;
@@ -517,8 +523,8 @@ namespace DevExpress.XtraEditors
         {
             base.OnClickButton(button);
             if (Properties.ReadOnly) return;
-            if (button.Kind == ButtonPredefines.SpinUp || button.Kind == ButtonPredefines.Plus || button.Kind == ButtonPredefines.Up) Value += Properties.Increment;
-            else if (button.Kind == ButtonPredefines.SpinDown || button.Kind == ButtonPredefines.Minus || button.Kind == ButtonPredefines.Down) Value -= Properties.Increment;
+            if (button.Kind == ButtonPredefines.SpinUp || button.Kind == ButtonPredefines.Plus || button.Kind == ButtonPredefines.Up) Spin(1);
+            else if (button.Kind == ButtonPredefines.SpinDown || button.Kind == ButtonPredefines.Minus || button.Kind == ButtonPredefines.Down) Spin(-1);
         }
     }
 
@@ -891,6 +897,7 @@ namespace DevExpress.XtraEditors.Controls
                     case ButtonPredefines.Left: case ButtonPredefines.SpinLeft: return "◄";
                     case ButtonPredefines.Right: case ButtonPredefines.SpinRight: return "►";
                     case ButtonPredefines.Search: return "⌕";
+                    case ButtonPredefines.Redo: return "↻";
                     default: return string.IsNullOrEmpty(Caption) ? "□" : Caption;
                 }
             }
@@ -1292,6 +1299,8 @@ namespace DevExpress.XtraEditors.Repository
     {
         public override string EditorTypeName => "BaseSpinEdit";
         public override void CreateDefaultButton() { Buttons.Add(new EditorButton(ButtonPredefines.SpinUp) { IsDefaultButton = true }); Buttons.Add(new EditorButton(ButtonPredefines.SpinDown)); }
+        // Designer code lists a spin edit's own button as Combo: that is its spin.
+        public override void EndInit() { if (Buttons.Count == 1 && Buttons[0].Kind == ButtonPredefines.Combo) Buttons.Clear(); base.EndInit(); }
     }
     public partial class RepositoryItemSpinEdit : RepositoryItemBaseSpinEdit
     {

@@ -108,7 +108,16 @@ namespace DevExpress.XtraGrid
         /// (all of them and the new-item row) is entered by the user.</summary>
         sealed class MonoGrid : DataGridView
         {
-            protected override void OnUserAddedRow(DataGridViewRowEventArgs e) { if (!(DataSource is BindingSource b) || b.Count == Rows.Count - 1) base.OnUserAddedRow(e); }
+            protected override void OnUserAddedRow(DataGridViewRowEventArgs e)
+            {
+                var b = DataSource as BindingSource;
+                if (b != null && b.Count != Rows.Count - 1) return;
+                // The row left for it is kept first: Mono would cancel a row still being added (the view's AddNewRow) on entering the new-item row.
+                b?.EndEdit();
+                base.OnUserAddedRow(e);
+            }
+            // Enter posts the cell being edited and stays in its row, as the view does (it doesn't move on to the next row).
+            protected override bool ProcessDataGridViewKey(KeyEventArgs e) => e.KeyCode == Keys.Enter ? EndEdit() || true : base.ProcessDataGridViewKey(e);
         }
         public InfoCollection AvailableViews { get; }
         protected virtual void RegisterAvailableViewsCore(InfoCollection collection)
@@ -624,7 +633,7 @@ namespace DevExpress.XtraGrid.Views.Base
                 else if (ce == null && (type == typeof(bool) || type == typeof(bool?))) dc = new DataGridViewCheckBoxColumn { ThreeState = type == typeof(bool?) };
                 else if (ce is RepositoryItemLookUpEditBase lu && !(ce is RepositoryItemGridLookUpEditBase) && lu.ValueMember != "")
                     dc = new DataGridViewComboBoxColumn { DataSource = lu.GetRows().ToList(), ValueMember = lu.ValueMember, DisplayMember = lu.DisplayMember != "" ? lu.DisplayMember : lu.ValueMember, DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
-                else if (ce is RepositoryItemComboBox cb) { var cc = new DataGridViewComboBoxColumn { DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing }; foreach (var i in cb.Items) cc.Items.Add(i); dc = cc; }
+                else if (ce is RepositoryItemComboBox cb) dc = new DataGridViewComboBoxColumn { DataSource = cb.Items, DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing }; // its editor shows the items of now
                 else dc = new DataGridViewTextBoxColumn();
                 dc.Name = c.Name != "" ? c.Name : c.FieldName;
                 dc.DataPropertyName = p != null ? p.Name : "";

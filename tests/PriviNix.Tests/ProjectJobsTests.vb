@@ -93,6 +93,10 @@ Public Class ProjectJobsTests
         E.EditValue = Value
         E.DoValidate()
     End Sub
+    ''' <summary>Keyboard and mouse wheel as the control gets them: Input is "ProcessDialogKey" (Enter), "OnKeyDown" or "OnMouseWheel".</summary>
+    Private Shared Sub Raise(C As Control, Input$, Args As Object)
+        GetType(Control).GetMethod(Input, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C, {Args})
+    End Sub
     Private Shared Function View(C As Control, Optional Name As String = Nothing) As GridView
         Return DirectCast(AllControls(C).OfType(Of GridControl).First(Function(g) Name Is Nothing OrElse g.Name = Name).MainView, GridView)
     End Function
@@ -182,26 +186,61 @@ Public Class ProjectJobsTests
                     Dim Fields = Find(Of Control)(F, "UcImportVorlageText1")
                     AddFieldRows(Fields, ("MaterialKey", "TextPositionInSource1Base", 1), ("Height", "TextPositionInSource1Base", 2), ("Text1", "TypFieldValue", TypFieldValueEnum.FesterWert))
                     Edit(Fields, "FixValueText", "Küche")
+                    ' Width: "Spalte in Text" spun up twice by its button and once by the mouse wheel, down once by the arrow key
+                    AddFieldRows(Fields, ("Width", "TypFieldValue", TypFieldValueEnum.Datenquelle))
+                    Dim Spin = Find(Of SpinEdit)(Fields, "TextPositionInSource1Base"), Box = AllControls(Spin).OfType(Of TextBox).Single
+                    For i = 1 To 2 : AllControls(Spin).OfType(Of Button).Single(Function(b) b.Text = "▲").PerformClick() : Next
+                    Raise(Box, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+                    Raise(Box, "OnKeyDown", New KeyEventArgs(Keys.Down))
+                    Spin.DoValidate()
+                    ' Count: its column typed into the grid and taken with Enter, which stays in the row
+                    AddFieldRows(Fields, ("Count", "TypFieldValue", TypFieldValueEnum.Datenquelle))
+                    Dim Grid = AllControls(Fields).OfType(Of GridControl).Single.InnerGrid
+                    Grid.CurrentCell = Grid(Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.DataPropertyName = "TextPositionInSource1Base").Index, 4)
+                    Grid.BeginEdit(True)
+                    Grid.EditingControl.Text = "4"
+                    Raise(Grid.EditingControl, "ProcessDialogKey", Keys.Enter)
+                    Assert.Equal(4, View(Fields).FocusedRowHandle)
                     View(Fields).UpdateCurrentRow()
                     NewTemplate(F, "Rohlinge CSV", TypImportSourceEnum.Text, TypImportTargetEnum.Rohling)
+                    ' the arrow key down from a row just added enters the new-item row; the added row stays
+                    AddFieldRows(Fields, ("MaterialKey", "TextPositionInSource1Base", 1))
+                    Raise(Grid, "OnKeyDown", New KeyEventArgs(Keys.Down))
                 End Sub)
         End Using
         Assert.Empty(Errors)
-        Assert.Equal({"Zuschnitte CSV Height Datenquelle 2 ", "Zuschnitte CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Text1 FesterWert 1 Küche"}, SavedFields())
+        Assert.Equal({"Rohlinge CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Count Datenquelle 4 ", "Zuschnitte CSV Height Datenquelle 2 ",
+                      "Zuschnitte CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Text1 FesterWert 1 Küche", "Zuschnitte CSV Width Datenquelle 3 "}, SavedFields())
     End Sub
 
     <Fact>
     Public Sub DatabaseTemplateGetsItsFieldRowsInTheTemplateWindow()
+        Dim Offered As Object() = Nothing
         Using Main = Start()
+            Main.Database.Session.ExecuteNonQuery("CREATE TABLE Teile (mat TEXT, h REAL, w REAL)")
             Run(Main, "Projekt", "Importvorlagen",
                 Sub(F)
                     NewTemplate(F, "Teile", TypImportSourceEnum.Datenbank, TypImportTargetEnum.Zuschnitt)
+                    Edit(F, "DbConnectionString", Main.Database.ConnectionString)
+                    Edit(F, "DbQueryXml", "<Query Type=""CustomSqlQuery"" Name=""Teile""><Sql>SELECT mat, h, w FROM Teile</Sql></Query>")
                     Dim Fields = Find(Of Control)(F, "UcImportVorlageDataBase1")
-                    AddFieldRows(Fields, ("MaterialKey", "DbSourceFieldName", "mat"), ("Height", "DbSourceFieldName", "h"), ("Width", "DbSourceFieldName", "w"))
+                    AddFieldRows(Fields, ("MaterialKey", "DbSourceFieldName", "mat"), ("Height", "DbSourceFieldName", "h"), ("Width", "TypFieldValue", TypFieldValueEnum.Datenquelle))
+                    ' the field in the query has a reload button as small as its drop-down button; "Popup" reads the query's columns
+                    ' into the grid's drop-down
+                    Assert.Single(AllControls(Find(Of BaseEdit)(Fields, "DbSourceFieldName")).OfType(Of Button).Select(Function(b) b.Width).Distinct)
+                    Press(Fields, "FillPopUp")
+                    Dim Grid = AllControls(Fields).OfType(Of GridControl).Single.InnerGrid
+                    Grid.CurrentCell = Grid(Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.DataPropertyName = "DbSourceFieldName").Index, 2)
+                    Grid.BeginEdit(True)
+                    Dim Combo = DirectCast(Grid.EditingControl, ComboBox)
+                    Offered = Combo.Items.Cast(Of Object).ToArray
+                    Combo.SelectedItem = "w"
+                    Grid.EndEdit()
                     View(Fields).UpdateCurrentRow()
                 End Sub)
         End Using
         Assert.Empty(Errors)
+        Assert.Equal({"h", "mat", "w"}, Offered)
         Assert.Equal({"Teile Height Datenquelle 1h ", "Teile MaterialKey Datenquelle 1mat ", "Teile Width Datenquelle 1w "}, SavedFields())
     End Sub
 
