@@ -1211,7 +1211,7 @@ namespace DevExpress.XtraEditors.Repository
         }
         internal object GetRowValue(object row) => GetMember(row, ValueMember);
         internal string GetRowDisplayText(object row) => Convert.ToString(GetMember(row, string.IsNullOrEmpty(DisplayMember) ? ValueMember : DisplayMember), CultureInfo.CurrentCulture);
-        internal object GetRowByKeyValue(object key) => key == null ? null : GetRows().FirstOrDefault(r => Equals(GetRowValue(r), key) || string.Equals(Convert.ToString(GetRowValue(r)), Convert.ToString(key)));
+        internal object GetRowByKeyValue(object key) => key == null ? null : GetRows().FirstOrDefault(r => Equals(GetRowValue(r), key) || string.Equals(Convert.ToString(GetRowValue(r)), Convert.ToString(key)) || key is Enum && Equals(Convert.ToString(GetRowValue(r)), Convert.ToInt64(key).ToString())); // an enum key finds its number too
         public object GetDataSourceValue(string fieldName, int rowIndex) { var r = GetRows().ElementAtOrDefault(rowIndex); return GetMember(r, fieldName); }
         public object GetKeyValue(int rowIndex) => GetDataSourceValue(ValueMember, rowIndex);
         public override string GetDisplayText(FormatInfo format, object editValue)

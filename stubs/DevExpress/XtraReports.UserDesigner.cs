@@ -1045,7 +1045,7 @@ namespace DevExpress.XtraReports.UserDesigner
             public ToolboxEntry(string category, ToolboxItem item) { Category = category; Item = item; }
             public string Category { get; }
             public ToolboxItem Item { get; }
-            public override string ToString() => string.IsNullOrEmpty(Item.DisplayName) ? Item.TypeName : Item.DisplayName;
+            public override string ToString() => string.IsNullOrEmpty(Item.DisplayName) ? Item.TypeName.Substring(Item.TypeName.LastIndexOf('.') + 1) : Item.DisplayName; // the class name, as the narrow toolbox shows it
         }
     }
 

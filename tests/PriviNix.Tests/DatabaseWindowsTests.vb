@@ -209,7 +209,7 @@ Public Class DatabaseWindowsTests
 
     <Fact>
     Public Sub BasisDataWindowHasTheLabelAndReportTablesAndALabelReportTakesItsFormatFromTheListAndItsLayoutXml()
-        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing, Typ = ""
         Dim Xml = "<XtraReportsLayoutSerializer><Report ControlType=""DevExpress.XtraReports.UI.XtraReport, DevExpress.Stub""><Bands><Item ControlType=""DevExpress.XtraReports.UI.DetailBand, DevExpress.Stub"" Name=""Detail"">" &
                   "<Controls><Item ControlType=""DevExpress.XtraReports.UI.XRLabel, DevExpress.Stub"" Name=""ItemName""><DataBindings><Item PropertyName=""Text"" DataMember=""ItemName""/></DataBindings></Item></Controls></Item></Bands></Report></XtraReportsLayoutSerializer>"
         Using Main = Start(Db)
@@ -219,6 +219,7 @@ Public Class DatabaseWindowsTests
             InBasisData(Of LabelReport)(Main, True,
                 Sub(List, Editor, Edit, Tree)
                     Listed = {GetType(LabelFormat), GetType(LabelReport), GetType(MenueReport), GetType(Adresse)}.Select(Function(t) Tree.FindButtonForType(t)?.Text).ToArray
+                    Typ = Edit("TypLabel").Text
                     Press(Editor, "BtnAllowEdit")
                     Dim Choice = DirectCast(Edit("LabelFormat"), LookUpEdit)
                     Choice.EditValue = DirectCast(Choice.Properties.DataSource, IEnumerable).Cast(Of LabelFormat).Single(Function(x) x.LabelFormatName = "A5")
@@ -234,6 +235,7 @@ Public Class DatabaseWindowsTests
         End Using
         AssertNoFailures()
         Assert.Equal({"Etiketten-Formate", "Etiketten-Report", "Berichte im Menü", "Adresse"}, Listed)
+        Assert.Equal("Zuschnitt", Typ) ' the enum's member as its list names it
         Dim Stored = New DevExpress.Xpo.XPCollection(Of LabelReport)(New ProgramDatabase(Db).Session).Single
         Assert.Equal(("A5", Xml), (Stored.LabelFormat?.LabelFormatName, Stored.ReportLayoutXml))
     End Sub

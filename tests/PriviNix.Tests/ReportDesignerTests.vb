@@ -18,10 +18,10 @@ Partial Public Class ProjectJobsTests
         Dim Label = Designer.GetActivePanel.GetSelectedComponents.Single
         TypeDescriptor.GetProperties(Label)("Text").SetValue(Label, Text)
     End Sub
-    ''' <summary>Double-clicks the toolbox entry whose text ends with Entry: a control goes into the report, a data source becomes its data source.</summary>
+    ''' <summary>Double-clicks the toolbox entry that reads Entry: a control goes into the report, a data source becomes its data source.</summary>
     Private Shared Sub AddFromToolbox(F As Form, Entry$)
         Dim Box = AllControls(F).OfType(Of ListBox).Single
-        Box.SelectedIndex = Box.Items.Cast(Of Object).ToList.FindIndex(Function(x) x.ToString.EndsWith(Entry))
+        Box.SelectedIndex = Box.Items.Cast(Of Object).ToList.FindIndex(Function(x) x.ToString = Entry)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {EventArgs.Empty})
     End Sub
     Private Shared Function Labels(Report As XtraReport) As String()
