@@ -135,6 +135,7 @@ namespace DevExpress.XtraBars
         {
             var text = link?.UserCaptionOrNull ?? Caption;
             var img = ImageOptions.Image ?? (ImageOptions.SvgImage != null ? ImageOptions.SvgImage.Render() : null);
+            if (IsBlank(img)) img = null; // a glyph with nothing to show (a blank placeholder): the caption shows instead
             t.Text = text;
             t.ToolTipText = Hint != "" ? Hint : (SuperTip?.ToString() ?? "");
             t.Enabled = Enabled;
@@ -146,6 +147,8 @@ namespace DevExpress.XtraBars
             if (t is ToolStripMenuItem mi && ItemShortcut.IsExist) { try { mi.ShortcutKeys = ItemShortcut.Key; } catch (Exception) { } }
             t.Alignment = Alignment == BarItemLinkAlignment.Right ? ToolStripItemAlignment.Right : ToolStripItemAlignment.Left;
         }
+        static readonly System.Runtime.CompilerServices.ConditionalWeakTable<Image, object> blank = new System.Runtime.CompilerServices.ConditionalWeakTable<Image, object>();
+        static bool IsBlank(Image img) => img is Bitmap b && (bool)blank.GetValue(b, x => Enumerable.Range(0, b.Width * b.Height).All(i => b.GetPixel(i % b.Width, i / b.Width).A == 0));
         protected void UpdateViews()
         {
             foreach (var kv in views.ToArray())
@@ -474,7 +477,7 @@ namespace DevExpress.XtraBars
             foreach (Control c in Controls)
             {
                 if (!c.Visible) continue;
-                var pref = c.GetPreferredSize(Size.Empty);
+                var pref = c is CustomBarControl bc && !vertical ? bc.Fit(Width) : c.GetPreferredSize(Size.Empty);
                 if (vertical) { c.SetBounds(pos, 0, pref.Width, Height); pos += pref.Width; }
                 else { c.SetBounds(0, pos, Width, pref.Height); pos += pref.Height; }
             }
@@ -659,12 +662,27 @@ namespace DevExpress.XtraBars
 
 namespace DevExpress.XtraBars.Controls
 {
-    /// <summary>The ToolStrip that shows one bar.</summary>
+    /// <summary>The ToolStrip that shows one bar: its items at their own size (glyphs unscaled, no margins, in the controls' font),
+    /// in a row that wraps into more rows when they don't fit into the width.</summary>
     [ToolboxItem(false)]
     public partial class CustomBarControl : ToolStrip
     {
-        public CustomBarControl(Bar bar) { Bar = bar; GripStyle = ToolStripGripStyle.Hidden; Dock = DockStyle.None; AutoSize = true; Stretch = true; CanOverflow = true; }
+        public CustomBarControl(Bar bar) { Bar = bar; GripStyle = ToolStripGripStyle.Hidden; Dock = DockStyle.None; AutoSize = false; Stretch = true; CanOverflow = true; Font = Control.DefaultFont; Padding = Padding.Empty; LayoutStyle = ToolStripLayoutStyle.Flow; }
         public Bar Bar { get; }
+        protected override void OnItemAdded(ToolStripItemEventArgs e) { base.OnItemAdded(e); e.Item.Margin = Padding.Empty; e.Item.ImageScaling = ToolStripItemImageScaling.None; e.Item.Font = Font; }
+        /// <summary>The size the bar needs at that width: as many rows as its items wrap into.</summary>
+        internal Size Fit(int width)
+        {
+            int x = 0, row = 0, h = 0;
+            foreach (var s in Items.Cast<ToolStripItem>().Where(i => i.Available).Select(i => i.GetPreferredSize(Size.Empty)))
+            {
+                if (x > 0 && x + s.Width > width) { h += row; x = row = 0; }
+                x += s.Width; row = Math.Max(row, s.Height);
+            }
+            return new Size(width, h + row);
+        }
+        /// <summary>Items that change their size (caption, glyph, visibility) change the bar's height too.</summary>
+        protected override void OnLayout(LayoutEventArgs e) { base.OnLayout(e); if (Parent is BarDockControl d && Fit(Width).Height != Height) d.PerformLayout(); }
     }
 }
 

@@ -559,13 +559,15 @@ namespace DevExpress.XtraEditors
             if (panel == null) return;
             panel.Controls.Clear();
             panel.FlowDirection = Properties.Columns == 1 ? FlowDirection.TopDown : FlowDirection.LeftToRight;
+            panel.WrapContents = panel.AutoScroll = Properties.Columns != 1; // one column: the items one below the other, as tight as the control's height
             foreach (RadioGroupItem it in Properties.Items)
             {
-                var rb = new RadioButton { Text = it.Description, AutoSize = true, Tag = it, Enabled = it.Enabled && !Properties.ReadOnly };
+                var rb = new RadioButton { Text = it.Description, AutoSize = true, Tag = it, Enabled = it.Enabled && !Properties.ReadOnly, Margin = new Padding(3, 2, 3, 2) };
                 var item = it;
                 rb.CheckedChanged += (s, e) => { if (rb.Checked && !updating) SetValueFromInner(item.Value); };
                 panel.Controls.Add(rb);
             }
+            MinimumSize = new Size(panel.GetPreferredSize(Size.Empty).Width, 0); // its options side by side (or one below the other) need that width
             UpdateDisplay();
         }
         protected internal override void UpdateDisplay()

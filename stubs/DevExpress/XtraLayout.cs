@@ -1,6 +1,7 @@
 // Stand-in for DevExpress DevExpress.XtraLayout (and .Utils, .HitInfo, .Customization, .Customization.Controls) and DevExpress.XtraDataLayout, written from the callers.
-// A LayoutControl places its items' controls: at the designer's item positions (stretched to the width), items without a
-// position stacked below as label + control rows; item captions and group frames are painted.
+// A LayoutControl places its items' controls: the designer's item positions fitted into the control's size (each item keeps room
+// to be seen; what stretches takes the rest), items without a position stacked below as label + control rows; item captions and
+// group frames are painted.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -142,6 +143,11 @@ namespace DevExpress.XtraLayout
         internal virtual void Paint(Graphics g) { }
         internal virtual void SetShown(bool show) { }
         internal virtual int PreferredHeight => size.Height > 0 ? size.Height : 24;
+        /// <summary>The least height that shows the item; items that stretch share the height beyond their minimum.</summary>
+        internal virtual int MinHeight => PreferredHeight;
+        internal virtual bool Stretches => false;
+        /// <summary>The least width that shows the item (every item shares the width beyond its minimum).</summary>
+        internal virtual int MinWidth => 0;
     }
 
     /// <summary>An item with a control: caption at the left (or top) and the control in the rest.</summary>
@@ -170,7 +176,14 @@ namespace DevExpress.XtraLayout
         }
         internal bool ControlHiddenByApp => control != null && !control.Visible && !hiddenByLayout;
         internal override void ApplyEnabled(bool value) { if (control != null) control.Enabled = value; }
-        internal int LabelWidth(Graphics g) => !TextVisible || Text == "" ? 0 : (TextSize.Width > 0 ? TextSize.Width : (int)Math.Ceiling(g.MeasureString(Text, CaptionFont).Width)) + TextToControlDistance;
+        internal int LabelWidth(Graphics g, bool measured = false) => !TextVisible || Text == "" ? 0 : (TextSize.Width > 0 && !measured ? TextSize.Width : (int)Math.Ceiling(g.MeasureString(Text, CaptionFont).Width)) + TextToControlDistance;
+        /// <summary>Its caption's text and the control's least width: a button's caption, else the control's minimum size or its buttons
+        /// (parts docked at its right) and a little text.</summary>
+        internal override int MinWidth => Math.Max(SizeConstraintsType == SizeConstraintsType.Custom ? MinSize.Width : 0, control == null || this is EmptySpaceItem ? 0
+            : Padding.Width + (TextLocation == Locations.Default || TextLocation == Locations.Left ? MeasuredLabel : 0)
+              + (control is ButtonBase ? control.GetPreferredSize(Size.Empty).Width : Math.Max(control.MinimumSize.Width, 20 + control.Controls.Cast<Control>().Where(c => c.Dock == DockStyle.Right).Sum(c => c.Width))));
+        // measured off screen: asking a control for its graphics would create its window in the middle of a layout
+        int MeasuredLabel { get { using (var b = new Bitmap(1, 1)) using (var g = Graphics.FromImage(b)) return LabelWidth(g, true); } }
         internal Font CaptionFont => AppearanceItemCaption.Options.UseFont ? AppearanceItemCaption.Font : (Owner?.Font ?? Control.DefaultFont);
         internal int labelWidthOverride = -1;
         internal override int PreferredHeight
@@ -180,6 +193,23 @@ namespace DevExpress.XtraLayout
                 var h = control == null ? 20 : control.Height;
                 if (TextVisible && Text != "" && (TextLocation == Locations.Top || TextLocation == Locations.Bottom)) h += 16;
                 return Math.Max(h + Padding.Height, MinSize.Height);
+            }
+        }
+        /// <summary>A control that sets its own height range (a nav bar) or an item with a custom maximum height keeps its height.</summary>
+        internal override bool Stretches => this is EmptySpaceItem || LayoutGroup.IsStretchable(this) && !(SizeConstraintsType == SizeConstraintsType.Custom && MaxSize.Height > 0)
+            && !(control is global::DevExpress.Utils.Controls.IXtraResizableControl rc && rc.MinSize.Height == rc.MaxSize.Height);
+        internal override int MinHeight
+        {
+            get
+            {
+                int own = hasDesignPosition ? Size.Height : PreferredHeight, custom = SizeConstraintsType == SizeConstraintsType.Custom ? MinSize.Height : 0;
+                var rcMin = control is global::DevExpress.Utils.Controls.IXtraResizableControl rc ? rc.MinSize.Height + Padding.Height : -1;
+                // a control whose content is a layout control of its own (a user control of items) needs that layout's minimum
+                var nested = control as LayoutControl ?? control?.Controls.OfType<LayoutControl>().FirstOrDefault(l => l.Dock == DockStyle.Fill);
+                if (nested?.Root != null) rcMin = Math.Max(rcMin, nested.Root.MinHeight + control.Height - nested.Height + Padding.Height);
+                // stretching: down to that minimum, else to a few rows (a grid's header, first rows and navigator)
+                if (Stretches) return Math.Max(custom, this is EmptySpaceItem ? 0 : rcMin >= 0 ? rcMin : Math.Min(own, 100));
+                return Math.Max(Math.Max(own, custom), rcMin);
             }
         }
         internal override void Arrange(Rectangle r, bool show)
@@ -229,10 +259,12 @@ namespace DevExpress.XtraLayout
         public EmptySpaceItem() { TextVisible = false; }
         public EmptySpaceItem(LayoutControlGroup parent) : this() { parent?.Items.Add(this); }
         internal override int PreferredHeight => Size.Height > 0 ? Size.Height : 10;
+        internal override int MinHeight => SizeConstraintsType == SizeConstraintsType.Custom ? MinSize.Height : 0;
     }
     public partial class SimpleSeparator : BaseLayoutItem
     {
         internal override int PreferredHeight => 2;
+        internal override bool Stretches => Size.Height > Size.Width;
         internal override void Paint(Graphics g) { if (!bounds.IsEmpty) g.DrawLine(SystemPens.ControlDark, bounds.Left, bounds.Top + bounds.Height / 2, bounds.Right, bounds.Top + bounds.Height / 2); }
     }
     public partial class SplitterItem : BaseLayoutItem
@@ -245,6 +277,7 @@ namespace DevExpress.XtraLayout
         public bool IsHorizontal => Size.Width >= Size.Height;
         public event EventHandler PositionChanged;
         internal override int PreferredHeight => 6;
+        internal override bool Stretches => !IsHorizontal;
     }
 
     public partial class LayoutGroupItemCollection : CollectionBase, IEnumerable<BaseLayoutItem>
@@ -319,34 +352,99 @@ namespace DevExpress.XtraLayout
                 return Math.Max(Size.Height > 0 && content.Height > 0 ? Size.Height : 0, h + ins.Height);
             }
         }
+        internal override bool Stretches => expanded && Items.Cast<BaseLayoutItem>().Any(i => i.Visible && !i.IsHidden && i.Stretches);
+        internal override int MinHeight
+        {
+            get
+            {
+                if (!expanded) return CaptionHeight + 4;
+                Rows(0, out var min, out _);
+                return Insets().Height + min + Items.Cast<BaseLayoutItem>().Where(i => !(i.hasDesignPosition && !i.Size.IsEmpty) && i.Visible && !i.IsHidden).Sum(i => i.PreferredHeight);
+            }
+        }
+        internal override int MinWidth
+        {
+            get
+            {
+                Cols(0, out var min);
+                return Insets().Width + Math.Max(min, Items.Cast<BaseLayoutItem>().Where(i => !(i.hasDesignPosition && !i.Size.IsEmpty) && i.Visible && !i.IsHidden).Select(i => i.MinWidth).DefaultIfEmpty(0).Max());
+            }
+        }
+        IEnumerable<BaseLayoutItem> Placed => Items.Cast<BaseLayoutItem>().Where(i => i.hasDesignPosition && !i.Size.IsEmpty && i.Visible && !i.IsHidden);
+        Dictionary<int, int> Rows(int avail, out int min, out int total) => Share(Placed.Select(i => (i.Location.Y, i.Location.Y + i.Size.Height, i.MinHeight, i.Stretches)).ToList(), avail, out min, out total);
+        Dictionary<int, int> Cols(int avail, out int min) => Share(Placed.Select(i => (i.Location.X, i.Location.X + i.Size.Width, i.MinWidth, true)).ToList(), avail, out min, out _);
         Rectangle DesignedContent()
         {
             var placed = Items.Cast<BaseLayoutItem>().Where(i => i.hasDesignPosition && !i.Size.IsEmpty).ToList();
             if (placed.Count == 0) return Rectangle.Empty;
             return new Rectangle(0, 0, placed.Max(i => i.Location.X + i.Size.Width), placed.Max(i => i.Location.Y + i.Size.Height));
         }
-        /// <summary>Places the items: designer positions (x stretched to the width), the others stacked below.</summary>
+        /// <summary>The insets of the content; with designer positions, from the room the designer left around them.</summary>
+        Utils.Padding Insets()
+        {
+            var ins = ContentInsets();
+            var designed = DesignedContent();
+            if (designed.IsEmpty || Size.Width <= 0) return ins;
+            int extraX = Math.Max(0, Size.Width - designed.Width), extraY = Math.Max(0, Size.Height - designed.Height);
+            int left = ShowsBorders ? extraX / 2 : Math.Min(ins.Left, extraX / 2), top = Math.Max(0, extraY - (ShowsBorders ? extraX / 2 : left));
+            return new Utils.Padding(left, left, top, left);
+        }
+        /// <summary>Where the designed rows (or columns) of the shown items lie in avail pixels: the designer's edges (tops and bottoms) cut it
+        /// into bands; every item gets at least its minimum, and the bands that only stretching items cross give or take the rest
+        /// (shrinking first down to those minimums, growing in proportion to their designed size). Returns the place of each edge.</summary>
+        static Dictionary<int, int> Share(List<(int a, int b, int min, bool stretch)> shown, int avail, out int min, out int total)
+        {
+            var edges = shown.SelectMany(i => new[] { i.a, i.b }).Append(0).Distinct().OrderBy(e => e).ToList();
+            int n = edges.Count - 1;
+            var d = new int[n]; var low = new int[n]; var flex = new bool[n];
+            for (int k = 0; k < n; k++) { d[k] = edges[k + 1] - edges[k]; flex[k] = !shown.Any(i => !i.stretch && i.a <= edges[k] && i.b >= edges[k + 1]); low[k] = flex[k] ? 0 : d[k]; }
+            foreach (var i in shown.OrderBy(i => i.b - i.a))
+            {
+                int a = edges.IndexOf(i.a), b = edges.IndexOf(i.b), lack = i.min - Enumerable.Range(a, b - a).Sum(k => low[k]);
+                // the lack goes to the item's stretching bands (else to all of its bands), in proportion to their size
+                var to = Enumerable.Range(a, b - a).Where(k => flex[k]).DefaultIfEmpty(-1).ToList();
+                if (to[0] < 0) to = Enumerable.Range(a, b - a).ToList();
+                for (int j = 0, rest = to.Sum(k => d[k]); j < to.Count && lack > 0; rest -= d[to[j]], j++)
+                {
+                    var add = j == to.Count - 1 || rest == 0 ? lack : (int)Math.Ceiling(lack * (double)d[to[j]] / rest);
+                    low[to[j]] += add; lack -= add;
+                }
+            }
+            min = low.Sum();
+            int slack = Enumerable.Range(0, n).Where(k => flex[k]).Sum(k => Math.Max(0, d[k] - low[k])), grow = Enumerable.Range(0, n).Where(k => flex[k]).Sum(k => d[k]);
+            int extra = Math.Max(0, avail - min);
+            var at = new Dictionary<int, int> { [edges[0]] = 0 };
+            double pos = 0;
+            for (int k = 0; k < n; k++)
+            {
+                double give = !flex[k] ? 0 : extra <= slack ? (slack == 0 ? 0 : Math.Max(0, d[k] - low[k]) * (double)extra / slack) : Math.Max(0, d[k] - low[k]) + (extra - slack) * (double)d[k] / grow;
+                pos += low[k] + give;
+                at[edges[k + 1]] = (int)Math.Round(pos);
+            }
+            total = at[edges[n]];
+            return at;
+        }
+        /// <summary>Places the items: designer positions fitted into r (see Share), the others stacked below.</summary>
         internal override void Arrange(Rectangle r, bool show)
         {
             base.Arrange(r, show);
             var items = Items.Cast<BaseLayoutItem>().ToList();
             bool showChildren = show && expanded;
             if (!showChildren) { foreach (var i in items) i.Arrange(Rectangle.Empty, false); return; }
-            var ins = ContentInsets();
+            var ins = Insets();
             var designed = DesignedContent();
-            if (!designed.IsEmpty && Size.Width > 0)
-            {
-                int extraX = Math.Max(0, Size.Width - designed.Width), extraY = Math.Max(0, Size.Height - designed.Height);
-                int left = ShowsBorders ? extraX / 2 : Math.Min(ins.Left, extraX / 2), top = Math.Max(0, extraY - (ShowsBorders ? extraX / 2 : left));
-                ins = new Utils.Padding(left, left, top, left);
-            }
             var content = new Rectangle(r.X + ins.Left, r.Y + ins.Top, Math.Max(0, r.Width - ins.Width), Math.Max(0, r.Height - ins.Height));
             double sx = designed.Width > 0 ? (double)content.Width / designed.Width : 1;
-            int y = designed.IsEmpty ? content.Y : content.Y + designed.Height;
+            var cols = Cols(content.Width, out _);
             var flow = items.Where(i => !(i.hasDesignPosition && !i.Size.IsEmpty)).ToList();
+            var rows = Rows(content.Height - flow.Where(i => i.Visible && !i.IsHidden).Sum(i => i.PreferredHeight), out _, out var rowsH);
+            int y = content.Y + rowsH;
             int labelW = 0;
             var owner = Owner;
             if (owner != null && flow.Count > 0) using (var g = owner.CreateGraphics()) labelW = flow.OfType<LayoutControlItem>().Where(i => i.Visible && !(i is EmptySpaceItem)).Select(i => i.TextLocation == Locations.Default || i.TextLocation == Locations.Left ? i.LabelWidth(g) : 0).DefaultIfEmpty(0).Max();
+            // narrower than designed: the captions of the placed items take the width of their texts (still aligned), the controls the rest
+            var placedLabels = items.OfType<LayoutControlItem>().Where(i => i.hasDesignPosition && i.Visible && (i.TextLocation == Locations.Default || i.TextLocation == Locations.Left)).ToList();
+            if (owner != null && sx < 1 && placedLabels.Count > 0) using (var g = owner.CreateGraphics()) { var w = placedLabels.Max(i => i.LabelWidth(g, true)); placedLabels.ForEach(i => i.labelWidthOverride = Math.Min(w, i.LabelWidth(g))); }
             // extra height (beyond the stacked items) goes to the last stretchable one (a group, grid, tree, memo, list …)
             int flowH = flow.Where(i => i.Visible && !i.IsHidden).Sum(i => i.PreferredHeight);
             int extra = Math.Max(0, content.Bottom - (y + flowH));
@@ -356,9 +454,10 @@ namespace DevExpress.XtraLayout
                 bool vis = i.Visible && !i.IsHidden && !(i is LayoutControlItem c && c.ControlHiddenByApp && !i.hasDesignPosition);
                 if (i.hasDesignPosition && !i.Size.IsEmpty)
                 {
-                    int x0 = content.X + (int)Math.Round(i.Location.X * sx), x1 = content.X + (int)Math.Round((i.Location.X + i.Size.Width) * sx);
-                    if (i is LayoutControlItem li && sx > 1.01 && li.TextVisible && i.TextSize.Width > 0) li.labelWidthOverride = -1;
-                    i.Arrange(vis ? new Rectangle(x0, content.Y + i.Location.Y, x1 - x0, i.Size.Height) : Rectangle.Empty, vis);
+                    int x0 = content.X + (cols.TryGetValue(i.Location.X, out var c0) ? c0 : 0), x1 = content.X + (cols.TryGetValue(i.Location.X + i.Size.Width, out var c1) ? c1 : 0);
+                    if (i is LayoutControlItem li && sx >= 1) li.labelWidthOverride = -1;
+                    vis = vis && rows.ContainsKey(i.Location.Y);
+                    i.Arrange(vis ? new Rectangle(x0, content.Y + rows[i.Location.Y], x1 - x0, rows[i.Location.Y + i.Size.Height] - rows[i.Location.Y]) : Rectangle.Empty, vis);
                 }
                 else
                 {
@@ -424,6 +523,9 @@ namespace DevExpress.XtraLayout
         public DefaultBoolean ShowTabHeader { get; set; }
         internal void PagesChanged() { var o = Owner; if (o != null && !o.IsUpdateLocked) o.PerformLayout(); }
         internal override int PreferredHeight => Math.Max(Size.Height, 24 + (SelectedTabPage?.PreferredHeight ?? 0));
+        internal override int MinHeight => 26 + (SelectedTabPage?.MinHeight ?? 0);
+        internal override int MinWidth => 4 + TabPages.Cast<LayoutGroup>().Select(p => p.MinWidth).DefaultIfEmpty(0).Max();
+        internal override bool Stretches => TabPages.Cast<LayoutGroup>().Any(p => p.Stretches);
         internal override void Arrange(Rectangle r, bool show)
         {
             base.Arrange(r, show);
@@ -570,13 +672,17 @@ namespace DevExpress.XtraLayout
             try { base.OnLayout(e); } catch (ArgumentOutOfRangeException) { } // Mono scroll recalculation, see OnSizeChanged
             if (root == null || IsUpdateLocked) return;
             var rect = DisplayRectangle;
-            var r = new Rectangle(rect.X, rect.Y, ClientSize.Width, Math.Max(ClientSize.Height, root.PreferredHeight));
+            var need = root.MinHeight;
+            // when the items scroll, they leave room for the vertical scroll bar (no horizontal one)
+            var r = new Rectangle(rect.X, rect.Y, ClientSize.Width - (need > ClientSize.Height ? SystemInformation.VerticalScrollBarWidth : 0), Math.Max(ClientSize.Height, need));
             root.Arrange(r, true);
             foreach (var h in HiddenItems) h.Arrange(Rectangle.Empty, false);
-            var need = root.PreferredHeight;
             AutoScrollMinSize = need > ClientSize.Height ? new Size(0, need) : Size.Empty;
             Invalidate();
         }
+        /// <summary>Scrolled: the items (and their painted captions and frames) are placed anew at the scrolled position.</summary>
+        protected override void OnScroll(ScrollEventArgs se) { base.OnScroll(se); PerformLayout(); }
+        protected override void OnMouseWheel(MouseEventArgs e) { base.OnMouseWheel(e); PerformLayout(); }
         /// <summary>Mono's scroll recalculation can throw when an auto-scroll control is resized or laid out after its handle exists; the items are arranged in OnLayout anyway.</summary>
         protected override void OnSizeChanged(EventArgs e)
         {

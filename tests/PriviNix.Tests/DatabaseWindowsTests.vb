@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.IO
 Imports System.Windows.Forms
 Imports DevExpress.Data.Filtering
@@ -70,6 +71,34 @@ Public Class DatabaseWindowsTests
     Private Shared Sub Press(Root As Control, Name As String)
         AllControls(Root).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
     End Sub
+    ''' <summary>Whether the user sees all of R (in C's coordinates): inside the client area of every parent and covered by no control in front of it.</summary>
+    Friend Shared Function Visible(C As Control, R As Rectangle) As Boolean
+        Do While C.Parent IsNot Nothing
+            Dim Child = C, At = New Rectangle(R.Location + CType(C.Location, Size), R.Size)
+            C = C.Parent : R = At
+            If Not Child.Visible OrElse Not C.ClientRectangle.Contains(At) Then Return False
+            If C.Controls.Cast(Of Control).TakeWhile(Function(x) x IsNot Child).Any(Function(x) x.Visible AndAlso x.Bounds.IntersectsWith(At)) Then Return False
+        Loop
+        Return C.Visible
+    End Function
+    ''' <summary>The toolbar buttons in Root that the user can't see or click: each must show its caption or a glyph with something on it, at its own
+    ''' height where the user sees it, and be the button that a click on its middle hits.</summary>
+    Friend Shared Function UnseenButtons(Root As Control) As String()
+        Dim Ink = Function(Img As Bitmap) Img IsNot Nothing AndAlso Enumerable.Range(0, Img.Width * Img.Height).Any(Function(k) Img.GetPixel(k Mod Img.Width, k \ Img.Width).A > 0)
+        Dim Shows = Function(i As ToolStripItem) (i.DisplayStyle <> ToolStripItemDisplayStyle.Image AndAlso i.Text <> "") OrElse (i.DisplayStyle <> ToolStripItemDisplayStyle.Text AndAlso Ink(TryCast(i.Image, Bitmap)))
+        Return AllControls(Root).OfType(Of ToolStrip).Where(Function(s) s.Visible).SelectMany(
+            Function(s) s.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available AndAlso TypeOf i IsNot ToolStripSeparator AndAlso
+                Not (Shows(i) AndAlso i.Height >= i.GetPreferredSize(Size.Empty).Height AndAlso Visible(s, i.Bounds) AndAlso s.GetItemAt(Middle(i.Bounds)) Is i))).
+            Select(Function(i) i.Name).ToArray
+    End Function
+    Friend Shared Function Middle(R As Rectangle) As Point
+        Return New Point(R.X + R.Width \ 2, R.Y + R.Height \ 2)
+    End Function
+    ''' <summary>Clicks the middle of the toolbar button with that name, as the user does.</summary>
+    Friend Shared Sub ClickOn(Root As Control, Name As String)
+        Dim Strip = AllControls(Root).OfType(Of ToolStrip).First(Function(s) s.Items.ContainsKey(Name))
+        Strip.GetItemAt(Middle(Strip.Items(Name).Bounds)).PerformClick()
+    End Sub
     Private Shared Function Cells(Root As Control, Field As String) As String()
         Dim View = DirectCast(If(TryCast(Root, GridControl), AllControls(Root).OfType(Of GridControl).Single).MainView, GridView)
         Return Enumerable.Range(0, View.DataRowCount).Select(Function(i) CStr(View.GetRowCellValue(i, Field))).ToArray
@@ -133,6 +162,41 @@ Public Class DatabaseWindowsTests
         Dim Stored = New DevExpress.Xpo.XPCollection(Of MaterialDb)(New ProgramDatabase(Db).Session).ToDictionary(Function(m) m.MaterialKey, Function(m) m.CutWidth)
         Assert.Equal({"Buche", "Eiche"}, Stored.Keys.OrderBy(Function(x) x))
         Assert.Equal(3.5, Stored("Eiche"))
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarButtonsOfBasisDataAndConnectionsAreSeenAndClicked()
+        Dim Unseen As String() = Nothing, Added = (Materials:=0, Connections:=0)
+        ' once the window has settled, no toolbar button is left unseen (else the last ones found are reported)
+        Dim Settled = Function(F As Form) As Form
+                          Unseen = UnseenButtons(F)
+                          Return If(Unseen.Length = 0, F, Nothing)
+                      End Function
+        Using Main = Start(DatabaseTests.TempDatabase())
+            WhenReady("Basisdaten", AddressOf Modal(Of fShow1Control),
+                      Sub(F)
+                          AllControls(F).OfType(Of ucBasisDataTree).Single.GotoItemType(Of MaterialDb)()
+                          WhenReady("Werkzeugleisten der Materialliste", Function() If(AllControls(F).OfType(Of ucListAndEditorBase).Any(Function(l) l.Visible), Settled(F), Nothing),
+                                    Sub()
+                                        Dim List = AllControls(F).OfType(Of ucListAndEditorBase).Single.ucListBase1
+                                        ClickOn(List, "BtnAddNew")
+                                        Added.Materials = List.View.DataRowCount
+                                        ClickOn(F, "BtnCancel")
+                                        F.Close()
+                                    End Sub)
+                      End Sub)
+            Main.ShowBasisData()
+            WhenReady("Werkzeugleiste der Verbindungen", Function() If(Modal(Of fEditConnectionsXpo)() Is Nothing, Nothing, Settled(Modal(Of fEditConnectionsXpo)())),
+                      Sub(F)
+                          ClickOn(F, "BtnAddNew")
+                          Added.Connections = DirectCast(F, fEditConnectionsXpo).UcEditConnectionsXpo1.GvConnections.DataRowCount
+                          F.Close()
+                      End Sub)
+            Main.ShowConnections()
+        End Using
+        Assert.Empty(Unseen)
+        AssertNoFailures()
+        Assert.Equal((1, 2), Added)
     End Sub
 
     <Fact>

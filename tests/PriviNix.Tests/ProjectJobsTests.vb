@@ -153,6 +153,43 @@ Public Class ProjectJobsTests
     End Sub
 
     <Fact>
+    Public Sub TemplateWindowAtItsDesignerSizeShowsTheTemplateListsButtonsAndAllOfAFieldsDetails()
+        Dim Unseen As New List(Of String), Chosen As New List(Of Object), Templates = 0
+        Using Main = Start()
+            Template(Main.Database, "Zuschnitte", TypImportTargetEnum.Zuschnitt, "", Source("MaterialKey", "2"))
+            Run(Main, "Projekt", "Importvorlagen",
+                Sub(F)
+                    Dim List = Find(Of Control)(F, "UcImportVorlageLst1"), Fields = AllControls(F).OfType(Of DorviNix.Controls.UcImportVorlageField).Single(Function(x) x.Visible)
+                    Dim Choice = Find(Of RadioGroup)(Fields, "TypFieldValue"), Options = Choice.Controls(0).Controls.OfType(Of RadioButton).ToArray
+                    ' what the user doesn't see once the window has settled, after scrolling down to the field details where the window doesn't hold them all
+                    Dim Missing = Function(Details As String()) As String()
+                                      Dim Left As String(), Deadline = Date.Now.AddSeconds(10)
+                                      Do
+                                          Application.DoEvents()
+                                          For Each Lay In AllControls(F).OfType(Of LayoutControl) : Lay.AutoScrollPosition = New System.Drawing.Point(0, Lay.AutoScrollMinSize.Height) : Next
+                                          Left = DatabaseWindowsTests.UnseenButtons(List).Concat(DatabaseWindowsTests.UnseenButtons(Fields)).Concat(
+                                              Options.Cast(Of Control).Concat(Details.Select(Function(n) Find(Of Control)(Fields, n))).Where(Function(c) Not DatabaseWindowsTests.Visible(c, c.ClientRectangle)).Select(Function(c) c.Name & c.Text)).ToArray
+                                      Loop Until Left.Length = 0 OrElse Date.Now > Deadline
+                                      Return Left
+                                  End Function
+                    ' each value type shows its own details
+                    For Each O In {(0, {"TargetFieldName", "TargetFieldNameCaption", "TextPositionInSource1Base"}), (1, {"FixValueText"}), (2, {"ExpressionString", "btnEditFormel"})}
+                        Options(O.Item1).PerformClick()
+                        Chosen.Add(Choice.EditValue)
+                        Unseen.AddRange(Missing(O.Item2))
+                    Next
+                    DatabaseWindowsTests.ClickOn(List, "BtnAddNew")
+                    Templates = View(List, "GrdVorlage").DataRowCount
+                    DatabaseWindowsTests.ClickOn(List, "BtnDeleteCurrentItem")
+                End Sub)
+        End Using
+        Assert.Empty(Unseen)
+        Assert.Empty(Errors)
+        Assert.Equal({1, 2, 3}, Chosen.Select(Function(x) CInt(x)))
+        Assert.Equal(2, Templates)
+    End Sub
+
+    <Fact>
     Public Sub TextFilesReadWithSavedTemplatesFillTheProjectWithAFormulaComputedAndABadRowReported()
         Dim Blancs = Path.Combine(Dir, "rohlinge.csv"), Cuts = Path.Combine(Dir, "zuschnitte.csv")
         File.WriteAllText(Blancs, String.Join(vbCrLf, "Material;Hoehe;Breite;Anzahl", "SP;2070;2800;5", "ST;6000;0;10"))
