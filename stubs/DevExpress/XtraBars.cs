@@ -456,7 +456,7 @@ namespace DevExpress.XtraBars
             {
                 if (l.Item == null) continue;
                 if (l.BeginGroup && target.Count > 0) target.Add(new ToolStripSeparator());
-                target.Add(l.Item.MakeView(l, mainMenu));
+                target.Add(l.Item.MakeView(l, mainMenu && !(l.Item is BarCheckItem))); // a check item shows its state as a button: a top-level menu item draws no check
             }
         }
     }
