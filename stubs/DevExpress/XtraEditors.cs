@@ -146,6 +146,8 @@ namespace DevExpress.XtraEditors
         {
             if (e.Value is DBNull && e.DesiredType != null && (!e.DesiredType.IsValueType || Nullable.GetUnderlyingType(e.DesiredType) != null) && e.DesiredType != typeof(object)
                 && !(((Binding)sender).BindingManagerBase?.Current is System.Data.DataRowView)) e.Value = null;
+            // a number goes to a nullable number property as that number's type (Mono's Binding can't cast a decimal to Integer?)
+            else if (e.DesiredType != null && Nullable.GetUnderlyingType(e.DesiredType) is Type u && !u.IsEnum && e.Value is IConvertible && !(e.Value is string || e.Value is DBNull)) e.Value = Convert.ChangeType(e.Value, u, CultureInfo.CurrentCulture);
         }
         protected virtual void CreateRepositoryItem()
         {

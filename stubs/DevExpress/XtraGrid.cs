@@ -1370,7 +1370,7 @@ namespace DevExpress.XtraGrid
             object value = dc.DataPropertyName == "" ? v.GetRowCellValue(h, c) : e.Value;
             var edit = v.GetCellEdit(h, c);
             if (dc is DataGridViewCheckBoxColumn) { if (dc.DataPropertyName == "") e.Value = edit is RepositoryItemCheckEdit ck ? Equals(value, ck.ValueChecked) : (object)(value is bool b && b); }
-            else if (!(dc is DataGridViewComboBoxColumn)) { e.Value = v.CellDisplayText(h, c, value, edit); e.FormattingApplied = true; }
+            else if (!(dc is DataGridViewComboBoxColumn) || edit is RepositoryItemLookUpEditBase) { e.Value = v.CellDisplayText(h, c, value, edit); e.FormattingApplied = true; } // Mono's combo cell shows the value itself
             var app = new AppearanceObject();
             if (c.AppearanceCell.Options.UseBackColor) app.BackColor = c.AppearanceCell.BackColor;
             if (c.AppearanceCell.Options.UseForeColor) app.ForeColor = c.AppearanceCell.ForeColor;

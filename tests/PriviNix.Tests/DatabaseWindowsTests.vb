@@ -70,6 +70,12 @@ Public Class DatabaseWindowsTests
     Private Shared Sub Press(Root As Control, Name As String)
         AllControls(Root).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
     End Sub
+    ''' <summary>Types the text into the editor's box and leaves the editor, as the user does; False when the editor keeps the focus.</summary>
+    Private Shared Function Type(Edit As BaseEdit, Value As String) As Boolean
+        AllControls(Edit).OfType(Of TextBox).First.Text = Value
+        Edit.Focus()
+        Return Edit.DoValidate()
+    End Function
     Private Shared Function Cells(Root As Control, Field As String) As String()
         Dim View = DirectCast(If(TryCast(Root, GridControl), AllControls(Root).OfType(Of GridControl).Single).MainView, GridView)
         Return Enumerable.Range(0, View.DataRowCount).Select(Function(i) CStr(View.GetRowCellValue(i, Field))).ToArray
@@ -186,19 +192,15 @@ Public Class DatabaseWindowsTests
         Using Main = Start(Db)
             InBasisData(Of MaterialDb)(Main, False,
                 Sub(List, Editor, Edit, Tree)
-                    Dim Type = Sub(Field As String, Value As String)
-                                   Dim Box = AllControls(Edit(Field)).OfType(Of TextBox).First
-                                   Box.Text = Value : Box.Parent.Focus() : DirectCast(Box.Parent, BaseEdit).DoValidate()
-                               End Sub
                     For Each M In {("Eiche", "4"), ("Kiefer", "3")}
                         Press(List, "BtnAddNew")
-                        Type("MaterialKey", M.Item1) : Type("CutWidth", M.Item2)
+                        Type(Edit("MaterialKey"), M.Item1) : Type(Edit("CutWidth"), M.Item2)
                         Press(Editor, "BtnSave")
                     Next
                     Listed = Cells(List.Grd, "MaterialKey")
                     List.View.FocusedRowHandle = Array.IndexOf(Listed, "Eiche")
                     Press(Editor, "BtnAllowEdit")
-                    Type("CutWidth", "3.5")
+                    Type(Edit("CutWidth"), "3.5")
                     Press(Editor, "BtnSave")
                 End Sub)
         End Using
@@ -209,7 +211,7 @@ Public Class DatabaseWindowsTests
 
     <Fact>
     Public Sub BasisDataWindowHasTheLabelAndReportTablesAndALabelReportTakesItsFormatFromTheListAndItsLayoutXml()
-        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing, Typ = ""
+        Dim Db = DatabaseTests.TempDatabase(), Listed As String() = Nothing, Typ = "", Row As String() = Nothing
         Dim Xml = "<XtraReportsLayoutSerializer><Report ControlType=""DevExpress.XtraReports.UI.XtraReport, DevExpress.Stub""><Bands><Item ControlType=""DevExpress.XtraReports.UI.DetailBand, DevExpress.Stub"" Name=""Detail"">" &
                   "<Controls><Item ControlType=""DevExpress.XtraReports.UI.XRLabel, DevExpress.Stub"" Name=""ItemName""><DataBindings><Item PropertyName=""Text"" DataMember=""ItemName""/></DataBindings></Item></Controls></Item></Bands></Report></XtraReportsLayoutSerializer>"
         Using Main = Start(Db)
@@ -231,13 +233,33 @@ Public Class DatabaseWindowsTests
                     For Each Ch In Xml : Key.Invoke(Box, {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Ch)), IntPtr.Zero)}) : Next ' typed
                     Edit("ReportLayoutXml").DoValidate()
                     Press(Editor, "BtnSave")
+                    ' the list shows the row's format and type by their texts, as the editor's lookups do
+                    Dim Grid = AllControls(List.Grd).OfType(Of DataGridView).Single
+                    Row = {"Format", "Typ"}.Select(Function(h) CStr(Grid.Rows(0).Cells(Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderText = h).Index).FormattedValue)).ToArray
                 End Sub)
         End Using
         AssertNoFailures()
         Assert.Equal({"Etiketten-Formate", "Etiketten-Report", "Berichte im Menü", "Adresse"}, Listed)
         Assert.Equal("Zuschnitt", Typ) ' the enum's member as its list names it
+        Assert.Equal({"A5", "Zuschnitt"}, Row)
         Dim Stored = New DevExpress.Xpo.XPCollection(Of LabelReport)(New ProgramDatabase(Db).Session).Single
         Assert.Equal(("A5", Xml), (Stored.LabelFormat?.LabelFormatName, Stored.ReportLayoutXml))
+    End Sub
+
+    <Fact>
+    Public Sub MenuReportsPositionTypedInTheBasisDataWindowLeavesItsFieldAndIsSaved()
+        Dim Db = DatabaseTests.TempDatabase()
+        Using Main = Start(Db)
+            InBasisData(Of MenueReport)(Main, False,
+                Sub(List, Editor, Edit, Tree)
+                    Press(List, "BtnAddNew")
+                    Press(Editor, "BtnAllowEdit")
+                    Assert.True(Type(Edit("MenuPosition"), "3"))
+                    Press(Editor, "BtnSave")
+                End Sub)
+        End Using
+        AssertNoFailures()
+        Assert.Equal(3, New DevExpress.Xpo.XPCollection(Of MenueReport)(New ProgramDatabase(Db).Session).Single.MenuPosition)
     End Sub
 
     <Fact>
