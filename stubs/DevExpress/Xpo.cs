@@ -1120,7 +1120,12 @@ namespace DevExpress.Xpo
                 o.isSaving = true;
                 ObjectSaving?.Invoke(this, new ObjectManipulationEventArgs(this, o));
                 o.CallOnSaving();
+                bool added = o.isNew;
                 WriteObject(o);
+                // a new object is stored with its aggregated objects (a copy made with its details is saved by saving the copy); later
+                // saves leave them to their own rows, as the grid's new-item row adds its object before anything is typed
+                if (added) foreach (var m in o.ClassInfo.CollectionProperties.Where(m => m.IsAggregated))
+                    if (m.GetValue(o) is XPBaseCollection children) foreach (var c in children.OfType<XPBaseObject>().ToList()) SaveObject(c);
                 o.CallOnSaved();
                 ObjectSaved?.Invoke(this, new ObjectManipulationEventArgs(this, o));
             }

@@ -78,9 +78,10 @@ Public Class ProjectJobsTests
     Private Shared Sub Click(C As Control, Name As String)
         Find(Of Button)(C, Name).PerformClick()
     End Sub
-    ''' <summary>Clicks the toolbar button of the bar item with that name.</summary>
+    ''' <summary>Clicks the toolbar button of the bar item with that name (or that item of a button's drop-down).</summary>
     Private Shared Sub Press(C As Control, Name As String)
-        AllControls(C).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
+        Dim Items = AllControls(C).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).ToList
+        Items.Concat(Items.OfType(Of ToolStripDropDownItem).SelectMany(Function(d) d.DropDownItems.Cast(Of ToolStripItem))).First(Function(i) i.Name = Name).PerformClick()
     End Sub
     ''' <summary>Types the value into the named editor and leaves it; first opens the layout tab page it is on, as the user does.</summary>
     Private Shared Sub Edit(C As Control, Name As String, Value As Object)
@@ -148,12 +149,13 @@ Public Class ProjectJobsTests
                     Edit(F, "NameVorlage", "Zuschnitte CSV")
                     Edit(F, "TextPositionInSource1Base", 1)
                     Fields.UpdateCurrentRow()
+                    ' Kopieren → Kopieren mit Detaildaten: the copy with its field rows, none of them clicked
+                    Press(Find(Of Control)(F, "UcImportVorlageLst1"), "COPYDET")
                 End Sub)
         End Using
         Assert.Empty(Errors)
         Assert.Equal({"MaterialKey Datenquelle 2  ", "Text1 FesterWert 1 Lager ", "NameObject Expression 1  [Field5] + ' ' + [Field2]"}, Shown)
-        Dim Saved = New DevExpress.Xpo.XPCollection(Of ImportVorlage)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).Single
-        Assert.Equal(("Zuschnitte CSV", 1), (Saved.NameVorlage, Saved.Felder(0).TextPositionInSource1Base))
+        Assert.Equal({"Zuschnitte CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV NameObject Expression 1 [Field5] + ' ' + [Field2]", "Zuschnitte CSV Text1 FesterWert 1 Lager"}.SelectMany(Function(x) {x, x}), SavedFields())
     End Sub
 
     ''' <summary>In the template window: "+" in the template list, then the template's general values.</summary>
@@ -179,10 +181,17 @@ Public Class ProjectJobsTests
 
     <Fact>
     Public Sub TextTemplateGetsItsFieldRowsOneByOneInTheTemplateWindowEachWithItsOwnTargetAndValue()
+        Dim Csv = Path.Combine(Dir, "Zuschnitte.csv")
+        File.WriteAllText(Csv, "")
         Using Main = Start()
             Run(Main, "Projekt", "Importvorlagen",
                 Sub(F)
                     NewTemplate(F, "Zuschnitte CSV", TypImportSourceEnum.Text, TypImportTargetEnum.Zuschnitt)
+                    ' its file chosen in the open dialog of the "Datei" field's button
+                    FrameworkDxTests.WhenShown(Function(d) d.GetType.DeclaringType Is GetType(CommonDialog), Sub(d) FileDialog(d, Csv, "Open"))
+                    Dim Datei = Find(Of BaseEdit)(F, "TextImportFilePath")
+                    AllControls(Datei).OfType(Of Button).Single.PerformClick()
+                    Datei.DoValidate()
                     Dim Fields = Find(Of Control)(F, "UcImportVorlageText1")
                     AddFieldRows(Fields, ("MaterialKey", "TextPositionInSource1Base", 1), ("Height", "TextPositionInSource1Base", 2), ("Text1", "TypFieldValue", TypFieldValueEnum.FesterWert))
                     Edit(Fields, "FixValueText", "Küche")
@@ -211,6 +220,7 @@ Public Class ProjectJobsTests
         Assert.Empty(Errors)
         Assert.Equal({"Rohlinge CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Count Datenquelle 4 ", "Zuschnitte CSV Height Datenquelle 2 ",
                       "Zuschnitte CSV MaterialKey Datenquelle 1 ", "Zuschnitte CSV Text1 FesterWert 1 Küche", "Zuschnitte CSV Width Datenquelle 3 "}, SavedFields())
+        Assert.Equal(Csv, New DevExpress.Xpo.XPCollection(Of ImportVorlage)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).Single(Function(v) v.NameVorlage = "Zuschnitte CSV").TextImportFilePath)
     End Sub
 
     <Fact>

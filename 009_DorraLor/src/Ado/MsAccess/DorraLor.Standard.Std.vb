@@ -100,7 +100,7 @@ Namespace En
         FileOpen
         FileSave
         Folder
-        Auto
+        Auto = FileOpen
         OpenFileDialog = FileOpen
         SaveFileDialog = FileSave
         OpenFolderDialog = Folder
