@@ -345,7 +345,14 @@ namespace DevExpress.XtraEditors
     /// <summary>A ButtonEdit whose default button opens a drop-down (CreatePopupControl).</summary>
     public partial class PopupBaseEdit : ButtonEdit
     {
-        ToolStripDropDown dropDown;
+        PopupDropDown dropDown;
+        /// <summary>Mono makes an open drop-down the target of every key and keeps it so when code closes it (only a click on an item or
+        /// outside it frees the keyboard): the keys but Escape go on to the list in it, and closing it by code raises an item click too.</summary>
+        sealed class PopupDropDown : ToolStripDropDown
+        {
+            internal void CloseByCode() { Close(); OnItemClicked(new ToolStripItemClickedEventArgs(null)); }
+            protected override bool ProcessDialogKey(Keys keyData) => keyData == Keys.Escape && base.ProcessDialogKey(keyData);
+        }
         public PopupBaseEdit() { }
         public override string EditorTypeName => "PopupBaseEdit";
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
@@ -376,7 +383,7 @@ namespace DevExpress.XtraEditors
             if (content == null) return;
             content.MinimumSize = new Size(Math.Max(Width, content.Width), content.Height);
             dropDown?.Dispose();
-            dropDown = new ToolStripDropDown { AutoClose = true, Padding = Padding.Empty };
+            dropDown = new PopupDropDown { AutoClose = true, Padding = Padding.Empty };
             // the host keeps the content's font, so a list shows all the rows it was sized for
             dropDown.Items.Add(new ToolStripControlHost(content) { Font = content.Font, Padding = Padding.Empty, Margin = Padding.Empty, AutoSize = true });
             dropDown.Closed += (s, e) => Properties.RaiseClosed(this, new ClosedEventArgs());
@@ -384,7 +391,7 @@ namespace DevExpress.XtraEditors
             content.Focus();
             Properties.RaisePopup(this, EventArgs.Empty);
         }
-        public virtual void ClosePopup() => dropDown?.Close();
+        public virtual void ClosePopup() => dropDown?.CloseByCode();
         internal static ListBox MakeList(IEnumerable<object> items, Func<object, string> text, object current, Action<object> choose)
         {
             var lb = new ListBox { IntegralHeight = false, BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle };

@@ -310,6 +310,44 @@ Public Class ProjectJobsTests
     End Sub
 
     <Fact>
+    Public Sub TargetChosenWithTheKeysInItsDropDownListAndTheColumnSpunWithTheArrowKeyAfterwards()
+        Dim Chosen = "", Column As Decimal
+        Using Main = Start()
+            FrameworkDxTests.WhenShown(Function(f) TypeOf f Is DorviNix.Forms.ImportVorlageForm,
+                Sub(F)
+                    NewTemplate(F, "Zuschnitte", TypImportSourceEnum.Text, TypImportTargetEnum.Zuschnitt)
+                    Dim Fields = Find(Of Control)(F, "UcImportVorlageText1")
+                    Press(Fields, "BtnAddNew")
+                    ' keys as the keyboard sends them to a control, handled by the window's own message loop
+                    Dim Ui = GetType(Form).Assembly, Post = Ui.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static,
+                        Nothing, {GetType(IntPtr), Ui.GetType("System.Windows.Forms.Msg"), GetType(IntPtr), GetType(IntPtr)}, Nothing)
+                    Dim Send = Sub(C As Control, Pressed As IEnumerable(Of Keys))
+                                    For Each K In Pressed : Post.Invoke(Nothing, {C.Handle, [Enum].ToObject(Post.GetParameters(1).ParameterType, &H100), New IntPtr(K), IntPtr.Zero}) : Next
+                                End Sub
+                    ' "Zielfeld": its drop-down button, then in the list Home, the arrow key down to "Height" and Enter
+                    Dim Target = Find(Of PopupBaseEdit)(Fields, "TargetFieldName")
+                    AllControls(Target).OfType(Of Button).Single.PerformClick()
+                    Dim DropDown = DirectCast(GetType(PopupBaseEdit).GetField("dropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Target), ToolStripDropDown)
+                    Dim List = DirectCast(DirectCast(DropDown.Items(0), ToolStripControlHost).Control, ListBox)
+                    Send(List, {Keys.Home}.Concat(Enumerable.Repeat(Keys.Down, List.FindStringExact("Height"))).Concat({Keys.Enter}))
+                    ' then "Spalte in Text" gets the arrow key up
+                    Dim Spin = Find(Of SpinEdit)(Fields, "TextPositionInSource1Base")
+                    Send(AllControls(Spin).OfType(Of TextBox).Single, {Keys.Up})
+                    FrameworkDxTests.WhenShown(Function(x) x Is F,
+                        Sub(x)
+                            Chosen = Target.Text
+                            Column = Spin.Value
+                            x.Close()
+                        End Sub)
+                End Sub)
+            Run(Main, "Projekt", "Importvorlagen")
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal("Height", Chosen)
+        Assert.Equal(2D, Column)
+    End Sub
+
+    <Fact>
     Public Sub TextFilesReadWithSavedTemplatesFillTheProjectWithAFormulaComputedAndABadRowReported()
         Dim Blancs = Path.Combine(Dir, "rohlinge.csv"), Cuts = Path.Combine(Dir, "zuschnitte.csv")
         File.WriteAllText(Blancs, String.Join(vbCrLf, "Material;Hoehe;Breite;Anzahl", "SP;2070;2800;5", "ST;6000;0;10"))
