@@ -629,8 +629,9 @@ namespace DevExpress.XtraGrid.Views.Base
                 DataGridViewColumn dc;
                 var type = p?.PropertyType ?? typeof(object);
                 var ce = c.ColumnEdit;
-                if (ce is RepositoryItemCheckEdit ck) dc = new DataGridViewCheckBoxColumn { ThreeState = type == typeof(bool?), TrueValue = ck.ValueChecked, FalseValue = ck.ValueUnchecked };
-                else if (ce == null && (type == typeof(bool) || type == typeof(bool?))) dc = new DataGridViewCheckBoxColumn { ThreeState = type == typeof(bool?) };
+                // Two states, as the check editor has: an empty value looks unticked (Mono draws the undecided state of three ticked and grey).
+                if (ce is RepositoryItemCheckEdit ck) dc = new DataGridViewCheckBoxColumn { TrueValue = ck.ValueChecked, FalseValue = ck.ValueUnchecked };
+                else if (ce == null && (type == typeof(bool) || type == typeof(bool?))) dc = new DataGridViewCheckBoxColumn();
                 else if (ce is RepositoryItemLookUpEditBase lu && !(ce is RepositoryItemGridLookUpEditBase) && lu.ValueMember != "")
                     dc = new DataGridViewComboBoxColumn { DataSource = lu.GetRows().ToList(), ValueMember = lu.ValueMember, DisplayMember = lu.DisplayMember != "" ? lu.DisplayMember : lu.ValueMember, DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing };
                 else if (ce is RepositoryItemComboBox cb) dc = new DataGridViewComboBoxColumn { DataSource = cb.Items, DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing }; // its editor shows the items of now
@@ -1338,7 +1339,8 @@ namespace DevExpress.XtraGrid
             grid.UserAddedRow += (s, e) => { if (CV != null) { CV.RaiseInitNewRow(new global::DevExpress.XtraGrid.Views.Grid.InitNewRowEventArgs(e.Row.Index - 1)); CV.RaiseRowCountChanged(); } };
             grid.UserDeletedRow += (s, e) => CV?.RaiseRowCountChanged();
             grid.Click += (s, e) => mainView?.RaiseClick(e);
-            grid.DoubleClick += (s, e) => mainView?.RaiseDoubleClick(e);
+            // The view hands on mouse args with the pointer's place in the grid, as its handlers read them (DXMouseEventArgs).
+            grid.DoubleClick += (s, e) => { var p = grid.PointToClient(MousePosition); mainView?.RaiseDoubleClick(DXMouseEventArgs.GetMouseArgs(e as MouseEventArgs ?? new MouseEventArgs(MouseButtons.Left, 2, p.X, p.Y, 0))); };
             grid.MouseDown += (s, e) => mainView?.RaiseMouseDown(DXMouseEventArgs.GetMouseArgs(e));
             grid.MouseMove += (s, e) => mainView?.RaiseMouseMove(DXMouseEventArgs.GetMouseArgs(e));
             grid.MouseUp += (s, e) => { mainView?.RaiseMouseUp(DXMouseEventArgs.GetMouseArgs(e)); if (e.Button == MouseButtons.Right) ShowGridMenu(e.Location); };

@@ -141,7 +141,7 @@ Public Class DatabaseWindowsTests
                   Sub(F)
                       Dim Tree = AllControls(F).OfType(Of ucBasisDataTree).Single, Lists = Function() AllControls(F).OfType(Of ucListAndEditorBase).FirstOrDefault
                       Tree.GotoItemType(Of T)()
-                      WhenReady(GetType(T).Name, Function() If(Lists()?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso (Not Rows OrElse Lists().ucListBase1.View.DataRowCount > 0), F, Nothing),
+                      WhenReady(GetType(T).Name, Function() If(Lists()?.ucEditorBase1.ControlsToBind IsNot Nothing AndAlso Lists().ucListBase1.View.DataSource IsNot Nothing AndAlso (Not Rows OrElse Lists().ucListBase1.View.DataRowCount > 0), F, Nothing),
                                 Sub()
                                     Dim Editor = Lists().ucEditorBase1
                                     Act(Lists().ucListBase1, Editor, Function(Field) Editor.ControlsToBind.First(Function(b) b.Name = Field), Tree)
@@ -311,18 +311,28 @@ Public Class DatabaseWindowsTests
     End Sub
 
     <Fact>
-    Public Sub MenuReportsPositionTypedInTheBasisDataWindowLeavesItsFieldAndIsSaved()
-        Dim Db = DatabaseTests.TempDatabase()
+    Public Sub MenuReportAddedInTheBasisDataWindowIsListedUntickedUntilTickedAndThenSavedWithItsPositionAndUnderBerichte()
+        Dim Db = DatabaseTests.TempDatabase(), Shown As New List(Of Object)
         Using Main = Start(Db)
             InBasisData(Of MenueReport)(Main, False,
                 Sub(List, Editor, Edit, Tree)
+                    Dim Grid = AllControls(List.Grd).OfType(Of DataGridView).Single, InMenu = Function() Grid(Grid.Columns.Cast(Of DataGridViewColumn).Single(Function(c) TryCast(c.Tag, DevExpress.XtraGrid.Columns.GridColumn)?.FieldName = "ShowInMenu").Index, 0).FormattedValue
                     Press(List, "BtnAddNew")
+                    Shown.Add(InMenu())
                     Press(Editor, "BtnAllowEdit")
                     Assert.True(Type(Edit("MenuPosition"), "3"))
+                    Type(Edit("MenuText"), "Liste")
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AllControls(Edit("ShowInMenu")).OfType(Of CheckBox).Single, {EventArgs.Empty}) ' ticked
                     Press(Editor, "BtnSave")
+                    Shown.Add(InMenu())
                 End Sub)
+            Main.Show()
+            Dim Menu = Main.MainMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = "Berichte")
+            Menu.ShowDropDown() : Menu.HideDropDown()
+            Shown.AddRange(Menu.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
         End Using
         AssertNoFailures()
+        Assert.Equal(New Object() {False, True, "Designer (Datei)", "Designer (Datenbank)", "Liste"}, Shown.ToArray)
         Assert.Equal(3, New DevExpress.Xpo.XPCollection(Of MenueReport)(New ProgramDatabase(Db).Session).Single.MenuPosition)
     End Sub
 

@@ -9,15 +9,21 @@ Imports Xunit
 Public Class MailAndWebApiTests
 
     <Fact>
-    Public Sub TestMailReachesTheLocalSmtpServer()
+    Public Sub TestMailIsRefusedForAWrongPasswordAndReachesTheLocalSmtpServerWithTheRightOne()
         Dim OutDir = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(OutDir)
         Using Server = LocalServer.Smtp(OutDir), Dlg As New DorraLor.Dx.Forms.fSmtpServer
-            Dlg.SmtpServerInfo = New SmtpServerInfo With {.Servername = "127.0.0.1", .Port = Server.Port, .Username = "user", .Password = "secret", .FromAdress = "saege@example.org"}
+            Dlg.SmtpServerInfo = New SmtpServerInfo With {.Servername = "127.0.0.1", .Port = Server.Port, .Username = "user", .Password = "falsch", .FromAdress = "saege@example.org"}
             Dlg.Show()
             Dim Reported = ""
-            FrameworkDxTests.WhenShown(Function(f) TypeOf f Is DorraLor.Dx.Forms.fMessageBoxForm, Sub(Box) Reported = FrameworkDxTests.Click(Box, "OK"))
-            Dlg.Controls.Find("btnTestEmail", True).Cast(Of System.Windows.Forms.Button).Single.PerformClick()
+            Dim Send = Sub()
+                           FrameworkDxTests.WhenShown(Function(f) TypeOf f Is DorraLor.Dx.Forms.fMessageBoxForm, Sub(Box) Reported = FrameworkDxTests.Click(Box))
+                           Dlg.Controls.Find("btnTestEmail", True).Cast(Of System.Windows.Forms.Button).Single.PerformClick()
+                       End Sub
+            Send()
+            Assert.Contains("Authentication credentials invalid", Reported)
+            Dlg.SmtpServerInfo.Password = "secret"
+            Send()
             Assert.Contains("Testmail wurde versendet.", Reported)
         End Using
         Dim Eml = File.ReadAllText(Path.Combine(OutDir, "mail0.eml"))

@@ -413,6 +413,22 @@ Public Class ProjectJobsTests
     End Sub
 
     <Fact>
+    Public Sub LibraryMaterialDoubleClickedInTheLibraryDialogComesIntoTheProjectAndTheWindowsStay()
+        Using Main = Start()
+            Library(Main.Database, ("SP", DimensionEnum.Dim2, 4), ("ST", DimensionEnum.Dim1, 3))
+            Run(Main, "Projekt", "Materialien aus Bibliothek",
+                Sub(F)
+                    Dim Grid = AllControls(F).OfType(Of DataGridView).Single, Cell = Grid.GetCellDisplayRectangle(0, 1, False)
+                    Dim Mouse = Function(Clicks%) New MouseEventArgs(MouseButtons.Left, Clicks, Cell.X + 2, Cell.Y + 2, 0)
+                    Raise(Grid, "OnMouseDown", Mouse(1)) : Raise(Grid, "OnMouseUp", Mouse(1)) : Raise(Grid, "OnDoubleClick", Mouse(2))
+                End Sub)
+            Assert.Empty(Errors)
+            Assert.Equal({"ST Dim1 3"}, Main.Project.Source.Materials.Select(Function(m) $"{m.Key} {m.Dimension} {m.CutWidth}"))
+            Assert.True(Main.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedCalculationParametersReachTheCalculationAndTheNextStart()
         Using Main = Start()
             Main.Project = T.Bars()

@@ -13,7 +13,7 @@ class H:
         return "250 OK stored"
 def auth(server, session, envelope, mechanism, data):
     ok = data.login == b"user" and data.password == b"secret"
-    return AuthResult(success=ok)
+    return AuthResult(success=ok, handled=False) # not handled: aiosmtpd replies 235, or 535 to a wrong login
 c = Controller(H(), hostname="127.0.0.1", port=port, authenticator=auth, auth_require_tls=False)
 c.start()
 print("ready", flush=True)
