@@ -10,7 +10,8 @@
 //   get the default handling: save, save as, save all, open, new report, close.
 // - The listeners' design controls (ribbon controller, dock panels) hear which panel is active: the
 //   field list shows the data members of the report's data source (double-click adds a bound label),
-//   the toolbox its items (double-click adds the control), the property grid the selection.
+//   the toolbox its items (double-click adds the control), the property grid the selection; there the
+//   report's DataSource is chosen among the report's components (the data sources from the toolbox).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -21,6 +22,7 @@ using System.Drawing.Design;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
+using System.Windows.Forms.Design;
 using DevExpress.XtraBars;
 using DevExpress.XtraBars.Docking;
 using DevExpress.XtraBars.Docking2010;
@@ -590,7 +592,7 @@ namespace DevExpress.XtraReports.UserDesigner
             base.Refresh();
         }
 
-        static string Label(object o)
+        internal static string Label(object o)
         {
             var name = o is XRControl c ? c.Name : TypeDescriptor.GetProperties(o).Find("Name", false)?.GetValue(o) as string;
             return string.IsNullOrEmpty(name) ? "(" + o.GetType().Name + ")" : name + " (" + o.GetType().Name + ")";
@@ -860,6 +862,27 @@ namespace DevExpress.XtraReports.UserDesigner
                 if (!ReportData.IsSimple(p.PropertyType)) AddMembers(n.Nodes, ItemType(p.PropertyType), prefix + p.Name + ".", depth + 1);
                 nodes.Add(n);
             }
+        }
+    }
+
+    // The report's DataSource in the property grid: a drop-down of the report's components (the data
+    // sources added from the toolbox) and none; the choice becomes the report's data source.
+    internal class ReportDataSourceEditor : UITypeEditor
+    {
+        public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context) => UITypeEditorEditStyle.DropDown;
+        public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
+        {
+            var service = (IWindowsFormsEditorService)provider?.GetService(typeof(IWindowsFormsEditorService));
+            var report = (context?.Instance as XRControl)?.RootReport;
+            if (service == null || report == null) return value;
+            var sources = new object[] { null }.Concat(report.ComponentStorage).ToList();
+            if (value != null && !sources.Contains(value)) sources.Add(value);
+            var list = new ListBox { IntegralHeight = false, Height = 150 };
+            list.Items.AddRange(sources.Select(o => (object)(o == null ? "(keine)" : XRDesignPanel.Label(o))).ToArray());
+            list.SelectedIndex = sources.IndexOf(value);
+            list.Click += (s, e) => service.CloseDropDown();
+            service.DropDownControl(list);
+            return list.SelectedIndex >= 0 ? sources[list.SelectedIndex] : value;
         }
     }
     #endregion

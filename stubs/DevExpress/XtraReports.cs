@@ -405,6 +405,7 @@ namespace DevExpress.XtraReports.UI
     {
         public XtraReportBase() { Bands = new BandCollection(this); }
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [Editor(typeof(UserDesigner.ReportDataSourceEditor), typeof(System.Drawing.Design.UITypeEditor))]
         public object DataSource { get; set; }
         public string DataMember { get; set; } = "";
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]

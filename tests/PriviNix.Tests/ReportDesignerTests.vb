@@ -97,6 +97,39 @@ Partial Public Class ProjectJobsTests
         Assert.Contains("TextSourceCut", Fields)
     End Sub
 
+    ''' <summary>The first data source added from the toolbox is not kept: the report's DataSource is chosen in the property grid among the added ones.</summary>
+    <Fact>
+    Public Sub ReportDataSourceIsChosenInThePropertyGridAmongTheAddedDataSources()
+        Dim Chooser As New DropDown With {.Pick = "ProjectResultPositionLst"}, Fields As String() = Nothing, Chosen As Object = Nothing
+        Using Main = Start()
+            Run(Main, "Berichte", "Designer (Datei)",
+                Sub(F)
+                    Press(F, "BtnNewReport")
+                    Dim Designer = DirectCast(F, fReportDesignerFile).UcReportDesignerDatabase1
+                    AddFromToolbox(F, "ExcelDataSource")
+                    AddFromToolbox(F, "ObjectDataSource")
+                    Dim Tree = AllControls(Designer.GetActivePanel).OfType(Of TreeView).Single
+                    Tree.SelectedNode = Tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) TypeOf n.Tag Is ObjectDataSource)
+                    Dim Source = Designer.GetActivePanel.GetSelectedComponents.Single, Choice = TypeDescriptor.GetProperties(Source)("DataSource")
+                    Choice.SetValue(Source, DirectCast(Choice.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(Nothing, Chooser, Choice.GetValue(Source)))
+                    Tree.SelectedNode = Tree.Nodes(0)
+                    Dim Root = AllControls(Designer.PropertyGridDockPanel1).OfType(Of PropertyGrid).Single.SelectedGridItem
+                    While Root.Parent IsNot Nothing : Root = Root.Parent : End While
+                    Dim Items As Func(Of GridItem, IEnumerable(Of GridItem)) = Function(g) {g}.Concat(g.GridItems.Cast(Of GridItem).SelectMany(Items))
+                    Dim Item = Items(Root).Single(Function(g) g.Label = "DataSource")
+                    Chooser.Pick = "(ObjectDataSource)"
+                    Item.PropertyDescriptor.SetValue(Designer.GetActiveReport, DirectCast(Item.PropertyDescriptor.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(DirectCast(Item, ITypeDescriptorContext), Chooser, Item.Value))
+                    Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+                    Fields = Nodes(AllControls(F).OfType(Of DevExpress.XtraReports.Design.FieldListTreeView).Single.Nodes).Select(Function(n) n.Text).ToArray
+                    Chosen = Designer.GetActiveReport.DataSource
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"(keine)", "(ExcelDataSource)", "(ObjectDataSource)"}, Chooser.Offered)
+        Assert.IsType(Of ObjectDataSource)(Chosen)
+        Assert.Contains("TextSourceCut", Fields)
+    End Sub
+
     <Fact>
     Public Sub FileThatIsNoReportLayoutIsReportedAndTheDesignerStaysOpen()
         Dim Csv = Path.Combine(Dir, "Liste.csv"), Shown = "", Open = False
