@@ -26,17 +26,22 @@ namespace DevExpress.DataAccess.ObjectBinding
         public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context) => UITypeEditorEditStyle.DropDown;
         public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
         {
-            var service = (IWindowsFormsEditorService)provider?.GetService(typeof(IWindowsFormsEditorService));
-            if (service == null) return value;
             var types = AppDomain.CurrentDomain.GetAssemblies().Where(a => !a.IsDynamic)
                 .SelectMany(a => { try { return a.GetTypes(); } catch (ReflectionTypeLoadException e) { return e.Types.Where(t => t != null).ToArray(); } })
                 .Where(t => t.IsDefined(typeof(HighlightedClassAttribute), false)).OrderBy(t => t.Name).ToArray();
+            return Choose(provider, types, t => ((Type)t).Name, value);
+        }
+        /// <summary>A drop-down list of the items' texts under the property; the item clicked is the new value.</summary>
+        internal static object Choose(IServiceProvider provider, IList items, Func<object, string> text, object value)
+        {
+            var service = (IWindowsFormsEditorService)provider?.GetService(typeof(IWindowsFormsEditorService));
+            if (service == null) return value;
             var list = new ListBox { IntegralHeight = false, Height = 150 };
-            list.Items.AddRange(types.Select(t => (object)t.Name).ToArray());
-            list.SelectedIndex = Array.IndexOf(types, value);
+            list.Items.AddRange(items.Cast<object>().Select(o => (object)text(o)).ToArray());
+            list.SelectedIndex = items.IndexOf(value);
             list.Click += (s, e) => service.CloseDropDown();
             service.DropDownControl(list);
-            return list.SelectedIndex >= 0 ? types[list.SelectedIndex] : value;
+            return list.SelectedIndex >= 0 ? items[list.SelectedIndex] : value;
         }
     }
 }

@@ -22,7 +22,6 @@ using System.Drawing.Design;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
-using System.Windows.Forms.Design;
 using DevExpress.XtraBars;
 using DevExpress.XtraBars.Docking;
 using DevExpress.XtraBars.Docking2010;
@@ -872,17 +871,11 @@ namespace DevExpress.XtraReports.UserDesigner
         public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context) => UITypeEditorEditStyle.DropDown;
         public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
         {
-            var service = (IWindowsFormsEditorService)provider?.GetService(typeof(IWindowsFormsEditorService));
             var report = (context?.Instance as XRControl)?.RootReport;
-            if (service == null || report == null) return value;
+            if (report == null) return value;
             var sources = new object[] { null }.Concat(report.ComponentStorage).ToList();
             if (value != null && !sources.Contains(value)) sources.Add(value);
-            var list = new ListBox { IntegralHeight = false, Height = 150 };
-            list.Items.AddRange(sources.Select(o => (object)(o == null ? "(keine)" : XRDesignPanel.Label(o))).ToArray());
-            list.SelectedIndex = sources.IndexOf(value);
-            list.Click += (s, e) => service.CloseDropDown();
-            service.DropDownControl(list);
-            return list.SelectedIndex >= 0 ? sources[list.SelectedIndex] : value;
+            return DataAccess.ObjectBinding.HighlightedClassEditor.Choose(provider, sources, o => o == null ? "(keine)" : XRDesignPanel.Label(o), value);
         }
     }
     #endregion

@@ -72,35 +72,11 @@ Partial Public Class ProjectJobsTests
         End Function
     End Class
 
+    ''' <summary>The ObjectDataSource's DataSource is chosen among the report data classes; the report's own DataSource in the property grid among the
+    ''' data sources added (the first one added, an ExcelDataSource, is not kept); the field list then shows the chosen source's fields.</summary>
     <Fact>
-    Public Sub DataSourceIsChosenFromTheReportDataClassesAndTheFieldListShowsTheirFields()
-        Dim Chooser As New DropDown With {.Pick = "ProjectResultPositionLst"}, Fields As String() = Nothing, Chosen As Object = Nothing
-        Using Main = Start()
-            Run(Main, "Berichte", "Designer (Datei)",
-                Sub(F)
-                    Press(F, "BtnNewReport")
-                    Dim Designer = DirectCast(F, fReportDesignerFile).UcReportDesignerDatabase1
-                    AddFromToolbox(F, "ObjectDataSource")
-                    Dim Tree = AllControls(Designer.GetActivePanel).OfType(Of TreeView).Single
-                    Tree.SelectedNode = Tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) TypeOf n.Tag Is ObjectDataSource)
-                    Dim Source = Designer.GetActivePanel.GetSelectedComponents.Single, Choice = TypeDescriptor.GetProperties(Source)("DataSource")
-                    Choice.SetValue(Source, DirectCast(Choice.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(Nothing, Chooser, Choice.GetValue(Source)))
-                    TypeDescriptor.GetProperties(Designer.GetActiveReport)("DataMember").SetValue(Designer.GetActiveReport, "ProjectResultPositions")
-                    Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
-                    Fields = Nodes(AllControls(F).OfType(Of DevExpress.XtraReports.Design.FieldListTreeView).Single.Nodes).Select(Function(n) n.Text).ToArray
-                    Chosen = Choice.GetValue(Source)
-                End Sub)
-        End Using
-        Assert.Empty(Errors)
-        Assert.Subset(Chooser.Offered.ToHashSet, New HashSet(Of String) From {"ReportProject", "ProjectResultPositionLst", "ProjectResultUsedCutLst"})
-        Assert.Equal(GetType(CutOptiOnlineObjects.Reports.ProjectResultPositionLst), Chosen)
-        Assert.Contains("TextSourceCut", Fields)
-    End Sub
-
-    ''' <summary>The first data source added from the toolbox is not kept: the report's DataSource is chosen in the property grid among the added ones.</summary>
-    <Fact>
-    Public Sub ReportDataSourceIsChosenInThePropertyGridAmongTheAddedDataSources()
-        Dim Chooser As New DropDown With {.Pick = "ProjectResultPositionLst"}, Fields As String() = Nothing, Chosen As Object = Nothing
+    Public Sub DataSourceIsChosenFromTheReportDataClassesAndAsTheReportsAmongTheAddedOnesAndTheFieldListShowsTheirFields()
+        Dim Chooser As New DropDown With {.Pick = "ProjectResultPositionLst"}, Fields As String() = Nothing, Classes As String() = Nothing, Chosen As Object = Nothing, Report As Object = Nothing
         Using Main = Start()
             Run(Main, "Berichte", "Designer (Datei)",
                 Sub(F)
@@ -112,6 +88,7 @@ Partial Public Class ProjectJobsTests
                     Tree.SelectedNode = Tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) TypeOf n.Tag Is ObjectDataSource)
                     Dim Source = Designer.GetActivePanel.GetSelectedComponents.Single, Choice = TypeDescriptor.GetProperties(Source)("DataSource")
                     Choice.SetValue(Source, DirectCast(Choice.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(Nothing, Chooser, Choice.GetValue(Source)))
+                    Classes = Chooser.Offered : Chosen = Choice.GetValue(Source)
                     Tree.SelectedNode = Tree.Nodes(0)
                     Dim Root = AllControls(Designer.PropertyGridDockPanel1).OfType(Of PropertyGrid).Single.SelectedGridItem
                     While Root.Parent IsNot Nothing : Root = Root.Parent : End While
@@ -119,14 +96,17 @@ Partial Public Class ProjectJobsTests
                     Dim Item = Items(Root).Single(Function(g) g.Label = "DataSource")
                     Chooser.Pick = "(ObjectDataSource)"
                     Item.PropertyDescriptor.SetValue(Designer.GetActiveReport, DirectCast(Item.PropertyDescriptor.GetEditor(GetType(UITypeEditor)), UITypeEditor).EditValue(DirectCast(Item, ITypeDescriptorContext), Chooser, Item.Value))
+                    TypeDescriptor.GetProperties(Designer.GetActiveReport)("DataMember").SetValue(Designer.GetActiveReport, "ProjectResultPositions")
                     Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
                     Fields = Nodes(AllControls(F).OfType(Of DevExpress.XtraReports.Design.FieldListTreeView).Single.Nodes).Select(Function(n) n.Text).ToArray
-                    Chosen = Designer.GetActiveReport.DataSource
+                    Report = Designer.GetActiveReport.DataSource
                 End Sub)
         End Using
         Assert.Empty(Errors)
+        Assert.Subset(Classes.ToHashSet, New HashSet(Of String) From {"ReportProject", "ProjectResultPositionLst", "ProjectResultUsedCutLst"})
+        Assert.Equal(GetType(CutOptiOnlineObjects.Reports.ProjectResultPositionLst), Chosen)
         Assert.Equal({"(keine)", "(ExcelDataSource)", "(ObjectDataSource)"}, Chooser.Offered)
-        Assert.IsType(Of ObjectDataSource)(Chosen)
+        Assert.IsType(Of ObjectDataSource)(Report)
         Assert.Contains("TextSourceCut", Fields)
     End Sub
 
