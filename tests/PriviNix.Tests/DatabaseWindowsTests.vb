@@ -10,6 +10,7 @@ Imports DorraLor.Dx.Forms
 Imports DorraLor.Xpo.Daten
 Imports DorraLor.Xpo.WinForms.Forms
 Imports PriviNix
+Imports PriviNix.Tests.ProjectJobsTests
 Imports PriviNixDatabase.CutOptiData
 Imports Xunit
 
@@ -61,16 +62,9 @@ Public Class DatabaseWindowsTests
     Private Sub AssertNoFailures()
         Assert.True(Failures.Count = 0, String.Join(vbLf, Failures))
     End Sub
-    Private Shared Function AllControls(C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
     Private Shared Function Modal(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
     End Function
-    ''' <summary>Clicks the toolbar button of the bar item with that name, as the user does.</summary>
-    Private Shared Sub Press(Root As Control, Name As String)
-        AllControls(Root).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).First(Function(i) i.Name = Name).PerformClick()
-    End Sub
     ''' <summary>Whether the user sees all of R (in C's coordinates): inside the client area of every parent and covered by no control in front of it.</summary>
     Friend Shared Function Visible(C As Control, R As Rectangle) As Boolean
         Do While C.Parent IsNot Nothing

@@ -5,6 +5,7 @@ Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Repository
 Imports DorraLor.Attr.Daten
 Imports DorraLor.Dx
+Imports PriviNix.Tests.ProjectJobsTests
 Imports Xunit
 
 Public Class FrameworkDxTests
@@ -32,10 +33,6 @@ Public Class FrameworkDxTests
         <EditorInfo(Create:=False)>
         Public Property Intern As String = ""
     End Class
-
-    Private Shared Function AllControls(C As Control) As IEnumerable(Of Control)
-        Return C.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
 
     ''' <summary>Once a visible form matches, Act runs on it from a timer: that is how a modal dialog is answered.</summary>
     Friend Shared Sub WhenShown(Match As Func(Of Form, Boolean), Act As Action(Of Form))

@@ -69,7 +69,7 @@ Public Class ProjectJobsTests
         Top.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Command).PerformClick()
     End Sub
 
-    Private Shared Function AllControls(C As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(C As Control) As IEnumerable(Of Control)
         Return C.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
     Private Shared Function Find(Of TC As Control)(C As Control, Name As String) As TC
@@ -79,7 +79,7 @@ Public Class ProjectJobsTests
         Find(Of Button)(C, Name).PerformClick()
     End Sub
     ''' <summary>Clicks the toolbar button of the bar item with that name (or that item of a button's drop-down).</summary>
-    Private Shared Sub Press(C As Control, Name As String)
+    Friend Shared Sub Press(C As Control, Name As String)
         Dim Items = AllControls(C).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).ToList
         Items.Concat(Items.OfType(Of ToolStripDropDownItem).SelectMany(Function(d) d.DropDownItems.Cast(Of ToolStripItem))).First(Function(i) i.Name = Name).PerformClick()
     End Sub

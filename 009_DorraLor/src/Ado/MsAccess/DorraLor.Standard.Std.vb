@@ -1,4 +1,4 @@
-﻿Namespace Ado.MsAccess
+Namespace Ado.MsAccess
 
     ''' <summary>
     ''' Jet is 1 and ACE is 2, so an unset value of 0 names no provider.
