@@ -41,7 +41,6 @@ namespace SeldeRia.Models
         /// <returns></returns>
         public int GetNewMaxId()
         {
-            int Obacht = MaxId;
             foreach (WebFolder WF in this)
             {
                 if (WF.Id > MaxId)
@@ -49,7 +48,7 @@ namespace SeldeRia.Models
                     MaxId = WF.Id; 
                 }
             }
-            return checked(Obacht + 1);
+            return checked(MaxId + 1);
         }
 
 
