@@ -1,11 +1,13 @@
+Imports DorraLor.Extensions
+
 Namespace Web.Helpers
 
-    Public Class HttpRequestResult(Of T)
-        Inherits HttpRequestResult
+    Public Class HttpRequestResult
 
 #Region "Constructors"
 
         Public Sub New()
+            ResultException = Nothing
         End Sub
 
 #End Region 'Constructors
@@ -13,35 +15,65 @@ Namespace Web.Helpers
 #Region "Properties"
 
         ''' <summary>
+        ''' ReasonPhrase
+        ''' </summary>
+        ''' <returns></returns>
+        Public Property ReasonPhrase As String
+
+        ''' <summary>
+        ''' StatusCode
+        ''' </summary>
+        ''' <returns></returns>
+        Public Property StatusCode As Integer
+
+        ''' <summary>
+        ''' IsSuccessStatusCode
+        ''' </summary>
+        ''' <returns></returns>
+        Public Property IsSuccessStatusCode As Boolean
+
+        ''' <summary>
+        ''' Informations Stringlist
+        ''' </summary>
+        ''' <returns></returns>
+        Public Property Infos As New Lists.StringList
+
+        ''' <summary>
         ''' Content From Result
         ''' </summary>
         ''' <returns></returns>
-        Public Property ResultObject As T
+        Public Property Content As String
+
+        ''' <summary>
+        ''' Ergebnis Exception
+        ''' </summary>
+        ''' <returns></returns>
+        Public Property ResultException As WebException
 
 #End Region 'Properties
 
 #Region "Methods"
 
         ''' <summary>
-        ''' Success bodies must be a WebServiceResult(Of T) envelope. Any parse failure is
-        ''' swallowed, leaving the result fields unset.
+        ''' Liefert die gesamte Information
         ''' </summary>
-        Public Sub SetResultObjectFromContent()
+        ''' <returns></returns>
+        Public Function GetInfo() As String
+            ' StatusCode 404 with ReasonPhrase "Not Found" starts the text as "404-Not Found".
+            Dim I As String = String.Format("{0}-{1}", Me.StatusCode, Me.ReasonPhrase)
+            I.ThRef(Content, vbNewLine)
+            Return I
+        End Function
+
+        ''' <summary>
+        ''' Setzt das Exception aus dem Result
+        ''' </summary>
+        Public Sub SetExceptionObjectFromContent()
             Try
-                If IsSuccessStatusCode Then
-                    Dim WebServiceResult = FktJson.DeserializeJson(Of WebServiceResult(Of T))(Content)
-                    ResultObject = WebServiceResult.Result
-                    ResultException = WebServiceResult.Exception
-                    Infos = WebServiceResult.Infos
-                Else
-                    ' A 401 skips body parsing and builds the exception from the status code and
-                    ' reason phrase only.
-                    If StatusCode = 401 Then
-                        ResultException = New WebException With {.StatusCode = Me.StatusCode, .Message = Me.ReasonPhrase}
-                    Else
-                        SetExceptionObjectFromContent()
-                    End If
-                End If
+                ' Error bodies are expected as a WebServiceResult envelope. If the body cannot be
+                ' read, ResultException keeps its previous value.
+                Dim WebServiceResult = FktJson.DeserializeJson(Of WebServiceResult(Of WebException))(Content)
+                ResultException = WebServiceResult.Exception
             Catch ex As Exception
             End Try
         End Sub
