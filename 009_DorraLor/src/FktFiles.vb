@@ -128,19 +128,19 @@ Public Class FktFiles
     Const HeaderOffset As Integer = 60
     Const LinkerTimestampOffset As Integer = 8
     ' Only the first 2048 bytes are read, so the PE header plus 12 bytes must lie within them.
-    Dim bell(2047) As Byte
+    Dim HeaderBytes(2047) As Byte
     Dim ein As IO.Stream = Nothing
     Try
       ein = New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-      ein.Read(bell, 0, 2048)
+      ein.Read(HeaderBytes, 0, 2048)
     Finally
       If ein IsNot Nothing Then
         ein.Close()
       End If
     End Try
-    Dim z = BitConverter.ToInt32(bell, HeaderOffset)
+    Dim z = BitConverter.ToInt32(HeaderBytes, HeaderOffset)
     ' The value counts seconds since the Unix epoch in UTC.
-    Dim s = BitConverter.ToInt32(bell, z + LinkerTimestampOffset)
+    Dim s = BitConverter.ToInt32(HeaderBytes, z + LinkerTimestampOffset)
     Dim dt = New DateTime(1970, 1, 1, 0, 0, 0)
     dt = dt.AddSeconds(s)
     ' Adds the hour part of the local UTC offset at that moment. For example, 86400 seconds in a
