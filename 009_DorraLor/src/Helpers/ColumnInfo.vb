@@ -430,8 +430,8 @@ XPBaseObjFound:
 
                 ' For example, order 2 at position 2 on a read-only field Menge captioned Menge
                 ' gives "2/2, Menge (Menge), RO". Any exception yields an empty string.
-                Dim sorat = Display.GetOrder.GetValue
-                Dim s As String = $"{sorat}/{GridColumnInfo.VisiblePosition}, { FieldName} ({Caption})"
+                Dim OrderValue = Display.GetOrder.GetValue
+                Dim s As String = $"{OrderValue}/{GridColumnInfo.VisiblePosition}, { FieldName} ({Caption})"
                 If [ReadOnly] Then
                     s &= ", RO"
                 End If
