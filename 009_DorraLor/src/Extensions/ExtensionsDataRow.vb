@@ -299,10 +299,10 @@ Public Module ExtensionsDataRow
         For Each Col As DataColumn In Dr.Table.Columns
             ' Excluded columns keep their current value.
             If FnsNicht.Contains(Col.ColumnName, StringComparison.OrdinalIgnoreCase) Then Continue For
-            Dim OlDWert = FktTypes.GetDemoWert(Col.DataType)
+            Dim DemoWert = FktTypes.GetDemoWert(Col.DataType)
             ' Types without a demo value are set to DBNull, so the column must allow nulls.
-            If OlDWert Is Nothing Then OlDWert = DBNull.Value
-            Dr(Col) = OlDWert
+            If DemoWert Is Nothing Then DemoWert = DBNull.Value
+            Dr(Col) = DemoWert
         Next
     End Sub
 
