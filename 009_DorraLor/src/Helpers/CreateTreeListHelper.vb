@@ -143,22 +143,22 @@ Public Class CreateTreeListHelper(Of tKey, tItem)
     '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
 #Region "Procedures"
     Private Function GetItemsMitParentKey(ByVal Items As List(Of tItem), ByVal ParentKey As tKey, ByVal RemoveFounded As Boolean) As List(Of tItem)
-        Dim FeebList As New List(Of tItem)
+        Dim FeedList As New List(Of tItem)
         Dim Item As tItem
 
         For Each Item In Items
             ' Object.Equals also matches Nothing keys and compares boxed value types by value.
-            If Object.Equals(ParentKey, ParentKeyHelper.Key(Item)) Then FeebList.Add(Item)
+            If Object.Equals(ParentKey, ParentKeyHelper.Key(Item)) Then FeedList.Add(Item)
         Next
 
         ' Removal runs after the scan because changing Items inside its For Each would throw.
         If RemoveFounded Then
-            For Each Item In FeebList
+            For Each Item In FeedList
                 Items.Remove(Item)
             Next
         End If
 
-        Return FeebList
+        Return FeedList
     End Function
 #End Region
 End Class
