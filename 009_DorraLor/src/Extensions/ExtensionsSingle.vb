@@ -109,7 +109,7 @@ Public Module ExtensionsSingle
 
     <Extension()>
     Public Function ToSingle(Value As Single) As Single
-        Return CType(Value, Single)
+        Return Value
     End Function
 
     <Extension()>
