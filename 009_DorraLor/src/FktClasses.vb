@@ -438,8 +438,7 @@ Public Class FktClasses
 	End Function
 
 	Public Shared Function GetFirstAttribute(Of tAtt As Attribute)(Type As Type) As tAtt
-		Dim x = Type.GetFirstCustomAttribute(Of tAtt)(True)
-		Return x
+		Return Type.GetFirstCustomAttribute(Of tAtt)(True)
 	End Function
 	Public Shared Function GetDerivedTypes(baseType As Type, assembly As Reflection.Assembly) As List(Of Type)
 		Return GetDerivedTypes(baseType, assembly, False, False)
@@ -666,8 +665,7 @@ Public Class FktClasses
 		Dim T = Ob.GetType
 		' AuchInherit is passed as MitBaseClasses, so base-class levels are walked as well.
 		Dim L = GetProperties_ALL(T, BindingFlags, AuchInherit)
-		Dim x = L.GetTextNameValues(Ob, SeparatorProps)
-		Return x
+		Return L.GetTextNameValues(Ob, SeparatorProps)
 	End Function
 #End Region
 	''' <summary>

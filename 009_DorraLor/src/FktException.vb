@@ -5,8 +5,7 @@ Public Class FktException
   Public Shared Function GetAll_EX_Messages(ByVal EX As Exception, ByVal NurMessages As Boolean) As String
     ' Nothing gives the fixed text "No Message", never an empty string.
     If EX Is Nothing Then Return "No Message"
-    Dim ret = Hole_ExText_ALL(EX, "", NurMessages)
-    Return ret
+    Return Hole_ExText_ALL(EX, "", NurMessages)
   End Function
 
   'Helper, um alle Inner-Exeptions anzuzeigen. (Reflexion!)
