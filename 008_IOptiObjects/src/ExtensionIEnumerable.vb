@@ -70,8 +70,7 @@ Public Module ExtensionIEnumerable
     ''' </summary>
     Friend Function GetIList(Lst As IEnumerable) As IList
         Dim O As Object = Lst
-        Dim List As IList = CType(O, IList)
-        Return List
+        Return CType(O, IList)
     End Function
     Friend Function GetNewListOfT(Of T)(Lst As IEnumerable(Of T)) As List(Of T)
         Return New List(Of T)(Lst)
