@@ -232,25 +232,25 @@ Namespace Dx.Controls.Grid
 #End Region
 
         Public Function GetRowHandlesForUmfang(RowUmfangView As RowUmfangView) As List(Of Integer)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowHandlesForUmfang(Me, RowUmfangView)
+            Return Global.DorraLor.Extensions.ExtensionsGridViewRows.GetRowHandlesForUmfang(Me, RowUmfangView)
         End Function
 
         Public Function GetRowsFromHandles(Of tRow)(RowHandles As IEnumerable(Of Integer)) As List(Of tRow)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowsFromHandles(Of tRow)(Me, RowHandles)
+            Return Global.DorraLor.Extensions.ExtensionsGridViewRows.GetRowsFromHandles(Of tRow)(Me, RowHandles)
         End Function
 
 
         Public Function GetRowsForUmfang(Of tRow)(RowUmfangView As RowUmfangView) As List(Of tRow)
-            Return Global.DorraLor.Extensions.ExtensionsColumnView_2.GetRowsForUmfang(Of tRow)(Me, RowUmfangView)
+            Return Global.DorraLor.Extensions.ExtensionsGridViewRows.GetRowsForUmfang(Of tRow)(Me, RowUmfangView)
 
         End Function
 
         ''' <summary>
         ''' Finds the first row whose column ColumnName holds Value and focuses it
-        ''' (ExtensionsColumnView_2._Find_Row). True when found.
+        ''' (ExtensionsGridViewRows._Find_Row). True when found.
         ''' </summary>
         Public Function Find_Row(ColumnName As String, Value As Object) As Boolean
-            Return Global.DorraLor.Extensions.ExtensionsColumnView_2._Find_Row(Me, ColumnName, Value)
+            Return Global.DorraLor.Extensions.ExtensionsGridViewRows._Find_Row(Me, ColumnName, Value)
         End Function
 
         Public Overrides Function ToString() As String

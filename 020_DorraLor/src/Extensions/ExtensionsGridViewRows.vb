@@ -8,7 +8,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraEditors.Repository
 
 Namespace Extensions
-Public Module ExtensionsColumnView_2
+Public Module ExtensionsGridViewRows
 
   <Extension()>
   Public Function Hole_CurrencyManager(GridView As GridView) As CurrencyManager
