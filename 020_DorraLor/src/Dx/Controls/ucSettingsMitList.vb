@@ -25,7 +25,7 @@ Public Class ucSettingsMitList
         End If
 
         If ShowExpandCloseAll Then
-            UcPropertyGridSaveClass1.AddButtonExpandCloseAll(0, CType(1, WinForms.Helpers.PropertyGridButtonsExpandCloseAllHelper.ModeButtons))
+            UcPropertyGridSaveClass1.AddButtonExpandCloseAll(0, WinForms.Helpers.PropertyGridButtonsExpandCloseAllHelper.ModeButtons.Zwei)
         End If
     End Sub
 
