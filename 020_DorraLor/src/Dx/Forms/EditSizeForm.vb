@@ -99,7 +99,7 @@ Public Class EditSizeForm
         ' Validation commits text still being typed into the bound values before the form closes.
         Me.ValidateChildren()
         Dim bTrue As Boolean = True
-        If (bTrue = CBool(Btn Is BtnOk)) Then
+        If (bTrue = (Btn Is BtnOk)) Then
             ' Only the OK button sets this flag, so closing the form any other way, such as with
             ' ESC, leaves it False.
             Me.Uebernommen = True
