@@ -88,8 +88,7 @@ End Class
     End Sub
 
     Protected Overrides Function CreateGrid() As GridControl
-        Dim v = New GridControl()
-        Return v
+        Return New GridControl()
     End Function
 
     Protected Overrides Function CreateViewInstance() As DevExpress.XtraGrid.Views.Base.ColumnView

@@ -124,8 +124,7 @@ Public Class FktLayoutControl
     Public Shared Function GetAllBaseEditsInLayoutControlGroups(LayoutControlGroups As IEnumerable(Of LayoutControlGroup), InclSubItems As Boolean) As List(Of DevExpress.XtraEditors.BaseEdit)
         Dim LCIs = GetAllLayoutControlItemsInLayoutControlGroups(LayoutControlGroups, InclSubItems)
 
-        Dim Res = GetAllControlsInLayoutControlItems(Of DevExpress.XtraEditors.BaseEdit)(LCIs.ToArray)
-        Return Res
+        Return GetAllControlsInLayoutControlItems(Of DevExpress.XtraEditors.BaseEdit)(LCIs.ToArray)
     End Function
     Public Shared Function GetAllBaseEditsInLayoutControlGroupsMitBoundedFields(LayoutControlGroups As IEnumerable(Of LayoutControlGroup), Fields As IEnumerable(Of String), InclSubItems As Boolean) As List(Of DevExpress.XtraEditors.BaseEdit)
         Dim LCIs = GetAllLayoutControlItemsInLayoutControlGroups(LayoutControlGroups, InclSubItems)
