@@ -377,9 +377,9 @@ Public Class DrawerTree
 
         ' The suffix appears only when gains are not shown, which is in project-level and
         ' project package summaries.
-        Dim Tixt As String = If(MitAusbeute, "", " (Stangenoptimierungen)")
+        Dim Suffix As String = If(MitAusbeute, "", " (Stangenoptimierungen)")
         Dim t As Object = IIf(IsTotal, "-Totals", "")
-        Dim Tx As String = $"{Args.Texts.Summation}{t} {Tixt} in m"
+        Dim Tx As String = $"{Args.Texts.Summation}{t} {Suffix} in m"
         Dim Ns As TreeNode = AddNode(N, Tx, "Summation")
 
         With Values
@@ -394,9 +394,9 @@ Public Class DrawerTree
 
     Private Sub AddSummaryDim2(N As TreeNode, ProjectBase As ProjectBase, GainInfo As GainInfo, Values As Summaries, IsTotal As Boolean, MitAusbeute As Boolean)
         If MitAusbeute And Not IsTotal Then Add_Ausbeute(N, GainInfo, ProjectBase)
-        Dim Tixt As String = If(MitAusbeute, "", " (Plattenoptimierungen)")
+        Dim Suffix As String = If(MitAusbeute, "", " (Plattenoptimierungen)")
         Dim t As Object = IIf(IsTotal, "-Totals", "")
-        Dim Tx As String = $"{Args.Texts.Summation}{t} {Tixt} in m/qm"
+        Dim Tx As String = $"{Args.Texts.Summation}{t} {Suffix} in m/qm"
         Dim Ns As TreeNode = AddNode(N, Tx, "Summation")
 
         With Values

@@ -625,10 +625,10 @@ Namespace Intern
         Case Else
           Exit Function
       End Select
-      Dim SideEnumme = CType(Side_Side_PgValues, SideEnum)
+      Dim Side = CType(Side_Side_PgValues, SideEnum)
       Dim Approaches As CuttingApproachLst
       ' bei up and down xxx
-      Approaches = Args.Package.CuttingApproaches?.Item_By_Side(SideEnumme)
+      Approaches = Args.Package.CuttingApproaches?.Item_By_Side(Side)
       If Approaches Is Nothing Then Approaches = New CuttingApproachLst   ' nach right
 
       Dim Length As Single
@@ -642,7 +642,7 @@ Namespace Intern
         Next
       End If
 
-      Select Case SideEnumme
+      Select Case Side
         Case SideEnum.Right, SideEnum.Left
           ' Left and right sides measure along the height; top and bottom measure along the width.
           Length = CSng(Args.SB.CalculationHeight)

@@ -635,8 +635,8 @@ Namespace Intern
             If SC.Protectors Is Nothing Then Exit Sub
 
             ' Each of the four sides is drawn independently.
-            Dim sies() As SideEnum = mTools.Get_All_Sides
-            For Each Si In sies
+            Dim Sides() As SideEnum = mTools.Get_All_Sides
+            For Each Si In Sides
                 Me.DO_Draw_Anleimer1(SC, Rcut, RcutTrans, IsRotated, Si)
             Next
         End Sub
