@@ -23,7 +23,7 @@ Namespace Base
         ''' <summary>
         ''' The field initializer supplies -1 because Id carries no DefaultValue attribute.
         ''' </summary>
-        Private _Id As Integer = -1
+        Private _Id As Integer = Co.NotSetInt
         ''' <summary>
         ''' This DefaultValue is written in the ObjectBase constructor. The field initializer then
         ''' sets -1 again, so a new object starts at -1.
@@ -40,7 +40,7 @@ Namespace Base
                 SetValue(_DatabaseId, value)
             End Set
         End Property
-        Private _DatabaseId As Integer = -1
+        Private _DatabaseId As Integer = Co.NotSetInt
 
         Public Overrides Function ToString() As String
             Dim S As String = $"Id={Me.Id}"

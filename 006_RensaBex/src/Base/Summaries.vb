@@ -195,8 +195,8 @@ Namespace Base
   <TypeConverter(GetType(ExpandableObjectConverter))>
   Public Class TotalItem
     Public Sub New()
-      IdInSubProject = -1
-      IdInProject = -1
+      IdInSubProject = Co.NotSetInt
+      IdInProject = Co.NotSetInt
     End Sub
 
     ''' <summary>
