@@ -490,8 +490,7 @@ Public Class DrawerTree
     End Function
 
     Private Function GetTextZahl(Zahl As Double) As String
-        Dim tx As String = Tools.mTools.HoleFormatedValueZahl(Zahl, "", Args.FMT_Laengen)
-        Return tx
+        Return Tools.mTools.HoleFormatedValueZahl(Zahl, "", Args.FMT_Laengen)
     End Function
 
     Private Function GetText_LxB(SourceItem As SourceItem) As String
@@ -515,8 +514,7 @@ Public Class DrawerTree
     ''' Gain is a fraction; 0.875 becomes 87.5 before FMT_Gain formats it.
     ''' </summary>
     Private Function GetTextGain(Gain As Double) As String
-        Dim tx As String = Tools.mTools.HoleFormatedValueZahl(Gain * 100, "", Args.FMT_Gain)
-        Return tx
+        Return Tools.mTools.HoleFormatedValueZahl(Gain * 100, "", Args.FMT_Gain)
     End Function
 
     ''' <summary>
