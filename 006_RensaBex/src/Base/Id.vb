@@ -43,8 +43,7 @@ Namespace Base
         Private _DatabaseId As Integer = Co.NotSetInt
 
         Public Overrides Function ToString() As String
-            Dim S As String = $"Id={Me.Id}"
-            Return S
+            Return $"Id={Me.Id}"
         End Function
     End Class
 End Namespace

@@ -46,8 +46,7 @@ Namespace Base
         ''' Only the Key is shown. Tag and Tags are left out.
         ''' </summary>
         Public Overrides Function ToString() As String
-            Dim S As String = $"Key={Key}"
-            Return S
+            Return $"Key={Key}"
         End Function
 
     End Class

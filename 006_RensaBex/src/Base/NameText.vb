@@ -48,8 +48,7 @@ Namespace Base
         ''' Shows the entry as "Name=Value", for example "Color=Red".
         ''' </summary>
         Public Overrides Function ToString() As String
-            Dim S As String = $"{Name}={Value}"
-            Return S
+            Return $"{Name}={Value}"
         End Function
 
     End Class
