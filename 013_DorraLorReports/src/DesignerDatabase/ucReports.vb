@@ -54,8 +54,7 @@ Public Class ucReports
         Get
             ' The control must sit inside a UcDesigner. Most actions use this property without
             ' checking for Nothing.
-            Dim Res = Me.FindParentOfType(Of UcDesigner)()
-            Return Res
+            Return Me.FindParentOfType(Of UcDesigner)()
         End Get
     End Property
 
@@ -280,8 +279,7 @@ Public Class ucReports
     Private Function GetCurrentGroupCriteria() As CriteriaOperator
         Dim DrGroup As tbReportGroups = UcDesigner.UcReportGroups1.tlGroups.GetFocusedRow(Of tbReportGroups)
         ' The filter compares the ReportGroup reference with the focused group object.
-        Dim Res = New BinaryOperator("ReportGroup", DrGroup)
-        Return Res
+        Return New BinaryOperator("ReportGroup", DrGroup)
 
     End Function
 
