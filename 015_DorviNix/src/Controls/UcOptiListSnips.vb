@@ -44,8 +44,7 @@ Public Class UcOptiListSnips
 
 
     Private Function GetSnips() As GuillotineSnipWrapperList
-        Dim snips = New GuillotineSnipWrapperList(Package)
-        Return snips
+        Return New GuillotineSnipWrapperList(Package)
     End Function
 
 

@@ -175,8 +175,7 @@ Class DxfExportHelper
 
     Private Function GetVertex(Pbase As PointF, P As PointF) As Polyline2DVertex
         ' The third argument is the bulge. 0 keeps the edges straight.
-        Dim V1 = New Polyline2DVertex(Pbase.X + P.X, Pbase.Y + P.Y, 0)
-        Return V1
+        Return New Polyline2DVertex(Pbase.X + P.X, Pbase.Y + P.Y, 0)
     End Function
 
 End Class
