@@ -9,11 +9,11 @@ Public Class EvaluatorAndDrvDic
     Inherits SortedDictionary(Of Integer, EvaluatorAndDrv)
 
     Friend Function AddExpressionEvaluatorForText(DrField As DatenXpo.ImportVorlageField) As EvaluatorAndDrv
-        Dim _foo As EvaluatorAndDrv = DrField.GetEvaluatorMitEmptyDatakRowView
+        Dim Evaluator As EvaluatorAndDrv = DrField.GetEvaluatorMitEmptyDatakRowView
 
         ' Add throws if an evaluator for this field Id is already present.
-        Me.Add(DrField.Id, _foo)
-        AddExpressionEvaluatorForText = _foo
+        Me.Add(DrField.Id, Evaluator)
+        AddExpressionEvaluatorForText = Evaluator
     End Function
 
     Default Public ReadOnly Property ItemByField(DrField As DatenXpo.ImportVorlageField) As EvaluatorAndDrv
