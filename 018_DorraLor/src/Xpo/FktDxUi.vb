@@ -27,7 +27,7 @@ Public Class FktDxUi
     End Function
 
     ''' <summary>
-    ''' The DataAccess parameters of an XPO connection string (007's answer; it knows a SQLite file
+    ''' The DataAccess parameters of an XPO connection string (DorraLor.Xpo's answer; it knows a SQLite file
     ''' only without the XpoProvider=SQLite part, so that part is dropped first).
     ''' </summary>
     Public Shared Function GetConnectionParameter(ConnectionString As String) As DataConnectionParametersBase

@@ -6,7 +6,7 @@ Imports DorraLor.Xpo.Helpers
 
 Namespace XpoWinFormFw
 ''' <summary>
-''' Toolbar button that copies the focused XPO row of a grid view with its details (007
+''' Toolbar button that copies the focused XPO row of a grid view with its details (DorraLor.Xpo's
 ''' CloneHelper) into the row's session and the view's list.
 ''' </summary>
 Public Class ActionBarButtonItemCopyDeepXpo
