@@ -108,13 +108,13 @@ Public Class InIni
     ''' InIni flag is not checked here.
     ''' </summary>
     Private Shared Function Hole_Prop(ByVal AllProps() As PropertyInfo, ByVal INI_Value As IniValue, ByVal CR As ICrypt) As PropertyInfo '210425+++
-        Dim ThmAtt As InIni
+        Dim IniAtt As InIni
         For Each PI As PropertyInfo In AllProps
-            ThmAtt = PI.GetFirstCustomAttribute(Of InIni)(True)
-            If Not ThmAtt Is Nothing Then
-                If ThmAtt.INI_SECTION = INI_Value.Section Then
-                    Dim Key = ThmAtt.INI_KEY
-                    If ThmAtt.KeyIsCrypted Then
+            IniAtt = PI.GetFirstCustomAttribute(Of InIni)(True)
+            If Not IniAtt Is Nothing Then
+                If IniAtt.INI_SECTION = INI_Value.Section Then
+                    Dim Key = IniAtt.INI_KEY
+                    If IniAtt.KeyIsCrypted Then
                         Key = CR.DeCrypt(Key)
                     End If
                     If Key = "" Then

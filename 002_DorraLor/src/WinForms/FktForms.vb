@@ -105,16 +105,16 @@ Namespace WinForms
 		Public Shared Function GetOwnerFormMost(C As IWin32Window) As Windows.Forms.Form
 			' Nothing when C is not a Control or has no form. Otherwise the Owner chain is climbed
 			' to the topmost form.
-			Dim TmpLmdr As System.Windows.Forms.Form = TryCast(C, System.Windows.Forms.Control)?.FindForm
+			Dim CurrentForm As System.Windows.Forms.Form = TryCast(C, System.Windows.Forms.Control)?.FindForm
 
-			Dim PreviousC As System.Windows.Forms.Form = TmpLmdr
+			Dim PreviousC As System.Windows.Forms.Form = CurrentForm
 			Do
-				If TmpLmdr Is Nothing Then
+				If CurrentForm Is Nothing Then
 					Return PreviousC
 
 				Else
-					PreviousC = TmpLmdr
-					TmpLmdr = TmpLmdr.Owner
+					PreviousC = CurrentForm
+					CurrentForm = CurrentForm.Owner
 				End If
 			Loop
 		End Function
