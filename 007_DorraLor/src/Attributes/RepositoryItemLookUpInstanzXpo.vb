@@ -23,19 +23,19 @@ Namespace Attributes
         End Sub
 
         Public Overrides Function GetDataSource() As ICollection
-            Dim EarsSesion = Global.DorraLor.Xpo.GlobalEvents.OnNeedSessionForType(Me, XpoObjType)
+            Dim eSession = Global.DorraLor.Xpo.GlobalEvents.OnNeedSessionForType(Me, XpoObjType)
             ' A handler of OnNeedSessionForType must set Session, or this throws, with the type
             ' name added when XpoObjType is set.
-            If EarsSesion.Session Is Nothing Then
+            If eSession.Session Is Nothing Then
                 Dim s = "'e.Session' muss gesetzt in Event 'DorraLor.Xpo.GlobalEvents.OnNeedSessionForType' werden für 'RepositoryItemLookUpInstanzXpo'"
                 If XpoObjType IsNot Nothing Then s.ThRef($"Typ: {XpoObjType.Name}")
                 Throw New ExceptionInfo(s)
             End If
-            Dim Coll = EarsSesion.Session.CreateXpCollectionMitReloadHelper(XpoObjType)
-            Dim EarsCrit = Global.DorraLor.Xpo.GlobalEvents.OnNeedCriteriaForRepositoryItem(Me, XpoObjType)
+            Dim Coll = eSession.Session.CreateXpCollectionMitReloadHelper(XpoObjType)
+            Dim eCriteria = Global.DorraLor.Xpo.GlobalEvents.OnNeedCriteriaForRepositoryItem(Me, XpoObjType)
             ' A criteria is applied only when a handler supplies one; otherwise every object of
             ' the type is listed.
-            If EarsCrit.Criteria IsNot Nothing Then Coll.Criteria = EarsCrit.Criteria
+            If eCriteria.Criteria IsNot Nothing Then Coll.Criteria = eCriteria.Criteria
             Return Coll
         End Function
 

@@ -114,9 +114,9 @@ Namespace Extensions
 
         <System.Runtime.CompilerServices.Extension>
         Public Function CreateNewCollection(Of T As XPBaseObject)(ByVal XpC As XPCollection(Of T), ByVal Filter As CriteriaOperator, ByVal DeleteObjectOnRemove As Boolean) As XPCollection(Of T)
-            Dim Xec As New XPCollection(Of T)(DirectCast(XpC, XPBaseCollection), Filter)
-            Xec.DeleteObjectOnRemove = DeleteObjectOnRemove
-            Return Xec
+            Dim NewXpC As New XPCollection(Of T)(DirectCast(XpC, XPBaseCollection), Filter)
+            NewXpC.DeleteObjectOnRemove = DeleteObjectOnRemove
+            Return NewXpC
         End Function
 
         ''' <summary>
