@@ -202,9 +202,9 @@ Public Class ucBasisDataTree
         LoadItems(LoadingGroupsEventArgs.AssemblyWithAttributs)
         ' Only top-level groups are in this list, because the recursive LoadGroups result is
         ' discarded. ExpandedOnStart therefore affects top-level groups only.
-        For Each drin As AccordionControlElement In ListOfGroups
-            Dim bl As Group = CType(drin.Tag, Group)
-            drin.Expanded = bl.ExpandedOnStart
+        For Each GroupElement As AccordionControlElement In ListOfGroups
+            Dim bl As Group = CType(GroupElement.Tag, Group)
+            GroupElement.Expanded = bl.ExpandedOnStart
         Next
         ' The header shows "-" until an entry is selected.
         LgcHeader.Text = "-"

@@ -20,10 +20,10 @@ Namespace Xpo.WinForms.Tools
                 RepItem.Appearance.TextOptions.HAlignment = HAlignment
 
                 Dim ClassInfo = XpCollection.GetObjectClassInfo
-                For Each EinBzgorgI As Object In XpCollection
+                For Each XpObj As Object In XpCollection
                     Dim MemberInfo = ClassInfo.GetMember(DisplayMember)
                     ' Values go in as read, including Nothing and repeated values.
-                    Dim K1 = MemberInfo.GetValue(EinBzgorgI)
+                    Dim K1 = MemberInfo.GetValue(XpObj)
                     RepItem.Items.Add(K1)
                 Next
             Next
