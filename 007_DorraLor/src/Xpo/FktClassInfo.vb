@@ -7,8 +7,7 @@ Namespace Xpo
         Public Shared Function GetDbTableName(Of T As PersistentBase)() As String
             Dim xpCI As XPClassInfo = GetXPClassInfo(Of T)()
 
-            Dim r As String = xpCI.TableName
-            Return r
+            Return xpCI.TableName
         End Function
 
         Public Shared Function GetDbFieldName(Of T As PersistentBase)(ByVal PropertyName As String) As String
@@ -16,8 +15,7 @@ Namespace Xpo
             Dim mi As XPMemberInfo = xpCI.GetPersistentMember(PropertyName)
 
             ' MappingField is the column name, which may differ from the property name.
-            Dim r As String = mi.MappingField
-            Return r
+            Return mi.MappingField
         End Function
 
         Public Shared Function GetXPClassInfo(Of T As PersistentBase)() As XPClassInfo
@@ -27,8 +25,7 @@ Namespace Xpo
             ' A new ReflectionDictionary is built on every call, so the returned class info does
             ' not belong to any session's dictionary.
             Dim dic As New ReflectionDictionary
-            Dim xpCI As XPClassInfo = dic.GetClassInfo(PersistentBaseType)
-            Return xpCI
+            Return dic.GetClassInfo(PersistentBaseType)
         End Function
 
     End Class

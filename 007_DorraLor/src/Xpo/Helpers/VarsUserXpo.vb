@@ -71,13 +71,11 @@ Namespace Xpo.Helpers
         End Sub
 
         Private Function GetPropertyInfo(PropertyName As String) As PropertyInfo
-            Dim res = Me.GetType().GetProperty(PropertyName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
-            Return res
+            Return Me.GetType().GetProperty(PropertyName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
         End Function
 
         Private Function GetRowFromDb(PropertyName As String) As TbVarsUser
-            Dim Var = Session.GetObjectByCriteria(Of TbVarsUser)(New BinaryOperator(NameOf(TbVarsUser.NameVariable), PropertyName))
-            Return Var
+            Return Session.GetObjectByCriteria(Of TbVarsUser)(New BinaryOperator(NameOf(TbVarsUser.NameVariable), PropertyName))
         End Function
 
     End Class
