@@ -130,7 +130,7 @@ Namespace Xpo.Daten
 
                 Case True = ZielTyp.IsBoolean
                     ' Any non-zero number reads as True.
-                    Return CType(Me.ValueZahlDbl.GetValue <> 0, Boolean)
+                    Return Me.ValueZahlDbl.GetValue <> 0
 
                 Case True = ZielTyp.IsBlob
                     Return Me.ValueBlob
