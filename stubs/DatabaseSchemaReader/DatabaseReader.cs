@@ -1,4 +1,4 @@
-// Stand-in for DatabaseSchemaReader (not served by any registry here): the members 018 calls
+// Stand-in for DatabaseSchemaReader (not served by any registry here): the members DorraLor.Xpo.WinForms calls
 // (DatabaseReader(DbConnection).ReadAll(), DatabaseSchema.Tables, DatabaseTable/DatabaseColumn.Name, .Columns).
 // Tables (no views, no system tables) and their columns are read through DbConnection.GetSchema("Tables") and GetSchema("Columns").
 using System;

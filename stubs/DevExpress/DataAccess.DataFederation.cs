@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.DataAccess.DataFederation, written from the callers (013 offers it in the
+// Stand-in for DevExpress.DataAccess.DataFederation, written from the callers (DorraLor.Reports offers it in the
 // report toolbox): a data source component that keeps its name (no federation).
 using System.ComponentModel;
 

@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.DataAccess.Json, written from the callers (013 offers it in the report
+// Stand-in for DevExpress.DataAccess.Json, written from the callers (DorraLor.Reports offers it in the report
 // toolbox): a data source component that keeps its name (no reader).
 using System.ComponentModel;
 

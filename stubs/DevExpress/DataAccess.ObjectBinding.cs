@@ -1,6 +1,6 @@
 // Stand-in for DevExpress.DataAccess.ObjectBinding (DevExpress libraries can't be had here).
-// Written from the callers: 004's report data source classes carry <HighlightedClass()>; reports (011,
-// 013, 023) read an ObjectDataSource's object: an instance of DataSource when it is a type. In the
+// Written from the callers: CutOptiOnlineObjects's report data source classes carry <HighlightedClass()>; reports (DorraLor.Reports,
+// PriviNixReports) read an ObjectDataSource's object: an instance of DataSource when it is a type. In the
 // designer's property grid, DataSource offers the highlighted classes.
 using System;
 using System.Collections;

@@ -1,5 +1,5 @@
 // Stand-in addition to DevExpress.DataAccess.Sql.DataApi (see DataAccess.Sql.cs), written from the
-// callers (013 Tools.ToolsReports reads a column of an IRow by name): a result row knows its table when
+// callers (DorraLor.Reports Tools.ToolsReports reads a column of an IRow by name): a result row knows its table when
 // the report engine hands it out, and GetValue reads the named column.
 using System;
 using System.Globalization;

@@ -1,5 +1,5 @@
 // Stand-in for the DevExpress DataAccess SQL and object-binding types (DevExpress.DataAccess.Sql,
-// .Sql.DataApi, .Native.Sql, .ObjectBinding, .Native.ObjectBinding), written from 020's and 018's callers:
+// .Sql.DataApi, .Native.Sql, .ObjectBinding, .Native.ObjectBinding), written from DorraLor.Dx's and DorraLor.Xpo.WinForms's callers:
 // data holders with the members the code reads; SqlDataSource.Fill/RebuildResultSchema run its
 // CustomSqlQuery queries through ADO.NET on its connection (SQLite via Mono.Data.Sqlite) into ResultTables.
 using System;

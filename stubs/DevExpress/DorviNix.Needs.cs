@@ -1,4 +1,4 @@
-// Stand-in for DevExpress: members that 015 DorviNix's designers and code call beyond the other
+// Stand-in for DevExpress: members that DorviNix's designers and code call beyond the other
 // stand-in files, written from those callers (designer settings only store their value; layout
 // group header buttons are clickable and raise CustomButtonClick; the zoom track bar is a spin edit;
 // the scrollable control is an auto-scrolling user control).

@@ -1,4 +1,4 @@
-// Stand-in for DevExpress DevExpress.Drawing, written from the callers (023 PriviNixReports: the
+// Stand-in for DevExpress DevExpress.Drawing, written from the callers (PriviNixReports: the
 // designer placeholder of Package_Base.OnDraw): brushes and string formats that hold their settings.
 using System.Drawing;
 

@@ -17,7 +17,7 @@ namespace DevExpress.Utils
     public enum VertAlignment { Default, Top, Center, Bottom }
     public enum WordWrap { Default, Wrap }
     public enum Trimming { Default, None, Character, Word, EllipsisCharacter }
-    public enum FormatType { None, Numeric, DateTime, Custom, DateTimeUtc, DateTime_Binding }  // 020 casts DorraLor.En.Dx.FormatType's numbers to it
+    public enum FormatType { None, Numeric, DateTime, Custom, DateTimeUtc, DateTime_Binding }  // DorraLor.Dx casts DorraLor.En.Dx.FormatType's numbers to it
     public enum ToolTipAnchor { Default, Object, Cursor }
     public enum Locations { Default, Top, Left, Right, Bottom }
     public enum EditorShowMode { Default, MouseDown, MouseUp, Click }
@@ -404,7 +404,7 @@ namespace DevExpress.Utils.Paint { }
 namespace DevExpress.Utils.Helpers { }
 namespace DevExpress.Utils.DragDrop { }
 
-// Members for the report designer (013): tooltip layout, a dock manager's image stream, the object editor.
+// Members for the report designer (DorraLor.Reports): tooltip layout, a dock manager's image stream, the object editor.
 namespace DevExpress.Utils
 {
     public partial class ToolTipItem { public int LeftIndent { get; set; } }

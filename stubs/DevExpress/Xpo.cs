@@ -1844,7 +1844,7 @@ namespace DevExpress.Xpo
     #endregion
 }
 
-// Data sources of reports (011/013 read an XPObjectSource's properties and current record; the report
+// Data sources of reports (DorraLor.Reports reads an XPObjectSource's properties and current record; the report
 // toolbox offers an XpoDataSource).
 namespace DevExpress.Xpo
 {
@@ -1868,7 +1868,7 @@ namespace DevExpress.Xpo
     }
 }
 
-// "Reference!" binding paths (002 FktDataBinding binds a reference property as "Name!"): an object's
+// "Reference!" binding paths (DorraLor.WinForms FktDataBinding binds a reference property as "Name!"): an object's
 // instance descriptors add, for each property that holds a persistent object, a hidden property
 // "Name!" with the same value.
 namespace DevExpress.Xpo

@@ -1124,7 +1124,7 @@ namespace DevExpress.XtraBars.FluentDesignSystem
     public partial class FluentDesignFormControl : Control, ISupportInitialize { public void BeginInit() { } public void EndInit() { } }
 }
 
-// Members for the report designer (013): dock panel tabs and saved states, ribbon settings, page
+// Members for the report designer (DorraLor.Reports): dock panel tabs and saved states, ribbon settings, page
 // categories, status bar, a five-argument link add.
 namespace DevExpress.XtraBars
 {

@@ -857,7 +857,7 @@ namespace DevExpress.XtraEditors.Controls
     public enum BorderStyles { Default, NoBorder, Simple, Flat, UltraFlat }
     public enum EditValueChangedFiringMode { Default }
     public enum BestFitMode { None, BestFit }
-    // ImageLocation: see DevExpress.XtraEditors (013 names it there).
+    // ImageLocation: see DevExpress.XtraEditors (DorraLor.Reports names it there).
 
     public partial class EditorButtonImageOptions : ImageOptionsBase { public ImageLocation Location { get; set; } }
 
@@ -1567,7 +1567,7 @@ namespace DevExpress.XtraEditors.Repository
     }
 }
 
-// Members for 013's forms: image location of a button, menu manager and tooltips of an edit,
+// Members for DorraLor.Reports's forms: image location of a button, menu manager and tooltips of an edit,
 // the null style of a check edit, the progress bar item, the zoom track bar's alignment.
 namespace DevExpress.XtraEditors
 {

@@ -860,7 +860,7 @@ namespace DevExpress.XtraLayout
 {
     public partial class LayoutControlGroup
     {
-        // Raised when the group is clicked (013 subscribes to it).
+        // Raised when the group is clicked (DorraLor.Reports subscribes to it).
         public event EventHandler Click;
     }
 }

@@ -1,5 +1,5 @@
-// Stand-in for DevExpress DevExpress.XtraPrinting.Preview, written from the callers (013 DorraLor.Reports,
-// 023 PriviNixReports). The preview is a plain form: a DocumentViewer shows the printed band instances of
+// Stand-in for DevExpress DevExpress.XtraPrinting.Preview, written from the callers (DorraLor.Reports,
+// PriviNixReports). The preview is a plain form: a DocumentViewer shows the printed band instances of
 // a report's document as a table (one row per printed band, a column per printed control). The preview
 // bar items and ribbon pages keep their settings; their commands are names only.
 using System;

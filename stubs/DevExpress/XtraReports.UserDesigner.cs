@@ -1,5 +1,5 @@
 // Stand-in for DevExpress DevExpress.XtraReports.UserDesigner (and .Native), written from the callers
-// (013 DorraLor.Reports). There is no design surface; the designer is made of plain forms:
+// (DorraLor.Reports). There is no design surface; the designer is made of plain forms:
 // - XRDesignMdiController keeps the open reports as tabs (documents) in its ContainerControl. Each tab
 //   holds an XRDesignPanel: a tree of the report's bands and controls (the selection goes to the
 //   property grids), a context menu (the IMenuCreationService items) and a preview tab with the printed

@@ -1,5 +1,5 @@
 // Stand-in for DevExpress DevExpress.XtraReports (UI, Configuration, Localization, Native, Design),
-// written from the callers (005 galdaTix, 011/013 DorraLor.Reports, 023 PriviNixReports).
+// written from the callers (galdaTix, DorraLor.Reports, PriviNixReports).
 // A report is a plain tree of controls: the report's Controls are its bands, a band's Controls its
 // controls (a table's are its rows, a row's its cells); each control keeps its bounds, texts, colours,
 // borders, bindings and BeforePrint event; a report keeps its data source and component storage.

@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.XtraTab, written from the callers (013, 015): a tab control is a
+// Stand-in for DevExpress.XtraTab, written from the callers (DorraLor.Reports, DorviNix): a tab control is a
 // WinForms TabControl, a tab page a TabPage.
 using System.ComponentModel;
 using System.Windows.Forms;

@@ -536,7 +536,7 @@ namespace DevExpress.XtraTreeList
     }
 }
 
-// Members for 013's group tree: drop modes and the drag arguments of a tree list.
+// Members for DorraLor.Reports's group tree: drop modes and the drag arguments of a tree list.
 namespace DevExpress.XtraTreeList
 {
     public enum DropNodesMode { Default, Standard, Advanced }

@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.XtraVerticalGrid, written from the callers (013): the property grid control
+// Stand-in for DevExpress.XtraVerticalGrid, written from the callers (DorraLor.Reports): the property grid control
 // is a WinForms PropertyGrid (it shows SelectedObjects).
 using System.ComponentModel;
 using System.Windows.Forms;

@@ -1,8 +1,8 @@
 // Stand-in for the vendor's web API (licence, tickets, online projects, calculation), which can't be had.
-// Every request must carry the signature headers of 009's ApiHelperClient, checked with 009's ApiHelperServer.
+// Every request must carry the signature headers of DorraLor.Standard's ApiHelperClient, checked with DorraLor.Standard's ApiHelperServer.
 // Licence and ticket endpoints always refuse; folder/project endpoints keep what they get in memory and hand it back;
 // calculation, demo and ticket-count endpoints refuse for want of a valid ticket.
-// Answers are 009 WebServiceResult envelopes; a refusal carries a WebException whose StatusCode is also the HTTP status.
+// Answers are DorraLor.Standard WebServiceResult envelopes; a refusal carries a WebException whose StatusCode is also the HTTP status.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -17,7 +17,7 @@ namespace WebApi
 {
     public class ApiServer
     {
-        // Codes as in SeldeRia.En.StatusCode (010).
+        // Codes as in SeldeRia.En.StatusCode.
         const int InvalidKey = 460, TicketNotFound = 465, LicenseNotFound = 481, InvalidFolder = 483, ProjectNotFound = 484;
 
         class Row
@@ -141,7 +141,7 @@ namespace WebApi
 
         WebServiceResult UpdateRow(JsonElement source)
         {
-            // RowType: 0 Project, 1 ProjectGroup; ItemChangedType (009): 0 Add, 1 Change, 2 Delete.
+            // RowType: 0 Project, 1 ProjectGroup; ItemChangedType (DorraLor.Standard): 0 Add, 1 Change, 2 Delete.
             var rows = GetInt(source, "RowType", 0) == 1 ? folders : projects;
             var change = GetInt(source, "ItemChangedType", 0);
             var id = GetInt(source, "IdValue", -1);

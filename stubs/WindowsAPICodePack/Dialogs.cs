@@ -1,5 +1,5 @@
 // Stand-in for Microsoft.WindowsAPICodePack.Dialogs (not served here): only the members that
-// 002 FktDialogs.GetFileOrFolder calls, written from that caller. A folder pick shows the
+// DorraLor.WinForms FktDialogs.GetFileOrFolder calls, written from that caller. A folder pick shows the
 // WinForms FolderBrowserDialog, a file pick the WinForms OpenFileDialog.
 using System;
 using System.Windows.Forms;

@@ -1,7 +1,7 @@
 // Stand-in for the native 1D (bar) cutting engine behind the COM interop assemblies
-// optimal1dx (part 014) and optimal1dx_64Lib (part 003). There is no COM here, so the co-classes
+// optimal1dx and optimal1dx_64Lib. There is no COM here, so the co-classes
 // that the callers create with New are these managed classes. Packing: first-fit decreasing.
-// Linked into both interop projects; OPTIMAL1DX_64LIB (set in 003's project) picks the namespace.
+// Linked into both interop projects; OPTIMAL1DX_64LIB (set in optimal1dx_64Lib's project) picks the namespace.
 using System;
 using System.Collections.Generic;
 using System.IO;

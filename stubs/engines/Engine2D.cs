@@ -1,5 +1,5 @@
 // Stand-in for the native 2D (sheet) cutting engine behind the COM interop assemblies
-// optimal2dx (part 001) and optimal2dx_64Lib (stubs/engines/optimal2dx_64Lib). There is no COM
+// optimal2dx and optimal2dx_64Lib (stubs/engines/optimal2dx_64Lib). There is no COM
 // here, so the co-classes that the callers create with New are these managed classes.
 // Packing: guillotine shelf packing (first-fit decreasing height) with blade width, trims,
 // rotation permission and holes. Linked into both interop projects; OPTIMAL2DX_64LIB (set in

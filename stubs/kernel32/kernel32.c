@@ -1,5 +1,5 @@
 /* Stand-in for the Windows kernel32 profile-string (INI file) functions, which do not exist on
- * Linux. 002 FktIni reaches them unchanged through its `Declare ... Lib "kernel32" Alias
+ * Linux. DorraLor.WinForms FktIni reaches them unchanged through its `Declare ... Lib "kernel32" Alias
  * "GetPrivateProfileStringA" / "WritePrivateProfileStringA"` lines: Mono looks for a library
  * named kernel32 and finds this libkernel32.so beside DorraLor.WinForms.dll. FormatMessageA is
  * here because FktIni.WertSchreiben asks FktApi for the error text when a write fails.
@@ -8,7 +8,7 @@
  * Counts handed back are in characters (UTF-16 units), because the caller cuts its buffer string
  * with Left(buffer, count).
  *
- * Built by 002's DorraLor.vbproj (target BuildKernel32Stub):
+ * Built by DorraLor.WinForms's DorraLor.vbproj (target BuildKernel32Stub):
  *   gcc -shared -fPIC -O2 -o libkernel32.so kernel32.c
  */
 #include <ctype.h>

@@ -1,4 +1,4 @@
-// Stand-in for netDxf (not served here): only the members that 015 DxfExportHelper calls,
+// Stand-in for netDxf (not served here): only the members that DorviNix DxfExportHelper calls,
 // written from that caller. Save writes an ASCII DXF file in the R12 layout
 // (HEADER, TABLES with LAYER, ENTITIES with TEXT and POLYLINE/VERTEX/SEQEND, EOF).
 using System;
