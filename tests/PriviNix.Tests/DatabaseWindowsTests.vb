@@ -14,7 +14,7 @@ Imports PriviNix.Tests.ProjectJobsTests
 Imports PriviNixDatabase.CutOptiData
 Imports Xunit
 
-''' <summary>Jobs 2, 3 and 22 through the main window's commands, on the start's own wiring.</summary>
+''' <summary>The database windows (connections, basis data, query designer, unused fields) through the main window's commands, on the start's own wiring.</summary>
 Public Class DatabaseWindowsTests
     Implements IDisposable
 

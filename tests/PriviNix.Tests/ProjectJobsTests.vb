@@ -13,7 +13,7 @@ Imports Xunit
 Imports T = PriviNix.Tests.CalculationTests
 Imports Field = System.ValueTuple(Of String, DorviNix.En.TypFieldValueEnum, String)
 
-''' <summary>Jobs 4-8 and 11-14 through the main window's menu commands, as the start wires them, on the user's input.</summary>
+''' <summary>The project's jobs (templates and imports, material library, calculation, result views, DXF export, labels and menu reports) through the main window's menu commands, as the start wires them, on the user's input.</summary>
 <Collection("Calculation")>
 Public Class ProjectJobsTests
     Implements IDisposable

@@ -9,7 +9,7 @@ Imports DorraLor.Reports.DesignerDatabase
 Imports PriviNix
 Imports Xunit
 
-''' <summary>Job 16: reports made in the report designer, saved to a file or to the program's database and opened again.</summary>
+''' <summary>Reports made in the report designer, saved to a file or to the program's database and opened again.</summary>
 Partial Public Class ProjectJobsTests
 
     ''' <summary>Adds a label from the designer's toolbox and types its text, as in the property grid.</summary>
