@@ -69,7 +69,7 @@ Namespace CutOptiData
         ''' default string size.
         ''' </summary>
         <DisplayAttribute(Name:="Beschreibung", ShortName:="", Description:="")>
-        <DevExpress.Xpo.Size(-1)>
+        <DevExpress.Xpo.Size(SizeAttribute.Unlimited)>
         Public Property ErrorDescriptions As String
             Get
                 Return _ErrorDescriptions
