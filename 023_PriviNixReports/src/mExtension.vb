@@ -32,8 +32,7 @@ Module mExtension
     ''' Turns the marker into line breaks, ignoring case: "A$$B" becomes "A", CRLF, "B".
     ''' </summary>
     Public Function NL_RPL(Value As String, Optional WertFuer_NewLine As String = "$$") As String
-        Dim Ret As String = DorraLor.Extensions.ExtensionsString.Rpl(Value, WertFuer_NewLine, vbCrLf, StringComparison.OrdinalIgnoreCase)
-        Return Ret
+        Return DorraLor.Extensions.ExtensionsString.Rpl(Value, WertFuer_NewLine, vbCrLf, StringComparison.OrdinalIgnoreCase)
     End Function
 
 
@@ -63,19 +62,16 @@ Module mExtension
     ''' Scales location and size alike: factor 2 turns (1, 1, 3, 4) into (2, 2, 6, 8).
     ''' </summary>
     Public Function Scale(Value As RectangleF, Fak As Double) As RectangleF
-        Dim Ret As New RectangleF(Scale(Value.Location, Fak), Scale(Value.Size, Fak))
-        Return Ret
+        Return New RectangleF(Scale(Value.Location, Fak), Scale(Value.Size, Fak))
 
     End Function
 
     Public Function Scale(Value As PointF, Fak As Double) As PointF
-        Dim Ret As New PointF(Value.X * Fak, Value.Y * Fak)
-        Return Ret
+        Return New PointF(Value.X * Fak, Value.Y * Fak)
     End Function
 
     Public Function Scale(Value As SizeF, Fak As Double) As SizeF
-        Dim Ret As New SizeF(Value.Width * Fak, Value.Height * Fak)
-        Return Ret
+        Return New SizeF(Value.Width * Fak, Value.Height * Fak)
     End Function
 
 End Module
