@@ -1,5 +1,5 @@
 // Stand-in for the interop assembly of the native 64-bit 2D cutting engine (optimal2dx_64Lib),
-// which no part holds. Written from the callers (017_TordaLio CalcDx64BitDim2): the members they
+// which no part holds. Written from the callers (TordaLio CalcDx64BitDim2): the members they
 // use. The co-class Cut2DXClass is the managed stand-in engine (../Engine2D.cs).
 namespace optimal2dx_64Lib
 {
