@@ -154,13 +154,13 @@ Public Class tBandedGridView
     Public Overrides Sub CancelUpdateCurrentRow()
         ' Captured before the base call, because cancelling discards the edits; both events fire
         ' only when there were pending changes.
-        Dim bKomTz As Boolean = Me.FocusedRowModified
-        If bKomTz Then
+        Dim me_FocusedRowModified As Boolean = Me.FocusedRowModified
+        If me_FocusedRowModified Then
             RaiseEvent FocusedRowUpdateCanceling(Me, System.EventArgs.Empty)
         End If
 
         MyBase.CancelUpdateCurrentRow()
-        If bKomTz Then
+        If me_FocusedRowModified Then
             RaiseEvent FocusedRowUpdateCanceled(Me, System.EventArgs.Empty)
         End If
 
