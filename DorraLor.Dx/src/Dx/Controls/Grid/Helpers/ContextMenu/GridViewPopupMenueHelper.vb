@@ -134,24 +134,24 @@ Public Class GridViewPopupMenueHelper
                         End If
 
                         ' The same flag goes to all three print items.
-                        Dim browser As Boolean = False
+                        Dim Ribbon As Boolean = False
                         Dim PrinterImg As Bitmap = FktIcons.GetIconWithSize(My.Resources.PrinterPreviewIco, 16).ToBitmap
                         Dim PrintMenu = DXMenu.Add_SubItem("Drucken",
                                                            DirectCast(PrinterImg, Image),
                                                            Nothing, 1, Nothing, False, Nothing)
 
-                        DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.All, browser), -1
+                        DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.All, Ribbon), -1
                                     )
 
 
                         If GridView.SelectedRowsCount > 0 Then
-                            DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.Selection, browser), -1
+                            DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.Selection, Ribbon), -1
                                             )
                         End If
 
 
                         If GridView.FocusedRowHandle > -1 Then
-                            DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.FocusedRow, browser), -1
+                            DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.FocusedRow, Ribbon), -1
                                             )
 
                         End If
