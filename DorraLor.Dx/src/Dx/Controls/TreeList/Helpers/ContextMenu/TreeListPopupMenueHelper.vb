@@ -47,22 +47,22 @@ Namespace Dx.Controls.TreeList.Helpers.ContextMenu
 
             End If
           Case TreeListMenuType.Column
-            Dim DDD = .Add_SubItem("Spalten", My.Resources.column_16, Nothing, 0, Nothing, False, Nothing)
-            .Add_Item(DDD.Items, New ShowSpaltenAnpassenMenuItem(TreeList), -1)
+            Dim Spalten = .Add_SubItem("Spalten", My.Resources.column_16, Nothing, 0, Nothing, False, Nothing)
+            .Add_Item(Spalten.Items, New ShowSpaltenAnpassenMenuItem(TreeList), -1)
             ' Hit info is read while the menu opens. Items for a single column are added only when
             ' the click hit a column.
             Dim HitInfo = TreeList.GetCurrentHitInfo
             If HitInfo.Column IsNot Nothing Then
-              .Add_Item(DDD.Items, New ToogleAnpassenCurrentColumnMenuItem(HitInfo.Column) With {.BeginGroup = True}, -1)
+              .Add_Item(Spalten.Items, New ToogleAnpassenCurrentColumnMenuItem(HitInfo.Column) With {.BeginGroup = True}, -1)
             End If
-            .Add_Item(DDD.Items, New ToogleAnpassenTreelistMenuItem(TreeList), -1)
+            .Add_Item(Spalten.Items, New ToogleAnpassenTreelistMenuItem(TreeList), -1)
 
-            Dim EEE = .Add_SubItem("Infos", My.Resources.info_16, CType(Nothing, EventHandler), CType(Nothing, DXSubMenuItem))
-            If HitInfo.Column IsNot Nothing Then .Add_Item(EEE.Items, New ShowInfoTreeListColumnMenuItem(HitInfo.Column), -1)
-            .Add_Item(EEE.Items, New ShowInfoTreeListMenuItem(TreeList), -1)
+            Dim Info = .Add_SubItem("Infos", My.Resources.info_16, CType(Nothing, EventHandler), CType(Nothing, DXSubMenuItem))
+            If HitInfo.Column IsNot Nothing Then .Add_Item(Info.Items, New ShowInfoTreeListColumnMenuItem(HitInfo.Column), -1)
+            .Add_Item(Info.Items, New ShowInfoTreeListMenuItem(TreeList), -1)
 
-            .Add_Item(EEE.Items, New ShowInfoTreeListDataSourceMenuItem(TreeList), -1)
-            .Add_Item(EEE.Items, New ShowInfoTreeListCurrentRowMenuItem(TreeList), -1)
+            .Add_Item(Info.Items, New ShowInfoTreeListDataSourceMenuItem(TreeList), -1)
+            .Add_Item(Info.Items, New ShowInfoTreeListCurrentRowMenuItem(TreeList), -1)
 
         End Select
       End With
