@@ -315,21 +315,21 @@ Public Class FktLayoutControl
     ''' Liefert alle LayoutControlItems zurück, deren Control a) Name gesetzt ist und b) in DataSourceType vorhanden ist (als ComponentModeProperty)
     ''' </summary>
     Public Shared Function GetAllLayoutControlItemsInLayoutControlGroupsWithValidControlName(DataSourceType As Type, LayoutControlGroups As IEnumerable(Of LayoutControlGroup), InclSubItems As Boolean) As List(Of LayoutControlItem)
-        Dim De = GetAllLayoutControlItemsInLayoutControlGroups(LayoutControlGroups, InclSubItems)
+        Dim LCIs = GetAllLayoutControlItemsInLayoutControlGroups(LayoutControlGroups, InclSubItems)
 
         ' Holds the property descriptors of DataSourceType; the string indexer returns Nothing
         ' when no property has that name.
-        Dim CurrencyManager = ComponentModel.TypeDescriptor.GetProperties(DataSourceType)
+        Dim Props = ComponentModel.TypeDescriptor.GetProperties(DataSourceType)
 
         Dim Res As New List(Of LayoutControlItem)
-        For Each LCI In De
+        For Each LCI In LCIs
             Dim pn = LCI.Control?.Name
             ' A missing control gives Nothing, which VB treats as equal to "", so items without a
             ' control or control name are skipped.
             If pn <> "" Then
                 ' The name comparison is case-sensitive, e.g. a control named "Price" matches only
                 ' a property named "Price", not "price".
-                If CurrencyManager(pn) IsNot Nothing Then
+                If Props(pn) IsNot Nothing Then
                     Res.Add(LCI)
                 End If
             End If
