@@ -12,7 +12,7 @@ Partial Public Class FktDx
     ''' <returns></returns>
     Public Shared Function AppearanceObject_LoadFromBlob(BLOB_Saved_App As Byte(), appName As String) As AppearanceObject
 
-        Dim From As New AppearanceObject
+        Dim App As New AppearanceObject
         ' Any failure, including a Nothing or unreadable blob, yields an AppearanceObject with
         ' default settings, so callers cannot tell it from a stored default.
         Try
@@ -20,7 +20,7 @@ Partial Public Class FktDx
                 Dim xmlxtraserializer As New DevExpress.Utils.Serializing.XmlXtraSerializer
                 ' appName must be the name used in AppearanceObject_SaveToBlob for the stored
                 ' values to be read.
-                xmlxtraserializer.DeserializeObject(From, ms, appName)
+                xmlxtraserializer.DeserializeObject(App, ms, appName)
                 ms.Close()
             End Using
         Catch ex As Exception
@@ -30,7 +30,7 @@ Partial Public Class FktDx
         End Try
 
 
-        Return From
+        Return App
 
     End Function
 
