@@ -34,11 +34,11 @@ Partial Public Class fMessageBoxForm
     End Sub
     Protected Overrides Function DoShowDialog(owner As System.Windows.Forms.IWin32Window) As System.Windows.Forms.DialogResult
 
-        Dim buf As fBaseDx = TryCast(WinForms.FktForms.GetOwnerFormMost(owner), fBaseDx)
-        If buf IsNot Nothing Then
+        Dim OwnerForm As fBaseDx = TryCast(WinForms.FktForms.GetOwnerFormMost(owner), fBaseDx)
+        If OwnerForm IsNot Nothing Then
             ' The owner is not visible yet, so for the time the box is shown it is put on top and
             ' into the taskbar to keep it in view.
-            If Not buf.WasShown Then
+            If Not OwnerForm.WasShown Then
                 'ShowInTaskbar und Topmost für die Zeit der Anzeige setzen 
                 Me.TopMost = True
                 Me.ShowInTaskbar = True
