@@ -97,8 +97,8 @@ Public Class CBand
 
 	Friend Sub FromBandDx(BandDx As GridBand)
 		' Columns is left out of the property copy and captured by name instead.
-		Dim diskret As String() = {"Columns"}
-		Dim uebn As List(Of String) = FktClasses.UebernehmeGleichnamigeProperties(BandDx, Me, diskret)
+		Dim NichtUebernehmen As String() = {"Columns"}
+		Dim uebn As List(Of String) = FktClasses.UebernehmeGleichnamigeProperties(BandDx, Me, NichtUebernehmen)
 		Me.Columns = {}
 		For Each Column As BandedGridColumn In BandDx.Columns
 			Me.Columns.Add_New(Column.Name)
@@ -110,8 +110,8 @@ Public Class CBand
 	End Sub
 	Friend Sub ToBandDx(BandDx As GridBand)
 		' Columns is also left out here, so stored column names are not written back to the band.
-		Dim diskret As String() = {"Columns"}
-		Dim uebn As List(Of String) = FktClasses.UebernehmeGleichnamigeProperties(Me, BandDx, diskret)
+		Dim NichtUebernehmen As String() = {"Columns"}
+		Dim uebn As List(Of String) = FktClasses.UebernehmeGleichnamigeProperties(Me, BandDx, NichtUebernehmen)
 		If BandDx.HasChildren Then
 			Children.ToBandsDx(BandDx.Children)
 		End If
