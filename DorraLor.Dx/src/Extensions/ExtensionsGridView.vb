@@ -340,8 +340,8 @@ Namespace Extensions
 
             Dim ColSortInfoArray(ColumnFeldNamen.Length - 1) As GridColumnSortInfo
 
-            For netc As Integer = 0 To ColumnFeldNamen.Length - 1
-                ColSortInfoArray(netc) = New GridColumnSortInfo(View.Columns(ColumnFeldNamen(netc)), DevExpress.Data.ColumnSortOrder.Ascending)
+            For i As Integer = 0 To ColumnFeldNamen.Length - 1
+                ColSortInfoArray(i) = New GridColumnSortInfo(View.Columns(ColumnFeldNamen(i)), DevExpress.Data.ColumnSortOrder.Ascending)
             Next
 
             ' Finally, assign the array of groups to the appropriate DataController property.
@@ -646,7 +646,7 @@ nextRow:
         ''' </summary>
         <System.Runtime.CompilerServices.Extension()>
         Public Function FindRowByNameValues(GridView As GridView, FieldNames As String(), Values As Object(), Optional GoToRow As Boolean = True) As Int32
-            Dim CheckSum As Int32 = -1
+            Dim FoundRowHandle As Int32 = -1
             ' Returns the first matching handle, or -1 when no row matches; with empty FieldNames
             ' row 0 matches as soon as the grid has any row.
             For iRow As Int32 = 0 To GridView.RowCount - 1
@@ -658,13 +658,13 @@ nextRow:
                         GoTo NextRow
                     End If
                 Next
-                CheckSum = iRow
+                FoundRowHandle = iRow
                 ' Leaves the row loop at the first match so the earliest handle is kept.
                 Exit For
 NextRow:
             Next
-            If CheckSum > -1 AndAlso GoToRow Then GridView._Goto_Row(CheckSum, False)
-            Return CheckSum
+            If FoundRowHandle > -1 AndAlso GoToRow Then GridView._Goto_Row(FoundRowHandle, False)
+            Return FoundRowHandle
         End Function
 
 
