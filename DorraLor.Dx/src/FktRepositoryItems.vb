@@ -213,8 +213,8 @@ Public Class FktRepositoryItems
     End Sub
     Private Shared Sub EhComboBoxEditPopup(Sender As Object, e As System.EventArgs)
         Dim ComboBoxEdit As DevExpress.XtraEditors.ComboBoxEdit = DirectCast(Sender, DevExpress.XtraEditors.ComboBoxEdit)
-        Dim RepositoryItemLookUpEdit As RepositoryItemComboBox = ComboBoxEdit.Properties
-        RemoveHandler RepositoryItemLookUpEdit.BeforePopup, AddressOf EhComboBoxEditPopup
+        Dim RepositoryItemComboBox As RepositoryItemComboBox = ComboBoxEdit.Properties
+        RemoveHandler RepositoryItemComboBox.BeforePopup, AddressOf EhComboBoxEditPopup
 
     End Sub
 
