@@ -85,7 +85,7 @@ Namespace Dx.Controls
 
       Private Sub DoSetSplitterPosition(sender As Object, e As EventArgs)
          Dim spl = CType(CType(sender, DXMenuItem).Tag, DevExpress.XtraLayout.SplitterItem)
-         Dim ndw = SplitterPosition(spl)
+         Dim akPos = SplitterPosition(spl)
          Dim X = New XtraInputBoxArgs
          Dim SE As New SpinEdit
          SE.Properties.IsFloatValue = False
@@ -96,14 +96,14 @@ Namespace Dx.Controls
          X.Prompt = "Position ([MAX]-[MIN]):".RplN("[MAX]", SE.Properties.MinValue.ToString, "[MIN]", SE.Properties.MaxValue.ToString)
          X.DefaultButtonIndex = 0
          X.Editor = SE
-         SE.EditValue = ndw
+         SE.EditValue = akPos
          X.Owner = Me
-         X.DefaultResponse = ndw
+         X.DefaultResponse = akPos
          Dim st = XtraInputBox.Show(X).ToString
          Dim ns As Integer
          ' A result that does not parse as an integer, or an unchanged value, leaves the splitter
          ' where it is.
-         If Integer.TryParse(st, ns) Then If ndw <> ns Then SplitterPosition(spl) = ns
+         If Integer.TryParse(st, ns) Then If akPos <> ns Then SplitterPosition(spl) = ns
       End Sub
 
       Private Overloads Sub DoShowXmlString(sender As Object, e As EventArgs)
