@@ -263,10 +263,10 @@ Public Class ucReports
         Dim Row = FocusedRow
         If Row Is Nothing Then Exit Sub
 
-        Dim Mail = New CloneHelper(Row.Session, False)
+        Dim Helper = New CloneHelper(Row.Session, False)
         ' The clone gets its group from the BeforeAdd branch when it is added to Reports. A copy
         ' therefore lands in the currently focused group, not necessarily the source row's group.
-        Dim Neu = Mail.Clone(Row, True)
+        Dim Neu = Helper.Clone(Row, True)
         Reports.Add(Neu)
         Neu.Save()
 
