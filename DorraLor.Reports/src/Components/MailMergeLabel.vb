@@ -39,16 +39,16 @@ Public Class MailMergeLabel
     End Sub
 
     Protected Overrides Sub EvaluateExpressionBindings(ByVal eventName As String, ByVal e As System.EventArgs)
-        Dim neMailMAnregs = Me.OnNeedMailMergeText
+        Dim eNeedMailMergeText = Me.OnNeedMailMergeText
         ' Without Handled=True, evaluation fails with the instruction message instead of printing
         ' it.
-        If neMailMAnregs.Handled = False Then
+        If eNeedMailMergeText.Handled = False Then
             Throw New Exception(coInfo)
         End If
-        Me.Text = neMailMAnregs.Text
+        Me.Text = eNeedMailMergeText.Text
         ' The supplied text is also used as the BeforePrint expression of the display property, so
         ' the base evaluation treats it as an expression rather than a literal.
-        AddExpressionBinding(neMailMAnregs.Text)
+        AddExpressionBinding(eNeedMailMergeText.Text)
         MyBase.EvaluateExpressionBindings(eventName, e)
     End Sub
 
