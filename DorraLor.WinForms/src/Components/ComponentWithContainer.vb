@@ -92,13 +92,13 @@ Public Class ComponentWithContainer
 
             ' With Off wird nachvollzogen, bis zum höchsten Rootcontrol, welches mit der Type 
             ' DesignerHost geklärt werden muss, ob es sich um Designerbereich handelt
-            Dim WithObject As Control = Me.ContainerControl
+            Dim CurrentControl As Control = Me.ContainerControl
             ' Walks up the parent chain; True as soon as any ancestor is sited in design mode.
-            Do Until WithObject Is Nothing
-                If Not WithObject.Site Is Nothing AndAlso WithObject.Site.DesignMode Then
+            Do Until CurrentControl Is Nothing
+                If Not CurrentControl.Site Is Nothing AndAlso CurrentControl.Site.DesignMode Then
                     Return True
                 End If
-                WithObject = WithObject.Parent
+                CurrentControl = CurrentControl.Parent
             Loop
             Return False
         End Get
