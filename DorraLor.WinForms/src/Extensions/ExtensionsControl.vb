@@ -129,20 +129,20 @@ Namespace Extensions
             Dim bindingFlags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
             Dim info = GetType(Control).GetProperty("ParentInternal", bindingFlags)
 
-            Dim Sender As Control = C
+            Dim CurrentControl As Control = C
             ' By default C itself is skipped even if it implements tInterface. The search starts
             ' at its parent.
             If Not AuchSelbstMoeglich Then
-                Sender = If(info Is Nothing, Sender.Parent, info.GetValue(Sender))
+                CurrentControl = If(info Is Nothing, CurrentControl.Parent, info.GetValue(CurrentControl))
             End If
 
             ' Ends at the top of the chain. If no ancestor implements tInterface, the result is
             ' Nothing.
-            While (Not Sender Is Nothing) AndAlso (Not ExtensionsType.HasInterface(Of tInterface)(Sender.GetType))
-                Sender = If(info Is Nothing, Sender.Parent, info.GetValue(Sender))
+            While (Not CurrentControl Is Nothing) AndAlso (Not ExtensionsType.HasInterface(Of tInterface)(CurrentControl.GetType))
+                CurrentControl = If(info Is Nothing, CurrentControl.Parent, info.GetValue(CurrentControl))
             End While
 
-            Return CType(CObj(Sender), tInterface)
+            Return CType(CObj(CurrentControl), tInterface)
 
         End Function
 
