@@ -266,7 +266,7 @@ Public Class ucEditorBase
     ''' </summary>
     Private Sub DoSetEditorsReadOnly()
 
-        Dim IsCanEdit As Boolean = Not Me.BtnAllowEdit.Checked OrElse
+        Dim IsCanNotEdit As Boolean = Not Me.BtnAllowEdit.Checked OrElse
                                    Me.EditableRow Is Nothing
 
         Dim Be As BaseEdit
@@ -274,7 +274,7 @@ Public Class ucEditorBase
         For Each Be In Me.ControlsToBind
 
             Be.ReadOnly =
-                IsCanEdit _
+                IsCanNotEdit _
                 OrElse
                  Me.TypeColumnInfos.ColumnInfoDic(Be.Name).ReadOnly
 
