@@ -42,7 +42,7 @@ Public Module mExtensionsInterfaces
         Dim StackEx As New Stack(Of Control)(ControlLst) 'Stack For Searching Userdefinierten Control
         Dim stack As New Stack(Of Control)(ControlLst)
 
-        Dim oneCreated As New Stack(Of Control)
+        Dim CheckedControls As New Stack(Of Control)
         Dim ctrl As Control
         While StackEx.Count > 0
 
@@ -50,8 +50,8 @@ Public Module mExtensionsInterfaces
             ctrl = StackEx.Pop
 
             ' Each ancestor's Controls holds the next chain member again; this stops revisiting.
-            If Not oneCreated.Contains(ctrl) Then
-                oneCreated.Push(ctrl)
+            If Not CheckedControls.Contains(ctrl) Then
+                CheckedControls.Push(ctrl)
                 ' Chain members are not tested again, only their children are searched.
                 If Not stack.Contains(ctrl) Then
                     If HatIHasRowOfType(ctrl, Type) Then Return ctrl
