@@ -329,11 +329,11 @@ Partial Public Class ucPropertyGridSave
   Private Sub DoClickedCanStandard(Sender As Object, e As EventArgs)
     ' A ClickedStandard handler may replace ObToSave with an object holding default values. If no
     ' handler does, the same object is kept.
-    Dim ex As New ClickedStandardEventArgs(SelectedObject)
-    RaiseEvent ClickedStandard(Me, ex)
+    Dim Args As New ClickedStandardEventArgs(SelectedObject)
+    RaiseEvent ClickedStandard(Me, Args)
     ' A new object resets IsChanged through OnSelectedObjectsChanged. The next line sets it again
     ' so Save stays enabled after applying defaults.
-    SelectedObject = ex.ObToSave
+    SelectedObject = Args.ObToSave
     IsChanged = True
   End Sub
 
