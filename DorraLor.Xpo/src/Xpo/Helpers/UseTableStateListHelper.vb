@@ -17,8 +17,8 @@ Namespace Xpo.Helpers
                 ' TableState holds the state rows itself and gets no helper.
                 If TypeXpObject Is GetType(TableState) Then Continue For
 
-                Dim unwantedCh As New UseTableStateHelper(TypeXpObject)
-                Add(unwantedCh.Key, unwantedCh)
+                Dim TableStateHelper As New UseTableStateHelper(TypeXpObject)
+                Add(TableStateHelper.Key, TableStateHelper)
             Next
 
         End Sub
