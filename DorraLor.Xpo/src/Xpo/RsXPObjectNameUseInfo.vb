@@ -37,15 +37,15 @@ Public MustInherit Class RsXPObjectNameUseInfo
     <DevExpress.Xpo.Size(255)>
     Public Overridable Property Name As String
         Get
-            Return _user_new
+            Return _Name
         End Get
         Set(value As String)
             ' The name string must match the property name exactly, because it is the name
             ' reported for the change.
-            Me.ValueSet(value, _user_new, "Name")
+            Me.ValueSet(value, _Name, "Name")
         End Set
     End Property
-    Private _user_new As String
+    Private _Name As String
     ' primary key see RsXPObjectId
 
     <DisplayAttribute(Name:="Info", ShortName:="Info", Description:="eine kurze Info zu diesem Datensatz (max. 255 Zeichen)")>
