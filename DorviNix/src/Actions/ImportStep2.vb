@@ -335,8 +335,8 @@ Partial Public Class ImportStep2
         OnNeedToSaveImportesDatabaseRows(EvArgs)
         ' A database import aborts on the first row that no handler marks as handled.
         If Not EvArgs.Handled Then
-            Dim Sender = "Handled muß True gesetzt werden bei Database-Import (wegen Sessionangabe)"
-            Throw New Exception(Sender)
+            Dim Msg = "Handled muß True gesetzt werden bei Database-Import (wegen Sessionangabe)"
+            Throw New Exception(Msg)
         End If
         Return EvArgs
     End Function
