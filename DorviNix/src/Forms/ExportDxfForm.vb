@@ -65,10 +65,10 @@ Public Class ExportDxfForm
       ArgsIn.SettingsExportDxf = New SettingsExportDxf
     End If
     Dim FolderMask As String = ArgsIn.ReplacePaths.GetChangedToFolderReal(ArgsIn.SettingsExportDxf.StandardFolderMask)
-    Dim FnUnvalid As String = DorraLor.FktFiles.GetValidFilename(ArgsIn.OptiOnlineProject.Source.ProjectName)
+    Dim FnValid As String = DorraLor.FktFiles.GetValidFilename(ArgsIn.OptiOnlineProject.Source.ProjectName)
     ' If the project name yields no usable file name, the file is named "Datei.dxf".
-    If FnUnvalid = "" Then FnUnvalid = "Datei"
-    Model.FullFilename = IO.Path.Combine(FolderMask, FnUnvalid & ".dxf")
+    If FnValid = "" Then FnValid = "Datei"
+    Model.FullFilename = IO.Path.Combine(FolderMask, FnValid & ".dxf")
     Model.Folder = FolderMask
     InitEditors()
     ' Subscribed after the editors are bound, so the initial binding does not already run
