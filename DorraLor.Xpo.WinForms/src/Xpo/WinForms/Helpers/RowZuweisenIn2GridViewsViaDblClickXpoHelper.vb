@@ -40,24 +40,24 @@ Namespace Xpo.WinForms.Helpers
 
             ' tTarget needs a constructor taking a Session; the New constraint alone does not
             ' ensure it, and Activator throws MissingMethodException if it is absent.
-            Dim ListNew = DirectCast(Activator.CreateInstance(GetType(tTarget), New Object() {TargetRowsIst.Session}), tTarget)
+            Dim RowNew = DirectCast(Activator.CreateInstance(GetType(tTarget), New Object() {TargetRowsIst.Session}), tTarget)
             Dim FieldnameTarget = MyBase.TargetFieldname
             If FieldnameTarget.EndsWith("!") Then
                 FieldnameTarget.RemoveZeichenRef({"!"}, False, True)
             End If
 
-            ListNew.SetMemberValue(FieldnameTarget, SourceValue)
+            RowNew.SetMemberValue(FieldnameTarget, SourceValue)
 
             'Can Cancel
-            Dim AddingEventArgs = MyBase.OnAddingToTarget(SourceRow, ListNew, SourceValue)
+            Dim AddingEventArgs = MyBase.OnAddingToTarget(SourceRow, RowNew, SourceValue)
             If AddingEventArgs.Cancel Then
                 Return Nothing
             End If
 
             ' Added to the collection before Save, so the grid shows the row.
-            TargetRowsIst.Add(ListNew)
-            ListNew.Save()
-            Return ListNew
+            TargetRowsIst.Add(RowNew)
+            RowNew.Save()
+            Return RowNew
         End Function
 
     End Class
