@@ -19,13 +19,13 @@ Namespace Xpo.WinForms.TypeEditors
 
             ' Wraps the active window in a NativeWindow so the dialog has an owner.
             Dim handle As IntPtr = FktApi.GetActiveWindowHandle
-            Dim kl As NativeWindow = New NativeWindow()
-            kl.AssignHandle(handle)
+            Dim formwin As NativeWindow = New NativeWindow()
+            formwin.AssignHandle(handle)
 
             'Event aufrufen
             Dim e = OnUsingConnectionString(Nothing, Alt, En.ModeReadSave.LoadData, context)
 
-            Dim Neu = FktDxUi.GetConnectionStringFromDialog(kl, e.ConnectionString, False)
+            Dim Neu = FktDxUi.GetConnectionStringFromDialog(formwin, e.ConnectionString, False)
             ' An empty result from the dialog returns the value as first read, not the string from
             ' the LoadData handlers.
             If Neu <> "" Then
