@@ -208,8 +208,8 @@ Namespace Base
     Friend Sub RenumberTotals(IdHelper As Helpers.IdHelper)
       ' Only an object whose exact type is Result numbers the project ids. Any other type,
       ' including a class derived from Result, takes the sub branch and writes IdInSubProject.
-      Dim IschRes = Me.GetType Is GetType(Result)
-      If IschRes Then
+      Dim IsResult = Me.GetType Is GetType(Result)
+      If IsResult Then
         'this is in Resul
         For Each pack In PackagesTotal
           ' The id is read, handed to the helper and written back. The entry changes only if the
