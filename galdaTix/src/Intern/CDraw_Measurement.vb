@@ -240,11 +240,11 @@ Namespace Intern
               Dim Font = Args.MeasureInfos.Font.Get_Font(0)
               Dim sT = HoleFormatedValueZahl(CuttingApproach.Value, "", Draw.Args.Appearances.UnitFormats.FormatUnitLength)
 
-              Dim ASRHelpWidth1Unit = FontUnitConverter.MeasureString(Draw.Args.Graphics, sT, Font)
+              Dim TextSizeResult = FontUnitConverter.MeasureString(Draw.Args.Graphics, sT, Font)
 
               ' The label centre moves past the tick end by half the text height plus 1 mm. For
               ' example, height 3 gives 2.5 mm.
-              Add_DiffToP(Pend, CSng(ASRHelpWidth1Unit.SizeMM.Height / 2 + 1)) ' nur weil Ls aber in Text in Breite und nicht Höhe gemässen wird....'
+              Add_DiffToP(Pend, CSng(TextSizeResult.SizeMM.Height / 2 + 1)) ' nur weil Ls aber in Text in Breite und nicht Höhe gemässen wird....'
 
               Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, Font, sT, Args.Color,
                                                    Pend, LeftOrTop, 1, Draw.Args.Appearances.BackColor, TextAnhaengenFuerMeasure)
