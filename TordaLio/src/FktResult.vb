@@ -177,10 +177,10 @@ Friend Class FktResult
         ' after it, so the loop starts at Count-2, and empty or single-item lists are left alone.
         ' For example, 10, 20, 10 becomes 10, 20.
         For i = CutApp.Count - 2 To 0 Step -1
-            Dim ich = CutApp(i)
+            Dim ci = CutApp(i)
             For j = CutApp.Count - 1 To i + 1 Step -1
-                Dim ii = CutApp(j)
-                If ich.Value = ii.Value Then
+                Dim cj = CutApp(j)
+                If ci.Value = cj.Value Then
                     CutApp.RemoveAt(j)
                 End If
             Next
