@@ -28,12 +28,12 @@ Friend Class FktZusammenfassen
 
     Public Shared Sub Packages_Zusammenfassen(ByVal PGs As IEnumerable(Of IPackage))
 
-        For pg2_index = PGs.Count - 2 To 0 Step -1
-            Dim pg2 = PGs.GetItem(pg2_index)
-            For j = PGs.Count - 1 To pg2_index + 1 Step -1
-                Dim pg1 = PGs.GetItem(j)
-                If ZusammenfassenMoeglich(pg2, pg1) Then
-                    pg2.Count = pg2.Count + pg1.Count
+        For i = PGs.Count - 2 To 0 Step -1
+            Dim pgi = PGs.GetItem(i)
+            For j = PGs.Count - 1 To i + 1 Step -1
+                Dim pgj = PGs.GetItem(j)
+                If ZusammenfassenMoeglich(pgi, pgj) Then
+                    pgi.Count = pgi.Count + pgj.Count
                     PGs.RemoveItemAt(j)
                 End If
             Next
