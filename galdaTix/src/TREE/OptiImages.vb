@@ -470,7 +470,7 @@ Namespace TREE
 			Dim lType As Type
 			Dim lPInfo As PropertyInfo()
 			lType = Me.GetType
-			Dim eBioType As Type = GetType(Drawing.Bitmap)
+			Dim eBmpType As Type = GetType(Drawing.Bitmap)
 			Dim eIcoType As Type = GetType(Drawing.Icon)
 			' GetProperties does not promise any order, so images should be looked up by key
 			' rather than by index.
@@ -480,7 +480,7 @@ Namespace TREE
 				Dim isDone As Boolean = False
 				' Only exact type matches count, so a property declared as Image or as a subclass
 				' type would not be added.
-				If (itmPInfo.PropertyType = eBioType) = True Then
+				If (itmPInfo.PropertyType = eBmpType) = True Then
 					isDone = True
 					' The key is the property name, not the field name. Renaming a property
 					' silently changes the key that callers look up.
