@@ -308,19 +308,19 @@ Namespace Intern.Tools
             Dim IsHor As Boolean = Line.IsHor
             Dim LineLen_Hor As Double = Line.Length
 
-            Dim PAfter As PointF = Line.P1
+            Dim PPrev As PointF = Line.P1
 
             Dim dX As Single = 0
             Dim dY As Single = 0
             If IsHor Then dX = Abstand Else dY = Abstand
 
             Do
-                Dim PBefore As PointF = PAfter.Move(dX, dY)
+                Dim PNext As PointF = PPrev.Move(dX, dY)
                 Dim PEnd As New PointF With {.X = 8, .Y = 8}
-                res.Add_Line(PBefore, PEnd)
-                If PBefore.X > Line.P2.X Then Exit Do
-                If PBefore.Y > Line.P2.Y Then Exit Do
-                PAfter = PBefore
+                res.Add_Line(PNext, PEnd)
+                If PNext.X > Line.P2.X Then Exit Do
+                If PNext.Y > Line.P2.Y Then Exit Do
+                PPrev = PNext
             Loop
 
 
