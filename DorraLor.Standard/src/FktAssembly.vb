@@ -31,9 +31,9 @@ Public Class FktAssembly
   ''' </returns>
   Public Shared Function GetAllTypesWithAttribute(Of tAttribute As Attribute)(ByVal Assembly As Assembly) As Type_Attr_Lst(Of tAttribute)
     GetAllTypesWithAttribute = New Type_Attr_Lst(Of tAttribute)
-    For Each Att In Assembly.GetTypes
-      Dim isc As tAttribute = Att.GetFirstCustomAttribute(Of tAttribute)(True)
-      If isc IsNot Nothing Then GetAllTypesWithAttribute.Add(Att, isc)
+    For Each EineKlasse In Assembly.GetTypes
+      Dim Att As tAttribute = EineKlasse.GetFirstCustomAttribute(Of tAttribute)(True)
+      If Att IsNot Nothing Then GetAllTypesWithAttribute.Add(EineKlasse, Att)
     Next
   End Function
 #Region "Auf Assembly hinzeigen"
