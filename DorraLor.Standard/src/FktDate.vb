@@ -1279,25 +1279,25 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     'http://www.codeproject.com/Articles/36947/How-to-find-Week-Number-by-Given-Date
     Private Shared Function WeekNumber(fromDate As Date) As Integer
 
-        ' firstDayInWeek ends up as 1 January of fromDate's year and lastDayInWeek as 31 December.
-        Dim firstDayInWeek As Date = fromDate.AddDays(-fromDate.Day + 1).AddMonths(-fromDate.Month + 1)
-        Dim lastDayInWeek As Date = firstDayInWeek.AddYears(1).AddDays(-1)
+        ' startOfYear ends up as 1 January of fromDate's year and endOfYear as 31 December.
+        Dim startOfYear As Date = fromDate.AddDays(-fromDate.Day + 1).AddMonths(-fromDate.Month + 1)
+        Dim endOfYear As Date = startOfYear.AddYears(1).AddDays(-1)
 
         ' daySpace is indexed by the weekday of 1 January (Sunday = 0). Adding it before dividing
         ' by 7 makes the Monday-based week that holds the year's first Thursday week 1.
         Dim daySpace As Integer() = New Integer(6) {6, 7, 8, 9, 10, 4, 5}
-        Dim weekOfYear As Integer = ((fromDate.Subtract(firstDayInWeek).Days + daySpace(firstDayInWeek.DayOfWeek)) \ 7)
+        Dim weekOfYear As Integer = ((fromDate.Subtract(startOfYear).Days + daySpace(startOfYear.DayOfWeek)) \ 7)
 
         Select Case weekOfYear
             Case 0
                 ' Week 0 means the date lies before that week, so the date belongs to the last
                 ' week of the previous year. For 01.01.2021, a Friday, 0+4 gives 0 and the
                 ' recursion on 31.12.2020 gives 53.
-                Return WeekNumber(firstDayInWeek.AddDays(-1))
+                Return WeekNumber(startOfYear.AddDays(-1))
             Case 53
                 ' If 31 December falls before Thursday, its week has at most three days in this
                 ' year and counts as week 1 of the next.
-                If lastDayInWeek.DayOfWeek < DayOfWeek.Thursday Then
+                If endOfYear.DayOfWeek < DayOfWeek.Thursday Then
                     Return 1
                 Else
                     Return weekOfYear
