@@ -1230,16 +1230,16 @@ Public Class FktString
     Public Shared Function GetIndexOfFirstChar(Text As String, ch As Char, StartFrom As En.RichtungHor) As Integer
         Text = Text.Ok
         Dim StartInd As Integer = 0
-        Dim Low = Text.Length - 1
+        Dim EndInd = Text.Length - 1
         Dim StepInd = 1
         ' Scanning from the right finds the last occurrence. Empty text returns -1.
         If StartFrom = En.RichtungHor.Right Then
             StartInd = Text.Length - 1
-            Low = 0
+            EndInd = 0
             StepInd = -1
         End If
 
-        For t = StartInd To Low Step StepInd
+        For t = StartInd To EndInd Step StepInd
             If Text(t) = ch Then
                 Return t
             End If
