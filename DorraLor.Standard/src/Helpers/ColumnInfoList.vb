@@ -152,10 +152,10 @@ Public Class ColumnInfoList
 #Region "Creator"
     Function GetItemsWithFieldNames(Names As IEnumerable(Of String)) As ColumnInfoList
         Dim List As New ColumnInfoList
-        For Each TypeColumnInfos As ColumnInfo In Me
+        For Each ColumnInfo As ColumnInfo In Me
             ' The match is asked to ignore case, so "ID" and "Id" both select the column.
-            If Names.Contains(TypeColumnInfos.FieldName, StringComparison.OrdinalIgnoreCase) Then
-                List.Add(TypeColumnInfos)
+            If Names.Contains(ColumnInfo.FieldName, StringComparison.OrdinalIgnoreCase) Then
+                List.Add(ColumnInfo)
             End If
         Next
         Return List
