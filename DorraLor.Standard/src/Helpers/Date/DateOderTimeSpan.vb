@@ -209,35 +209,35 @@ Public Class Feiertag
         Init_Fuer_Jahr.Add(New Feiertag("Reformationstag", New Date(Jahr, 10, 31), 1, True))
 
         Dim Karfreitag As Date
-        Dim sosonderTag_Ostermontag As Date
+        Dim Ostermontag As Date
         Dim Pfingstmontag As Date
         Dim Fronleichnam As Date
-        Global.DorraLor.FktDate.Ostern_Pfingsten(Jahr, Karfreitag, sosonderTag_Ostermontag, Pfingstmontag, Fronleichnam)
+        Global.DorraLor.FktDate.Ostern_Pfingsten(Jahr, Karfreitag, Ostermontag, Pfingstmontag, Fronleichnam)
         Init_Fuer_Jahr.Add(New Feiertag("Karfreitag", Karfreitag, 1, True))
-        Init_Fuer_Jahr.Add(New Feiertag("Ostermontag", sosonderTag_Ostermontag, 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Ostermontag", Ostermontag, 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("Pfingstmontag", Pfingstmontag, 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("Fronleichnam", Fronleichnam, 1, True))
         ' 49 days is exactly seven weeks, so Rosenmontag falls on the same weekday as Ostermontag.
         ' The offsets -48 and -47 give the two following days.
-        Init_Fuer_Jahr.Add(New Feiertag("Rosenmontag", sosonderTag_Ostermontag.AddDays(-49), 1, True))
-        Init_Fuer_Jahr.Add(New Feiertag("Fastnacht", sosonderTag_Ostermontag.AddDays(-48), 1, True))
-        Init_Fuer_Jahr.Add(New Feiertag("Aschermittwoch", sosonderTag_Ostermontag.AddDays(-47), 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Rosenmontag", Ostermontag.AddDays(-49), 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Fastnacht", Ostermontag.AddDays(-48), 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Aschermittwoch", Ostermontag.AddDays(-47), 1, True))
         ' 41 days after Karfreitag is 39 days after Easter Sunday, which lands on a Thursday.
         Init_Fuer_Jahr.Add(New Feiertag("Christi Himmelfahrt", Karfreitag.AddDays(41), 1, True))
 
         ' The Advent Sundays and the days before them are counted back from the fourth Advent in
         ' whole weeks.
-        Dim sosonder As Date = Global.DorraLor.FktDate.GetViertenAdvent(Jahr)
-        Init_Fuer_Jahr.Add(New Feiertag("4. Advent", sosonder, 1, False))
+        Dim VierterAdvent As Date = Global.DorraLor.FktDate.GetViertenAdvent(Jahr)
+        Init_Fuer_Jahr.Add(New Feiertag("4. Advent", VierterAdvent, 1, False))
 
-        Init_Fuer_Jahr.Add(New Feiertag("1. Advent", sosonder.AddDays(-3 * 7), 1, False))
-        Init_Fuer_Jahr.Add(New Feiertag("2. Advent", sosonder.AddDays(-2 * 7), 1, False))
-        Init_Fuer_Jahr.Add(New Feiertag("3. Advent", sosonder.AddDays(-1 * 7), 1, False))
+        Init_Fuer_Jahr.Add(New Feiertag("1. Advent", VierterAdvent.AddDays(-3 * 7), 1, False))
+        Init_Fuer_Jahr.Add(New Feiertag("2. Advent", VierterAdvent.AddDays(-2 * 7), 1, False))
+        Init_Fuer_Jahr.Add(New Feiertag("3. Advent", VierterAdvent.AddDays(-1 * 7), 1, False))
 
         ' Four weeks before the fourth Advent is the Sunday before the first Advent.
-        Init_Fuer_Jahr.Add(New Feiertag("Totensonntag", sosonder.AddDays(-4 * 7), 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Totensonntag", VierterAdvent.AddDays(-4 * 7), 1, True))
         ' 32 days is four weeks and four days, which gives the Wednesday before Totensonntag.
-        Init_Fuer_Jahr.Add(New Feiertag("Buß- und Bettag", sosonder.AddDays(-32), 1, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Buß- und Bettag", VierterAdvent.AddDays(-32), 1, True))
     End Function
 
     Private Shared Function Add_FT(ByVal Lst As List(Of Feiertag), ByVal Name As String, ByVal Datum As Date, ByVal ArbeitsWert As Double, ByVal Nutzen As Boolean) As Feiertag
