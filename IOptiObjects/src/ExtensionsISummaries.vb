@@ -21,17 +21,17 @@ Public Module ExtensionsISummaries
     <Extension> Public Function GetTotal(Value As ISummaries, Count As Double) As ISummaries
         ' Works on a clone, so Value is left unchanged. E.g. Count 3 and a property of 2.5 give
         ' 7.5.
-        Dim Am As ISummaries = Value.CloneDeepOfT
+        Dim Total As ISummaries = Value.CloneDeepOfT
         For Each Pi As PropertyInfo In Pis
             Try
                 Dim ValueDouble As Double = CDbl(Pi.GetValue(Value))
-                Pi.SetValue(Am, ValueDouble * Count)
+                Pi.SetValue(Total, ValueDouble * Count)
             Catch ex As System.Exception
                 ' A property that cannot be read or set as Double keeps its cloned value.
                 Diagnostics.Debugger.Break()
             End Try
         Next
-        Return Am
+        Return Total
     End Function
     ''' <summary>
     ''' Addiert die Felder von SummariesToAdd zu Value
