@@ -59,12 +59,13 @@ Public Class ComponentWithContainer
             ' ContainerControl.
             Dim NewContainControl As Control = Nothing
             If Not value Is Nothing Then
-                ' The site must offer IDesignerHost; otherwise DesignS is Nothing and reading
-                ' RootComponent throws.
+                ' A site that does not offer IDesignerHost leaves DesignS as Nothing and
+                ' ContainerControl as Nothing.
                 Dim DesignS As System.ComponentModel.Design.IDesignerHost = _
                     DirectCast(value.GetService(GetType(System.ComponentModel.Design.IDesignerHost)), _
                     System.ComponentModel.Design.IDesignerHost)
-                Dim _Comp As IComponent = DesignS.RootComponent
+                Dim _Comp As IComponent = Nothing
+                If DesignS IsNot Nothing Then _Comp = DesignS.RootComponent
                 ' A root that is not a ContainerControl, such as a plain Component, leaves
                 ' ContainerControl as Nothing.
                 If TypeOf _Comp Is System.Windows.Forms.ContainerControl Then

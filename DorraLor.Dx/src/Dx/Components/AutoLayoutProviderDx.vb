@@ -38,8 +38,7 @@ Namespace Dx.Components
 		End Sub
 
 		''' <summary>
-		''' The designer's constructor. The provider does not join the runtime container: its site
-		''' offers no IDesignerHost, which ComponentWithContainer.Site needs.
+		''' The designer's constructor. The provider does not join the runtime container.
 		''' </summary>
 		Public Sub New(Container As System.ComponentModel.IContainer)
 			Me.New()
