@@ -9,11 +9,18 @@ Public Module ExtensionsBitmaps
 
     <Extension()>
     Public Function ToIcon(Cbitmap As Bitmap) As Icon
-        ' The Icon does not own iconHandle; disposing the Icon does not release the handle.
+        ' The returned Icon is a copy with its own handle; iconHandle is released here.
         Dim iconHandle As IntPtr = Cbitmap.GetHicon()
-        Dim I As Icon = Icon.FromHandle(iconHandle)
+        Dim I As Icon
+        Try
+            I = CType(Icon.FromHandle(iconHandle).Clone(), Icon)
+        Finally
+            DestroyIcon(iconHandle)
+        End Try
         Return I
     End Function
+
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
 End Module
 
 End Namespace
