@@ -29,9 +29,10 @@ Namespace Extensions
                 ' not match.
                 If row.DataBoundItem Is RowToFind Then
                     If GotoRow Then
-                        ' The current column is kept, so Dgv.CurrentCell must be set whenever
-                        ' GotoRow is True.
-                        Dgv.CurrentCell = row.Cells(Dgv.CurrentCell.ColumnIndex)
+                        ' The current column is kept; without a current cell the first visible
+                        ' column is used.
+                        Dim colIndex As Integer = If(Dgv.CurrentCell IsNot Nothing, Dgv.CurrentCell.ColumnIndex, Dgv.Columns.GetFirstColumn(DataGridViewElementStates.Visible).Index)
+                        Dgv.CurrentCell = row.Cells(colIndex)
                     End If
                     If SelectRow Then
                         row.Selected = True
