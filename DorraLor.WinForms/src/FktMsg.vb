@@ -23,11 +23,10 @@ Public Class FktMsg
 		If Owner IsNot Nothing Then
 			Dim OwnerControl = TryCast(Owner, Control)
 			If OwnerControl IsNot Nothing Then
-				' Invoke runs the dialog on the owner's thread and blocks until it closes, but its
-				' DialogResult is dropped and None is returned.
+				' Invoke runs the dialog on the owner's thread and blocks until it closes; its
+				' DialogResult is returned to the caller.
 				If OwnerControl.InvokeRequired Then
-					OwnerControl.Invoke(DelMsgEx, {Owner, Ex})
-					Return Windows.Forms.DialogResult.None
+					Return DirectCast(OwnerControl.Invoke(DelMsgEx, {Owner, Ex}), DialogResult)
 				End If
 
 			End If
@@ -93,7 +92,7 @@ OnDetails:
 	Public Shared Sub MsgSaved(ByVal Owner As IWin32Window, Optional ByVal Was As String = "", Optional ByVal Zusatz As String = "")
 		Dim info As String
 		info = If(Was = "", "", " für '" & Was & "'")
-		Dim text As String = "Einstellungen gespeichert"
+		Dim text As String = "Einstellungen" & info & " gespeichert"
 		' Zusatz is added after a blank line; an empty Zusatz leaves only the main text.
 		If Zusatz <> "" Then
 			text &= ControlChars.NewLine & ControlChars.NewLine & Zusatz
