@@ -82,5 +82,11 @@ Public Class SerializableFont
         Return ret
     End Function
 
+    Public Overrides Function GetHashCode() As Integer
+        ' FontFamily is left out, as Equals compares it with the VB string operator.
+        Dim h As Integer = If(Size = 0, 0, Size.GetHashCode())
+        Return h Xor (CInt(Style) << 8) Xor (CInt(GraphicsUnit) << 16)
+    End Function
+
 End Class
 End Namespace
