@@ -36,7 +36,7 @@ Public Module InIni
             Dim IA As IniAttribut = Hole_Ini_Attribut(PI)
             If IA Is Nothing Then Continue For
             Dim PName As String = PI.Name
-            If IA.PropertyName <> "" Then PName = IA.PropertyName
+            If IA.PropertyName <> "" Then PName = IA.PropertyName Else IA.PropertyName = PName
             Dim IV As New IniValue
             Dim InText As String = FktString.ValueToText(PI.GetValue(II))
             If IA.IsInEncoding Then
