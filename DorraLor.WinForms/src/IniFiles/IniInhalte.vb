@@ -58,7 +58,7 @@ Public Class IniInhalte
                 Dim IV As IniValue = Result(I)
                 Dim IsIncheckSumme As Boolean = IV.PropertyAttribut.InCheckSumme
                 If InCheckSumme = En.Bool3.No Then IsIncheckSumme = Not IsIncheckSumme
-                If IsIncheckSumme Then
+                If Not IsIncheckSumme Then
                     Result.RemoveAt(I)
                 End If
             Next
