@@ -73,11 +73,13 @@ Public Class IniInhalte
         Dim IRs As IniValues = Hole_Values(InCheckSumme)
 
         Dim Result As String = ""
+        Dim Erster As Boolean = True
         For Each IR As IniValue In IRs
             Dim KV As String = If(Mit_Key, IR.Key & Trenn_KeyValue, "")
             ' The separator goes only between entries, never leading or trailing, e.g. "A=1" &
             ' vbCrLf & "B=2".
-            If Result <> "" Then Result &= Trenn_Values
+            If Not Erster Then Result &= Trenn_Values
+            Erster = False
             Result &= KV & IR.Value
         Next
         Return Result

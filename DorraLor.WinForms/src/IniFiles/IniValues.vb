@@ -32,12 +32,14 @@ Public Class IniValues
     ''' </summary>
     Public Function GetText(Optional ByVal Mit_Key As Boolean = True, Optional ByVal Trenn_KeyValue As String = "=", Optional ByVal Trenn_Values As String = vbCrLf) As String
         Dim Ergebnis As String = ""
+        Dim Erster As Boolean = True
         For Each INI_Value As IniValue In Me
             ' With Mit_Key False, only the values are joined.
             Dim Key As String = If(Mit_Key, INI_Value.Key & Trenn_KeyValue, "")
-            If Ergebnis <> "" Then
+            If Not Erster Then
                 Ergebnis &= Trenn_Values
             End If
+            Erster = False
             Ergebnis &= Key & INI_Value.Value
         Next
         Return Ergebnis
