@@ -27,11 +27,12 @@ Public Class CreatedControlLst
 
     Public Overloads Sub Add(ByVal Control As Control)
         MyBase.Add(Control)
-        ' Each Add subscribes once more, so removal relies on HandleDestroyed firing.
+        ' Removal relies on HandleDestroyed firing; the handler then unsubscribes itself.
         AddHandler Control.HandleDestroyed, AddressOf Control_HandleDestroyed_Handler
     End Sub
 
     Private Sub Control_HandleDestroyed_Handler(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler CType(sender, Control).HandleDestroyed, AddressOf Control_HandleDestroyed_Handler
         Me.Remove(CType(sender, Control))
     End Sub
 
