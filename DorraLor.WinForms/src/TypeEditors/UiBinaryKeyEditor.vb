@@ -21,7 +21,7 @@ Public Class UiBinaryKeyEditor
                 key = key.CloneObj
             End If
 
-            Dim myFrm As New DorraLor.WinForms.Forms.EditBinaryKeyForm
+            Using myFrm As New DorraLor.WinForms.Forms.EditBinaryKeyForm
             myFrm.BinaryKey = key
 
             frm.ShowDialog(myFrm)
@@ -29,6 +29,7 @@ Public Class UiBinaryKeyEditor
             If myFrm.resUebernommen Then
                 value = key  'geclonter Wert übernehmen
             End If
+            End Using
 
         End If
 
