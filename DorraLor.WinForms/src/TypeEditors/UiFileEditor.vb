@@ -22,7 +22,11 @@ Public Class UiFileEditor
         Dim Parent As IWin32Window = formwin
 
         Dim Res As String
-        Res = FktDialogs.Hole_Dateiname_Open("Textfiles|*.txt", 0, "txt", "", True, Parent)
+        Try
+            Res = FktDialogs.Hole_Dateiname_Open("Textfiles|*.txt", 0, "txt", "", True, Parent)
+        Finally
+            formwin.ReleaseHandle()
+        End Try
 
         ' An empty result, as from cancelling, keeps the old path. If there was no old value,
         ' Nothing is returned.
