@@ -24,6 +24,7 @@ Public Class UiFileOrFolderEditor(Of T As {New, FileDialogInfo})
 
         Dim tInfo As New T
         Dim Pfad As String = FktDialogs.GetFileOrFolder(ptr, tInfo)
+        formwin.ReleaseHandle()
         ' An empty path, as from cancelling, keeps the old value. If there was no old value,
         ' Nothing is returned.
         If Pfad <> "" Then
@@ -35,7 +36,7 @@ Public Class UiFileOrFolderEditor(Of T As {New, FileDialogInfo})
     End Function
 
     Public Overrides Function GetEditStyle(context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
-        Return UITypeEditorEditStyle.None
+        Return UITypeEditorEditStyle.Modal
 
     End Function
 
