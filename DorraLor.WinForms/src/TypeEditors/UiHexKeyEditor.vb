@@ -23,7 +23,7 @@ Public Class UiHexKeyEditor
                 HexKey = HexKey.CloneObj
             End If
 
-            Dim myFrm As New DorraLor.WinForms.Forms.EditHexKeyForm
+            Using myFrm As New DorraLor.WinForms.Forms.EditHexKeyForm
             myFrm.HexKey = HexKey
 
             frm.ShowDialog(myFrm)
@@ -33,6 +33,7 @@ Public Class UiHexKeyEditor
             If myFrm.resUebernommen Then
                 value = HexKey  'geclonter Wert übernehmen
             End If
+            End Using
 
         End If
 
