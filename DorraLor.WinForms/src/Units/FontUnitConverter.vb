@@ -86,6 +86,7 @@ Public Class FontUnitConverter
 ' is read in the unit of Font_Std, so it means points only when that unit is Point.
 CheckNext:
             'Setzte Font auf Start-Font von oben
+            If myFontSizeResult.Font IsNot Font_Std Then myFontSizeResult.Font.Dispose()
             myFontSizeResult.Font = New Font(.Name, CInt(Text_Start_Point), .Style, .Unit)
             Dim myRes As cFontSizeResult
             myRes = MeasureString(GR, Text, myFontSizeResult.Font)
