@@ -5,8 +5,19 @@ Namespace WinForms.Controls
 <Description("Trs: ein Panel mit Transparent BackColor (_Transparenz)")>
 Public Class ReadOnlyPropertyGrid
     Inherits PropertyGrid
+    Implements IMessageFilter
 
     Private isReadOnly As Boolean
+
+    Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+        MyBase.OnHandleCreated(e)
+        Application.AddMessageFilter(Me)
+    End Sub
+
+    Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
+        Application.RemoveMessageFilter(Me)
+        MyBase.OnHandleDestroyed(e)
+    End Sub
 
     Public Property [ReadOnly] As Boolean
         Get
@@ -33,9 +44,10 @@ Public Class ReadOnlyPropertyGrid
     ''' Returning True swallows this message only in read-only mode. Everything else passes on with
     ''' False.
     ''' </summary>
-    Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean
+    Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean Implements IMessageFilter.PreFilterMessage
         If m.Msg = 516 Then
-            If isReadOnly Then
+            Dim target As Control = Control.FromChildHandle(m.HWnd)
+            If isReadOnly AndAlso (target Is Me OrElse Me.Contains(target)) Then
                 Return True
             End If
         End If
