@@ -152,6 +152,7 @@ Partial Public Class ucPropertyGridSave
       If SelectedObject Is Nothing Then Exit Sub
       Dim cms As New ContextMenuStrip
       cms.Items.Add(New ToolStripMenuItem("Enable 'Save'", My.Resources.Save_16, AddressOf DoEnableSave))
+      AddHandler cms.Closed, Sub(s As Object, a As ToolStripDropDownClosedEventArgs) BeginInvoke(New Action(AddressOf cms.Dispose))
       cms.Show(Me, e.Location)
     End If
   End Sub
