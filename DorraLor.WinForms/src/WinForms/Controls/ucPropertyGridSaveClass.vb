@@ -29,6 +29,10 @@ Public Class UcPropertyGridSaveClass
 
     End Sub
     Private Sub ValueToPg()
+        If PropertyToSave Is Nothing Then
+            SelectedObject = Nothing
+            Exit Sub
+        End If
         Dim Ob As Object = PropertyToSave.GetValue(ObMitProperty)
 
         ' With cloning, the grid edits a copy that stays apart from the source until DoSave;
