@@ -178,6 +178,7 @@ Public Class FktApi
         Exit Do
       End If
       p.Refresh()
+      MainHwd = p.MainWindowHandle
     Loop
     hCh = IntPtr.Zero
 
