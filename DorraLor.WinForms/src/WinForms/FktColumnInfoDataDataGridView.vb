@@ -111,10 +111,12 @@ Public Class FktColumnInfoDataDataGridView
         DataGridView.AllowUserToAddRows = ta.AllowAddRows
         DataGridView.AllowUserToDeleteRows = ta.AllowDeleleRows
         DataGridView.ReadOnly = ta.[ReadOnly]
-        ' EditMode is only ever switched to EditProgrammatically here and never set back. A reused
-        ' grid keeps that mode even when a later table allows editing.
+        ' EditMode is switched to EditProgrammatically when the table forbids editing and set back
+        ' to the default mode when it allows editing, so a reused grid follows the current table.
         If Not ta.AllowEdit Then
             DataGridView.EditMode = DataGridViewEditMode.EditProgrammatically
+        Else
+            DataGridView.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
         End If
         DataGridView.ResumeLayout()
     End Sub
@@ -248,9 +250,9 @@ Public Class FktColumnInfoDataDataGridView
         Column.Visible = colGridColumnInfo.Visible
         FktDataGridView.SetFormatToColumn(Column, ColumnInfo.Format.DisplayFormat)
         Column.ToolTipText = ColumnInfo.Display.Description
-        ' And binds tighter than Or, so this is (ReadOnly And AllowEdit) Or Not CanWrite. A
+        ' Metadata marked read-only yields a read-only column whatever AllowEdit says. A
         ' property without a setter always yields a read-only column.
-        Column.ReadOnly = ColumnInfo.RepositoryInfo.ReadOnly And ColumnInfo.RepositoryInfo.AllowEdit Or Not ColumnInfo.PropertyInfo.CanWrite
+        Column.ReadOnly = ColumnInfo.RepositoryInfo.ReadOnly Or Not ColumnInfo.PropertyInfo.CanWrite
         Global.DorraLor.GlobalEvents.OnAssignedColumnInfoToObject(Nothing, ColumnInfo, Column, Global.DorraLor.GlobalEvents.AssignedColumnInfoToObjectEventArgs.enTypObject.DataGridViewColumn)
 
 
