@@ -172,11 +172,11 @@ Namespace WinForms
 		Public Shared Function GetFocusedForm() As Windows.Forms.Form
 			For Each S As Form In Application.OpenForms
 				' Forms owned by another thread are skipped. The first modal form wins, otherwise
-				' the first focused one in OpenForms order.
+				' the first one holding the focus (itself or a child) in OpenForms order.
 				If Not S.InvokeRequired Then
 					If S.Modal Then
 						Return S
-					ElseIf S.Focused Then
+					ElseIf S.ContainsFocus Then
 						Return S
 					End If
 				End If
