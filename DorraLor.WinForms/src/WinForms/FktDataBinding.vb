@@ -148,6 +148,9 @@ Namespace WinForms
 
 		Public Shared Function Bind_Control_To_DataSource_LautName(Control As Control, DataSource As Object) As Binding
 			Dim BInfo As BindingInfo = GetStandardBindingInfoForComponent(Control)
+			If BInfo Is Nothing Then
+				Return Nothing
+			End If
 
 			' The control's Name is used as the data member, so it must match a property of the
 			' data source.
