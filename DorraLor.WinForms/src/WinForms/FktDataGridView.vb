@@ -43,6 +43,8 @@ Public Class FktDataGridView
           ' 100 is not.
           Dim StringAlsMemo As Boolean = (ColumnInfo.RepositoryInfo.MaxLength > 255) Or (ColumnInfo.RepositoryInfo.MaxLength < 1)
           r = GetDataGridViewColumnFromDataType(ColumnInfo.DataType, StringAlsMemo)
+        Else
+          r = New DataGridViewTextBoxColumn
         End If
       End If
       ' The name is set only for columns not supplied by the hook. For example FieldName "Price"
