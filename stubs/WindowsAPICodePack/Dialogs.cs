@@ -12,13 +12,16 @@ namespace Microsoft.WindowsAPICodePack.Dialogs
         Cancel = 2,
     }
 
-    public class CommonOpenFileDialog
+    public class CommonOpenFileDialog : IDisposable
     {
         public string InitialDirectory { get; set; }
         public bool IsFolderPicker { get; set; }
         public bool Multiselect { get; set; }
         public string Title { get; set; }
         public string FileName { get; private set; }
+
+        /// <summary>Each dialog is shown and disposed inside ShowDialog; nothing is held here.</summary>
+        public void Dispose() { }
 
         public CommonFileDialogResult ShowDialog(IntPtr ownerWindowHandle)
         {

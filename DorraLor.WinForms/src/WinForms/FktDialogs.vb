@@ -27,7 +27,7 @@ Public Class FktDialogs
   ''' through this ByRef parameter.
   ''' </summary>
   Public Shared Function Hole_Farbe_vom_Dialog(ByRef resColor As System.Drawing.Color) As GetColorResult
-    Dim fd1 As New ColorDialog
+    Using fd1 As New ColorDialog
     With fd1
       .AllowFullOpen = True
       .AnyColor = True
@@ -35,12 +35,13 @@ Public Class FktDialogs
       .Color = resColor
       Dim dr As DialogResult = .ShowDialog()
       ' The colour is read from the dialog whichever button closed it.
-      Return New GetColorResult(Color:=.Color, Canceled:=(dr = System.Windows.Forms.DialogResult.OK))
+      Return New GetColorResult(Color:=.Color, Canceled:=(dr <> System.Windows.Forms.DialogResult.OK))
     End With
+    End Using
   End Function
 
   Public Shared Function Hole_Dateiname_Open1(Owner As IWin32Window, Optional Filter As String = "Textfiles|*.txt", Optional FilterIndex As Integer = 0, Optional StandardErweiterung As String = "txt", Optional InitialDirectory As String = "", Optional CheckFileExists As Boolean = True, Optional Filename As String = "", Optional Titel As String = "") As String
-    Dim ofd1 As New OpenFileDialog
+    Using ofd1 As New OpenFileDialog
     With ofd1
       If Not Titel = "" Then .Title = Titel
       .CheckFileExists = CheckFileExists
@@ -67,10 +68,11 @@ Public Class FktDialogs
         Return ""
       End If
     End With
+    End Using
   End Function
 
   Public Shared Function Hole_Dateiname_Open(Optional Filter As String = "Textfiles|*.txt", Optional FilterIndex As Integer = 0, Optional StandardErweiterung As String = "txt", Optional InitialDirectory As String = "", Optional CheckFileExists As Boolean = True, Optional ByRef Owner As System.Windows.Forms.IWin32Window = Nothing, Optional Filename As String = "", Optional Titel As String = "") As String
-    Dim ofd1 As New OpenFileDialog
+    Using ofd1 As New OpenFileDialog
     With ofd1
       If Not Titel = "" Then .Title = Titel
       .CheckFileExists = CheckFileExists
@@ -91,14 +93,15 @@ Public Class FktDialogs
         Return ""
       End If
     End With
+    End Using
   End Function
 
   ''' <summary>
   ''' Returns an empty list on cancel, never Nothing.
   ''' </summary>
   Public Shared Function Hole_Dateinamen_Open(Optional Filter As String = "Textfiles|*.txt", Optional FilterIndex As Integer = 0, Optional StandardErweiterung As String = "txt", Optional InitialDirectory As String = "", Optional CheckFileExists As Boolean = True, Optional ByRef Owner As System.Windows.Forms.IWin32Window = Nothing) As List(Of String)
-    Dim ofd1 As New OpenFileDialog
     Dim Ergebnis As New List(Of String)
+    Using ofd1 As New OpenFileDialog
     With ofd1
       .CheckFileExists = CheckFileExists
       .Filter = Filter
@@ -111,6 +114,7 @@ Public Class FktDialogs
         Ergebnis.AddRange(.FileNames)
       End If
     End With
+    End Using
     Return Ergebnis
   End Function
 
@@ -144,7 +148,7 @@ Public Class FktDialogs
   ''' root.
   ''' </summary>
   Public Shared Function Hole_Directory(Owner As System.Windows.Forms.IWin32Window, Optional RootFolder As Nullable(Of SpecialFolder) = Nothing, Optional InitialDirectory As String = "", Optional Description As String = "Wählen Sie ein Verzeichnis:") As String
-    Dim fb1 As New FolderBrowserDialog
+    Using fb1 As New FolderBrowserDialog
     With fb1
       If RootFolder IsNot Nothing Then .RootFolder = RootFolder.Value
       .SelectedPath = InitialDirectory
@@ -156,6 +160,7 @@ Public Class FktDialogs
         Return ""
       End If
     End With
+    End Using
   End Function
 
   ''' <summary>
@@ -208,7 +213,7 @@ Public Class FktDialogs
   ''' handle. Returns "" unless the user confirms.
   ''' </summary>
   Public Shared Function GetFileOrFolder(OwnerPtr As IntPtr, Title As String, IsFolderPicker As Boolean, InitialDirectory As String) As String
-    Dim dlg As New CommonOpenFileDialog()
+    Using dlg As New CommonOpenFileDialog()
     dlg.InitialDirectory = InitialDirectory
     dlg.IsFolderPicker = IsFolderPicker
     dlg.Multiselect = False
@@ -217,6 +222,7 @@ Public Class FktDialogs
       Return dlg.FileName
     End If
     Return ""
+    End Using
   End Function
 
   Public Shared Function GetFileOrFolder(OwnerPtr As IntPtr, Info As FileDialogInfo) As String
