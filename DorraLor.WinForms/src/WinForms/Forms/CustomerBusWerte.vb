@@ -3,6 +3,7 @@ Option Explicit On
 Namespace WinForms.Forms
 Public Class fShowProps
   Public resUebernommen As Boolean = False
+  Private mCms As ContextMenuStrip
   Public Event ClickedUeberommen(Sender As fShowProps, e As System.ComponentModel.CancelEventArgs)
 
   Public Shared Function Show_Props( _
@@ -12,6 +13,7 @@ Public Class fShowProps
     Optional ByVal MitUebernehmen As Boolean = False) As Boolean
     Dim f As New fShowProps()
     f._Show(Objekt, Owner, UE, MitUebernehmen)
+    f.Dispose()
     ' ShowDialog blocks, so this reads the flag only after the dialog has closed. It stays False
     ' unless the confirm button was clicked.
     Return f.resUebernommen
@@ -24,6 +26,7 @@ Public Class fShowProps
     Optional ByVal MitUebernehmen As Boolean = False) As Boolean
     Dim f As New fShowProps()
     f._ShowByRef(Objekt, Owner, UE, MitUebernehmen)
+    f.Dispose()
     Return f.resUebernommen
   End Function
 
@@ -77,7 +80,10 @@ Public Class fShowProps
     Dim c As New ComponentModel.CancelEventArgs
     RaiseEvent ClickedUeberommen(Me, c)
     ' A handler that sets Cancel keeps the dialog open.
-    If c.Cancel = True Then Exit Sub
+    If c.Cancel = True Then
+      resUebernommen = False
+      Exit Sub
+    End If
     Me.Close()
   End Sub
 
@@ -135,6 +141,8 @@ Public Class fShowProps
                 ' object to open.
                 If xW.IsValueType = False Then
                   Dim cms As New ContextMenuStrip
+                  If mCms IsNot Nothing Then mCms.Dispose()
+                  mCms = cms
                   Dim tsi = cms.Items.Add("zeige Inhalt von: " & SGI.Label, My.Resources.nav_right_blue_16, AddressOf EhShowDetail)
                   ' The menu item carries the clicked grid item so DoShowDetail can read its value
                   ' and label.
