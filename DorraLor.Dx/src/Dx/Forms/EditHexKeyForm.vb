@@ -28,8 +28,12 @@ Public Class EditHexKeyForm
     End Sub
 
     Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_OK.Click
-        ' Validates the editors before the key is flagged as accepted.
-        MyBase.ValidateChildren()
+        ' Validates the editors before the key is flagged as accepted; a failed validation or a
+        ' handler that sets Cancel keeps the dialog open.
+        If Not MyBase.ValidateChildren() Then Exit Sub
+        Dim args As New System.ComponentModel.CancelEventArgs
+        RaiseEvent ClickedUeberommen(Me, args)
+        If args.Cancel Then Exit Sub
         resUebernommen = True
         Me.Close()
     End Sub

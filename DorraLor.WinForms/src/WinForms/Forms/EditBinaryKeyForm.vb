@@ -34,7 +34,10 @@ Public Class EditBinaryKeyForm
 
 
     Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_OK.Click
-        ValidateChildren()
+        If Not ValidateChildren() Then Exit Sub
+        Dim args As New System.ComponentModel.CancelEventArgs
+        RaiseEvent ClickedUeberommen(Me, args)
+        If args.Cancel Then Exit Sub
         resUebernommen = True
         Me.Close()
     End Sub

@@ -32,8 +32,12 @@ Public Class EditHexKeyForm
     End Sub
 
     Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
-        ' Validates before closing so bound text can be written into HexKey.
-        Me.ValidateChildren()
+        ' Validates before closing so bound text can be written into HexKey; a failed validation
+        ' or a handler that sets Cancel keeps the dialog open.
+        If Not Me.ValidateChildren() Then Exit Sub
+        Dim args As New CancelEventArgs
+        RaiseEvent ClickedUeberommen(Me, args)
+        If args.Cancel Then Exit Sub
         ' This flag is the only accept signal. Cancel, Escape and the close box leave it False.
         Me.resUebernommen = True
         Me.Close()
