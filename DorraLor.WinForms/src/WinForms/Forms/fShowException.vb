@@ -24,6 +24,7 @@ Public Class fShowException
         Else
             f.ShowDialog(Owner)
         End If
+        f.Dispose()
 
     End Sub
 
