@@ -40,6 +40,7 @@ Public Class FormContextmenuHelper
     End Property
   End Class
   ReadOnly Property Menues As New List(Of cMenu)
+  Private ReadOnly BitmapHandles As New Dictionary(Of Bitmap, IntPtr)
 
   Public Function AddMenuButton(Position As Integer, Text As String, WParam As Integer, Action As Action, Bitmap As Bitmap) As cMenu
     Dim m As New cMenu(Position, Text, WParam, Action, Bitmap)
@@ -70,6 +71,10 @@ Public Class FormContextmenuHelper
 
   <DllImport("user32.dll", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)>
   Public Shared Function SetMenuItemBitmaps(ByVal hMenu As IntPtr, ByVal nPosition As IntPtr, ByVal wFlags As Integer, ByVal hBitmapUnchecked As System.IntPtr, ByVal hBitmapChecked As System.IntPtr) As Integer
+  End Function
+
+  <DllImport("gdi32.dll")>
+  Private Shared Function DeleteObject(hObject As IntPtr) As Boolean
   End Function
 
 
@@ -117,12 +122,28 @@ Public Class FormContextmenuHelper
       Dim s = If(m.IsSeparator, MF_SEPARATOR Or MF_BYPOSITION, MF_BYPOSITION)
       If InsertMenu(hSystemMenu, m.Position, s, m.WParam, m.Text) Then
         If Not m.Bitmap Is Nothing Then
-          Dim ptr = m.Bitmap.GetHbitmap()
+          Dim ptr As IntPtr
+          If Not BitmapHandles.TryGetValue(m.Bitmap, ptr) Then
+            If BitmapHandles.Count = 0 Then AddHandler Form.HandleDestroyed, AddressOf Form_HandleDestroyed
+            ptr = m.Bitmap.GetHbitmap()
+            BitmapHandles.Add(m.Bitmap, ptr)
+          End If
           Dim l = CType(m.Position, IntPtr)
           SetMenuItemBitmaps(hSystemMenu, l, MF_BYPOSITION, ptr, ptr)
         End If
       End If
     Next
+  End Sub
+
+  ''' <summary>
+  ''' The menu shows the bitmap handles as long as the window lives; they are deleted with it.
+  ''' </summary>
+  Private Sub Form_HandleDestroyed(sender As Object, e As EventArgs)
+    RemoveHandler DirectCast(sender, Form).HandleDestroyed, AddressOf Form_HandleDestroyed
+    For Each ptr In BitmapHandles.Values
+      DeleteObject(ptr)
+    Next
+    BitmapHandles.Clear()
   End Sub
 
   ''' <summary>
