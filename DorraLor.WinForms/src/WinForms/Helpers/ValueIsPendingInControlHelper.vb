@@ -63,7 +63,10 @@ Public Class ValueIsPendingInControlHelper
     Public Sub New(Control As Control, Value As Object)
         MyBase.New
         Me.Control = Control
-        Me.Value = Value
+        ' Held as pending only; nobody can have subscribed yet, so nothing is raised here.
+        IsFirstSetValue = False
+        _Value = Value
+        IsPendingValue = True
     End Sub
 
     Private Sub Control_VisibleChanged(sender As Object, e As System.EventArgs) Handles Control.VisibleChanged
