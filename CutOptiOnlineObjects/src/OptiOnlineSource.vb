@@ -265,22 +265,23 @@ Imports DorraLor
             If get_Cut.Use Then Ret.Cuts.Add(get_Cut)
         Next
 
+        ' die Umfangparameter
+        Ret.Parameter = Parameter
+
+        Dim RetCopy = Ret.CloneDeepOfT(Of OptiObjects.Source)()
+
         ' wenn wir einen Material nur zu verwenden, dann geben wir die Keys in Ein und Aussschnitte frei 
         If OnlyOneMaterialUse Then
-            For Each get_Blanc In Blancs
+            For Each get_Blanc In RetCopy.Blancs
                 get_Blanc.MaterialKey = ""
             Next
-            For Each get_Cut In Cuts
+            For Each get_Cut In RetCopy.Cuts
                 get_Cut.MaterialKey = ""
             Next
         End If
 
 
-        ' die Umfangparameter
-        Ret.Parameter = Parameter
-
-
-        Return Ret.CloneDeepOfT(Of OptiObjects.Source)()
+        Return RetCopy
     End Function
 
     Sub SetInfoValues_RoZu()
