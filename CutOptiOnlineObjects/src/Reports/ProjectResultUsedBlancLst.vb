@@ -71,12 +71,12 @@ Public Class ProjectResultUsedBlancLst
     End class
     Public ReadOnly Property SumAreaOrLengthTotal As Double
         Get
-            Return ProjectUsedBlancs.Sum(Function(x)x.AreaOrLengthTotal)
+            Return If(ProjectUsedBlancs?.Sum(Function(x)x.AreaOrLengthTotal), 0)
         End Get
     End Property
     Public ReadOnly Property SumAreaOrLengthPacked As Double
         Get
-            Return ProjectUsedBlancs.Sum(Function(x)x.AreaOrLengthPacked)
+            Return If(ProjectUsedBlancs?.Sum(Function(x)x.AreaOrLengthPacked), 0)
         End Get
     End Property
     Public ReadOnly Property GainTotal As Double
