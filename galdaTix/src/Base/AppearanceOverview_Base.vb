@@ -14,7 +14,7 @@ Public Class AppearanceDetail_Dim1
 	Private _Width_Maximal_For_Package As Single
 
 	Public Sub New()
-
+		_Width_Maximal_For_Package = 30.0F
 	End Sub
 
 	<Description("Maximale Breite für eine Stange in mm"),
@@ -60,6 +60,9 @@ Public Class AppearanceOverview_Base
 		' applying only when this width is above 0. Border_for_every_Package keeps the OptiBorder
 		' standard width of 1.
 		Border_Total.Init(mCO.Color_GrauRahmen, 0)
+		_Offset_Packages = 1.0F
+		_Offset_Border_To_Page = 1.0F
+		_Offset_Border_To_Packages = 1.0F
 	End Sub
 
 	<Description("Randeinstellungen für jedes Packmuster"),
@@ -154,6 +157,8 @@ Public Class AppearanceOverview_Dim1
 	Private _Center_Packages As Boolean
 
 	Public Sub New()
+		_Width_Maximal_For_Package = 25.0F
+		_Center_Packages = True
 	End Sub
 
 	<Description("Maximale Breite für eine Stange in mm"),
