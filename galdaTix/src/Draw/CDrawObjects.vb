@@ -191,7 +191,8 @@ Public Class CDrawObjects
         Dim S = ri.SizePixel
         If Gedreht Then S = S.Drehen
 
-        Dim SMM = ri.SizeMM
+        DorraLor.Units.GraphicsDpi.SetGraphicsDpi(DPI)
+        Dim SMM = FontUnitConverter.GetFontSizeMM(S)
         ' Offset of the box's top-left corner from the anchor point for the requested alignment.
         Dim P = GetSizePoint(SMM, Align)
 
@@ -218,25 +219,25 @@ Public Class CDrawObjects
 
         Select Case WO
             Case ContentAlignment.TopLeft
-                res = New Point(0, 0)
+                res = New PointF(0, 0)
             Case ContentAlignment.TopCenter
-                res = New Point(-dX, 0)
+                res = New PointF(-dX, 0)
             Case ContentAlignment.TopRight
-                res = New Point(-S.Width, 0)
+                res = New PointF(-S.Width, 0)
 
             Case ContentAlignment.MiddleLeft
-                res = New Point(0, -dY)
+                res = New PointF(0, -dY)
             Case ContentAlignment.MiddleCenter
-                res = New Point(-dX, -dY)
+                res = New PointF(-dX, -dY)
             Case ContentAlignment.MiddleRight
-                res = New Point(-S.Width, -dY)
+                res = New PointF(-S.Width, -dY)
 
             Case ContentAlignment.BottomLeft
-                res = New Point(0, -S.Height)
+                res = New PointF(0, -S.Height)
             Case ContentAlignment.BottomCenter
-                res = New Point(-dX, -S.Height)
+                res = New PointF(-dX, -S.Height)
             Case ContentAlignment.BottomRight
-                res = New Point(-S.Width, -S.Height)
+                res = New PointF(-S.Width, -S.Height)
         End Select
 
         Return res
