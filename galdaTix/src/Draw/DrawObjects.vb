@@ -93,16 +93,19 @@ Namespace Draw
             M.Translate(X, Y)
             M.Rotate(-90)
             Graphics.Transform = M
+            M.Dispose()
             RText = New RectangleF(-R0.Height / 2, -R0.Width / 2, R0.Height, R0.Width)
           End If
 
-          Select Case Me.TextMode
-            ' Draws from the top-left point with no layout box, so the text does not wrap.
-            Case Draw.TextMode.AtRectLocation
-              Graphics.DrawString(Text, Font, BR, R0.Location, FMT)
-            Case Draw.TextMode.InLayoutRectangle
-              Graphics.DrawString(Text, Font, BR, RText, FMT)
-          End Select
+          Using SF As StringFormat = FMT
+            Select Case Me.TextMode
+              ' Draws from the top-left point with no layout box, so the text does not wrap.
+              Case Draw.TextMode.AtRectLocation
+                Graphics.DrawString(Text, Font, BR, RText.Location, SF)
+              Case Draw.TextMode.InLayoutRectangle
+                Graphics.DrawString(Text, Font, BR, RText, SF)
+            End Select
+          End Using
 
           If TextDrehen = True Then
             ' Resets to identity, so any transform the caller had set on this Graphics is also
@@ -507,14 +510,15 @@ Namespace Draw
         .DO_Move(rect.X, rect.Y)
       End With
 
-      Dim p As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
-      p.AddPolygon(CP.Points)
-      p.CloseFigure()
+      Using p As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
+        p.AddPolygon(CP.Points)
+        p.CloseFigure()
 
-      ' The fill uses ForeColor; BackColor stays transparent.
-      Using BR As SolidBrush = New SolidBrush(Poly.ForeColor)
-        BR.Color = Poly.ForeColor
-        gr.FillPath(BR, p)
+        ' The fill uses ForeColor; BackColor stays transparent.
+        Using BR As SolidBrush = New SolidBrush(Poly.ForeColor)
+          BR.Color = Poly.ForeColor
+          gr.FillPath(BR, p)
+        End Using
       End Using
     End Sub
   End Class
