@@ -90,7 +90,7 @@ Public Class DrawerTree
             Result = SubProject.Result
 
             Source = SubProject.Source
-            GainInfo = ResultItem.GainInfo
+            If ResultItem IsNot Nothing Then GainInfo = ResultItem.GainInfo
             ' A sub-project has a single dimension, so DimUsed is never OneAnd2 here.
             DimUsed = If(IsDim1, DimensionMultiEnum.One, DimensionMultiEnum.Two)
         Else
@@ -99,8 +99,10 @@ Public Class DrawerTree
 
             Result = Project.Result
             Source = Project.Source
-            GainInfo = Project.Result.GainInfos.GainInfo
-            DimUsed = IResult.DimensionMulti
+            If IResult IsNot Nothing Then
+                GainInfo = Project.Result.GainInfos.GainInfo
+                DimUsed = IResult.DimensionMulti
+            End If
         End If
 
         If IsOptiImTeilProjekt Then
@@ -182,7 +184,7 @@ Public Class DrawerTree
 
         ' The first number counts list entries; the one in parentheses comes from
         ' GetCountTotal, e.g. 3(12) packages.
-        Tx = $"{T.Result}: {Result.Packages.Count}({Result.Packages.GetCountTotal()}) {T.Packages} - {Result.UsedCuts.GetCountTotal()} {T.Cuts})"
+        Tx = $"{T.Result}: {Result.Packages.Count}({Result.Packages.GetCountTotal()}) {T.Packages} - {Result.UsedCuts.GetCountTotal()} {T.Cuts}"
         Dim NResult As TreeNode = AddNode(N, Tx, "Calculator")
 
         'Summary
