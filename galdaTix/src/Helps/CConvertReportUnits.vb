@@ -12,13 +12,13 @@ Friend Class CConvertReportUnits
         Me.Report = Report
     End Sub
     Function FromPix_Rf(Rf As RectangleF) As RectangleF
-        Return GraphicsUnitConverter.Convert(Rf, Report.ReportUnit, GraphicsUnit.Pixel)
+        Return GraphicsUnitConverter.Convert(Rf, GraphicsUnit.Pixel, Report.ReportUnit)
     End Function
     Function FromPix_Sf(Sf As SizeF) As SizeF
-        Return GraphicsUnitConverter.Convert(Sf, Report.ReportUnit, GraphicsUnit.Pixel)
+        Return GraphicsUnitConverter.Convert(Sf, GraphicsUnit.Pixel, Report.ReportUnit)
     End Function
     Function FromPix_Pf(Pf As PointF) As PointF
-        Return GraphicsUnitConverter.Convert(Pf, Report.ReportUnit, GraphicsUnit.Pixel)
+        Return GraphicsUnitConverter.Convert(Pf, GraphicsUnit.Pixel, Report.ReportUnit)
     End Function
     Function FromPix_Pfs(Pfs() As PointF) As PointF()
         ' An empty input gives an empty array. A Nothing input throws.
