@@ -37,7 +37,7 @@ Public Class SerializableFont : Inherits PropertyChangedBaseDraw
 
     Private _FontFamily As String
     <Description("Schriftname")>
-    <XtraSerializableProperty, DefaultValue("Arial")>
+    <XtraSerializableProperty>
     Public Property FontFamily() As String
         Get
             Return _FontFamily
