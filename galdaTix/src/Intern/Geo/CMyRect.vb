@@ -305,9 +305,9 @@ Namespace Intern.Geo
             Dim PT_L As PointF = TL_BR(0)
             Dim PB_R As PointF = TL_BR(1)
             Me.X1 = PT_L.X
-            Me.Y1 = PT_L.Y
+            Me.Y1 = PB_R.Y
             Me.X2 = PB_R.X
-            Me.Y2 = PB_R.Y
+            Me.Y2 = PT_L.Y
         End Sub
 
         Public Function Get_SizeF() As SizeF
