@@ -109,7 +109,7 @@ Namespace Intern.Tools
                         Case TypFormatEnum.StringStrg
                             ResText = CStr(VarValue)
                         Case TypFormatEnum.DoubleStrg
-                            ResText = VarValue.ToString
+                            ResText = If(VarValue Is Nothing, "", VarValue.ToString)
                             Dim Wert As Double = CDbl(VarValue)
                             ' Faktor scales the value before formatting. Example: 0.5 with Faktor
                             ' 1000 gives 500.
@@ -145,6 +145,7 @@ Namespace Intern.Tools
                     ' String.Replace is ordinal and case-sensitive, and replaces every identical
                     ' script at once.
                     Text = Text.Replace(SC, ResText)
+                    PosVon = Pos + ResText.Length
 
                 End If 'Pos_Ist_TrennOder_End
             Loop 'until return
