@@ -60,8 +60,8 @@ Me.msource = source
 
     Public Overrides ReadOnly Property ComponentType As Type
         Get
-            ' source must not be Nothing, because both type properties call GetType on it.
-            Return msource.GetType()
+            ' source may be Nothing, in which case both type properties report Object.
+            Return If(msource Is Nothing, GetType(Object), msource.GetType())
         End Get
     End Property
 
@@ -73,7 +73,7 @@ Me.msource = source
 
     Public Overrides ReadOnly Property PropertyType As Type
         Get
-            Return msource.GetType()
+            Return If(msource Is Nothing, GetType(Object), msource.GetType())
         End Get
     End Property
 
