@@ -26,8 +26,8 @@ Public Class UniversalCollectionTypeConverter
         ' ...or there is a Caption property to fetch the name...
         Dim nameProp As PropertyDescriptor = TypeDescriptor.GetProperties(obj)("Caption")
         If nameProp IsNot Nothing Then
-            ' Calls ToString on the Caption value, so that value must not be Nothing.
-            Return nameProp.GetValue(obj).ToString()
+            ' Converts the Caption value to a string; a Nothing value gives an empty string.
+            Return Convert.ToString(nameProp.GetValue(obj))
         End If
 
         ' ...or return Object.ToString()
