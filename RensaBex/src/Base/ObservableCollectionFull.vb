@@ -10,8 +10,8 @@ Namespace Base
         Public Event ItemPropertyChanged As PropertyChangedEventHandler
 
         ''' <summary>
-        ''' Only items that arrive through an Add action get a handler, and only a Remove action
-        ''' detaches it. Items relay their changes only while they are in the collection.
+        ''' Items that arrive through an Add or Replace action get a handler; Remove, Replace and
+        ''' Clear detach it. Items relay their changes only while they are in the collection.
         ''' </summary>
         Private Sub ObservableCollectionFull_CollectionChanged(sender As Object, e As NotifyCollectionChangedEventArgs) Handles MyBase.CollectionChanged
             Select Case e.Action
@@ -23,7 +23,21 @@ Namespace Base
                     For Each Item As T In e.OldItems
                         RemoveHandler Item.PropertyChanged, AddressOf Me.ItemPropertyChangedHandler
                     Next
+                Case NotifyCollectionChangedAction.Replace
+                    For Each Item As T In e.OldItems
+                        RemoveHandler Item.PropertyChanged, AddressOf Me.ItemPropertyChangedHandler
+                    Next
+                    For Each Item As T In e.NewItems
+                        AddHandler Item.PropertyChanged, AddressOf Me.ItemPropertyChangedHandler
+                    Next
             End Select
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            For Each Item As T In Me
+                RemoveHandler Item.PropertyChanged, AddressOf Me.ItemPropertyChangedHandler
+            Next
+            MyBase.ClearItems()
         End Sub
 
         ''' <summary>
