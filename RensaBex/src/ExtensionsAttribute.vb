@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
@@ -16,7 +17,7 @@ Module ExtensionsAttribute
     Public Function GetFirstAttribute(Of T As System.Attribute)(PropertyInfo As PropertyInfo) As T
         Try
 
-            Return PropertyInfo.GetCustomAttribute(Of T)()
+            Return PropertyInfo.GetCustomAttributes(Of T)().FirstOrDefault()
         Catch ex As Exception
         End Try
 
