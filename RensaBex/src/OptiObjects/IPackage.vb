@@ -393,7 +393,7 @@ Namespace OptiObjects
             If Me.Owner Is Nothing Then
                 Return Me.Owner?.Owner?.Source
             Else
-                Return Me.Owner?.Owner.Source
+                Return Me.Owner?.Owner?.Source
             End If
         End Function
     End Class
