@@ -14,7 +14,7 @@ Namespace TypeConverter
 
             Dim pd As PropertyDescriptor = System.ComponentModel.TypeDescriptor.GetProperties(obj)("Caption")
             If Not (pd Is Nothing) Then
-                Return pd.GetValue(obj).ToString
+                Return Convert.ToString(pd.GetValue(obj))
             End If
 
             Return obj.ToString
