@@ -94,7 +94,7 @@ Namespace Attributes
             ' culture.
             Dim cultures As CultureInfo() = CultureInfo.GetCultures(CultureTypes.SpecificCultures)
             ' Several cultures can share one region, so duplicates are removed by EnglishName.
-            Dim regions = (From ci In cultures Select New RegionInfo(ci.LCID)).Distinct(New RegionInfoComparer)
+            Dim regions = (From ci In cultures Select New RegionInfo(ci.Name)).Distinct(New RegionInfoComparer)
 
             ' The sort uses DisplayName, so the order follows the platform language.
             Dim regionsFilter = From r In regions
