@@ -95,26 +95,32 @@ Namespace Xpo.Daten
         End Enum
 
         ''' <summary>
-        ''' DateUTC comes from the caller and is not stamped here. The object is built on the
-        ''' calling thread in the given session, and only the save runs on the thread pool. The
-        ''' method returns before the row is written.
+        ''' DateUTC comes from the caller and is not stamped here. The object is built and saved
+        ''' on the thread pool in its own unit of work over the data layer of the given session.
+        ''' The method returns before the row is written.
         ''' </summary>
         Public Shared Sub InsertLogNewTask(ByVal Session As Session, ByVal DateUTC As Date,
                                            ByVal LogTyp As TypLog, ByVal Source As String, ByVal LogText As String)
-            Dim l = New tbLog(Session) With {
-                    .DateUTC = DateUTC,
-                    .LogTyp = LogTyp,
-                    .Source = Source,
-                    .LogText = LogText
-                }
+            Dim layer = Session.DataLayer
 
-            Task.Run(Sub() InsertLog(Session, l))
+            Task.Run(Sub()
+                         Using uow As New UnitOfWork(layer)
+                             Dim l = New tbLog(uow) With {
+                                     .DateUTC = DateUTC,
+                                     .LogTyp = LogTyp,
+                                     .Source = Source,
+                                     .LogText = LogText
+                                 }
+                             InsertLog(uow, l)
+                         End Using
+                     End Sub)
         End Sub
 
-        Private Shared Sub InsertLog(ByVal Session As Session, ByVal DrLog As tbLog)
+        Private Shared Sub InsertLog(ByVal Session As UnitOfWork, ByVal DrLog As tbLog)
             Try
                 ' Any exception is swallowed, so a failed write is lost without notice.
                 DrLog.Save()
+                Session.CommitChanges()
             Catch ex As Exception
             End Try
         End Sub
