@@ -235,7 +235,7 @@ Namespace Xpo.Daten
 
         Public Overrides ReadOnly Property Caption As String
             Get
-                Return $"{MyBase.Caption}, {ReportName})"
+                Return $"{MyBase.Caption}, {ReportName}"
             End Get
         End Property
 
