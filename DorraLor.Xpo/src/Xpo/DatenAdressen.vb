@@ -270,6 +270,7 @@ Namespace Xpo
     Public Overridable ReadOnly Property Text_Anschrift_Multiline As String
       Get
         Dim txtName As String = Text_Name
+        If txtName = CompanyName Then txtName = String.Empty
         Dim txtOrt As String = Ths(PostCode, " ", City)
         Dim txtStrHNr As String = Ths(Street, " ", HouseNumber)
 
