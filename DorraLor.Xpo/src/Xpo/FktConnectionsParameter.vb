@@ -102,9 +102,8 @@ Public Class FktConnectionsParameter
 
         '### Parameter und deren ConnectionString-Parts :https://www.connectionstrings.com/ ###
         Dim InntegratedSecurity As String = Parser.GetPartByName("integrated security")
-        ' Only presence is checked: any non-empty value, including "false", selects Windows
-        ' authentication.
-        If InntegratedSecurity <> "" Then
+        ' Any non-empty value other than "false" or "no" selects Windows authentication.
+        If InntegratedSecurity <> "" AndAlso Not InntegratedSecurity.Trim().Equals("false", StringComparison.OrdinalIgnoreCase) AndAlso Not InntegratedSecurity.Trim().Equals("no", StringComparison.OrdinalIgnoreCase) Then
             r.AuthorizationType = MsSqlAuthorizationType.Windows
         Else
             r.AuthorizationType = MsSqlAuthorizationType.SqlServer
