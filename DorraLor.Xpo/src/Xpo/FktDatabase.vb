@@ -21,7 +21,7 @@ Public Class FktDatabase
    ''' </summary>
    Public Shared Function GetKeyList(Of tKey, tOb As XPBaseObject)(Session As Session) As List(Of tKey)
       Dim classinfo As XPClassInfo = Session.GetClassInfo(GetType(tOb))
-      Return GetKeyList(Of tKey)(Session, classinfo.TableName, classinfo.KeyProperty.Name)
+      Return GetKeyList(Of tKey)(Session, classinfo.TableName, classinfo.KeyProperty.MappingField)
    End Function
    Public Shared Function GetKeyList(Of tKey)(Session As Session, TableName As String, KeyFieldName As String) As List(Of tKey)
       ' A "]" inside a name is doubled so the name stays within its brackets, e.g. "a]b" becomes
@@ -163,9 +163,11 @@ Public Class FktDatabase
       Else
          Dim idx As Integer = 0
          For Each AW As AggregatValue In AggregatValues
-            AW.Result = CType(sr.Values(idx), Double)
-            If AW.Result.IsDbNullOrNothing Then
+            Dim Wert As Object = sr.Values(idx)
+            If Wert Is Nothing OrElse Convert.IsDBNull(Wert) Then
                AW.Result = AW.StandardForDbNull
+            Else
+               AW.Result = CType(Wert, Double)
             End If
             idx += 1
          Next
