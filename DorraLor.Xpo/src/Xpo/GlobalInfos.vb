@@ -26,7 +26,7 @@ Public Class GlobalInfos
 
 
     ''' <summary>
-    ''' Keyed by the simple type name without namespace, so lookups by Type and by generic argument
+    ''' Keyed by the full type name including namespace, so lookups by Type and by generic argument
     ''' reach the same entry.
     ''' </summary>
     Public Class XpoInfoList
@@ -50,7 +50,7 @@ Public Class GlobalInfos
         Public Overloads Sub Add(XpoInfo As XpoInfo)
 
             ' SortedDictionary.Add throws when a type of the same name is already registered.
-            Add(XpoInfo.Type.Name, XpoInfo)
+            Add(GetKey(XpoInfo.Type), XpoInfo)
 
         End Sub
 
@@ -78,7 +78,7 @@ Public Class GlobalInfos
 
         Public Shared Overloads Function GetKey(Type As Type) As String
 
-            Return Type.Name
+            Return Type.FullName
 
         End Function
 
