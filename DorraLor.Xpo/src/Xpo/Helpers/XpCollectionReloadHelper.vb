@@ -5,6 +5,7 @@ Imports DorraLor.Xpo
 Namespace Xpo.Helpers
 
     Public Class XpCollectionReloadHelper
+        Implements IDisposable
 
         Private WithEvents _XPBaseCollection As XPBaseCollection
         Private FullTypeName As String
@@ -42,6 +43,10 @@ Namespace Xpo.Helpers
                 e.CountReloaded += 1
             End If
 
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler GlobalEvents.ChangedXpCollection, AddressOf EhChangedXpCollectionEventHandler
         End Sub
 
 
