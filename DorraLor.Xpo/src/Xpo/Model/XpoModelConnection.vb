@@ -139,6 +139,7 @@ Namespace Xpo.Model
       ' Dropping the layer makes the next DataLayer read build a new one from the changed
       ' connection string.
       If e.PropertyName = "ConnectionString" Then
+        DefaultSession = Nothing
         DataLayer = Nothing
       End If
     End Sub
@@ -209,9 +210,9 @@ Namespace Xpo.Model
       ' is closed before the layer it uses.
       If HasDefaultSession Then
         DefaultSession?.Disconnect
-        DefaultSession.DoDispose
+        DefaultSession = Nothing
       End If
-      DataLayer.DoDispose
+      DataLayer = Nothing
     End Sub
     Private disposedValue As Boolean
     Protected Overridable Sub Dispose(disposing As Boolean)
