@@ -44,8 +44,8 @@ Public Module ExtensionsIPosition
             .Width = Width
             .Height = Height
         End With
-        ' Makes Left the smaller x edge and Top the larger y edge. Width and Height are not
-        ' changed.
+        ' Makes Left the smaller x edge and Top the larger y edge. Width and Height become
+        ' non-negative.
         Pos.Reihenfolge()
     End Sub
     ''' <summary>
@@ -65,9 +65,11 @@ Public Module ExtensionsIPosition
             Dim L As Double = .Left, R As Double = Pos.Right
             FktAllg.Order(L, R)
             .Left = L
+            .Width = R - L
             Dim B As Double = Pos.Bottom, T As Double = .Top
             FktAllg.Order(B, T)
             .Top = T
+            .Height = T - B
         End With
     End Sub
     <Extension> Public Function Bottom(Value As IPosition) As Double
