@@ -153,7 +153,7 @@ Namespace Ado
 			Dim T As String = ""
 			For Each P As ParameterDB In Me
 				If T <> "" Then T &= ", "
-				T &= P.TablenameAndFieldName & "=@" & P.Name
+				T &= P.TablenameAndFieldName & "=@" & P.ParameterName
 			Next
 			Return T
 		End Function
@@ -389,9 +389,9 @@ Namespace Ado
 		End Sub
 
 		Public Sub Set_Value_To_CommandPar(ByVal CMD As DbCommand)
-			' The command parameter is looked up by FieldName, so one with that name must already
+			' The command parameter is looked up by ParameterName, so one with that name must already
 			' be on CMD.
-			Dim Prm As DbParameter = CMD.Parameters(Me.FieldName)
+			Dim Prm As DbParameter = CMD.Parameters(Me.ParameterName)
 			FktAdo.Setze_DBParameterValue(Prm, Me.Value)
 		End Sub
 
