@@ -83,13 +83,13 @@ Public Class EventValidationAttribute : Inherits ValidationAttribute
     Protected Overrides Function IsValid(value As Object, validationContext As ValidationContext) As ValidationResult
         Errors.Clear()
         Dim e = OnEventValidation(Me, Me, value, validationContext)
-        ' Only when IsValidIfNotHandled is True does a missing handler count as an error.
+        ' Only when IsValidIfNotHandled is False does a missing handler count as an error.
         ' Otherwise an unhandled event passes.
-        If Me.IsValidIfNotHandled AndAlso Not e.Handled Then
+        If Not Me.IsValidIfNotHandled AndAlso Not e.Handled Then
             Errors.Add($"EventValidation nicht behandelt für {Me.GetType}, {Me}")
         End If
         If Errors.Count = 0 Then
-            Return New ValidationResult("")
+            Return ValidationResult.Success
         Else
             Return New ValidationResult(Me.FormatErrorMessage(validationContext.MemberName), {validationContext.MemberName})
         End If
