@@ -287,7 +287,7 @@ Namespace Attributes
 
                 Me.Name = ColumnInfo.FieldName
                 Me.Caption = ColumnInfo.CaptionHeader
-                Me.Width = ColumnInfo.GridColumnInfo.Width
+                Me.Width = If(giInfo Is Nothing, Me.Width, giInfo.Width)
                 Me.ToolTip = ColumnInfo.ToolTip
 
                 'FormatString+FormatType
@@ -297,7 +297,7 @@ Namespace Attributes
                 End If
 
                 'Filterstring
-                Me.ColumnFilterInfoString = ColumnInfo.GridColumnInfo.FilterString
+                Me.ColumnFilterInfoString = giInfo?.FilterString
 
                 If giInfo IsNot Nothing Then
                     'wird nur aus den jeweiligen Spalteninfos gezogen, weil nur dann gab es was
