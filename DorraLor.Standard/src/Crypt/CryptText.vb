@@ -221,6 +221,7 @@ Namespace Crypt
 
 #Region "private Methoden"
     Private Sub Init_Zeichen()
+        Zeichen = New c2Bytes_Lst
 
         For I As Integer = 0 To mEnableString.Length - 1
                 Zeichen.Init_Ascii(mEnableString.Chars(I).Asc)
@@ -238,7 +239,7 @@ Namespace Crypt
             For I As Integer = 0 To L2.Count - 1
                 Dim x1 As Byte = L2.Count
 
-                Key = Key Xor mKey.Chars(II).Asc
+                If mKey.Length > 0 Then Key = Key Xor mKey.Chars(II).Asc
                 Dim MaxWert As Byte = Key Mod x1
                 Dim Wert As Byte = L2(MaxWert)
                 Dim Wert2 As Byte = L(I)
@@ -250,7 +251,7 @@ Namespace Crypt
                 L2.RemoveAt(MaxWert)
 
                 II += 1
-                If II > (mKey.Length - 1) Then II = 1
+                If II > (mKey.Length - 1) Then II = If(mKey.Length > 1, 1, 0)
 
             Next
             Zeichen.Set_Reverse_Vor_Zurueck()
