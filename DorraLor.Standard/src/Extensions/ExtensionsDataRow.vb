@@ -25,10 +25,9 @@ Public Module ExtensionsDataRow
     <Extension()>
     Public Function GetValue(ByVal DR As DataRow, <CallerMemberName> Optional ByVal FN As String = Nothing,
                        Optional ByVal Std_DBNull_or_Nothing As Object = Nothing, Optional Version As DataRowVersion = DataRowVersion.Default) As Object
-        ' A missing row yields the caller's default. A row lacking the requested version yields
-        ' Nothing instead, whatever default was passed.
+        ' A missing row and a row lacking the requested version both yield the caller's default.
         If DR Is Nothing Then Return Std_DBNull_or_Nothing
-        If DR.HasVersion(Version) = False Then Return Nothing
+        If DR.HasVersion(Version) = False Then Return Std_DBNull_or_Nothing
         Dim Value As Object = DR(FN, Version)
         Return ExtensionsObject.GetValueOrDefault(Value, Std_DBNull_or_Nothing)
     End Function
@@ -38,9 +37,9 @@ Public Module ExtensionsDataRow
     Public Function GetValueOfT(Of T)(ByVal DR As DataRow, <CallerMemberName> Optional ByVal FN As String = Nothing,
                        Optional ByVal Std_DBNull_or_Nothing As T = Nothing, Optional Version As DataRowVersion = DataRowVersion.Default) As T
         If DR Is Nothing Then Return Std_DBNull_or_Nothing
-        ' For value types this returns the type's zero value, not Std_DBNull_or_Nothing. Example:
-        ' GetInt with default -1 on a deleted row's Current version gives 0.
-        If DR.HasVersion(Version) = False Then Return Nothing
+        ' A row lacking the requested version yields Std_DBNull_or_Nothing. Example:
+        ' GetInt with default -1 on a deleted row's Current version gives -1.
+        If DR.HasVersion(Version) = False Then Return Std_DBNull_or_Nothing
         Dim Value As Object = DR(FN, Version)
         Return ExtensionsObject.GetValueOrDefault(Value, Std_DBNull_or_Nothing)
     End Function
@@ -97,7 +96,7 @@ Public Module ExtensionsDataRow
 
     <Extension()>
     Public Function GetStringRef(ByVal DR As DataRow, ByVal FN As String, ByRef resValue As String, Optional ByVal StdDbNullOrNothing As String = "") As Boolean
-        resValue = GetString(DR, FN)
+        resValue = GetString(DR, FN, StdDbNullOrNothing)
         ' The return value tells a stored value apart from a DBNull that was replaced by the
         ' default.
         Return IsNotNull(DR, FN)
@@ -105,19 +104,19 @@ Public Module ExtensionsDataRow
 
     <Extension()>
     Public Function GetIntRef(ByVal DR As DataRow, ByVal FN As String, ByRef resValue As Integer, Optional ByVal StdDbNullOrNothing As Integer = Nothing) As Boolean
-        resValue = GetInt(DR, FN)
+        resValue = GetInt(DR, FN, StdDbNullOrNothing)
         Return IsNotNull(DR, FN)
     End Function
 
     <Extension()>
     Public Function GetDoubleRef(ByVal DR As DataRow, ByVal FN As String, ByRef resValue As Double, Optional ByVal StdDbNullOrNothing As Double = Nothing) As Boolean
-        resValue = GetDouble(DR, FN)
+        resValue = GetDouble(DR, FN, StdDbNullOrNothing)
         Return IsNotNull(DR, FN)
     End Function
 
     <Extension()>
     Public Function GetBoolRef(ByVal DR As DataRow, ByVal FN As String, ByRef resValue As Boolean, Optional ByVal StdDbNullOrNothing As Boolean = Nothing) As Boolean
-        resValue = GetBool(DR, FN)
+        resValue = GetBool(DR, FN, StdDbNullOrNothing)
         Return IsNotNull(DR, FN)
     End Function
 
@@ -255,7 +254,9 @@ Public Module ExtensionsDataRow
     <Extension()>
     Public Sub SetValueToAllColumns(ByVal Dr As DataRow, ByVal NewValue As Object)
         With Dr
-            .ItemArray.SetValueToAllItems(NewValue)
+            Dim Items As Object() = .ItemArray
+            Items.SetValueToAllItems(NewValue)
+            .ItemArray = Items
         End With
     End Sub
 
@@ -358,8 +359,11 @@ Public Module ExtensionsDataRow
             Dim WarReadOnly As Boolean = Col.ReadOnly
             ' ReadOnly is lifted only for this one assignment and then restored.
             If WarReadOnly Then Col.ReadOnly = False
-            DataRow(Col) = Value
-            If WarReadOnly Then Col.ReadOnly = True
+            Try
+                DataRow(Col) = Value
+            Finally
+                If WarReadOnly Then Col.ReadOnly = True
+            End Try
         End If
     End Sub
 
