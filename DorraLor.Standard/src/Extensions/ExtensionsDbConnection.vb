@@ -549,7 +549,7 @@ Public Module ExtensionsDbConnection
             strWhere &= WhereColumnName & r & "@" & ParName
          Next
          ' The extra Where text is appended after the column conditions, joined with AND.
-         If Where <> "" Then strWhere &= " AND " & Where
+         If Where <> "" Then strWhere &= If(strWhere <> "", " AND ", "") & Where
 
          Dim strCmd As String = "select "
          If OnlyFields.Count = 0 Then
@@ -567,7 +567,7 @@ Public Module ExtensionsDbConnection
          ' A given From replaces the table, for example with a join. TableName then only serves
          ' for ".*" and the name of the result table.
          If From = "" Then From = EK(TableName)
-         strCmd &= " from " & From & " Where " & strWhere
+         strCmd &= " from " & From & If(strWhere <> "", " Where " & strWhere, "")
          If OrderBy <> "" Then strCmd &= " ORDER BY " & TrimOk(OrderBy)
          Cmd.CommandText = strCmd
 
