@@ -13,6 +13,8 @@ Public Module ExtensionsDouble
         Select Case Zahl
             Case Is > 0
                 Return 1
+            Case Is < 0
+                Return -1
         End Select
         Return 0
     End Function
