@@ -499,9 +499,14 @@ Namespace Extensions
         Function Count(Values As System.Collections.IEnumerable) As Integer
             Dim e As System.Collections.IEnumerator = Values.GetEnumerator
             Dim Cnt As Integer = 0
-            Do While e.MoveNext
-                Cnt += 1
-            Loop
+            Try
+                Do While e.MoveNext
+                    Cnt += 1
+                Loop
+            Finally
+                Dim d As IDisposable = TryCast(e, IDisposable)
+                If d IsNot Nothing Then d.Dispose()
+            End Try
             Return Cnt
         End Function
 
