@@ -1,3 +1,5 @@
+Imports System.Linq
+
 Namespace Extensions
 Public Module ExtensionsIEnumerableOf_String_T
 
@@ -7,8 +9,8 @@ Public Module ExtensionsIEnumerableOf_String_T
     ''' <param name="Items">Liste mit Objekten, Key vom Typ String</param>
     <System.Runtime.CompilerServices.Extension()>
     Public Function ContainsKeyIgnoreCase(Of TValue)(Items As IEnumerable(Of KeyValuePair(Of String, TValue)), Key As String) As Boolean
-        ' The check is on the stored value, so a key whose value is Nothing counts as absent.
-        Return ItemByKeyIgnoreCase(Items, Key) IsNot Nothing
+        ' The check is on the key alone, independent of the stored value.
+        Return Items.Any(Function(Item) String.Equals(Item.Key, Key, StringComparison.OrdinalIgnoreCase))
     End Function
 
     <System.Runtime.CompilerServices.Extension()>
