@@ -55,7 +55,7 @@ Public Module ExtensionsObject
     ''' </summary>
     <Extension()>
     Public Function GetValueOrDefault(Value As Integer, Optional Std_Null_or_Nothing As Integer = 0) As Integer
-        If Object.Equals(Value, Nothing) Then Return Std_Null_or_Nothing
+        If Value = 0 Then Return Std_Null_or_Nothing
         Return Value
     End Function
 
@@ -64,7 +64,7 @@ Public Module ExtensionsObject
     ''' </summary>
     <Extension()>
     Public Function GetValueOrDefault(Value As Double, Optional Std_Null_or_Nothing As Double = 0) As Double
-        If Object.Equals(Value, Nothing) Then Return Std_Null_or_Nothing
+        If Value = 0 Then Return Std_Null_or_Nothing
         Return Value
     End Function
 
@@ -73,7 +73,7 @@ Public Module ExtensionsObject
     ''' </summary>
     <Extension()>
     Public Function GetValueOrDefault(Value As System.Guid, Optional Std_Null_or_Nothing As System.Guid = Nothing) As System.Guid
-        If Object.Equals(Value, Nothing) Then Return Std_Null_or_Nothing
+        If Value = System.Guid.Empty Then Return Std_Null_or_Nothing
         Return Value
     End Function
 
