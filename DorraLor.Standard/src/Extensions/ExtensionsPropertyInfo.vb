@@ -99,9 +99,9 @@ Public Module ExtensionsPropertyInfo
             Next
 
             ' The walk moves to the base type and looks up a public property of the same name. It
-            ' ends when GetProperty returns Nothing.
+            ' ends when there is no base type or GetProperty returns Nothing.
             Dim mainType As Type = currProperty.DeclaringType.BaseType()
-            currProperty = mainType.GetProperty(currProperty.Name)
+            currProperty = mainType?.GetProperty(currProperty.Name)
         Loop
         Return attributeDictionary.Values.ToList
 
