@@ -107,7 +107,7 @@ Namespace Extensions
                     NewLoc = Rowner.Location
 
                 Case ContentAlignment.TopCenter
-                    NewLoc = New Point(Rowner.CenterH - RtoAlign.CenterH, Rowner.Y)
+                    NewLoc = New Point(Rowner.CenterH - RtoAlign.Width \ 2, Rowner.Y)
 
                 Case ContentAlignment.TopRight
                     ' The right edge of RtoAlign meets Rowner.Right: an owner from 0 to 100 and a
@@ -115,19 +115,19 @@ Namespace Extensions
                     NewLoc = New Point(Rowner.Right - RtoAlign.Width, Rowner.Y)
 
                 Case ContentAlignment.MiddleLeft
-                    NewLoc = New Point(Rowner.Left, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New Point(Rowner.Left, Rowner.CenterV - RtoAlign.Height \ 2)
 
                 Case ContentAlignment.MiddleCenter
-                    NewLoc = New Point(Rowner.CenterH - RtoAlign.CenterH, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New Point(Rowner.CenterH - RtoAlign.Width \ 2, Rowner.CenterV - RtoAlign.Height \ 2)
 
                 Case ContentAlignment.MiddleRight
-                    NewLoc = New Point(Rowner.Right - RtoAlign.Width, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New Point(Rowner.Right - RtoAlign.Width, Rowner.CenterV - RtoAlign.Height \ 2)
 
                 Case ContentAlignment.BottomLeft
                     NewLoc = New Point(Rowner.Left, Rowner.Bottom - RtoAlign.Height)
 
                 Case ContentAlignment.BottomCenter
-                    NewLoc = New Point(Rowner.CenterH - RtoAlign.CenterH, Rowner.Bottom - RtoAlign.Height)
+                    NewLoc = New Point(Rowner.CenterH - RtoAlign.Width \ 2, Rowner.Bottom - RtoAlign.Height)
 
                 Case ContentAlignment.BottomRight
                     NewLoc = New Point(Rowner.Right - RtoAlign.Width, Rowner.Bottom - RtoAlign.Height)
