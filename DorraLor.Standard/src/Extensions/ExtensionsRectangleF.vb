@@ -108,7 +108,7 @@ Namespace Extensions
                     NewLoc = Rowner.Location
 
                 Case ContentAlignment.TopCenter
-                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.CenterH, Rowner.Y)
+                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.Width / 2, Rowner.Y)
 
                 Case ContentAlignment.TopRight
                     ' The right edge of RtoAlign meets Rowner.Right: an owner from 10 to 110 with
@@ -116,20 +116,20 @@ Namespace Extensions
                     NewLoc = New PointF(Rowner.Right - RtoAlign.Width, Rowner.Y)
 
                 Case ContentAlignment.MiddleLeft
-                    NewLoc = New PointF(Rowner.Left, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New PointF(Rowner.Left, Rowner.CenterV - RtoAlign.Height / 2)
 
                 Case ContentAlignment.MiddleCenter
-                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.CenterH, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.Width / 2, Rowner.CenterV - RtoAlign.Height / 2)
 
                 Case ContentAlignment.MiddleRight
-                    NewLoc = New PointF(Rowner.Right - RtoAlign.Width, Rowner.CenterV - RtoAlign.CenterV)
+                    NewLoc = New PointF(Rowner.Right - RtoAlign.Width, Rowner.CenterV - RtoAlign.Height / 2)
 
                 Case ContentAlignment.BottomLeft
                     ' The bottom edge meets Rowner.Bottom, and the height is kept.
                     NewLoc = New PointF(Rowner.Left, Rowner.Bottom - RtoAlign.Height)
 
                 Case ContentAlignment.BottomCenter
-                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.CenterH, Rowner.Bottom - RtoAlign.Height)
+                    NewLoc = New PointF(Rowner.CenterH - RtoAlign.Width / 2, Rowner.Bottom - RtoAlign.Height)
 
                 Case ContentAlignment.BottomRight
                     NewLoc = New PointF(Rowner.Right - RtoAlign.Width, Rowner.Bottom - RtoAlign.Height)
