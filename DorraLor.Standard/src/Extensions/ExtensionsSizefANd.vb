@@ -86,16 +86,16 @@ Namespace Extensions
             Select Case Orientation
 
                 Case En.Orientation.Horizontal
-                    ' The part size is rounded half to even, and each part starts at its index
+                    ' The part size is rounded down, and each part starts at its index
                     ' times that size, so any remainder stays unused: width 10 in 3 parts gives
                     ' width 3 at X 0, 3 and 6, and leaves 1 pixel over.
-                    R.Width = CInt(R.Width / CountAll)
+                    R.Width = R.Width \ CountAll
                     P.X += Nr0Based * R.Width
 
                 ' Any orientation other than Horizontal is split vertically.
                 Case Else
                     'En.Orientation.Vertical
-                    R.Height = CInt(R.Height / CountAll)
+                    R.Height = R.Height \ CountAll
                     P.Y += Nr0Based * R.Height
 
             End Select
