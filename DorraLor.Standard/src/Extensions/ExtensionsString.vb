@@ -254,7 +254,8 @@ Public Module ExtensionsString
       s = s.Substring(nextPos + lenSeparator)
     Loop
 
-    ResarrList.Add(s)
+    If DoTrim Then s = TrimOk(s)
+    If Not RemoveEmptyValues Or s <> "" Then ResarrList.Add(s)
 
     Return ResarrList
 
@@ -806,12 +807,13 @@ Public Module ExtensionsString
   Public Function GetDeterministicHashCodeBlob16(Value As String) As Byte()
     ' MD5 gives the same 16 bytes for the same input in every process, unlike String.GetHashCode,
     ' which is randomized per process on .NET Core.
-    Dim ch = MD5.Create
-    ' Encoding.ASCII turns every non-ASCII character into '?', so all such characters contribute
-    ' the same byte to the hash.
-    Dim tmp() As Byte = Encoding.ASCII.GetBytes(Value)
-    ch.ComputeHash(tmp)
-    Return ch.Hash
+    Using ch = MD5.Create
+      ' Encoding.ASCII turns every non-ASCII character into '?', so all such characters contribute
+      ' the same byte to the hash.
+      Dim tmp() As Byte = Encoding.ASCII.GetBytes(Value)
+      ch.ComputeHash(tmp)
+      Return ch.Hash
+    End Using
   End Function
 
   <Runtime.CompilerServices.Extension>
