@@ -38,8 +38,11 @@ Public Module ExtensionsStringEn
 
   <Runtime.CompilerServices.Extension>
   Public Sub ToLower(TextLst As IEnumerable(Of String))
-    For Each txt In TextLst
-      txt = txt.ToLower()
+    Dim lst = TryCast(TextLst, IList(Of String))
+    If lst Is Nothing Then Return
+    If lst.IsReadOnly AndAlso Not TypeOf lst Is Array Then Return
+    For i = 0 To lst.Count - 1
+      lst(i) = lst(i).ToLower()
     Next
   End Sub
 
