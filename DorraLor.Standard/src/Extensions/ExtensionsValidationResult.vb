@@ -1,4 +1,5 @@
 Imports System.ComponentModel.DataAnnotations
+Imports System.Linq
 
 Namespace Extensions
 ''' <summary>
@@ -38,7 +39,8 @@ Public Module ExtensionsValidationResult
     For Each it In value
       ' Each item gets its own context, with the item itself as the instance.
       Dim ct As New ValidationContext(it)
-      it.Validate(ct)
+      Dim errs = it.Validate(ct).Where(Function(r) r IsNot Nothing).ToList()
+      If errs.Count > 0 Then Throw New ValidationException(errs.GetAllErrorMessages())
     Next
   End Sub
 
