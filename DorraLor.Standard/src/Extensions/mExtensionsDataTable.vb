@@ -89,9 +89,10 @@ Public Module mExtensionsDataTable
     ''' <returns>Der nächst-nicht-belegte Wert (beginnend mit eins)</returns>
     <Extension()>
     Public Function GetNextSort(ByVal Table As DataTable, ByVal FiednameSort As String) As Integer
-        ' An empty table yields 0, not 1.
-        If Table.Rows.Count = 0 Then Return 0
+        ' An empty table yields 1.
+        If Table.Rows.Count = 0 Then Return 1
         Dim sortValue = Hole_AggregatValue(Table.Rows.AsListOfT(Of DataRow)(), Aggregat.MAX, FiednameSort)
+        If sortValue = Double.MinValue Then Return 1
         ' Example: a highest sort value of 7 gives 8. CInt rounds half to even, so a stored 7.5
         ' gives 9.
         Return CInt(sortValue) + 1
