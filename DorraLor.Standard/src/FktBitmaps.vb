@@ -5,9 +5,17 @@ Imports System.Runtime.InteropServices
 Public Class FktBitmaps
 
     Public Shared Function Image_To_Icon(Image As Image, Optional Size As Integer = 16) As Icon
-        Dim MBMP As New Bitmap(Image, Size, Size)
         Dim ICN As System.Drawing.Icon
-        ICN = System.Drawing.Icon.FromHandle(MBMP.GetHicon())
+        Using MBMP As New Bitmap(Image, Size, Size)
+            Dim HIcon As IntPtr = MBMP.GetHicon()
+            Try
+                Using TMP As System.Drawing.Icon = System.Drawing.Icon.FromHandle(HIcon)
+                    ICN = CType(TMP.Clone(), System.Drawing.Icon)
+                End Using
+            Finally
+                DestroyIcon(HIcon)
+            End Try
+        End Using
         Return ICN
     End Function
 
@@ -33,6 +41,7 @@ Public Class FktBitmaps
     End Structure
     Private Declare Function GetIconInfo Lib "user32.dll" (hIcon As IntPtr, ByRef pIconInfo As IconInfo) As Boolean
     Private Declare Function CreateIconIndirect Lib "user32.dll" (ByRef icon As IconInfo) As IntPtr
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
 
 #End Region
 
