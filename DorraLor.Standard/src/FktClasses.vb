@@ -275,7 +275,7 @@ Public Class FktClasses
 						If Not Object.Equals(v1, v2) Then Return False
 					Else
 						If Auch_Nicht_ValueType_Vergleichen Then
-							If Not Check_Gleichheit_Laut_Fields(v1, v2, BF, Auch_Nicht_ValueType_Vergleichen) Then Return False
+							If Not Check_Gleichheit_Laut_Fields(v1, v2, BF, Auch_Nicht_ValueType_Vergleichen, New List(Of Object())) Then Return False
 						End If
 					End If
 
@@ -283,6 +283,47 @@ Public Class FktClasses
 		End Select
 		Return True
 
+	End Function
+	''' <summary>
+	''' Compares reference-type field values. Strings and boxed values are compared through
+	''' Object.Equals, arrays element by element, and a pair already under comparison counts as
+	''' equal so that mutually referencing objects end.
+	''' </summary>
+	Private Shared Function Check_Gleichheit_Laut_Fields(Ob1 As Object,
+														 OB2 As Object,
+														 BF As Reflection.BindingFlags,
+														 Auch_Nicht_ValueType_Vergleichen As Boolean,
+														 Besucht As List(Of Object())) As Boolean
+		If Ob1 Is Nothing Then Return (OB2 Is Nothing)
+		If OB2 Is Nothing Then Return False
+		Dim Type1 = Ob1.GetType
+		If Type1 IsNot OB2.GetType Then Return False
+		If Type1 Is GetType(String) OrElse Type1.IsValueType Then Return Object.Equals(Ob1, OB2)
+		If Besucht.Exists(Function(P) P(0) Is Ob1 AndAlso P(1) Is OB2) Then Return True
+		Besucht.Add({Ob1, OB2})
+
+		If Type1.IsArray Then
+			Dim A1 = DirectCast(Ob1, Array)
+			Dim A2 = DirectCast(OB2, Array)
+			If A1.Length <> A2.Length Then Return False
+			Dim E2 = A2.GetEnumerator
+			For Each W1 In A1
+				E2.MoveNext()
+				If Not Check_Gleichheit_Laut_Fields(W1, E2.Current, BF, Auch_Nicht_ValueType_Vergleichen, Besucht) Then Return False
+			Next
+			Return True
+		End If
+
+		For Each fi In Type1.GetFields(BF)
+			Dim v1 = fi.GetValue(Ob1)
+			Dim v2 = fi.GetValue(OB2)
+			If fi.FieldType.IsValueType() Then
+				If Not Object.Equals(v1, v2) Then Return False
+			Else
+				If Not Check_Gleichheit_Laut_Fields(v1, v2, BF, Auch_Nicht_ValueType_Vergleichen, Besucht) Then Return False
+			End If
+		Next
+		Return True
 	End Function
 	''' <summary>
 	''' The default flags select only non-public properties, so public ones are compared only if the
@@ -374,10 +415,11 @@ Public Class FktClasses
 	End Function
 
 	Public Shared Function GetPropertyNames(Of T)(Optional ByVal BindingFlags As System.Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Optional ByVal MitBaseClasses As Boolean = False) As List(Of String)
-		Return GetPropertyNames(GetType(T), BindingFlags, False)
+		Return GetPropertyNames(GetType(T), BindingFlags, MitBaseClasses)
 	End Function
 	Public Shared Function GetPropertyNames(Typ_Objekt As Type, Optional ByVal BindingFlags As System.Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Optional ByVal MitBaseClasses As Boolean = False) As List(Of String)
-		Dim L = GetProperties_ALL(Typ_Objekt, BindingFlags, False)
+		Dim L = GetProperties_ALL(Typ_Objekt, BindingFlags, MitBaseClasses)
+		L = L.GroupBy(Function(P) P.Name).Select(Function(G) G.First).ToList
 		Dim L2 = L.GetNames
 		Return L2
 	End Function
@@ -665,6 +707,7 @@ Public Class FktClasses
 		Dim T = Ob.GetType
 		' AuchInherit is passed as MitBaseClasses, so base-class levels are walked as well.
 		Dim L = GetProperties_ALL(T, BindingFlags, AuchInherit)
+		L = L.GroupBy(Function(P) P.Name).Select(Function(G) G.First).ToList
 		Return L.GetTextNameValues(Ob, SeparatorProps)
 	End Function
 #End Region
