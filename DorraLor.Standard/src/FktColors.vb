@@ -2,7 +2,7 @@ Imports System.Drawing
 Public Class FktColors
 
   Public Shared Function Invers(ByVal Color As System.Drawing.Color) As System.Drawing.Color
-    Return System.Drawing.Color.FromArgb(16777215 - Color.ToArgb)
+    Return System.Drawing.Color.FromArgb(Color.ToArgb Xor 16777215)
 
   End Function
   Public Shared Function Color_Invers(ByVal Color As Color) As Color
