@@ -297,7 +297,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
 
     Public Shared Function Jahr_ist_Schaltjahr(Jahr As Integer) As Integer
         Dim j1 As Integer = (Jahr Mod 100)
-        Dim j2 As Integer = ((Jahr Mod 4) + 1)
+        Dim j2 As Integer = (Jahr Mod 4)
         Dim j3 As Integer = (Jahr Mod 400)
         Return ExtensionsInteger.SGN(j1) - ExtensionsInteger.SGN(j2) - ExtensionsInteger.SGN(j3)
     End Function
@@ -494,6 +494,8 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
                     End If
                 Case 52
                     Return 52
+                Case 54
+                    Return 54
             End Select
         Loop
     End Function
@@ -701,8 +703,8 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     Public Shared Function Hole_Faktor_To_Tag(Intervall As DateIntervall) As Double
         Select Case Intervall
             Case DateIntervall.Jahr : Return 1 / 365 'note: schlampig mit Schalttag
-            Case DateIntervall.Monat : Return 0.0821917808219178
-            Case DateIntervall.Quartal : Return 0.3287671232876712
+            Case DateIntervall.Monat : Return 12 / 365
+            Case DateIntervall.Quartal : Return 4 / 365
             Case DateIntervall.Tag : Return 1
             Case DateIntervall.Woche : Return 1 / 7
         End Select
@@ -1198,11 +1200,12 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
                 Return cal.GetYear(Date2) - cal.GetYear(Date1)
             Case DateInterval.Quarter
                 Dim cal As Globalization.Calendar = GetCurrentCalendar
-                Return (((cal.GetYear(Date2) - cal.GetYear(Date1)) * 4) + ((cal.GetMonth(Date2) - 1) / 3) - ((cal.GetMonth(Date1) - 1) / 3))
+                Return (((cal.GetYear(Date2) - cal.GetYear(Date1)) * 4) + ((cal.GetMonth(Date2) - 1) \ 3) - ((cal.GetMonth(Date1) - 1) \ 3))
             Case DateInterval.Month
                 Dim cal As Globalization.Calendar = GetCurrentCalendar
                 Return (((cal.GetYear(Date2) - cal.GetYear(Date1)) * 12) + cal.GetMonth(Date2)) - cal.GetMonth(Date1)
             Case DateInterval.DayOfYear
+                Return CLng(Math.Truncate(span.TotalDays))
             Case DateInterval.Day
                 Return CLng(Math.Truncate(span.TotalDays))
             Case DateInterval.WeekOfYear
@@ -1213,7 +1216,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
                 span = Date2.Subtract(Date1)
                 Return CLng(Math.Truncate(span.TotalDays)) / 7
             Case DateInterval.Weekday
-                Return CLng(Math.Truncate(span.TotalDays)) / 7
+                Return CLng(Math.Truncate(span.TotalDays)) \ 7
             Case DateInterval.Hour
                 Return CLng(Math.Truncate(span.TotalHours))
             Case DateInterval.Minute
