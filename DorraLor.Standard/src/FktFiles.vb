@@ -14,7 +14,7 @@ Public Class FktFiles
     Using fs = IO.File.OpenRead(Filename)
       ' This StreamReader constructor also looks for a byte order mark, which takes precedence
       ' over the given Encoding.
-      Using sr As New IO.StreamReader(fs, Encoding)
+      Using sr As New IO.StreamReader(fs, If(Encoding, System.Text.Encoding.Default))
         Return sr.ReadToEnd() 'liest den Text
       End Using
     End Using
@@ -143,9 +143,9 @@ Public Class FktFiles
     Dim s = BitConverter.ToInt32(HeaderBytes, z + LinkerTimestampOffset)
     Dim dt = New DateTime(1970, 1, 1, 0, 0, 0)
     dt = dt.AddSeconds(s)
-    ' Adds the hour part of the local UTC offset at that moment. For example, 86400 seconds in a
+    ' Adds the local UTC offset at that moment. For example, 86400 seconds in a
     ' UTC+1 zone gives one day and one hour past the epoch.
-    dt = dt.AddHours(TimeZoneInfo.Local.GetUtcOffset(dt).Hours)
+    dt = dt.Add(TimeZoneInfo.Local.GetUtcOffset(dt))
     Return dt
   End Function
 
