@@ -124,14 +124,16 @@ Public Class FktString
                     Dim res As DateTime
                     Dim Anz As Integer = StringCount(Text, ".", StringComparison.OrdinalIgnoreCase)
                     Select Case Anz
-                        ' Two or more dots are parsed as a culture date. If TryParse fails, res
-                        ' stays DateTime.MinValue and is returned instead of StdLeer. Text with
+                        ' Two or more dots are parsed as a culture date. If TryParse fails,
+                        ' StdLeer is returned. Text with
                         ' one dot, such as 1.5, skips this and is read as an OA number further
                         ' down.
                         Case Is > 1
                             ' Wenn es um 3 geht, dann ist es ein Format (10.09.2020)
-                            DateTime.TryParse(Text, res)
-                            Return res
+                            If DateTime.TryParse(Text, res) Then
+                                Return res
+                            End If
+                            Return StdLeer
 
                     End Select
 
@@ -318,7 +320,7 @@ Public Class FktString
 
                 Case "#"c
                     ' Nur eine Ziffer akzeptieren
-                    If Not Char.IsDigit(s(j)) Then
+                    If j >= s.Length OrElse Not Char.IsDigit(s(j)) Then
                         Return False
                     End If
                     j += 1
@@ -558,7 +560,7 @@ Public Class FktString
 
         ' Unless forced, only missing brackets are added, so "(a" becomes "(a)". Forcing always
         ' wraps, so "(a)" becomes "((a))".
-        If AuchWennBereitsEingeklammert Or CStr(Text.First) <> "(" Then
+        If AuchWennBereitsEingeklammert OrElse Not Text.StartsWith("(", StringComparison.Ordinal) Then
             Text = "(" & Text
         End If
         If AuchWennBereitsEingeklammert Or CStr(Text.Last) <> ")" Then
@@ -610,7 +612,7 @@ Public Class FktString
     ''' <returns></returns>
     Public Shared Function CheckEMail(MailAdresse As String) As Boolean
         If MailAdresse = "" Then Return False
-        Dim Pattern As String = "^[\w\.\-]+@([\w\-]+\.)*[\w\-]{2,63}\.[a-zA-Z]{2,4}$"
+        Dim Pattern As String = "^[\w\.\-]+@([\w\-]+\.)*[\w\-]{2,63}\.[a-zA-Z]{2,}$"
         Dim MatchExp As New Text.RegularExpressions.Regex(Pattern)
         Return MatchExp.IsMatch(MailAdresse)
     End Function
@@ -1035,8 +1037,7 @@ Public Class FktString
     Public Shared Function Hole_Zufalls_Zeichen(Anz As Integer) As String
         Dim Result As String = ""
         ' A new Random per call is seeded from the clock. On .NET Framework, calls in quick
-        ' succession can repeat the same values, which matters for
-        ' Hole_Zufalls_Zeichen_Oder_Ziffer.
+        ' succession can repeat the same values.
         Dim rnd As New System.Random
         For z = 1 To Anz
             ' Next(16) gives 0 to 15, so adding 65 yields only "A" to "P".
@@ -1139,9 +1140,9 @@ Public Class FktString
             Dim Art As Integer = rnd.Next(2)
             Dim Neu As String
             If Art < 1 Then
-                Neu = Hole_Zufalls_Zeichen(1)
+                Neu = ChrW(rnd.Next(16) + Asc("A")).ToString
             Else
-                Neu = Hole_Zufalls_Ziffer(1)
+                Neu = rnd.Next(10).ToString
             End If
             Result &= Neu
         Next
