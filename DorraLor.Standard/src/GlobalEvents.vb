@@ -203,7 +203,7 @@ Public Class GlobalEvents
   Public Class ShowingExceptionEventArgs
     Inherits System.EventArgs
     Public ReadOnly Property Exception As Exception
-    Public ReadOnly Property Handled As Boolean
+    Public Property Handled As Boolean = False
     Public Sub New(ByVal Exception As Exception)
       Me._Exception = Exception
     End Sub
