@@ -179,6 +179,8 @@ Namespace Helpers
 
             Dim globalGridColumnInfoUsed As Boolean = False
 
+            Anpassen_IEnumerable()
+
             For Each att In pi.GetAllAttributes()
                 AllAttributes.Add(att)
 
