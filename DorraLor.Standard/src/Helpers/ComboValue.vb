@@ -126,7 +126,7 @@ Public Class ComboValueList
             Dim A = Me.Item(II)
             ' Keeps the first entry for each value; later entries with an equal value are marked
             ' for removal.
-            Dim B = LST(A.Value)
+            Dim B = If(A.Value Is Nothing, Nothing, LST(A.Value))
             If B Is Nothing Then
                 LST.Add(A)
             Else
@@ -196,7 +196,7 @@ Public Class ComboValueList
     Public Function Hole_Index_Fuer_Wert(ByVal Wert As Object) As Integer
         Dim II As Integer
         For II = 0 To Count - 1
-            If Item(II).Equals(Wert) Then
+            If Object.Equals(Item(II).Value, Wert) Then
                 Exit For
             End If
         Next
