@@ -17,9 +17,9 @@ Public Class FunctionComparer1Value(Of tItemsToCompare)
     Function Compare(x As tItemsToCompare, y As tItemsToCompare) As Integer Implements IComparer(Of tItemsToCompare).Compare
         Dim CompValueX As IComparable = FuncGetCompareValue.Invoke(x)
 
-        ' If x yields Nothing, x always sorts first and y's key is never evaluated, even when y's
-        ' key is also Nothing.
-        If CompValueX Is Nothing Then Return -1
+        ' If x yields Nothing, x sorts first, unless y's key is also Nothing, in which case the
+        ' two are equal.
+        If CompValueX Is Nothing Then Return If(FuncGetCompareValue.Invoke(y) Is Nothing, 0, -1)
 
         Dim CompValueY As IComparable = FuncGetCompareValue.Invoke(y)
 
