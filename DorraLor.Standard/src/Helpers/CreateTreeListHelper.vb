@@ -32,7 +32,7 @@ Public Class CreateTreeListHelper(Of tKey, tItem)
         '****************************************************************************************
 #Region "ToString"
         Public Overrides Function ToString() As String
-            Return String.Format("{0}, ({1})", Item.ToString, SubItems.Count)
+            Return String.Format("{0}, ({1})", Item, SubItems.Count)
         End Function
 #End Region
     End Class
@@ -117,7 +117,7 @@ Public Class CreateTreeListHelper(Of tKey, tItem)
 
                     WorkString = ""
                     For Each Item In WorkList
-                        ThRef(WorkString, ParentKeyHelper.Key(Item).ToString, ", ")
+                        ThRef(WorkString, Convert.ToString(ParentKeyHelper.Key(Item)), ", ")
                     Next
                     Throw New ExceptionInfo(String.Format("Beim Erstellen des Tree bleiben folgende Items übrig:{0}{1}", vbCrLf, WorkString))
                 End If
