@@ -42,8 +42,8 @@ Public Class DataBaseAccessHelper
         End Select
     End Sub
     Public Sub Reset()
-        LblLoad.CounterActiv.CurrentValue = 0
-        LblSave.CounterActiv.CurrentValue = 0
+        If LblLoad IsNot Nothing Then LblLoad.CounterActiv.CurrentValue = 0
+        If LblSave IsNot Nothing Then LblSave.CounterActiv.CurrentValue = 0
     End Sub
 
     ''' <summary>
