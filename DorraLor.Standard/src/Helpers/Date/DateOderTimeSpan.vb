@@ -198,7 +198,7 @@ Public Class Feiertag
         Init_Fuer_Jahr.Add(New Feiertag("1. Weihnachtstag", New Date(Jahr, 12, 25), 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("2. Weihnachtstag", New Date(Jahr, 12, 26), 1, True))
         Init_Fuer_Jahr.Add(New Feiertag("Silvester", New Date(Jahr, 12, 31), 0.5, True))
-        Init_Fuer_Jahr.Add(New Feiertag("Tag der Deutschen Einheit", New Date(Jahr, 10, 3), 0.5, True))
+        Init_Fuer_Jahr.Add(New Feiertag("Tag der Deutschen Einheit", New Date(Jahr, 10, 3), 1, True))
 
         Init_Fuer_Jahr.Add(New Feiertag("Heilige 3 Könige", New Date(Jahr, 1, 6), 1, False))
 
