@@ -42,8 +42,8 @@ Public MustInherit Class ItemWithParent(Of tKey)
 #Region "Procedures"
     '-------------------------------------------------------------------------
     Public Overrides Function ToString() As String
-        ' Both keys must be set; for example, Key 5 with ParentKey 2 gives "5/2".
-        Return String.Format("{0}/{1}", Key.ToString, ParentKey.ToString)
+        ' A key that is not set shows as empty; for example, Key 5 with ParentKey 2 gives "5/2".
+        Return String.Format("{0}/{1}", Key, ParentKey)
     End Function
 #End Region
 End Class
