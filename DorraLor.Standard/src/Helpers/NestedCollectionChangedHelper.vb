@@ -16,6 +16,10 @@ Public Class NestedCollectionChangedHelper
   ''' handler.
   ''' </summary>
   Private Objects As New HashSet(Of INotifyCollectionChanged)
+  ''' <summary>
+  ''' Objects whose properties were already scanned, compared by reference.
+  ''' </summary>
+  Private Visited As New List(Of Object)
 
   Public Property IsChanged As Boolean
     Get
@@ -51,15 +55,17 @@ Public Class NestedCollectionChangedHelper
       ' watched.
       Case t.IsIEnumerable 'ist dann eine spezial Behandlung daher hier kein weiteres
       Case Else
+        If Visited.Exists(Function(v) v Is obj) Then Exit Sub
+        Visited.Add(obj)
         Dim propinfos As PropertyInfo() = t.GetProperties(BindingFlags.Instance Or BindingFlags.Public)
-        ' A getter that throws ends the scan of this object's remaining properties only.
-        Try
-          For Each propInfo As PropertyInfo In propinfos
+        ' A getter that throws is skipped; the remaining properties are still scanned.
+        For Each propInfo As PropertyInfo In propinfos
+          Try
             Dim o As Object = propInfo.GetValue(obj)
             AddObj(o)
-          Next
-        Catch ex As Exception
-        End Try
+          Catch ex As Exception
+          End Try
+        Next
     End Select
   End Sub
 
