@@ -10,6 +10,7 @@ Public Class NestedPropertyChangedHelper
 	''' time.
 	''' </summary>
 	Private Objects As New HashSet(Of INotifyPropertyChanged)
+	Private Visited As New HashSet(Of Object)
 
 	Public Sub New(ByVal obj As Object)
 		' Handlers go only to objects collected here. Objects attached to the graph later are not
@@ -30,17 +31,18 @@ Public Class NestedPropertyChangedHelper
 		' When IsIEnumerable is True the walk stops after the object itself may have been
 		' registered.
 		If Type.IsIEnumerable = True Then Return
+		If Not Visited.Add(obj) Then Return
 
 		Dim AList = Type.GetProperties(BindingFlags.Instance Or BindingFlags.Public)
-		' The Try wraps the whole loop, so any exception ends the scan of this object's remaining
-		' properties without being reported.
-		Try
-			For Each asPropInfo As PropertyInfo In AList
+		' The Try wraps each property, so an exception skips only that property without being
+		' reported.
+		For Each asPropInfo As PropertyInfo In AList
+			Try
 				Dim propValue As Object = asPropInfo.GetValue(obj)
 				AddObj(propValue)
-			Next
-		Catch ex As Exception
-		End Try
+			Catch ex As Exception
+			End Try
+		Next
 
 	End Sub
 
