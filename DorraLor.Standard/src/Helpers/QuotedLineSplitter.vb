@@ -55,7 +55,7 @@ Public Class QuotedLineSplitter
         'search separator and switch quoteactiv
         Dim Quote As Boolean = False
         For c As Integer = 0 To s.Length - 1
-            If QuoteActiv.ContainsKey(s(c)) Then
+            If QuoteActiv.ContainsKey(s(c)) AndAlso (Not Quote OrElse QuoteActiv(s(c))) Then
                 'Item ist e quotechar:
                 QuoteActiv(s(c)) = Not QuoteActiv(s(c))
                 Quote = QuoteActiv.GetActivTotal
