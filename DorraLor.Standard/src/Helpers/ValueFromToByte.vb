@@ -30,7 +30,7 @@ Public Class ValueFromToByte
         Return GetRandomValue(Me.From, Me.To)
     End Function
     Public Shared Function GetRandomValue(ByVal From As Byte, ByVal [To] As Byte) As Byte
-        Return FktZahlen.ZufallszahlByte(From, CByte([To] + 1))
+        Return FktZahlen.ZufallszahlByte(From, [To])
     End Function
     Public Overrides Function ToString() As String
         Return String.Format("{0}-{1}", Me.From, Me.To)
