@@ -4,12 +4,20 @@ Public Class KeyObjectDictionary : Inherits Dictionary(Of String, Object)
 
   Sub New()
   End Sub
+
+  Protected Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
+    MyBase.New(info, context)
+  End Sub
 End Class
 
 <Serializable>
 Public Class KeyStringDictionary : Inherits Dictionary(Of String, String)
 
   Sub New()
+  End Sub
+
+  Protected Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
+    MyBase.New(info, context)
   End Sub
 
   ''' <summary>
