@@ -148,7 +148,14 @@ Public Class Strings2
 #Region "ToString"
 
     Public Overrides Function ToString() As String
-      Return Get_Text(" - ")
+      Select Case ModeToString
+        Case Mode_ToString.Value1
+          Return Text1
+        Case Mode_ToString.Value2
+          Return Text2
+        Case Else
+          Return Get_Text(" - ")
+      End Select
     End Function
 
 #End Region
