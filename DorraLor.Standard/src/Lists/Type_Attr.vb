@@ -93,14 +93,14 @@ Public Class Type_Attr(Of tAtt As Attribute)
 
   ''' <summary>
   ''' Returns 0, meaning equal, when Attribute is Nothing or the IComparable lookup finds nothing.
-  ''' The attribute's CompareTo receives the whole other Type_Attr.
+  ''' The attribute's CompareTo receives the other item's attribute.
   ''' </summary>
   Public Function CompareTo(other As Type_Attr(Of tAtt)) As Integer Implements IComparable(Of Type_Attr(Of tAtt)).CompareTo
     If Attribute IsNot Nothing Then
-      Dim iComp As Type = GetType(Attribute).GetInterface("IComparable")
+      Dim iComp As Type = Attribute.GetType().GetInterface("IComparable")
       If iComp IsNot Nothing Then
         Dim iComp2 As IComparable = Attribute
-        Return iComp2.CompareTo(other)
+        Return iComp2.CompareTo(other.Attribute)
       End If
     End If
     Return 0
