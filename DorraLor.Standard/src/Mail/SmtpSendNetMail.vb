@@ -20,7 +20,7 @@ Namespace Mail
                 Client.EnableSsl = SmtpServerInfo.EnableSsl
                 Client.Host = SmtpServerInfo.Servername
                 For Each MailMessage As DorraLor.Infos.Mail.MailMessage In MailMessages
-                    Dim Mail As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage
+                    Using Mail As System.Net.Mail.MailMessage = New System.Net.Mail.MailMessage
                     Mail.From = New MailAddress(SmtpServerInfo.FromAdress)
                     For Each ToAdress As String In MailMessage.ToAdressList
                         Mail.To.Add(ToAdress)
@@ -34,6 +34,7 @@ Namespace Mail
                         Next
                     End If
                     Client.Send(Mail)
+                    End Using
                 Next
             End Using
         End Sub
