@@ -53,9 +53,9 @@ Namespace Progress
 
     Public ReadOnly Property Percent As Double
       Get
-        ' Computes (MaxValue - MinValue) * Value / 100, so Min 0, Max 200, Value 50 gives 100. The
-        ' product is Integer arithmetic, so large values overflow before the division.
-        Return ((MaxValue - MinValue) * Value) / 100.0
+        ' Computes (Value - MinValue) * 100 / (MaxValue - MinValue), so Min 0, Max 200, Value 50 gives 25. The
+        ' arithmetic is done in Double, so large values do not overflow.
+        Return (CDbl(Value) - MinValue) * 100.0 / (CDbl(MaxValue) - MinValue)
       End Get
     End Property
 
