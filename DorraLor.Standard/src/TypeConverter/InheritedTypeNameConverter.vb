@@ -101,6 +101,7 @@ Namespace TypeConverter
         Dim stack As New Stack(Of System.Reflection.Assembly)
         For Each ass In MyAsses
           stack.Push(ass)
+          Assemblies.Add(ass.FullName)
         Next
 
         ' Depth-first walk. Every popped assembly is scanned later, and each referenced assembly
