@@ -70,8 +70,8 @@ Namespace TypeConverter
         Public Overrides ReadOnly Property ComponentType As Type
             Get
                 ' ComponentType and PropertyType both use the item's runtime type, not a declared
-                ' type.
-                Return Source.GetType
+                ' type, or Object when the item is null.
+                Return If(Source Is Nothing, GetType(Object), Source.GetType)
             End Get
         End Property
 
@@ -83,7 +83,7 @@ Namespace TypeConverter
 
         Public Overrides ReadOnly Property PropertyType As Type
             Get
-                Return Source.GetType
+                Return If(Source Is Nothing, GetType(Object), Source.GetType)
             End Get
         End Property
 
