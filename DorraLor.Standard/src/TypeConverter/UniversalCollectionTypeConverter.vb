@@ -23,7 +23,7 @@ Namespace TypeConverter
             ' A property named "Caption" on the item takes precedence over ToString.
             Dim pd_caption = pdc("Caption")
             If pd_caption IsNot Nothing Then
-                Return pd_caption.GetValue(obj).ToString
+                Return pd_caption.GetValue(obj)?.ToString
             End If
             Return obj.ToString
         End Function
