@@ -168,9 +168,9 @@ Namespace Web.Helpers
                     ' call throws below.
                     HttpRequestResult = Result
 
-                    ' Throws only when the status is not 200 and nothing usable was parsed. A
+                    ' Throws only when the status is not a success status and nothing usable was parsed. A
                     ' non-200 with a parsed ResultException is returned for the caller to inspect.
-                    If Result.StatusCode <> 200 AndAlso Result.ResultObject Is Nothing AndAlso Result.ResultException Is Nothing Then
+                    If Not Result.IsSuccessStatusCode AndAlso Result.ResultObject Is Nothing AndAlso Result.ResultException Is Nothing Then
                         If Result.StatusCode > 0 Then Throw New Exception(String.Format("{0}: {1}", Result.StatusCode, Result.ReasonPhrase))
                         Throw New Exception("unbekannter Fehler")
                     End If
