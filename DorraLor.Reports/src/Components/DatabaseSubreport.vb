@@ -59,9 +59,10 @@ Public Class DatabaseSubreport
         End Get
         Set(ByVal value As Nullable(Of Integer))
             _DatabaseReportIdSer = value
-            ' A changed id discards the current layout. ForceReportSource then decides whether to
-            ' load again by comparing LastSaveTimeSeconds.
+            ' A changed id discards the current layout and its save time, so ForceReportSource
+            ' loads it again.
             Me.ReportSource = Nothing
+            Me.LastSaveTimeSeconds = 0
         End Set
     End Property
 
