@@ -43,6 +43,7 @@ Namespace Helpers
 		Private Sub AddHandlerForReport(XrReport As XtraReport)
 			Dim x = OurReports.FktReports.GetAllControls(XrReport, True)
 			For Each XRControl In x
+				If XRControlLst.ItemForXRControl(XRControl) IsNot Nothing Then Continue For
 				AddHandler XRControl.BeforePrint, AddressOf BeforePrintHandler
 				XRControlLst.Add(XRControl)
 			Next
