@@ -73,9 +73,10 @@ Public Class CommandHandlerPanel
             Case ReportCommand.SaveFile
                 ' we handle Save-Command for File or DB 
             Case ReportCommand.SaveFileAs
-                ' Database mode declines save-as without setting useNextHandler.
+                ' Database mode declines save-as and passes it to the next handler.
                 If UcReportDesignerDatabase.LoadSaveTarget = En.LoadSaveTarget.Database Then
                     ' in database-Mode use dx-Route
+                    useNextHandler = True
                     CanHandleCommand = False
                 End If
             Case Else
