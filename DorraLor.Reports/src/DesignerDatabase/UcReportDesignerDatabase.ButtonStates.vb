@@ -109,9 +109,12 @@ Partial Public Class UcReportDesignerDatabase
     End Sub
 
     Private Function GetFullFilename(ByVal Filename As String) As String
-        ' The ~ in a file name stands for the XtraReports storage root directory, so the
+        ' A leading ~ in a file name stands for the XtraReports storage root directory, so the
         ' recent-files list gets full paths. E.g. "~\a.repx" with root "C:\R" gives "C:\R\a.repx".
-        Dim s As String = Filename.Ok.Rpl("~", DevExpress.XtraReports.Configuration.Settings.Default.StorageOptions.RootDirectory, StringComparison.OrdinalIgnoreCase)
+        Dim s As String = Filename.Ok
+        If s.StartsWith("~", StringComparison.Ordinal) Then
+            s = DevExpress.XtraReports.Configuration.Settings.Default.StorageOptions.RootDirectory & s.Substring(1)
+        End If
         Return s
     End Function
 
