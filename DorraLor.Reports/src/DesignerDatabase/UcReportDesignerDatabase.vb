@@ -81,6 +81,7 @@ Partial Public Class UcReportDesignerDatabase
                     ' A broken stored layout is reported and the default report is opened in its
                     ' place; nothing is rethrown.
                     InsertExMessage(ex, "Report kann nicht geselen werden - leerer Bericht wird verwendet.", vbCrLf)
+                    mFktDirekt.MsgDX(Me, ex.Message, MessageBoxIcon.Warning, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
                 End Try
             End If
             ReportDesigner1.OpenReport(XrReport)
@@ -497,6 +498,7 @@ Partial Public Class UcReportDesignerDatabase
         DesignPanel.OpenReport(NewReport)
         ' The replaced report is marked Changed so Save becomes enabled.
         DesignPanel.ReportState = ReportState.Changed
+        Current_XRDesignPanel = DesignPanel
         mFktDirekt.MsgDX(Me, $"Übernommen ({e.ModeLoadSave.ToString})", MessageBoxIcon.Asterisk, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
 
     End Sub
