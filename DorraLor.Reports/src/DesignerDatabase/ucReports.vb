@@ -247,7 +247,7 @@ Public Class ucReports
     End Sub
     Private Sub DoGotoFromDesigner1()
         Dim DrReport = UcDesigner.UcReportDesignerDatabase1._Current_DrReport
-        If DrReport Is Nothing Then Exit Sub
+        If DrReport Is Nothing OrElse DrReport.ReportGroup Is Nothing Then Exit Sub
 
         ' The group node is focused before the row is searched, because focusing it reloads the
         ' list through GroupsFocusedNodeChangedHandler. Searching first would look in the old
