@@ -61,7 +61,7 @@ Public Module mFktReportsTables
 
     ''' <summary>
     ''' Every cell is first reset to Bottom only. Then Left is added to the first cell and Right to
-    ''' the last, so a single-cell row ends with Bottom|Left|Right.
+    ''' the last when the matching flag is set, so a single-cell row with both flags ends with Bottom|Left|Right.
     ''' </summary>
     Public Sub Setze_Border_Row_Unten(ByVal Row As DevExpress.XtraReports.UI.XRTableRow,
                                       ByVal AuchFirstLi As Boolean,
@@ -70,8 +70,8 @@ Public Module mFktReportsTables
             Setze_BorderSide_Cell(Cell, BorderSide.Bottom, En.TypBorderSet.Setzen)
         Next
 
-        Setze_BorderSide_Cell(Get_CellOfRow_First(Row), BorderSide.Left, En.TypBorderSet.Dazu)
-        Setze_BorderSide_Cell(Get_CellOfRow_Last(Row), BorderSide.Right, En.TypBorderSet.Dazu)
+        If AuchFirstLi Then Setze_BorderSide_Cell(Get_CellOfRow_First(Row), BorderSide.Left, En.TypBorderSet.Dazu)
+        If AuchLastRe Then Setze_BorderSide_Cell(Get_CellOfRow_Last(Row), BorderSide.Right, En.TypBorderSet.Dazu)
 
     End Sub
 
