@@ -44,10 +44,18 @@ Namespace Helpers.AnpassenColumns
                     ' widths 50 and 150 give a total of 200, so the shares are 25 and 75 at basis
                     ' 100.
                     Dim lBreiteAbs As Double = GetTotal(True)
-                    For Each aItm In Me
-                        aItm.SetzeWitdhRelativ(lBreiteAbs, BasisRelativ)
-                    Next
+                    Dim aVorher As Boolean = IsSettingValues
+                    IsSettingValues = True
+                    Try
+                        For Each aItm In Me
+                            aItm.SetzeWitdhRelativ(lBreiteAbs, BasisRelativ)
+                        Next
+                    Finally
+                        IsSettingValues = aVorher
+                    End Try
 
+                    mIsAktiv = value
+                Else
                     mIsAktiv = value
                 End If
 
@@ -143,6 +151,18 @@ Namespace Helpers.AnpassenColumns
             For Each aItm In Me
                 aItm.SetzeWitdhAbsolut(lBreiteTotal, BasisRelativ)
             Next
+        End Sub
+
+        Protected Overrides Sub RemoveItem(index As Integer)
+            AddHandlers(Me(index), False)
+            MyBase.RemoveItem(index)
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            For Each aItm In Me
+                AddHandlers(aItm, False)
+            Next
+            MyBase.ClearItems()
         End Sub
 
         Private Sub cColumns_ListChanged(sender As Object, e As ListChangedEventArgs) Handles Me.ListChanged
