@@ -563,6 +563,7 @@ Partial Public Class UcReportDesignerDatabase
             TrSub1.DatabaseReportId = Form.DatabaseReportId
             PropertyGridDockPanel1.Refresh()
         End If
+        Form.Dispose()
 
     End Sub
 

@@ -171,6 +171,7 @@ Namespace TypeEditors
                         If (aForm.Uebernommen) Then
                             value = aForm.DatabaseReportId
                         End If
+                        aForm.Dispose()
                     End If
             End Select
             ' A TypHandled value not listed above also ends here, with the value unchanged.
@@ -207,6 +208,7 @@ Namespace TypeEditors
             aWnd.AssignHandle(lHandle)
 
             Dim aStr As String = Fkt.Allg.mFktAllg.GetFilenameOpen(aWnd, value)
+            aWnd.ReleaseHandle()
             ' An empty result keeps the previous value.
             If (aStr <> "") Then
                 Return aStr
