@@ -479,6 +479,7 @@ Partial Public Class UcReportDesignerDatabase
 
         Dim Form As New Forms.fSpaltenbreiten With {.XRTableRow = Row}
         Form.ShowDialog(Me)
+        Form.Dispose()
 
     End Sub
 

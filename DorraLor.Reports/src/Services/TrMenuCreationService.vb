@@ -233,6 +233,7 @@ Namespace Services
 				items.Insert(index, MenuItemDescription.Separator)
 				index += 1
 				items.Insert(index, SplitCell)
+				index += 1
 			End If
 
 			If RowActive Then
@@ -297,9 +298,10 @@ Namespace Services
 			If rw Is Nothing Then
 				Return
 			End If
-			Dim frm As New fSpaltenbreiten
-			frm.XRTableRow = rw
-			frm.ShowDialog(Me.DesignPanel)
+			Using frm As New fSpaltenbreiten
+				frm.XRTableRow = rw
+				frm.ShowDialog(Me.DesignPanel)
+			End Using
 		End Sub
 
 		''' <summary>
