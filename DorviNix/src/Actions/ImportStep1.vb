@@ -278,7 +278,7 @@ Namespace Actions
                                 Throw New IO.FileNotFoundException(FilePathToImport, FilePathToImport)
                             End If
                             Dim TextToImport As String = System.IO.File.ReadAllText(FilePathToImport, ReadEncoding)
-                            TextToImport = System.IO.File.ReadAllText(FilePathToImport, System.Text.Encoding.UTF8)
+                            TextToImport = System.IO.File.ReadAllText(FilePathToImport, ReadEncoding)
 
                             FillTbImportText(Res, TextToImport)
                         Next
@@ -298,8 +298,8 @@ Namespace Actions
             ' Trimmed prefix that marks lines to leave out.
             Dim StartNichtImportieren As String = Res.DrVorlage.StartNotImport.TrimOk()
             Dim RemoveCharsAtStartEnde As String = vbLf & " " & vbCrLf
-            Dim Trenner As String = vbCrLf
-            Dim TextSplitted As String() = TextToImport.SplitRs(Trenner, StringSplitOptions.None)
+            Dim Trenner As String = vbLf
+            Dim TextSplitted As String() = TextToImport.Replace(vbCrLf, vbLf).SplitRs(Trenner, StringSplitOptions.None)
 
             ' Example: FirstRowNumber1Base = 3 gives start index 2, so two lines are skipped. Zero
             ' or negative values start at the first line. This is applied to each text separately.
@@ -318,7 +318,7 @@ Namespace Actions
                     ' Lines that are empty after trimming produce no row.
                     Case TextRowToImport = ""
                         Continue For
-                    Case TextRowToImport.StartsWith(StartNichtImportieren)
+                    Case StartNichtImportieren <> "" AndAlso TextRowToImport.StartsWith(StartNichtImportieren)
                         'nix
                     Case Else
                         DoInsertNewRowFromTextRow(Res, TextRowToImport, RowIndex)

@@ -29,7 +29,7 @@ Namespace DatenXpo
         ''' <summary>
         ''' A new template reads a text file (asking for it only when the stored one is missing),
         ''' ";"-separated from line 1, skips lines starting with "#", and is shown in the import
-        ''' form. (ImportStep1 skips every line when StartNotImport is empty.)
+        ''' form. (With an empty StartNotImport, ImportStep1 skips no line.)
         ''' </summary>
         Public Overrides Sub AfterConstruction()
             MyBase.AfterConstruction()
