@@ -370,7 +370,7 @@ Public Class UcImportVorlageField
         If drFocused Is Nothing Then Exit Sub
 
 
-        Dim exEditor As New DorraLor.Dx.Forms.fExpressionEditor
+        Using exEditor As New DorraLor.Dx.Forms.fExpressionEditor
         Dim lst As List(Of ColumnInfo) = New List(Of ColumnInfo)
 
         Select Case Me.DrFocusedVorlage.TypImportSource
@@ -417,6 +417,7 @@ Public Class UcImportVorlageField
             Me._DrFocused_ImportVorlageField.ExpressionString = exEditor.TExpressionEditor1.ExpressionEditorControl.Expression
             Me._DrFocused_ImportVorlageField.Save
         End If
+        End Using
     End Sub
 
     Private Sub DoExpressionTestSyntax()
