@@ -359,7 +359,9 @@ Partial Public Class UcPackagesDetail
 
             Dim bitmap As Bitmap = Me.DO_Create_Image(ImageSize)
 
+            Dim oldImage As Image = PicImage.Image
             PicImage.Image = bitmap ' Überträgt das Image in das Pic (Falls das Grafik Fehler gefeuert hat !) 
+            If oldImage IsNot Nothing AndAlso oldImage IsNot bitmap Then oldImage.Dispose()
 
             lbl_Zoom.Caption = Args.Zoom & "%"
 
