@@ -133,9 +133,10 @@ Public Class ucImportResult
 
                 Try
                     For Each col As DataColumn In tb.Columns
-                        ' The loop assumes every table column has a grid column; ItemByFieldName
-                        ' returns Nothing otherwise.
+                        ' Table columns without a grid column are skipped; ItemByFieldName
+                        ' returns Nothing for them.
                         Dim gridColumn = GvImportResult.Columns.ItemByFieldName(col.ColumnName)
+                        If gridColumn Is Nothing Then Continue For
 
                         ' Columns of other types keep the grid defaults.
                         Select Case True
