@@ -97,7 +97,7 @@ Public Class ucImportVorlageDataBase
         ' does nothing.
         Select Case e.Button.Properties.Tag.ToString
             Case "BUILD"
-                Dim f As New fQueryDesigner()
+                Using f As New fQueryDesigner()
                 'eingabe anzeigen 
                 f.UcQueryDesigner1.ConnectionString = Current_DrVorlage.DbConnectionString
                 f.UcQueryDesigner1.QueryString = Current_DrVorlage.DbQueryXml
@@ -106,6 +106,8 @@ Public Class ucImportVorlageDataBase
                 ' designer does not save them straight back.
                 AddHandler f.UcQueryDesigner1.PropertyChanged, AddressOf QueryDesigner_PropertyChanged
                 f.ShowDialog(Me)
+                RemoveHandler f.UcQueryDesigner1.PropertyChanged, AddressOf QueryDesigner_PropertyChanged
+                End Using
 
             Case "TEST"
 
