@@ -101,7 +101,7 @@ Public Class CellFormat
         End Set
     End Property
 
-    Private _ForeColorUse As Boolean = False
+    Private _ForeColorUse As Boolean = True
 
     ''' <summary> die Schriftfarbe nutzen </summary>
     <DefaultValue(True), Description("die Schriftfarbe nutzen")>
