@@ -43,15 +43,16 @@ Namespace Helpers
         Public Sub DoFromDb()
             FktAllg.DoCheckWeiterMoeglich(Owner, OptiOnlineProject)
 
-            Dim Dlg As New GetSelectedRowsForm
-            Dlg.ArgsIn.TypeOfRow = GetType(MaterialDb)
-            Dlg.ArgsIn.DataSource = SessionData.CreateXpCollection(Of MaterialDb)(False)
-            Dlg.ArgsIn.TextHeader = "Materialien aus Bibliothek"
-            Dlg.ArgsIn.MultiSelect = True
-            ' Nothing is added when the dialog closes. The adding happens only in this handler,
-            ' when the dialog reports rows as taken over.
-            AddHandler Dlg.ClickedUebernommen, AddressOf EhClickedUebernommen
-            Dlg.ShowDialog(Owner)
+            Using Dlg As New GetSelectedRowsForm
+                Dlg.ArgsIn.TypeOfRow = GetType(MaterialDb)
+                Dlg.ArgsIn.DataSource = SessionData.CreateXpCollection(Of MaterialDb)(False)
+                Dlg.ArgsIn.TextHeader = "Materialien aus Bibliothek"
+                Dlg.ArgsIn.MultiSelect = True
+                ' Nothing is added when the dialog closes. The adding happens only in this handler,
+                ' when the dialog reports rows as taken over.
+                AddHandler Dlg.ClickedUebernommen, AddressOf EhClickedUebernommen
+                Dlg.ShowDialog(Owner)
+            End Using
         End Sub
 
         Private Sub EhClickedUebernommen(sender As Object, e As GetSelectedRowsForm.ClickedUebernommenEventArgs)
