@@ -193,10 +193,12 @@ Public Class AutoLayoutProvider
     End Sub
 
     Public Function DoLayoutRestore() As component()
+        If UseComponents Is Nothing Then Return New component() {}
         Dim ERet As component() = UseComponents.DoLayoutRestore
         Return ERet
     End Function
     Public Function DoLayoutSave() As component()
+        If UseComponents Is Nothing Then Return New component() {}
         Dim ERet As component() = UseComponents.DoLayoutSave
         Return ERet
     End Function
