@@ -179,6 +179,7 @@ Public MustInherit Class cUseComponent
         If Not oLayout Is Nothing Then
             oLayout.ComponentTo(Me, Component)
             IsRestored = True
+            Erg = True
             Provider.OnRestoredComponent(a)
         End If
         Return Erg
