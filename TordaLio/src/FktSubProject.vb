@@ -41,7 +41,7 @@ Friend Class FktSubProject
                 For Each Snip In Pg.GuillotineSnips
                     Summ.SumDim2CuttingLength = Summ.SumDim2CuttingLength + Snip.Length
                 Next
-                Summ.SumDim2AreaCutting = Blanc.Area - Summ.SumDim2AreaPacked - Summ.SumDim2AreaRestAll
+                Summ.SumDim2AreaCutting = Summ.SumDim2CalcAreaBlancs - Summ.SumDim2AreaPacked - Summ.SumDim2AreaRestAll
             Else
                 '1 Dimensional
                 Summ.SumDim1HeightBlancs = Blanc.Height
