@@ -159,6 +159,7 @@ Partial Public Class UcBuildConnection
         Me.ValidateChildren()
         Me.ConnectionStringClone = Me.ConnectionString
         Me.DoRefresh()
+        Me.IsChanged = False
     End Sub
 
     Private Sub DoRefresh()
