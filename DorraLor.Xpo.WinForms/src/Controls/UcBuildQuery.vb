@@ -119,7 +119,7 @@ Public Class UcBuildQuery
         End If
         If e.context.Instance.GetType Is GetType(DatabaseQuery) Then
 
-            If e.context.Instance Is QueryString Then
+            If TypeOf e.context.Instance Is DatabaseQuery Then
                 Select Case e.context.PropertyDescriptor.Name
                     Case "DxQueryXml"
                         Dim sRetV = DoEditDxQueryXml(e.service, e.value)
