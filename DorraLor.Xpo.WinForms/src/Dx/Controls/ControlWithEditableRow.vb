@@ -150,7 +150,8 @@ Partial Public Class ControlWithEditableRow
 		Set(value As XPBaseObject)
 			' Assigning the same instance again raises neither SettingEditableRow nor RowChanged.
 			If Me._EditableRow Is value Then Exit Property
-			Dim args As New SettingEditableRowEventArgs(value)
+			Dim args As New SettingEditableRowEventArgs(Me.CurrentMasterRow)
+			args.EditableRow = value
 			RaiseEvent SettingEditableRow(Me, args)
 			' Handlers of SettingEditableRow may swap in another row; the row stored is the one
 			' left in args, which starts as the incoming value.
