@@ -302,7 +302,7 @@ Namespace Dx.Controls
             End If
 
             Dim evsetted As New MasterRowFilterSettedEventArgs(DataSource, MasterRow, _MasterValue, Me.MasterFilterMode)
-            RaiseEvent MasterRowFilterSetted(Me, MasterRowFilterSettingEventArgs)
+            RaiseEvent MasterRowFilterSetted(Me, evsetted)
         End Sub
 
         Private Sub DoRefreshInfoLabel()
@@ -486,7 +486,7 @@ Namespace Dx.Controls
 
 		''' <summary>
 		''' Holds the master key last applied by DoSetMasterFilterToDataSource. It belongs to the
-		''' control, not to a collection, so assigning a new DataSource does not clear it.
+		''' control, not to a collection, so assigning a different DataSource clears it.
 		''' </summary>
 		Private MasterValueAlt As Object = Nothing
 
@@ -499,6 +499,7 @@ Namespace Dx.Controls
             Set(value As XPBaseCollection)
                 ' There is no equality check. Every assignment reapplies the master filter when
                 ' MasterRowType is set and rebinds the grid.
+                If value IsNot _DataSource Then Me.MasterValueAlt = Nothing
                 _DataSource = value
                 If Not Me.MasterRowType Is Nothing Then
                     DoSetMasterFilterToDataSource(Me._DataSource)
