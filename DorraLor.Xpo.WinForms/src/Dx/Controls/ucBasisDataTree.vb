@@ -394,7 +394,7 @@ Public Class ucBasisDataTree
                        DoShow.BringToFront()
                    End Sub)
 
-            OnControlCreated(LoadedControl)
+            Invoke(Sub() OnControlCreated(LoadedControl))
         Catch ex As Exception
             Throw
         Finally
@@ -462,7 +462,9 @@ Public Class ucBasisDataTree
 
     Public Async Function DoLoadControlAsync(ItemWithAtt As ItemWithAtt) As Task
         Await Task.Factory.StartNew(Sub()
-                                        DoLoadControl(ItemWithAtt)
+                                        SyncLock LoadedControls
+                                            DoLoadControl(ItemWithAtt)
+                                        End SyncLock
                                     End Sub)
 
     End Function
