@@ -28,7 +28,7 @@ Namespace Dx.Controls
 			InitializeComponent()
 		End Sub
 
-		<DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden),
+		<DesignerSerializationVisibility(DesignerSerializationVisibility.Visible),
 			Browsable(False),
 			Category("DorraLor"),
 			Description(""), DefaultValue("")>
@@ -217,7 +217,7 @@ Namespace Dx.Controls
 				Return MyControl.LayoutSaveZusatz
 			End Get
 			Set(value As String)
-				MyControl.LayoutSaveZusatz = value
+				TypeDescriptor.GetProperties(MyControl)("LayoutSaveZusatz").SetValue(MyControl, value)
 			End Set
 		End Property
 
