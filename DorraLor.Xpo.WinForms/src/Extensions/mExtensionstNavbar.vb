@@ -56,12 +56,15 @@ Public Module mExtensionstNavbar
             If XPCol IsNot Nothing Then
                 Grid1.CloseEditor()
                 Grid1.BeginDataUpdate()
-                Grid1.FocusInvalidRow()
-                ' Handlers see the collection before Reload runs.
-                XpoWinFormFw.GlobalEvents.OnReloadingXpCollection(Sender, XPCol)
+                Try
+                    Grid1.FocusInvalidRow()
+                    ' Handlers see the collection before Reload runs.
+                    XpoWinFormFw.GlobalEvents.OnReloadingXpCollection(Sender, XPCol)
 
-                XPCol.Reload()
-                Grid1.EndDataUpdate()
+                    XPCol.Reload()
+                Finally
+                    Grid1.EndDataUpdate()
+                End Try
             End If
         Next
         ' Only the original grid gets its focus back, by key property name.
