@@ -144,7 +144,9 @@ Namespace Xpo.WinForms.Helpers
                 InitLevelTree(GridControl, NewNode.Nodes, ClassInfoNext.ClassType)
             Next
 
-            IsInited = True
+            If Nodes Is Me.GridControl.LevelTree.Nodes Then
+                IsInited = True
+            End If
         End Sub
 
         ''' <summary>
