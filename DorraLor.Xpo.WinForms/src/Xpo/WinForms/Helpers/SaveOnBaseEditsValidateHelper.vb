@@ -64,7 +64,7 @@ Namespace Xpo.WinForms.Helpers
             Next
         End Sub
 
-        Private Sub Eh_Validating(sender As Object, e As EventArgs)
+        Private Sub Eh_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
             DoCheckSave(DirectCast(sender, BaseEdit))
         End Sub
 
