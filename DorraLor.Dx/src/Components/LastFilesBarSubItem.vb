@@ -70,14 +70,18 @@ Public Class LastFilesBarSubItem
             ' The list loads lazily on first access and is sorted only here. Later adds and
             ' removes rely on LastFileList to keep the order. Filename must be set before this, or
             ' LoadLastFiles throws.
-            If _LastFiles Is Nothing Then
-                _LastFiles = LoadLastFiles()
-                _LastFiles.Sort()
-            End If
-            Return _LastFiles
+            SyncLock _LastFilesLock
+                If _LastFiles Is Nothing Then
+                    Dim Loaded As LastFileList = LoadLastFiles()
+                    Loaded.Sort()
+                    _LastFiles = Loaded
+                End If
+                Return _LastFiles
+            End SyncLock
         End Get
     End Property
     Private _LastFiles As LastFileList
+    Private ReadOnly _LastFilesLock As New Object()
 
 
     <System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
