@@ -101,6 +101,7 @@ Namespace Controls
                     DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm()
                 End If
             Catch ex As Exception
+                DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm(False)
                 MsgDxEx(Me, ex, DorraLor.Ex.ShowDetails.Yes)
             End Try
 
