@@ -30,7 +30,7 @@ Partial Public Class tContainerNachladen
     Public Property _IsActiv As Boolean = True
     <Description("Der Text, der während des Ladens als Busy im fMain gezeigt werden soll"),
     Category("TrDx"),
-    DefaultValue("Controls")>
+    DefaultValue("Control")>
     Public Property _TextNachladen As String = "Control"
 #End Region
 #Region "Publik Properties"
