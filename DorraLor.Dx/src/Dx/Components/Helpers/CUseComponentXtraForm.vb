@@ -87,7 +87,7 @@ Public Class CUseComponentXtraForm
 	End Sub
 
 	Private Sub EH_ClickSize(ByVal Sender As Object, e As EventArgs)
-		Dim Dlg As New DorraLor.Dx.Forms.EditSizeForm
+		Using Dlg As New DorraLor.Dx.Forms.EditSizeForm
 		Dlg.Arg.Size = XtraForm.Size
 		Dlg.Arg.IsFloatValue = False
 		Call Dlg.ShowDialog(XtraForm)
@@ -95,6 +95,7 @@ Public Class CUseComponentXtraForm
 		If Dlg.Uebernommen = True Then
 			XtraForm.Size = Dlg.Arg.Size
 		End If
+		End Using
 	End Sub
 
 	Private Sub Form_ClientSizeChanged(sender As Object, e As EventArgs) Handles Form.ClientSizeChanged
