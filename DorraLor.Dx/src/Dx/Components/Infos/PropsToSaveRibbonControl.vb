@@ -18,9 +18,9 @@ Namespace Dx.Components.Infos
     Public Property BLOB As Byte()
     Private ReadOnly Property FnToSaveTmp As String
       Get
-        ' Fixed file name in the temp folder, so saves and restores running at the same time share
-        ' one file.
-        Return Path.Combine(Path.GetTempPath, "Co2dRibbonControl.xml")
+        ' Unique file name in the temp folder, so saves and restores running at the same time each
+        ' use their own file.
+        Return Path.Combine(Path.GetTempPath, "Co2dRibbonControl_" & Guid.NewGuid().ToString("N") & ".xml")
       End Get
     End Property
     Protected Overrides Sub DoComponentFrom(UseComponent As cUseComponent, Component As System.ComponentModel.Component)
@@ -30,9 +30,10 @@ Namespace Dx.Components.Infos
       Try
         RibbonControl.SaveLayoutToXml(Fn)
         Me.BLOB = File.ReadAllBytes(Fn)
-        File.Delete(Fn)
       Catch ex As Exception
-        Dim X As Integer = 0
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
+      Finally
+        If File.Exists(Fn) Then File.Delete(Fn)
       End Try
     End Sub
     Protected Overrides Sub DoComponentTo(UseComponent As cUseComponent, Component As System.ComponentModel.Component)
@@ -43,9 +44,10 @@ Namespace Dx.Components.Infos
       Try
         File.WriteAllBytes(Fn, Me.BLOB)
         RibbonControl.RestoreLayoutFromXml(Fn)
-        File.Delete(Fn)
       Catch ex As Exception
-        Dim X As Integer = 0
+        Global.DorraLor.GlobalEvents.OnException(Component, ex)
+      Finally
+        If File.Exists(Fn) Then File.Delete(Fn)
       End Try
     End Sub
   End Class
