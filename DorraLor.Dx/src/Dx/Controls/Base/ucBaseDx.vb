@@ -132,7 +132,7 @@ Partial Public Class ucBaseDx
         Catch ex As Exception
             ' Adds this control's name to the exception before passing it on. Plain Throw keeps
             ' the original stack trace.
-            ex.Data.Add("Controlname", Me.Name)
+            If Not ex.Data.Contains("Controlname") Then ex.Data.Add("Controlname", Me.Name)
             Throw
         End Try
     End Sub
