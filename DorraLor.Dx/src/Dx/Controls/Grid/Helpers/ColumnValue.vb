@@ -25,8 +25,8 @@ Public Class ColumnValue
         FieldName = DxColumn.FieldName
         Caption = DxColumn.Caption
         Dim ColumnEdit As DevExpress.XtraEditors.Repository.RepositoryItem = DxColumn.ColumnEdit
-        ' Format values are read only when the column has an editor. Otherwise they keep their
-        ' defaults, and those defaults are written back later.
+        ' Format values are read from the editor when the column has one. Otherwise the display
+        ' format is read from the column itself, and the edit format keeps its defaults.
         If ColumnEdit IsNot Nothing Then
             With ColumnEdit
                 EditFormatType = .EditFormat.FormatType
@@ -34,6 +34,9 @@ Public Class ColumnValue
                 DisplayFormatType = .DisplayFormat.FormatType
                 DisplayFormatString = .DisplayFormat.FormatString
             End With
+        Else
+            DisplayFormatType = DxColumn.DisplayFormat.FormatType
+            DisplayFormatString = DxColumn.DisplayFormat.FormatString
         End If
         Width = DxColumn.Width
         Fixed = DxColumn.Fixed
