@@ -49,14 +49,14 @@ Public Class GridViewDragHelper(Of TypRows)
     End Sub
 
     Private Sub GridView_MouseUp(sender As Object, e As MouseEventArgs) Handles GridView.MouseUp
-        ' Rectangle.Empty contains no point, so after release no drag starts until the next left
+        ' Rectangle.Empty marks no press, so after release no drag starts until the next left
         ' press sets a new box.
         dragBoxFromMouseDown = Rectangle.Empty
     End Sub
 
     Private Sub GridView_MouseMove(sender As Object, e As MouseEventArgs) Handles GridView.MouseMove
         If (e.Button = MouseButtons.Left) Then
-            If (dragBoxFromMouseDown.Contains(e.Location)) Then
+            If (dragBoxFromMouseDown <> Rectangle.Empty AndAlso Not dragBoxFromMouseDown.Contains(e.Location)) Then
                 If GridView.SelectedRowsCount > 0 Then
 
 
