@@ -72,7 +72,7 @@ Namespace Dx.Controls.Grid.Helpers
 				' CreateNewRow may return Nothing to skip; then focus stays and AddedToTarget is
 				' not raised.
 				If Not neueZeile Is Nothing Then
-					TargetView.FindRowAndGoto(neueZeile)
+					If GotoNewRowInTargetView Then TargetView.FindRowAndGoto(neueZeile)
 					OnAddedToTarget(RowConfig, neueZeile, Wert)
 				End If
 			Else
