@@ -22,7 +22,7 @@ End Class
 
 ''' <summary>
 ''' Adds read-only unbound columns for a dotted property path starting at tRow. For "A.B.C", AlleAb2
-''' adds columns B and C, and NurLetzte adds only B, because it always uses arr(1).
+''' adds columns B and C, and NurLetzte adds only C, the last segment.
 ''' </summary>
 Public Class UnboundGridColumnHelper(Of tRow As XPBaseObject)
     Inherits UnboundGridColumnHelper
@@ -46,6 +46,14 @@ Public Class UnboundGridColumnHelper(Of tRow As XPBaseObject)
         Dim typ As Type = GetType(tRow)
         Dim pi = typ.GetProperty(arr(0))
         Dim pt As Type = pi.PropertyType
+        If ColsToUse = ColsToUseEnum.NurLetzte AndAlso arr.Length > 2 Then
+            For j As Integer = 1 To arr.Length - 2
+                pi = pt.GetProperty(arr(j))
+                pt = pi.PropertyType
+            Next
+            Start = arr.Length - 1
+            Ende = Start
+        End If
         For i As Integer = Start To Ende
             Dim pname As String = arr(i)
             Dim pinf = pt.GetProperty(pname)
