@@ -214,7 +214,7 @@ Namespace Dx.Controls.Grid.Helpers
             ' other way.
             Dim OK_ALT_SORT As Boolean = (Not IstGültigeSortierung) And FokusIstZeile And OK_FOKUS_oBEREICH_OHNE_ERSTE
             If btn_SORT_ALT IsNot Nothing Then btn_SORT_ALT.Enabled = OK_ALT_SORT
-            If btn_SORT_UEBERNEHMEN IsNot Nothing Then btn_SORT_UEBERNEHMEN.Enabled = OK_ALT_SORT
+            If btn_SORT_UEBERNEHMEN IsNot Nothing Then btn_SORT_UEBERNEHMEN.Enabled = OK_ALT_SORT And NICHT_Gefiltert
 
             ' DataRowCount counts only rows that pass the filter, so renumbering under a filter
             ' would skip the hidden rows.
