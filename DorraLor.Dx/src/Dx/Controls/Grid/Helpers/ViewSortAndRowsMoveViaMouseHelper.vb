@@ -448,7 +448,7 @@ Public Class ViewSortAndRowsMoveViaMouseHelper
         '-----------------------------------------------
         DoUpdateRows(RowHandlesToUpdate)
 
-        View.FocusedRowHandle = e.targetRow
+        View.FocusedRowHandle = nZielHandle
     End Sub
     Friend Overridable Sub DoUpdateRows(RowHandlesToUpdate As List(Of Integer))
         Dim ImmediateUpdateRowPosition = View.OptionsBehavior.ImmediateUpdateRowPosition
