@@ -26,6 +26,22 @@ Public Class IniAndMessageTests
         Assert.Equal("Säge", Direkt.Read_Value(Of String)("Allgemein", "Name"))
     End Sub
 
+    Public Class Saege
+        Inherits IniInhalte
+        <InIni("Saege")> Public Property Blatt As Double = 3.2
+        <InIni("Saege", InCheckSumme:=False)> Public Property Fenster As String = "links"
+    End Class
+
+    <Fact>
+    Public Sub ChecksumCoversOnlyTheValuesMarkedForIt()
+        Dim Settings As New Saege
+        Dim Before = Settings.GetCheckSumme()
+        Settings.Fenster = "rechts"
+        Assert.Equal(Before, Settings.GetCheckSumme())
+        Settings.Blatt = 4.5
+        Assert.NotEqual(Before, Settings.GetCheckSumme())
+    End Sub
+
     <Fact>
     Public Sub TrySubHandsTheErrorToTheGlobalHandlerInsteadOfShowingIt()
         Dim Seen As Exception = Nothing
