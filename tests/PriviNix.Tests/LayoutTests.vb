@@ -41,6 +41,16 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Public Sub LayoutProviderJoinsTheComponentsOfAFormAtRuntime()
+        Using Components As New System.ComponentModel.Container
+            Dim Provider As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
+            Components.Add(Provider)
+            Assert.Same(Components, Provider.Container)
+            Assert.Null(Provider.ContainerControl)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SplitterPlaceIsSavedOnClosingAndRestored()
         Startup.Init(New ProgramDatabase(DatabaseTests.TempDatabase()))
         Dim Open = Function() As (Form, SplitContainer)
