@@ -78,6 +78,19 @@ Public Class FrameworkDxTests
     End Sub
 
     <Fact>
+    Public Sub PropsDialogWhoseAcceptanceIsCancelledAndThenClosedReportsNoAcceptance()
+        Using Dlg As New Global.DorraLor.WinForms.Forms.fShowProps
+            AddHandler Dlg.ClickedUeberommen, Sub(s, e) e.Cancel = True
+            WhenShown(Function(f) f Is Dlg, Sub(f)
+                                                Click(f, "Übernehmen")
+                                                f.Close()
+                                            End Sub)
+            Dlg._Show(New Brett With {.Name = "Buche"}, Nothing, "Brett", True)
+            Assert.False(Dlg.resUebernommen)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GridColumnsAreBuiltFromColumnInfosAndEditTheRows()
         Using F As New Form, Grid As New DevExpress.XtraGrid.GridControl With {.Dock = DockStyle.Fill}
             Dim View As New Global.DorraLor.Dx.Controls.Grid.TView
