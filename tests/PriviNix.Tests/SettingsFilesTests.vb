@@ -48,4 +48,12 @@ Public Class SettingsFilesTests
         Assert.Contains("db.sqlite", Obscure)
     End Sub
 
+    <Fact>
+    Public Sub ConnectionStringWithAnApostropheInAQuotedPathIsDecrypted()
+        Dim Plain = "Data Source=""/home/o'brien/db.sqlite"";Password=geheim"
+        Dim Crypted = FktConnectionString.DoEnCryptConnectionString(GlobalSettings.Crt, Plain)
+        Dim Back = FktConnectionString.DoDeCryptConnectionString(GlobalSettings.Crt, Crypted).ToLower
+        Assert.Contains("password=geheim", Back)
+    End Sub
+
 End Class
