@@ -128,6 +128,14 @@ Public Class DrawingTests
     End Sub
 
     <Fact>
+    Public Sub TreeOfAProjectNotCalculatedYetShowsItsSourceData()
+        Dim Prj = Calculated(), Tv As New TreeView
+        Prj.Result = Nothing
+        Call New DrawerTree().DO_Draw(Tv, Prj, New TREE.DrawInfos_Tree)
+        AssertStarts(Prj.Source.Cuts.Select(Function(c) $"{c.Count} x {c.NameObject} ("), Tv.Nodes(0).Nodes(0).Nodes(1).Nodes)
+    End Sub
+
+    <Fact>
     Public Sub DefaultTextsOfPackagesPartsRestsHolesAndCutLinesAreFilled()
         Dim Prj = Calculated()
         For Each Pg In Prj.Result.Packages.Where(Function(p) p.Dimension = DimensionEnum.DIM2)
@@ -147,4 +155,5 @@ Public Class DrawingTests
         Dim Drawn = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA] [RC_CO]x[$]end").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)
         Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) $"{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject} {c.Count}x{vbCrLf}end")), Drawn)
     End Sub
+
 End Class
