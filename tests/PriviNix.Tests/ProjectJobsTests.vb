@@ -376,6 +376,19 @@ Public Class ProjectJobsTests
     End Sub
 
     <Fact>
+    Public Sub TextFileWithLineFeedLineEndsIsImportedOneRowPerLine()
+        Dim Cuts = Path.Combine(Dir, "zuschnitte_lf.csv")
+        File.WriteAllText(Cuts, String.Join(vbLf, "Material;Hoehe;Breite;Anzahl", "SP;600;400;4", "ST;1250;0;6"))
+        Using Main = Start()
+            Library(Main.Database, ("ST", DimensionEnum.Dim1, 3), ("SP", DimensionEnum.Dim2, 4))
+            Template(Main.Database, "Zuschnitte", TypImportTargetEnum.Zuschnitt, Cuts, Source("MaterialKey", "1"), Source("Height", "2"), Source("Width", "3"), Source("Count", "4"))
+            Run(Main, "Projekt", "Importieren", Sub(F) Import(F, "Zuschnitte", True))
+            Assert.Empty(Errors)
+            Assert.Equal({"SP 600x400 4", "ST 1250x0 6"}, Main.Project.Source.Cuts.Select(Function(c) $"{c.MaterialKey} {c.Height}x{c.Width} {c.Count}"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DatabaseTemplatesImportQueryRowsIntoTheProjectAndIntoTheMaterialLibrary()
         Using Main = Start()
             Dim Db = Main.Database
