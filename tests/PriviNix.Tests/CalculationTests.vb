@@ -140,4 +140,10 @@ Public Class CalculationTests
             Assert.False(Oop.HasResult)
         Next
     End Sub
+
+    <Fact>
+    Public Sub SheetAreasOfPartsRestsAndCuttingAddUpToTheTrimmedSheet()
+        Dim R = Calculate(Sheets())
+        Assert.All(R.Packages, Sub(Pg) Assert.Equal(Pg.Summaries.SumDim2CalcAreaBlancs, Pg.Summaries.SumDim2AreaPacked + Pg.Summaries.SumDim2AreaRestAll + Pg.Summaries.SumDim2AreaCutting, 6))
+    End Sub
 End Class
