@@ -152,4 +152,12 @@ Public Class ObjectModelTests
             RemoveHandler GlobalEvents.NeedReportWrapperData, Give
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SingleMaterialCalculationKeepsTheProjectsMaterialKeys()
+        Dim Oop = T.Sheets()
+        Oop.Source.OnlyOneMaterialUse = True : Oop.Source.OnlyOneMaterialDimension = DimensionEnum.Dim2 : Oop.Source.OnlyOneMaterialCutWidth = 4
+        Assert.NotEmpty(T.Calculate(Oop).Packages)
+        Assert.All(Oop.Source.Blancs.Select(Function(b) b.MaterialKey).Concat(Oop.Source.Cuts.Select(Function(x) x.MaterialKey)), Sub(k) Assert.Equal("SP", k))
+    End Sub
 End Class
