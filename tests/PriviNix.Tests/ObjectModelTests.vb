@@ -160,4 +160,20 @@ Public Class ObjectModelTests
         Assert.NotEmpty(T.Calculate(Oop).Packages)
         Assert.All(Oop.Source.Blancs.Select(Function(b) b.MaterialKey).Concat(Oop.Source.Cuts.Select(Function(x) x.MaterialKey)), Sub(k) Assert.Equal("SP", k))
     End Sub
+
+    <Fact>
+    Public Sub UsedBlancReportListOfAProjectNotYetCalculatedHasNoGain()
+        Dim Oop = T.Sheets()
+        Dim Give As EventHandler(Of GlobalEvents.NeedReportWrapperDataEventArgs) =
+            Sub(s, e)
+                If TypeOf e.ReportDataSources Is Reports.ReportProject Then CType(e.ReportDataSources, Reports.ReportProject).Project = Oop
+            End Sub
+        AddHandler GlobalEvents.NeedReportWrapperData, Give
+        Try
+            Dim Blancs As New Reports.ProjectResultUsedBlancLst(DimensionEnum.Dim2)
+            Assert.Equal((0.0, 0.0), (Blancs.SumAreaOrLengthTotal, Blancs.GainTotalPercent))
+        Finally
+            RemoveHandler GlobalEvents.NeedReportWrapperData, Give
+        End Try
+    End Sub
 End Class
