@@ -364,6 +364,27 @@ Public Class DatabaseWindowsTests
     End Sub
 
     <Fact>
+    Public Sub ConnectionStringEditedAndResetInTheQueryDesignerLeavesSaveAndResetDisabled()
+        Dim Enabled As New List(Of Boolean)
+        Using Main = Start(DatabaseTests.TempDatabase())
+            WhenReady("Abfrage erstellen", AddressOf Modal(Of fQueryDesigner),
+                      Sub(F)
+                          Dim Conn = AllControls(F).OfType(Of DorraLor.Controls.UcBuildConnection).Single
+                          Dim Buttons = Function() AllControls(Conn).OfType(Of ToolStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Where(Function(i) i.Name = "BtnSave" OrElse i.Name = "BtnReset").Select(Function(i) i.Enabled)
+                          Press(Conn, "BtnEdit")
+                          Type(AllControls(Conn).OfType(Of MemoEdit).Single, Main.Database.ConnectionString & ";Pooling=False")
+                          Enabled.AddRange(Buttons())
+                          Press(Conn, "BtnReset")
+                          Enabled.AddRange(Buttons())
+                          F.Close()
+                      End Sub)
+            Main.ShowQueryDesigner()
+        End Using
+        AssertNoFailures()
+        Assert.Equal({True, True, False, False}, Enabled.ToArray)
+    End Sub
+
+    <Fact>
     Public Sub NotUsedFieldsWindowListsTheTablesXpoCreatedAndFindsAColumnNoClassHas()
         Dim Tables As String() = Nothing, Columns As String() = Nothing, InModel As String() = Nothing
         Using Main = Start(DatabaseTests.TempDatabase())
