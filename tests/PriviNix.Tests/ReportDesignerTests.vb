@@ -158,4 +158,22 @@ Partial Public Class ProjectJobsTests
         Assert.Equal("Zuschnitte", Row.ReportName)
         Assert.Equal({"Zuschnittliste"}, Labels(Global.DorraLor.Reports.Tools.Reports.GetXtraReportFromXml(Row.ReportLayoutXml, Global.DorraLor.En.ModeError.ThrowError)))
     End Sub
+
+    <Fact>
+    Public Sub DatabaseReportOpenedInTheDesignerIsNamedWithoutAStrayParenthesis()
+        Dim Info As String = Nothing
+        Using Main = Start()
+            Run(Main, "Berichte", "Designer (Datenbank)",
+                Sub(F)
+                    Dim Designer = DirectCast(F, fReportDesignerDatabase).UcDesigner1, Reports = Designer.UcReports1
+                    Press(Designer.UcReportGroups1, "BtnAddNew")
+                    Press(Reports, "BtnAddNew")
+                    Edit(Reports, "ReportName", "Zuschnitte")
+                    Press(Reports, "Edit")
+                    Info = Designer.UcReportDesignerDatabase1.lblReportInfo.Caption
+                End Sub)
+        End Using
+        Assert.Empty(Errors)
+        Assert.EndsWith("Zuschnitte", Info)
+    End Sub
 End Class
