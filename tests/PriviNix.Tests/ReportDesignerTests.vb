@@ -176,4 +176,20 @@ Partial Public Class ProjectJobsTests
         Assert.Empty(Errors)
         Assert.EndsWith("Zuschnitte", Info)
     End Sub
+
+    <Fact>
+    Public Sub ColumnWidthsDialogShowsEachCellsShareOfTheRow()
+        Dim Table As New XRTable, Row As New XRTableRow, Shares As Object() = Nothing
+        Table.Rows.Add(Row)
+        Row.Cells.Add(New XRTableCell With {.Name = "Material", .WidthF = 50})
+        Row.Cells.Add(New XRTableCell With {.Name = "Hoehe", .WidthF = 150})
+        Using F As New Global.DorraLor.Reports.Forms.fSpaltenbreiten With {.XRTableRow = Row}
+            F.Show()
+            Application.DoEvents()
+            Dim Cells = DirectCast(AllControls(F).OfType(Of DevExpress.XtraGrid.GridControl).Single.MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+            Shares = Enumerable.Range(0, Cells.DataRowCount).Select(Function(i) Cells.GetRowCellValue(i, "WitdhRelativ")).ToArray
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal(New Object() {25.0, 75.0}, Shares)
+    End Sub
 End Class
