@@ -192,4 +192,31 @@ Partial Public Class ProjectJobsTests
         Assert.Empty(Errors)
         Assert.Equal(New Object() {25.0, 75.0}, Shares)
     End Sub
+
+    <Fact>
+    Public Sub DatabaseSubreportSwitchedToAnotherReportLoadsThatReportsLayout()
+        Dim Loaded As String() = Nothing
+        Using Main = Start()
+            Dim Rows = {"Kopf", "Zuschnittliste"}.Select(
+                Function(Text)
+                    Dim Layout As New XtraReport
+                    Layout.Bands.Add(New DetailBand)
+                    Layout.Bands(0).Controls.Add(New XRLabel With {.Text = Text})
+                    Dim Row As New Global.DorraLor.Xpo.Daten.tbReports(Main.Database.Session) With {.ReportName = Text}
+                    Using Stream As New MemoryStream
+                        Layout.SaveLayoutToXml(Stream)
+                        Row.ReportLayoutXml = Global.DorraLor.FktBlob.Stream_To_Text(Stream)
+                    End Using
+                    Row.Save()
+                    Return Row
+                End Function).ToArray
+            Dim Subreport As New Global.DorraLor.Reports.Components.DatabaseSubreport With {.DatabaseReportId = Rows(1).Id}
+            Subreport.DoForceReportSource()
+            Subreport.DatabaseReportId = Rows(0).Id
+            Subreport.DoForceReportSource()
+            Loaded = If(Subreport.ReportSource Is Nothing, {}, Labels(Subreport.ReportSource))
+        End Using
+        Assert.Empty(Errors)
+        Assert.Equal({"Kopf"}, Loaded)
+    End Sub
 End Class
