@@ -115,6 +115,28 @@ Public Class FrameworkDxTests
     End Sub
 
     <Fact>
+    Public Sub ColumnSettingsKeepTheDisplayFormatOfAColumnWithoutEditor()
+        Using F As New Form, Grid As New DevExpress.XtraGrid.GridControl With {.Dock = DockStyle.Fill}
+            Dim View As New DevExpress.XtraGrid.Views.Grid.GridView
+            Grid.MainView = View : Grid.ViewCollection.Add(View)
+            F.Controls.Add(Grid) : F.Show()
+            Grid.DataSource = New List(Of Brett) From {New Brett With {.Name = "Buche", .Laenge = 2000}}
+            Dim Laenge = View.Columns("Laenge")
+            Laenge.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+            Laenge.DisplayFormat.FormatString = "n2"
+            WhenShown(Function(x) TypeOf x Is Global.DorraLor.Dx.Forms.fSettingsColumnView,
+                      Sub(Settings)
+                          AllControls(Settings).OfType(Of SimpleButton).Single(Function(b) b.Name = "btnOk").PerformClick()
+                          Settings.Close()
+                      End Sub)
+            Global.DorraLor.Dx.Forms.fSettingsColumnView.ShowForComponent(F, View).Dispose()
+            Assert.Null(Laenge.ColumnEdit)
+            Assert.Equal("n2", Laenge.DisplayFormat.FormatString)
+            Assert.Equal(DevExpress.Utils.FormatType.Numeric, Laenge.DisplayFormat.FormatType)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LayoutItemsAreBuiltFromColumnInfosAndEditTheRow()
         Using F As New Form, Lc As New Global.DorraLor.Dx.Controls.tLayoutControl With {.Dock = DockStyle.Fill}
             F.Controls.Add(Lc) : F.Show()
