@@ -154,12 +154,7 @@ Public Class DrawingTests
         Dim Prj = Calculated(), Pg = Prj.Result.Packages.First(Function(p) p.Dimension = DimensionEnum.DIM2)
         Dim Drawn = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA] [RC_CO]x[$]end").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)
         Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) $"{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject} {c.Count}x{vbCrLf}end")), Drawn)
-    End Sub
-
-    <Fact>
-    Public Sub CutLabelTemplateWithTheSameValueTwiceInTwoFormsGetsBothFilled()
-        Dim Prj = Calculated(), Pg = Prj.Result.Packages.First(Function(p) p.Dimension = DimensionEnum.DIM2)
-        Dim Drawn = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA][SC_NA!x]").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)
-        Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) $"{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}")), Drawn)
+        Dim Twice = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA][SC_NA!x]").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)
+        Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) $"{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}")), Twice)
     End Sub
 End Class

@@ -53,7 +53,7 @@ Public Class LayoutTests
     <Fact>
     Public Sub SplitterPlaceIsSavedOnClosingAndRestored()
         Startup.Init(New ProgramDatabase(DatabaseTests.TempDatabase()))
-        Dim Open = Function() As (Form, SplitContainer)
+        Dim Open = Function() As (Form, SplitContainer, DorraLor.AutoLayoutProvider.AutoLayoutProvider)
                        Dim F As New Form With {.Name = "Teilen", .Size = New Size(600, 400)}, Split As New SplitContainer With {.Name = "Split", .Dock = DockStyle.Fill}
                        Dim Provider As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
                        Provider.BeginInit()
@@ -62,7 +62,7 @@ Public Class LayoutTests
                        Provider.SetAutoLayout(Split, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout("Teilen.Split", True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Key, "Teiler", True))
                        Provider.EndInit()
                        F.Show() : Pump()
-                       Return (F, Split)
+                       Return (F, Split, Provider)
                    End Function
         Dim First = Open()
         Dim Standard = First.Item2.SplitterDistance
@@ -71,27 +71,6 @@ Public Class LayoutTests
         Dim Second = Open()
         Assert.NotEqual(333, Standard)
         Assert.Equal(333, Second.Item2.SplitterDistance)
-        Second.Item1.Dispose()
-    End Sub
-
-    <Fact>
-    Public Sub RestoreReportsTheComponentWhoseStoredLayoutItApplied()
-        Startup.Init(New ProgramDatabase(DatabaseTests.TempDatabase()))
-        Dim Open = Function() As (Form, SplitContainer, DorraLor.AutoLayoutProvider.AutoLayoutProvider)
-                       Dim F As New Form With {.Name = "Liste", .Size = New Size(600, 400)}, Split As New SplitContainer With {.Name = "Split", .Dock = DockStyle.Fill}
-                       Dim Provider As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
-                       Provider.BeginInit()
-                       F.Controls.Add(Split)
-                       Provider.ContainerControl = F
-                       Provider.SetAutoLayout(Split, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout("Liste.Split", True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Key, "Teiler", True))
-                       Provider.EndInit()
-                       F.Show() : Pump()
-                       Return (F, Split, Provider)
-                   End Function
-        Dim First = Open()
-        First.Item2.SplitterDistance = 250 : Pump()
-        First.Item1.Close() : First.Item1.Dispose()
-        Dim Second = Open()
         Assert.Equal(New System.ComponentModel.Component() {Second.Item2}, Second.Item3.DoLayoutRestore())
         Second.Item1.Dispose()
     End Sub

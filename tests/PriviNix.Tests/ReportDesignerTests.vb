@@ -133,7 +133,7 @@ Partial Public Class ProjectJobsTests
 
     <Fact>
     Public Sub ReportMadeInTheDatabaseDesignerIsSavedInItsRowAndOpensAgain()
-        Dim Reopened As String() = Nothing
+        Dim Reopened As String() = Nothing, Info As String = Nothing
         Using Main = Start()
             Run(Main, "Berichte", "Designer (Datenbank)",
                 Sub(F)
@@ -142,6 +142,7 @@ Partial Public Class ProjectJobsTests
                     Press(Reports, "BtnAddNew")
                     Edit(Reports, "ReportName", "Zuschnitte")
                     Press(Reports, "Edit")
+                    Info = Designer.UcReportDesignerDatabase1.lblReportInfo.Caption
                     AddLabel(F, Designer.UcReportDesignerDatabase1, "Zuschnittliste")
                     Press(F, "BtnSave")
                 End Sub)
@@ -153,28 +154,11 @@ Partial Public Class ProjectJobsTests
                 End Sub)
         End Using
         Assert.Empty(Errors)
+        Assert.EndsWith("Zuschnitte", Info)
         Assert.Equal({"Zuschnittliste"}, Reopened)
         Dim Row = New DevExpress.Xpo.XPCollection(Of Global.DorraLor.Xpo.Daten.tbReports)(New ProgramDatabase(Path.Combine(Dir, "PriviNix.sqlite")).Session).Single
         Assert.Equal("Zuschnitte", Row.ReportName)
         Assert.Equal({"Zuschnittliste"}, Labels(Global.DorraLor.Reports.Tools.Reports.GetXtraReportFromXml(Row.ReportLayoutXml, Global.DorraLor.En.ModeError.ThrowError)))
-    End Sub
-
-    <Fact>
-    Public Sub DatabaseReportOpenedInTheDesignerIsNamedWithoutAStrayParenthesis()
-        Dim Info As String = Nothing
-        Using Main = Start()
-            Run(Main, "Berichte", "Designer (Datenbank)",
-                Sub(F)
-                    Dim Designer = DirectCast(F, fReportDesignerDatabase).UcDesigner1, Reports = Designer.UcReports1
-                    Press(Designer.UcReportGroups1, "BtnAddNew")
-                    Press(Reports, "BtnAddNew")
-                    Edit(Reports, "ReportName", "Zuschnitte")
-                    Press(Reports, "Edit")
-                    Info = Designer.UcReportDesignerDatabase1.lblReportInfo.Caption
-                End Sub)
-        End Using
-        Assert.Empty(Errors)
-        Assert.EndsWith("Zuschnitte", Info)
     End Sub
 
     <Fact>
