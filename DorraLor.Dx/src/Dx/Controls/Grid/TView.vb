@@ -163,11 +163,14 @@ Namespace Dx.Controls.Grid
             If Not FktView.DoCheckSicherheitsabfrage(Me, _SettingsTRS.Sicherheitsabfrage, RowUmfangView.Selection) Then Exit Sub
 
 #Disable Warning BC42029
-            ' The flag suppresses the per-row prompt inside the base deletion. It is not reset if
+            ' The flag suppresses the per-row prompt inside the base deletion. It is reset even if
             ' the base call throws.
             KommtVonDeleteSelectedRows = True
-            MyBase.DeleteSelectedRows()
-            KommtVonDeleteSelectedRows = False
+            Try
+                MyBase.DeleteSelectedRows()
+            Finally
+                KommtVonDeleteSelectedRows = False
+            End Try
 #Enable Warning
         End Sub
 
@@ -408,7 +411,7 @@ Namespace Dx.Controls.Grid
                         DeleteRow(i)
                     Next
                 Catch ex As System.Exception
-
+                    Throw
                 End Try
             Finally
                 KommtVonDeleteSelectedRows = False
@@ -437,6 +440,8 @@ Namespace Dx.Controls.Grid
             ' The null-conditional covers the case where no column is focused. Only Boolean
             ' columns get the handler.
             If FocusedColumn?.ColumnType Is GetType(Boolean) Then
+                RemoveHandler ActiveEditor.EditValueChanged,
+                    AddressOf DoRpiEditValueChangedBool
                 AddHandler ActiveEditor.EditValueChanged,
                     AddressOf DoRpiEditValueChangedBool
             End If
