@@ -121,7 +121,7 @@ Public Class tBandedGridView
                     Me.DeleteRow(i)
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
             Next
@@ -199,8 +199,11 @@ Public Class tBandedGridView
 
         ' Suppresses the per-row prompt in DeleteRow for each row the base class removes.
         KommtVonDeleteSelectedRows = True
-        MyBase.DeleteSelectedRows()
-        KommtVonDeleteSelectedRows = False
+        Try
+            MyBase.DeleteSelectedRows()
+        Finally
+            KommtVonDeleteSelectedRows = False
+        End Try
 
     End Sub
 
