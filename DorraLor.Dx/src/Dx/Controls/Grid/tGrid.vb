@@ -62,9 +62,9 @@ Public Class tGrid
         If aForm IsNot Nothing AndAlso aForm._FormInfos.ValidateOnClosing Then Exit Sub
 
         For Each aView As BaseView In Views
-            ' Only views with a pending row edit are saved. Each attempt sets e.Cancel, so a
+            ' Only views with a pending row edit are saved. A failed attempt sets e.Cancel, so a
             ' failed update can keep the form open.
-            If aView.DataController.IsCurrentRowModified Then e.Cancel = Not aView.UpdateCurrentRow()
+            If aView.DataController.IsCurrentRowModified AndAlso Not aView.UpdateCurrentRow() Then e.Cancel = True
         Next
     End Sub
 
