@@ -127,7 +127,7 @@ Partial Public Class RepositoryItemSmtpServerEdit
     ' The dialog edits a copy, so cancelling leaves the source object untouched.
     NewSmtpServerInfo.AssignFrom(SmtpServer)
 
-    Dim Dlg As New fSmtpServer()
+    Using Dlg As New fSmtpServer()
 
     Dlg.SmtpServerInfo = NewSmtpServerInfo
     Dlg.Parameter.ZielAdresse = NewSmtpServerInfo.FromAdress
@@ -154,6 +154,7 @@ Partial Public Class RepositoryItemSmtpServerEdit
     Else
       Return Nothing
     End If
+    End Using
 
   End Function
 
@@ -172,7 +173,7 @@ Public Class RepositoryItemHexKeyEdit
   ''' The attribute only affects designer serialization. The real default -1 means GetSize derives
   ''' the size from the binding.
   ''' </summary>
-  <System.ComponentModel.DefaultValue(16)> _
+  <System.ComponentModel.DefaultValue(-1)> _
   Public Property KeySize As Integer = -1
 
 
@@ -275,7 +276,7 @@ Public Class RepositoryItemHexKeyEdit
 
   Private Function DoGetValue(ByVal Editor As HexKeyEdit, ByVal Btn As DevExpress.XtraEditors.Controls.EditorButton) As String
     Dim keySize As Integer = GetSize(Editor)
-    Dim EditHexKeyDlgForm As New EditHexKeyForm()
+    Using EditHexKeyDlgForm As New EditHexKeyForm()
     Dim HexKey As New HexKey() With {.KeySize = keySize, .HexKeyString = Editor.Text}
 
     EditHexKeyDlgForm.HexKey = HexKey
@@ -284,6 +285,7 @@ Public Class RepositoryItemHexKeyEdit
     If EditHexKeyDlgForm.resUebernommen Then
       Return EditHexKeyDlgForm.HexKey.HexKeyString
     End If
+    End Using
 
     Return Editor.Text
   End Function
