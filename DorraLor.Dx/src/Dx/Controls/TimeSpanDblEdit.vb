@@ -620,7 +620,7 @@ Namespace Dx.Controls
 
       For c As Integer = 0 To Text.Length - 1
         Zeichen = Text.Substring(c, 1)
-        ' A new part begins wherever a digit, '.' or ',' follows a non-numeric character, so each
+        ' A new part begins wherever a digit, '.', ',' or '-' follows a non-numeric character, so each
         ' part is a number followed by its unit text. "2h 30m" becomes "2h" and "30m". Text before
         ' the first digit becomes a part of its own and adds 0.
         If Me.Zeichen_Ist_Numerisch(Zeichen) Then
@@ -649,7 +649,7 @@ Namespace Dx.Controls
       If Zeichen >= "0" And Zeichen <= "9" Then
         Return True
       Else
-        If Zeichen = "." Then
+        If Zeichen = "." Or Zeichen = "-" Then
           Return True
         Else
           If Zeichen = "," Then
