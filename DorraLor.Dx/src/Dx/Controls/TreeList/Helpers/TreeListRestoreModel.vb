@@ -122,8 +122,8 @@ Namespace Dx.Controls.TreeList.Helpers
       Name = DxColumn.Name
       FieldName = DxColumn.FieldName
       Caption = DxColumn.Caption
-      ' Formats are read only when the column has a repository editor. Otherwise the four format
-      ' properties keep their defaults.
+      ' Formats are read from the repository editor when the column has one. Otherwise the display
+      ' format is read from the column and the edit format properties keep their defaults.
       Dim ColumnEdit As RepositoryItem = DxColumn.ColumnEdit
       If ColumnEdit IsNot Nothing Then
         EditFormatType = ColumnEdit.EditFormat.FormatType
@@ -132,6 +132,9 @@ Namespace Dx.Controls.TreeList.Helpers
         DisplayFormatType = ColumnEdit.DisplayFormat.FormatType
         DisplayFormatString = ColumnEdit.DisplayFormat.FormatString
 
+      Else
+        DisplayFormatType = DxColumn.Format.FormatType
+        DisplayFormatString = DxColumn.Format.FormatString
       End If
       Width = DxColumn.Width
       Fixed = DxColumn.Fixed
