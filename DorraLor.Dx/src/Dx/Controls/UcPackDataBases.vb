@@ -207,9 +207,9 @@ Public Class UcPackDataBases
                     DatabaseToPack.ErrorText = e.DatabaseToPack.ErrorText
                 End If
                 If DatabaseToPack.StateResult = En.StateResult.OK Then
-                    ' SQL Server rows have no file, so no packed size is read for them and their
-                    ' percentage stays 0.
-                    If DatabaseToPack.FullFilename <> "" Then
+                    ' SQL Server rows have no file, and a file may be missing, so no packed size is
+                    ' read for them and their percentage stays 0.
+                    If File.Exists(DatabaseToPack.FullFilename) Then
                         Dim FileInfo As New FileInfo(DatabaseToPack.FullFilename)
                         DatabaseToPack.FileSizePacked = FileInfo.Length
                     End If
@@ -532,7 +532,11 @@ Public Class UcPackDataBases
             ' With an empty filename, FileSizeOri keeps its previous value.
             If Me.FullFilename <> "" Then
                 Dim FileInfo As New FileInfo(Me.FullFilename)
-                Me.FileSizeOri = FileInfo.Length
+                If FileInfo.Exists Then
+                    Me.FileSizeOri = FileInfo.Length
+                Else
+                    Me.FileSizeOri = 0
+                End If
             End If
         End Sub
 
