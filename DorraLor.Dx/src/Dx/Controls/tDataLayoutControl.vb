@@ -99,7 +99,7 @@ Namespace Dx.Controls
          SE.EditValue = akPos
          X.Owner = Me
          X.DefaultResponse = akPos
-         Dim st = XtraInputBox.Show(X).ToString
+         Dim st = Convert.ToString(XtraInputBox.Show(X))
          Dim ns As Integer
          ' A result that does not parse as an integer, or an unchanged value, leaves the splitter
          ' where it is.
