@@ -66,7 +66,8 @@ Public Class tExpressionEditor
     End Sub
 
     Private Sub tExpressionEditor_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
-        ' The columns are read at handle creation, not in the constructor, so callers can set
+        If View IsNot Nothing Then Return
+        ' The columns are read at the first handle creation, not in the constructor, so callers can set
         ' ColumnInfos after construction.
         ExpressionEditorControl.Context.Columns.AddRange(ColumnInfos.ToDxColumnInfos())
         InitView()
