@@ -212,10 +212,20 @@ Public Class ucSettingsDirectVariables
                 Return Info.PropertyInfo.GetValue(Obj)
             End Get
             Set(value As Object)
-                ' The grid value is converted to the exact property type before writing, so an
-                ' entry that cannot be converted throws here and the owning object keeps its old
-                ' value.
-                Dim S = Convert.ChangeType(value, Info.PropertyInfo.PropertyType)
+                ' The grid value is converted to the property type before writing (an enum from
+                ' its name or number, a Nullable from its underlying type, an empty Nullable to
+                ' Nothing), so an entry that cannot be converted throws here and the owning object
+                ' keeps its old value.
+                Dim T = Info.PropertyInfo.PropertyType
+                Dim U = If(Nullable.GetUnderlyingType(T), T)
+                Dim S As Object
+                If U IsNot T AndAlso (value Is Nothing OrElse TypeOf value Is DBNull) Then
+                    S = Nothing
+                ElseIf U.IsEnum Then
+                    S = If(TypeOf value Is String, [Enum].Parse(U, CStr(value)), [Enum].ToObject(U, value))
+                Else
+                    S = Convert.ChangeType(value, U)
+                End If
                 Info.PropertyInfo.SetValue(Obj, S)
             End Set
         End Property
