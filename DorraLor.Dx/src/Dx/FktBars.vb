@@ -188,8 +188,8 @@ Public Class FktBars
         End If
     End Function
     Public Shared Function Remove_Alle_Items_Von_Bar(Bar As Bar, AuchItemsUnterSubItems As Boolean) As List(Of BarItem)
-        ' Nested sub-item contents are always collected, so nested menus are emptied too.
-        Remove_Alle_Items_Von_Bar = Hole_Alle_Items_Von_Bar(Bar, True)
+        ' Nested sub-item contents are collected only when AuchItemsUnterSubItems is True.
+        Remove_Alle_Items_Von_Bar = Hole_Alle_Items_Von_Bar(Bar, AuchItemsUnterSubItems)
         Bar.Manager.BeginUpdate()
         For Each itm As BarItem In Remove_Alle_Items_Von_Bar
             Bar.Manager.Items.Remove(itm)
