@@ -34,10 +34,10 @@ Public Class FktBarsRibbon
 
         ' Groups are copied before clearing, as with the item links.
         Dim Groups = Page.Groups.ToArray
-        Page.Groups.Clear()
         For Each Grp In Groups
             res.AddRange(Remove_Alle_Items_Von_PageGroup(Grp))
         Next
+        Page.Groups.Clear()
 
         If AuchPage Then
             ' With AuchPage False, the emptied page stays in the ribbon.
