@@ -191,7 +191,7 @@ Public Class FktBaseEdits
                     Optional visible As Boolean = True,
                     Optional isLeft As Boolean = False) As EditorButton
 
-        Return Create_EditorButton(Of EditorButton)(caption, tag, image, toolTip, kind, imageLocation, width, True, visible, isLeft)
+        Return Create_EditorButton(Of EditorButton)(caption, tag, image, toolTip, kind, imageLocation, width, enabled, visible, isLeft)
 
     End Function
 
