@@ -77,9 +77,9 @@ Namespace Dx
 
             '2022-02
             Dim alleBaseEditsInLayoutControl As List(Of BaseEdit) = FktLayoutControl.GetAllBaseEditsInLayoutControlGroups({LayoutControlGroupControlsErzeugenOwner.RootGroup}, False)
-            ' Existing editors are matched by control Name equal to the bare FieldName, without
-            ' EditorNamePrafix. ToDictionary throws ArgumentException if two editors in the whole
-            ' layout control share a Name.
+            ' Existing editors are matched by control Name equal to EditorNamePrafix plus
+            ' FieldName, or else the bare FieldName. ToDictionary throws ArgumentException if two
+            ' editors in the whole layout control share a Name.
             Dim AllBaseEditsByFieldName As Dictionary(Of String, BaseEdit) = alleBaseEditsInLayoutControl.ToDictionary(Function(x) x.Name)
 
             Dim lastAddedItem As LayoutControlItem = Nothing
@@ -92,9 +92,11 @@ Namespace Dx
 
                 ' An editor that already exists is reused and re-assigned even when
                 ' EditorInfo.Create is False, because that check applies only to new editors.
-                If AllBaseEditsByFieldName.ContainsKey(ColumnInfo.FieldName) Then
+                Dim EditorName As String = EditorNamePrafix & ColumnInfo.FieldName
+                If Not AllBaseEditsByFieldName.ContainsKey(EditorName) Then EditorName = ColumnInfo.FieldName
+                If AllBaseEditsByFieldName.ContainsKey(EditorName) Then
                     'Ctrl ist bereits in LayoutControlGroup vorhanden
-                    Ctrl = AllBaseEditsByFieldName(ColumnInfo.FieldName)
+                    Ctrl = AllBaseEditsByFieldName(EditorName)
                     rep = Ctrl.Properties
 
                     'ColumnInfo --> RepItem Select und assign 
@@ -136,8 +138,8 @@ Namespace Dx
                     End If
                     ' The lookup above only replaces the target group. So a group name the type
                     ' did not declare, such as "MainGroup" or "Intern", uses the target group
-                    ' itself, and the settings below then change the target group's borders, text
-                    ' or expansion.
+                    ' itself, and the settings below then change the target group's borders or
+                    ' text.
                     If LayoutControlGroup Is Nothing Then
                         LayoutControlGroup = LayoutControlGroupControlsErzeugen
                         LayoutControlGroupsForErzeugungControls.Add(groupName, LayoutControlGroup)
@@ -149,7 +151,7 @@ Namespace Dx
                             LayoutControlGroup.GroupBordersVisible = False
                             LayoutControlGroup.Text = "Daten"
                         Case "Intern"
-                            LayoutControlGroup.Expanded = False
+                            If LayoutControlGroup IsNot LayoutControlGroupControlsErzeugen Then LayoutControlGroup.Expanded = False
                     End Select
 
                     'Den lci in LayoutControlGroup hinzufügen oder wenn nicht Visible dann in "Hidden"
@@ -200,24 +202,27 @@ Namespace Dx
             ' An empty tree leaves the layout untouched and returns an empty dictionary.
             If GroupTree.Count > 0 Then
                 layoutCtrlParent.BeginUpdate()
-                For Each Item As CreateITreeHelper(Of String, LayoutGroupAttribute).TreeItem In GroupTree
-                    Dim LayoutControlGroup As New LayoutControlGroup
-                    LayoutControlGroup.Name = Item.Item.GroupName
-                    LayoutControlGroup.Text = Item.Item.Caption
+                Try
+                    For Each Item As CreateITreeHelper(Of String, LayoutGroupAttribute).TreeItem In GroupTree
+                        Dim LayoutControlGroup As New LayoutControlGroup
+                        LayoutControlGroup.Name = Item.Item.GroupName
+                        LayoutControlGroup.Text = Item.Item.Caption
 
-                    Dim LayoutControlGroupParent As LayoutControlGroup = Nothing
-                    ' The parent is looked up by name across the whole layout control, so it must
-                    ' appear earlier in AllItems. If it is not found, the group is added directly
-                    ' under ParentGroup.
-                    If Item.ParentItem IsNot Nothing Then LayoutControlGroupParent = TryCast(layoutCtrlParent.Items.FindByName(Item.ParentItem.Item.GroupName), LayoutControlGroup)
-                    If LayoutControlGroupParent Is Nothing Then LayoutControlGroupParent = ParentGroup
+                        Dim LayoutControlGroupParent As LayoutControlGroup = Nothing
+                        ' The parent is looked up by name among the groups created here, so it must
+                        ' appear earlier in AllItems. If it is not found, the group is added directly
+                        ' under ParentGroup.
+                        If Item.ParentItem IsNot Nothing Then ParentLayoutControlGroupItems.TryGetValue(Item.ParentItem.Item.GroupName, LayoutControlGroupParent)
+                        If LayoutControlGroupParent Is Nothing Then LayoutControlGroupParent = ParentGroup
 
-                    LayoutControlGroupParent.Add(LayoutControlGroup)
-                    ' Keys are group names and match the GroupName lookup in the creation loop. A
-                    ' duplicate name throws ArgumentException.
-                    ParentLayoutControlGroupItems.Add(LayoutControlGroup.Name, LayoutControlGroup)
-                Next
-                layoutCtrlParent.EndUpdate()
+                        LayoutControlGroupParent.Add(LayoutControlGroup)
+                        ' Keys are group names and match the GroupName lookup in the creation loop. A
+                        ' duplicate name throws ArgumentException.
+                        ParentLayoutControlGroupItems.Add(LayoutControlGroup.Name, LayoutControlGroup)
+                    Next
+                Finally
+                    layoutCtrlParent.EndUpdate()
+                End Try
             End If
 
             Return ParentLayoutControlGroupItems
@@ -295,9 +300,10 @@ Namespace Dx
             For Each LayoutControlItem As LayoutControlItem In LayoutControlItems
                 Dim ctrl As BaseEdit = TryCast(LayoutControlItem.Control, BaseEdit)
                 If ctrl IsNot Nothing Then
-                    ' The control Name is taken as the field name. Controls with no matching
-                    ' column are skipped and are not returned.
+                    ' The control Name, with or without EditorNamePrafix, is taken as the field
+                    ' name. Controls with no matching column are skipped and are not returned.
                     Dim ColumnInfo As ColumnInfo = TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(ctrl.Name)
+                    If ColumnInfo Is Nothing AndAlso EditorNamePrafix <> "" AndAlso ctrl.Name.StartsWith(EditorNamePrafix) Then ColumnInfo = TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(ctrl.Name.Substring(EditorNamePrafix.Length))
                     If ColumnInfo IsNot Nothing Then
                         ' Unlike the creation path, this also assigns the ColumnInfo to the
                         ' repository item, because these editors were not built from it.
