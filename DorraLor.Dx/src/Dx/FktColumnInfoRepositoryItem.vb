@@ -91,6 +91,8 @@ Partial Public Class FktColumnInfoRepositoryItem
                                 AddHandler RpiMemo.BeforeShowMenu, AddressOf EhRpiMemoBeforeShowMenu_Html
                         End Select
                     End If
+                Else
+                    Rpi = New RepositoryItemTextEdit
                 End If
             End If
 
@@ -273,6 +275,7 @@ Partial Public Class FktColumnInfoRepositoryItem
                                                    End Sub
         ' The dialog is modal, with the MemoEdit as its owner.
         TextForm.ShowDialog(MemoEdit)
+        TextForm.Dispose()
     End Sub
 #End Region
 
