@@ -147,12 +147,11 @@ Partial Public Class FktColumnInfoGridView
         AssignTableInfosToView(GridView, TypeColumnInfos.TableInfo)
       End If
 
-      GridView.EndUpdate()
-
       Return Rt
     Catch ex As Exception
       Throw
     Finally
+      GridView.EndUpdate()
     End Try
   End Function
 
@@ -237,24 +236,25 @@ Partial Public Class FktColumnInfoGridView
     Dim ColumnInfoGridColumnLst As New List(Of ColumnInfoGridColumn)
 
     GridView.BeginUpdate()
+    Try
+      ' Table options are applied even when no field matches an existing column.
+      AssignTableInfosToView(GridView, TypeColumnInfos.TableInfo)
 
-    ' Table options are applied even when no field matches an existing column.
-    AssignTableInfosToView(GridView, TypeColumnInfos.TableInfo)
+      For Each FieldName In FieldNamesUse
 
-    For Each FieldName In FieldNamesUse
+        ' Only columns that already exist in the view are configured. Fields without a column are
+        ' skipped, and no column is created here.
+        Dim DColumn As GridColumn = GridView.Columns.ColumnByFieldName(FieldName)
 
-      ' Only columns that already exist in the view are configured. Fields without a column are
-      ' skipped, and no column is created here.
-      Dim DColumn As GridColumn = GridView.Columns.ColumnByFieldName(FieldName)
-
-      If DColumn IsNot Nothing Then
-        Dim ColumnInfoGridColumn As New ColumnInfoGridColumn(TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(FieldName), DColumn)
-        AssignColumnInfoToGridColumn(GridView, TypeColumnInfos, ColumnInfoGridColumn, True)
-        ColumnInfoGridColumnLst.Add(ColumnInfoGridColumn)
-      End If
-    Next
-
-    GridView.EndUpdate()
+        If DColumn IsNot Nothing Then
+          Dim ColumnInfoGridColumn As New ColumnInfoGridColumn(TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(FieldName), DColumn)
+          AssignColumnInfoToGridColumn(GridView, TypeColumnInfos, ColumnInfoGridColumn, True)
+          ColumnInfoGridColumnLst.Add(ColumnInfoGridColumn)
+        End If
+      Next
+    Finally
+      GridView.EndUpdate()
+    End Try
 
 
     Return ColumnInfoGridColumnLst

@@ -52,11 +52,11 @@ Partial Public Class FktColumnInfoTreeList
    Dim Res = PopulateTreeListColumnsFromColumnInfos(Of DevExpress.XtraTreeList.Columns.TreeListColumn)(TreeList, TypeColumnInfos, FieldNamesOnly)
    ' Table-level settings are applied after the columns exist.
    If AuchTableInfosToView Then AssignTableInfosToView(TreeList, TypeColumnInfos.TableInfo)
-   TreeList.EndUpdate()
    Return Res
   Catch ex As Exception
    Throw
   Finally
+   TreeList.EndUpdate()
    TypeColumnInfos = Nothing
   End Try
  End Function
@@ -68,13 +68,16 @@ Partial Public Class FktColumnInfoTreeList
  Public Shared Sub AssignTableInfosToView(TreeList As DevExpress.XtraTreeList.TreeList, TableInfo As Global.DorraLor.Helpers.TableInfo)
   Dim TableInfoAttribute = TableInfo.TableInfo
   TreeList.BeginUpdate()
-  TreeList.OptionsBehavior.AutoNodeHeight = TableInfoAttribute.RowAutoHeight
-  TreeList.Caption = TableInfoAttribute.ViewCaption
+  Try
+   TreeList.OptionsBehavior.AutoNodeHeight = TableInfoAttribute.RowAutoHeight
+   TreeList.Caption = TableInfoAttribute.ViewCaption
 
-  TreeList.OptionsView.AutoWidth = TableInfoAttribute.ColumnAutoWidth
-  TreeList.OptionsBehavior.ReadOnly = TableInfoAttribute.ReadOnly
-  TreeList.OptionsBehavior.Editable = TableInfoAttribute.AllowEdit
-  TreeList.EndUpdate()
+   TreeList.OptionsView.AutoWidth = TableInfoAttribute.ColumnAutoWidth
+   TreeList.OptionsBehavior.ReadOnly = TableInfoAttribute.ReadOnly
+   TreeList.OptionsBehavior.Editable = TableInfoAttribute.AllowEdit
+  Finally
+   TreeList.EndUpdate()
+  End Try
  End Sub
 #Region "Class ColumnInfoTreeListColumn"
  Public Class ColumnInfoTreeListColumn
@@ -194,18 +197,20 @@ Partial Public Class FktColumnInfoTreeList
 
   Dim Lst = New List(Of ColumnInfoTreeListColumn)
   TreeList.BeginUpdate()
-  ' Table settings are applied before the columns, inside the outer update batch.
-  AssignTableInfosToView(TreeList, TypeColumnInfos.TableInfo)
-  For Each FieldName In NamesToUse
-   Dim Col = TreeList.Columns.ColumnByFieldName(FieldName)
-   If Col IsNot Nothing Then
-    Dim ColAndInfo As New ColumnInfoTreeListColumn(TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(FieldName), Col)
-    AssignColumnInfoToTreeListColumn(TreeList, TypeColumnInfos, ColAndInfo, True)
-    Lst.Add(ColAndInfo)
-   End If
-  Next
-
-  TreeList.EndUpdate()
+  Try
+   ' Table settings are applied before the columns, inside the outer update batch.
+   AssignTableInfosToView(TreeList, TypeColumnInfos.TableInfo)
+   For Each FieldName In NamesToUse
+    Dim Col = TreeList.Columns.ColumnByFieldName(FieldName)
+    If Col IsNot Nothing Then
+     Dim ColAndInfo As New ColumnInfoTreeListColumn(TypeColumnInfos.ColumnInfoLst.GetItemByFieldName(FieldName), Col)
+     AssignColumnInfoToTreeListColumn(TreeList, TypeColumnInfos, ColAndInfo, True)
+     Lst.Add(ColAndInfo)
+    End If
+   Next
+  Finally
+   TreeList.EndUpdate()
+  End Try
   Return Lst
  End Function
 
