@@ -2,9 +2,9 @@ Imports DevExpress.Utils
 Namespace Dx
 Public Class FktDx
     Public Shared Function Hole_Images(Name As String) As ImageCollection
-        ' Returns Nothing unless the WindowsXP style is active, or when the skin element has no
+        ' Returns Nothing unless the Skin style is active, or when the skin element has no
         ' image.
-        If DevExpress.LookAndFeel.UserLookAndFeel.Default.ActiveStyle = DevExpress.LookAndFeel.ActiveLookAndFeelStyle.WindowsXP Then
+        If DevExpress.LookAndFeel.UserLookAndFeel.Default.ActiveStyle = DevExpress.LookAndFeel.ActiveLookAndFeelStyle.Skin Then
             Dim skin As DevExpress.Skins.SkinElement
             skin = DevExpress.Skins.EditorsSkins.GetSkin(DevExpress.LookAndFeel.UserLookAndFeel.Default.ActiveLookAndFeel)(Name)
             If skin.Image IsNot Nothing Then
