@@ -128,7 +128,8 @@ Public Class FktView
       ' Boolean columns are written from the raw cell value through ToInt, not from the display
       ' text.
       If CB = (colView.ColumnType = GetType(Boolean)) Then
-        Dim val As Boolean = CBool(GridView.GetRowCellValue(RowHandle, colView))
+        Dim cellVal As Object = GridView.GetRowCellValue(RowHandle, colView)
+        Dim val As Boolean = Not IsDBNull(cellVal) AndAlso CBool(cellVal)
         Sb.Append(val.ToInt)
       Else
         Sb.Append(GridView.GetRowCellDisplayText(RowHandle, colView))
