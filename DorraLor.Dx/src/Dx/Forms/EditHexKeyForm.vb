@@ -51,9 +51,8 @@ Public Class EditHexKeyForm
         Select Case True
             Case Char.IsWhiteSpace(e.KeyChar)
             Case e.KeyChar = vbBack
-            ' Only lowercase hex digits pass, along with whitespace and backspace; uppercase A-F
-            ' is blocked.
-            Case "0123456789abcdef".Contains(e.KeyChar)
+            ' Only the passed characters pass, along with whitespace and backspace.
+            Case ValidChars.Contains(e.KeyChar)
             Case Else
                 e.Handled = True
         End Select

@@ -52,14 +52,13 @@ Public Class EditHexKeyForm
     End Sub
 
     ''' <summary>
-    ''' Whitespace and backspace always pass. Any other key passes only if it is 0-9 or lowercase
-    ''' a-f, so uppercase hex letters are dropped.
+    ''' Whitespace and backspace always pass. Any other key passes only if it is in ValidChars.
     ''' </summary>
     Private Sub CheckCharErlaubt(e As KeyPressEventArgs, ValidChars As IEnumerable(Of Char))
         Select Case True
             Case Char.IsWhiteSpace(e.KeyChar) : Exit Select
             Case e.KeyChar = vbBack : Exit Select
-            Case "0123456789abcdef".Contains(e.KeyChar) : Exit Select
+            Case ValidChars.Contains(e.KeyChar) : Exit Select
             Case Else : e.Handled = True
         End Select
     End Sub
