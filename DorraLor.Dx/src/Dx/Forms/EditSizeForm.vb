@@ -132,7 +132,7 @@ Public Class EditSizeForm
 
         Public Property SizeF As Drawing.SizeF
             Get
-                Return New Drawing.SizeF(CInt(Me.SizeDbl.Width), CInt(Me.SizeDbl.Height))
+                Return New Drawing.SizeF(CSng(Me.SizeDbl.Width), CSng(Me.SizeDbl.Height))
             End Get
             Set(ByVal value As Drawing.SizeF)
                 SizeDbl.Init(value.Width, value.Height)
