@@ -96,6 +96,7 @@ Public Class GetSelectedRowsForm
 
 	Private Sub navBar_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles navBar.ItemClick
 		' The button hands over every selected row.
+		If e.Item IsNot BTN_Uebernehmen Then Exit Sub
 		Me.TrySub(Sub() DoUebernehmen(View.GetSelectedRowObjects()), True, Nothing)
 	End Sub
 
