@@ -90,9 +90,9 @@ Partial Public Class fMessageBoxForm
     Public Shared Function MessageBoxIconToIcon(mbIcon As System.Windows.Forms.MessageBoxIcon) As System.Drawing.Icon
         Dim icon = WinForms.FktIcons.GetAssociatedIcon(mbIcon)
         If DevExpress.Utils.Drawing.Helpers.NativeVista.IsWindows8 Then
-            Return icon
-        Else
             Return DevExpress.Utils.Drawing.Helpers.StockIconHelper.GetWindows8AssociatedIcon(icon)
+        Else
+            Return icon
         End If
     End Function
 
