@@ -48,12 +48,13 @@ Public Class fLogin
                    ByVal EhHandleCreated As EventHandler, _
                    ByVal EhCheckValid As fLogin.CheckValidEventHandler, _
                    Optional ByVal Key As String = "") As fLogin.CheckValidEventArgs
-    Dim f As New fLogin()
+    Using f As New fLogin()
     If EhHandleCreated IsNot Nothing Then AddHandler f.HandleCreated, EhHandleCreated
     If EhCheckValid IsNot Nothing Then AddHandler f.CheckValid, EhCheckValid
     f.Password.Properties.Key = Key
     f.ShowDialog(Owner)
     Return f.Result
+    End Using
   End Function
 
   Private Sub fLogin_HandleCreatedFirstRuntime(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreatedFirstRuntime

@@ -46,6 +46,7 @@ Public Class fPasswordInputForm
         If Frm.Uebernommen Then
             Text = Frm.ResPassword
         End If
+        Frm.Dispose()
         Return Text
     End Function
 
