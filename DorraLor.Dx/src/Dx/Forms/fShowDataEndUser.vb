@@ -54,9 +54,10 @@ Public Class fShowDataEndUser
     Public Shared Sub DoShowDataSource(ByVal Owner As System.Windows.Forms.IWin32Window,
                                        ByVal DataSource As Object)
 
-        Dim fm = New fShowDataEndUser With {.DataSource = DataSource}
-        ' The dialog is modal; this returns only after the user closes it.
-        fm.ShowDialog(Owner)
+        Using fm = New fShowDataEndUser With {.DataSource = DataSource}
+            ' The dialog is modal; this returns only after the user closes it.
+            fm.ShowDialog(Owner)
+        End Using
 
     End Sub
 
