@@ -177,7 +177,7 @@ Public Class fSmtpServer
     Private Async Function DoSendAsync1(Args As DorraLor.Helpers.IsHandeldArgs, token As Threading.CancellationToken) As Task(Of String)
         Dim Result As String = ""
 
-        Dim EmpfaengerAdresse = Me.ZielAdresse.Text
+        Dim EmpfaengerAdresse = Me.Parameter.ZielAdresse
         ' An invalid address sets only Args.Message and leaves IsOk False, so DoSend shows that
         ' message instead of a success.
         If Not FktString.CheckEMail(EmpfaengerAdresse) Then
@@ -199,7 +199,7 @@ Public Class fSmtpServer
         Mail.IsBodyHtml = False
 
         Dim SmtpClient = New DorraLor.Mail.SmtpSendMailKit
-        Me.IsSending = True
+        _IsSending = True
         Result = Await SmtpClient.DoSendEmailAsync(Me.SmtpServerInfo, {Mail}, token)
         ' This line is reached only when DoSendEmailAsync completed without throwing.
         Args.IsOk = True
