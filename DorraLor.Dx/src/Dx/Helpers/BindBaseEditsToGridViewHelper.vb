@@ -161,6 +161,7 @@ Namespace Dx.Helpers
 			If Not Args.Cancel Then
 
 				Row = Args.Row
+				CntrEnabled = Row IsNot Nothing
 				For Each BaseEdit_DataMember In Me.ControlsToBind
 					Dim tmpDataMember As String = BaseEdit_DataMember.DataMember
 					If tmpDataMember = "" Then
@@ -177,8 +178,8 @@ Namespace Dx.Helpers
 						' Clears the editor so it does not keep showing the previous row's value.
 						BaseEdit_DataMember.BaseEdit.EditValue = DBNull.Value
 					End If
-					' The enabled state follows the row passed in, not a replacement set by a
-					' handler.
+					' The enabled state follows the row that is bound, a replacement set by a handler
+					' included.
 					BaseEdit_DataMember.BaseEdit.Enabled = CntrEnabled
 				Next BaseEdit_DataMember
 			End If

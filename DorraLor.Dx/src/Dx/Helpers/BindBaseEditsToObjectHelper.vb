@@ -78,6 +78,7 @@ Namespace Dx.Helpers
 				' A replacement row from a handler must be a tObjToBind or Nothing, or the
 				' conversion fails.
 				tmpRow = Args.Row
+				CntrEnabled = tmpRow IsNot Nothing
 				For Each BaseEdit_DataMember In Me.ControlsToBind
 					Dim tmpDataMember As String = BaseEdit_DataMember.DataMember
 					If tmpDataMember = "" Then
