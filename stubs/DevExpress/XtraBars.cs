@@ -623,10 +623,12 @@ namespace DevExpress.XtraBars
         public bool ShowSizeGrip { get; set; }
         public bool ShowCloseButton { get; set; }
         public new XtraEditors.Controls.BorderStyles BorderStyle { get; set; }
+        public event EventHandler CloseUp;
         public void ShowPopup(Point screenPos)
         {
             dd?.Dispose();
             dd = new ToolStripDropDown { AutoClose = true };
+            dd.Closed += (s, e) => CloseUp?.Invoke(this, EventArgs.Empty);
             dd.Items.Add(new ToolStripControlHost(this) { AutoSize = false, Size = Size });
             Visible = true;
             dd.Show(screenPos);

@@ -163,7 +163,10 @@ Public Class DXSkinsButtonLoadSave
 
         ' This is the application-wide look-and-feel, so skin changes from any source update the
         ' caption and, in OnChangeSkin mode, are saved.
+        RemoveHandler UserLookAndFeel.Default.StyleChanged, AddressOf EVENT_StyleChanged
         AddHandler UserLookAndFeel.Default.StyleChanged, AddressOf EVENT_StyleChanged
+        RemoveHandler BTN_SKIN.Manager.Disposed, AddressOf EVENT_ManagerDisposed
+        AddHandler BTN_SKIN.Manager.Disposed, AddressOf EVENT_ManagerDisposed
 
         RenameSkins(bsiSkins)
 
@@ -215,6 +218,7 @@ Public Class DXSkinsButtonLoadSave
         GC.Dock = DockStyle.Fill
 
         RenameSkins(GC)
+        AddHandler ParentPopupContol.CloseUp, Sub(s, a) ParentPopupContol.BeginInvoke(New MethodInvoker(AddressOf ParentPopupContol.Dispose))
         ParentPopupContol.ShowPopup(Control.MousePosition)
     End Sub
 
@@ -227,6 +231,13 @@ Public Class DXSkinsButtonLoadSave
     End Sub
 
 #End Region
+
+    Private Sub EVENT_ManagerDisposed(sender As Object, e As EventArgs)
+        RemoveHandler DirectCast(sender, BarManager).Disposed, AddressOf EVENT_ManagerDisposed
+        If sender Is BTN_SKIN?.Manager Then
+            RemoveHandler UserLookAndFeel.Default.StyleChanged, AddressOf EVENT_StyleChanged
+        End If
+    End Sub
 
     Private Sub EVENT_StyleChanged(sender As Object, e As EventArgs)
         Set_Text_BTN()
