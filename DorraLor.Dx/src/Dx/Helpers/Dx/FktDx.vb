@@ -187,6 +187,7 @@ Namespace Dx.Helpers
                 .Width = width,
                 .FormatType = formatType,
                 .FormatString = formatString,
+                .Visible = visible,
                 .Alignment = alignment,
                 .SortOrder = sortOrder,
                 .AllowSort = allowSort}
@@ -305,6 +306,7 @@ Namespace Dx.Helpers
 
             Public Sub New()
                 SortOrder = En.Dx.ColumnSortOrder.None
+                Visible = True
             End Sub
 
             Public Property Caption As String
@@ -338,6 +340,7 @@ Namespace Dx.Helpers
                 col.FormatString = FormatString
                 col.Alignment = Alignment
                 col.SortOrder = SortOrder
+                col.Visible = Visible
 
                 col.AllowSort = AllowSort
 
@@ -355,6 +358,7 @@ Namespace Dx.Helpers
                     FormatString = .FormatString
                     Alignment = .Alignment
                     SortOrder = .SortOrder
+                    Visible = .Visible
 
                     AllowSort = .AllowSort
 
