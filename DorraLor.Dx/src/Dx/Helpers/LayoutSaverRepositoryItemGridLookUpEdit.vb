@@ -30,7 +30,7 @@ Public Class LayoutSaverRepositoryItemGridLookUpEdit
         Me.Rpi = Rpi
         Me.Key = Key
         Me.Caption = Caption
-        GridView = Rpi.View
+        GridView = New GridView()
     End Sub
 
     Private Sub Rpi_QueryPopUp(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Rpi.QueryPopUp
