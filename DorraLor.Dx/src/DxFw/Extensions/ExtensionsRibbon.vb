@@ -34,6 +34,7 @@ Namespace DxFw.Extensions
             ' Duplicate names throw before any item is returned. A single match is required for a
             ' deterministic result.
             If ActionItems.Length > 1 Then Throw New System.Reflection.AmbiguousMatchException(Name)
+            If ActionItems.Length = 0 Then Throw New System.Collections.Generic.KeyNotFoundException(Name)
             Return ActionItems(0)
         End Function
     End Module
