@@ -56,9 +56,7 @@ Public Module ExtensionsColumnView
                 pInfo.SetValue(NewRow, Value)
             End If
         Next
-        Dim Pos = FindRowAndGoto(ColumnView, NewRow)
-        ColumnView.FocusedRowHandle = Pos
-        ColumnView.SelectRow(Pos)
+        FindRowAndGoto(ColumnView, NewRow)
         ColumnView.UpdateCurrentRow()
         Return NewRow
     End Function
