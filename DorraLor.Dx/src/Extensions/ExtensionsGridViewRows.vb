@@ -45,7 +45,7 @@ Public Module ExtensionsGridViewRows
     End If
     ' Scrolls only when the row is fully hidden. A partly visible row is left where it is.
     If (View.IsRowVisible(RowHandle) = RowVisibleState.Hidden) Then
-      View.TopRowIndex = RowHandle
+      View.TopRowIndex = View.GetVisibleIndex(RowHandle)
     End If
   End Sub
 
@@ -133,7 +133,9 @@ Public Module ExtensionsGridViewRows
               .ExpandGroupRow(i)
               resRowIndex_FirstChild = View.GetChildRowHandle(i, 0)
             End If
-            View._Goto_Row(i)
+            If (AuchGotoRow) Then
+              View._Goto_Row(i)
+            End If
             Return True
           End If
         Else
@@ -493,8 +495,8 @@ ProcFocused: 'GOTO Ziel
     Return res
 
 ProcAll: 'GOTO Ziel
-    ' Uses RowCount, unlike GetRowHandles, which uses DataRowCount.
-    For i = 0 To View.RowCount - 1
+    ' Uses DataRowCount, like GetRowHandles.
+    For i = 0 To View.DataRowCount - 1
       res.Add(i)
     Next
 
