@@ -42,11 +42,19 @@ Public Module ExtensionsColumnView_AddColumns
                 .ToolTip = ToolTip
                 ' Only positive widths are applied. The default -1 keeps the grid's own width.
                 If BreitePix > 0 Then .Width = BreitePix
-                If ColumnEditType IsNot Nothing Then
-                    ' ColumnEditType must be a RepositoryItem type with a parameterless
-                    ' constructor. Otherwise creation or the cast throws and goes through the
-                    ' Catch below.
-                    .ColumnEdit = DirectCast(Activator.CreateInstance(ColumnEditType), RepositoryItem)
+                If TypRepositoryItem IsNot Nothing Then
+                    .ColumnEdit = DirectCast(Activator.CreateInstance(TypRepositoryItem), RepositoryItem)
+                ElseIf ColumnEditType IsNot Nothing Then
+                    ' ColumnEditType may be an editor type (BaseEdit) or a RepositoryItem type,
+                    ' each with a parameterless constructor. Otherwise creation or the cast
+                    ' throws and goes through the Catch below.
+                    If GetType(BaseEdit).IsAssignableFrom(ColumnEditType) Then
+                        Using ed As BaseEdit = DirectCast(Activator.CreateInstance(ColumnEditType), BaseEdit)
+                            .ColumnEdit = DirectCast(Activator.CreateInstance(ed.Properties.GetType()), RepositoryItem)
+                        End Using
+                    Else
+                        .ColumnEdit = DirectCast(Activator.CreateInstance(ColumnEditType), RepositoryItem)
+                    End If
                 End If
             End With
             ' The column is added only after all settings succeed, so a failure leaves the view
