@@ -77,8 +77,8 @@ Public Module ExtensionsControlDx
                                TrySub(C, Action, MitMsgWennEx, SubhowingException)
                            End Sub
 
-        ' The single run happens on the first Tick, about 100 ms after this call.
-        t.Interval = 100
+        ' The single run happens on the first Tick, about AfterMilliSeconds after this call.
+        t.Interval = AfterMilliSeconds
         t.Enabled = True
         t.Start()
     End Sub
