@@ -649,7 +649,7 @@ nextRow:
             Dim FoundRowHandle As Int32 = -1
             ' Returns the first matching handle, or -1 when no row matches; with empty FieldNames
             ' row 0 matches as soon as the grid has any row.
-            For iRow As Int32 = 0 To GridView.RowCount - 1
+            For iRow As Int32 = 0 To GridView.DataRowCount - 1
                 For iCol As Int32 = 0 To FieldNames.Count - 1
                     Dim lRowVal As Object = GridView.GetRowCellValue(iRow, FieldNames(iCol))
                     ' Same matching rule as FindFirstRow: Object.Equals, so value types must match
