@@ -109,6 +109,7 @@ Public Class FktRepositoryItems
             Dim LookUpInfo = LookUpAtt.LookUpInfos
             Dim LookUpLinkFieldsLengthSum As Integer = 0
             With Rpi
+                .BeginUpdate()
                 .DisplayMember = LookUpInfo.DisplayMember
                 .ValueMember = LookUpInfo.ValueMember
                 .ShowHeader = LookUpInfo.ShowHeader
@@ -195,6 +196,7 @@ Public Class FktRepositoryItems
         If ComboBoxAtt IsNot Nothing Then
             Dim ComboBoxInfo = ComboBoxAtt.ComboBoxInfos
             With Rpi
+                .BeginUpdate()
                 .TextEditStyle = ComboBoxInfo.TextEditStyle
                 .NullText = ComboBoxInfo.NullText
                 .PopupFormSize = New Size(ComboBoxInfo.PopupWidth, ComboBoxInfo.PopupHeight)
