@@ -60,13 +60,14 @@ Public Class TextUebernehmenForm
     Public Shared Function ShowForm(Owner As IWin32Window,
                               ArgsIn As ArgumentsIn) As ArgumentsOut
 
-        Dim Frm As New TextUebernehmenForm()
+        Using Frm As New TextUebernehmenForm()
         Frm.ArgsIn = ArgsIn
 
         ' The DialogResult is ignored; the result is read from ArgsOut after the dialog closes.
         Frm.ShowDialog(Owner)
 
         Return Frm.ArgsOut
+        End Using
     End Function
     Private Sub BtnOk_Click(sender As Object, e As EventArgs) Handles BtnOk.Click
         Me.ArgsOut.Uebernommen = True
