@@ -31,9 +31,9 @@ Namespace Helpers.Validation
             For Each ValidationAttr In ValidationAttributeLst
                 Try
                     If ValidationAttr.RequiresValidationContext Then
-                        ' The context is built over this helper, so attributes that need a context
-                        ' see the helper as the object instance, not DataSource.
-                        Dim ValidationContext As New ValidationContext(Me)
+                        ' The context is built over DataSource, so attributes that need a context
+                        ' see the data object as the object instance.
+                        Dim ValidationContext As New ValidationContext(DataSource) With {.MemberName = PropertyInfo.Name}
                         ValidationAttr.Validate(NewValue, ValidationContext)
                     Else
                         ValidationAttr.Validate(NewValue, PropertyInfo.Name)
