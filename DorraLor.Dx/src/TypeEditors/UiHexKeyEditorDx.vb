@@ -42,7 +42,7 @@ Public Class UiHexKeyEditorDx
                 ' or non-HexKey value starts from a new HexKey.
                 HexKey = DirectCast(FktBlob.CloneObj(HexKey), HexKey)
             End If
-            Dim Editor As New EditHexKeyForm
+            Using Editor As New EditHexKeyForm
             Editor.HexKey = HexKey
             EditorServicePtr.ShowDialog(Editor)
             ' If the edit is not accepted, the incoming value is returned as it was, including
@@ -50,6 +50,7 @@ Public Class UiHexKeyEditorDx
             If Editor.resUebernommen Then
                 value = HexKey
             End If
+            End Using
         End If
         Return value
     End Function
