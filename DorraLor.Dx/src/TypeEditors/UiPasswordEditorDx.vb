@@ -24,12 +24,17 @@ Public Class UiPasswordEditorDx
         PasswordNew = PasswordOld
         Dim EditorServicePtr As IWindowsFormsEditorService = DirectCast(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
         If EditorServicePtr IsNot Nothing Then
-            Dim Editor As New fPasswordEditForm
-            ' With the old-password field hidden, ClickedUebernehmenHandler accepts any input
-            ' without comparing it to the old password.
-            Editor._ShowPwdOld = False
-            AddHandler Editor.ClickedUebernehmen, AddressOf ClickedUebernehmenHandler
-            EditorServicePtr.ShowDialog(Editor)
+            Using Editor As New fPasswordEditForm
+                ' With the old-password field hidden, ClickedUebernehmenHandler accepts any input
+                ' without comparing it to the old password.
+                Editor._ShowPwdOld = False
+                AddHandler Editor.ClickedUebernehmen, AddressOf ClickedUebernehmenHandler
+                Try
+                    EditorServicePtr.ShowDialog(Editor)
+                Finally
+                    RemoveHandler Editor.ClickedUebernehmen, AddressOf ClickedUebernehmenHandler
+                End Try
+            End Using
         End If
         Return PasswordNew
     End Function
