@@ -98,8 +98,9 @@ Public MustInherit Class Package_Base
             Return mProjektBlob
         End Get
         Set(value As Object)
-            ' A value that cannot be converted to a byte array is swallowed here and leaves the
-            ' previous blob in place.
+            ' A value that cannot be converted to a byte array is swallowed here and leaves no
+            ' blob, so no project is loaded.
+            mProjektBlob = Nothing
             Try
                 mProjektBlob = value
             Catch ex As Exception
@@ -256,11 +257,12 @@ Public MustInherit Class Package_Base
                     e.UniGraphics.FillRectangle(br, rect)
                 End Using
 
-                Dim fBeschrift = New Font("Arial", 8)
+                Using fBeschrift = New Font("Arial", 8)
                 Dim oStringFormat As New DXStringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
 
                 Using br = New DXSolidBrush(System.Drawing.Color.Blue)
                     e.UniGraphics.DrawString("DorraLor - Packmuster" & sR, fBeschrift, br, rect, oStringFormat)
+                End Using
                 End Using
 
             Catch ex As Exception
@@ -319,8 +321,10 @@ Public MustInherit Class Package_Base
         '########################################################
         'Pack-Musterbild...
         Dim Proj = CurrentProjektObject
-        ' Without a result nothing is built, and existing child controls stay as they are.
+        ' Without a result nothing is built, and child controls built for an earlier record are
+        ' removed.
         If Proj?.Result Is Nothing Then
+            If TypControl = EN.TypControl.XRControls Then Controls.Clear()
             Exit Sub
         End If
 
