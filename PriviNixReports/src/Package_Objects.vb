@@ -38,8 +38,7 @@ Public Class Package_Objects
 
         Try
             ' The bitmap only supplies a Graphics object for the drawer.
-            Dim BMP As New Bitmap(10, 10)
-            Using GR = Graphics.FromImage(BMP)
+            Using BMP As New Bitmap(10, 10), GR = Graphics.FromImage(BMP)
                 Args.Graphics = GR
                 Args.Layout = Layout
                 Try
