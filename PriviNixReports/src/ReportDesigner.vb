@@ -21,6 +21,7 @@ Public Class ReportDesigner
         AddHandler Dsg.FormClosed, AddressOf EhFormClosed
         If Modal = True Then
             Dsg.ShowDialog(Owner)
+            Dsg.Dispose()
         Else
             ' Non-modal display requires Owner to be an MDI container; otherwise setting MdiParent
             ' throws.
