@@ -131,6 +131,7 @@ Public Class MenueReport
     <DisplayAttribute(Name:="Parameter", ShortName:="", Description:="die User-Paramter für diesen Bericht")>
     <DevExpress.Xpo.Size(DevExpress.Xpo.SizeAttribute.Unlimited)>
     <DevExpress.Xpo.MemberDesignTimeVisibility(False)>
+    <DevExpress.Xpo.Delayed(True)>
     Public Property ParameterXml As String
         Get
             ' Delayed property: the XML is not loaded with the row but fetched on first access.
