@@ -409,6 +409,8 @@ Public Class SourceItemDb
     ''' Anschnitt properties have no storage of their own. Each one is the negated trim of the same
     ''' side. Setting AnschnittLeft to 4 stores TrimLeft = -4, and 0 maps to 0.
     ''' </summary>
+    <XmlIgnore>
+    <JsonIgnore(Condition:=JsonIgnoreCondition.Always)>
     <GridColumnInfo(CanSetCellValueToAllRows:=True)>
     <DisplayAttribute(Name:="Anschnitt links", ShortName:="An\nlin", Description:="Anschnitt links - der Wert wird vor der Optimierung von der Breite abgezogen")>
     Public Property AnschnittLeft As Double
