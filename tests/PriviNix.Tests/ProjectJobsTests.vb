@@ -416,6 +416,8 @@ Public Class ProjectJobsTests
             Run(Main, "Projekt", "Materialien aus Bibliothek",
                 Sub(F)
                     View(F).SelectAll()
+                    Press(F, "TxtHeader") ' a click on the dialog's header text takes nothing over
+                    Assert.Single(Main.Project.Source.Materials)
                     Press(F, "Uebernehmen")
                 End Sub)
             Assert.Empty(Errors)
