@@ -157,4 +157,17 @@ Public Class DrawingTests
         Dim Twice = Draw(Prj, EN.Layout.Detail, Pg.Id, "[SC_NA][SC_NA!x]").Where(Function(o) o.Flag = Flag.Cut).Select(Function(o) DirectCast(o, OptiText).Text)
         Assert.Equal(Pg.Cuts.SelectMany(Function(c) c.Positions.Select(Function(p) $"{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}{Prj.Source.Cuts.ItemById(c.SourceCutId).NameObject}")), Twice)
     End Sub
+
+    <Fact>
+    Public Sub PatternPanelOfAReportRowWithoutProjectPrintsNoPatternOfTheRowBefore()
+        Dim Rows As New System.Data.DataTable, Panel As New PriviNixReports.Package_Objects With {.Ersetzlisten = galdaTix.GlobalSettings.Ersetzlisten}, Band As New DevExpress.XtraReports.UI.DetailBand
+        Rows.Columns.Add("Projekt", GetType(Object))
+        For Each Value In {DorraLor.FktBlob.ObjectToBlob(Calculated(), False), DBNull.Value, ""} : Rows.Rows.Add(Value) : Next
+        Panel.DataBindings.Add(New DevExpress.XtraReports.UI.XRBinding("ProjektBlob", Nothing, "Projekt"))
+        Band.Controls.Add(Panel)
+        Dim Report As New DevExpress.XtraReports.UI.XtraReport With {.DataSource = Rows}
+        Report.Bands.Add(Band)
+        Report.CreateDocument()
+        Assert.Equal({True, False, False}, Report.PrintedBands.Select(Function(b) b.Values.Any))
+    End Sub
 End Class
