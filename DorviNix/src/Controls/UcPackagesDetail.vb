@@ -350,7 +350,7 @@ Partial Public Class UcPackagesDetail
             ' Zoom is a percentage of the scroll control size. For example, 681x242 at zoom 200
             ' gives a 1362x484 picture and a 1359x481 bitmap, 3 pixels smaller. The trackbar
             ' limits zoom to 50..1000.
-            Dim PrxZoom As Double = CDbl(CDbl(Args.Zoom) / 100)
+            Dim PrxZoom As Double = CDbl(Args.Zoom) / 100
             Dim newSize = New SizeF(CSng(aSize.Width * PrxZoom), CSng(aSize.Height * PrxZoom))
 
             PicImage.Size = newSize.ToSize
