@@ -377,7 +377,7 @@ Public Class UcImportVorlageField
             Case TypImportSourceEnum.Text
                 ' A text source offers placeholders for columns 1 to 100 only. Later columns are
                 ' not listed in the editor, though they can still be typed.
-                For i As Integer = 1 To 100
+                For i As Integer = 1 To Co.FieldMaxTextColumnsCountExpression
                     Dim ci As New ColumnInfo
                     ci.Category = "Spalten"
                     ci.Name = FktAllg.GetExpressionFieldname(i)
