@@ -60,10 +60,10 @@ Namespace DatenXpo
         Public Property FunctionCallName As String
 
         ''' <summary>
-        ''' Size(-1) maps to an unlimited text column. The code text is read-only in the editor and
-        ''' gets no grid column.
+        ''' SizeAttribute.Unlimited maps to an unlimited text column. The code text is read-only in
+        ''' the editor and gets no grid column.
         ''' </summary>
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display(Name:="Script", ShortName:="Script",
                  Description:="der Programmcode des Scriptes")>
         <[ReadOnly](True)>
@@ -74,7 +74,7 @@ Namespace DatenXpo
         <Daten.GridColumnInfo(Create:=False)>
         Public Property ScriptBlob As Byte()
 
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display(Name:="weitere Infos", ShortName:="weitere Infos",
                  Description:="weitere Infos zu diesem Datensatz")>
         Public Property Info As String
