@@ -67,13 +67,13 @@ Public Class EvaluatorAndDrv
 
         'Dann zuordnen
         For Each DbCol As DataColumn In Dr.Table.Columns
-            Dim _f As String = DbCol.ColumnName
+            Dim ColumnName As String = DbCol.ColumnName
 
             ' Id is skipped in any casing, and only columns the target table also has are copied.
             ' The clearing above leaves no value from an earlier row behind.
-            If Not String.Equals(_f, "id", StringComparison.OrdinalIgnoreCase) Then
-                If Me.DataRowView.Row.Table.Columns.Contains(_f) Then
-                    Me.DataRowView.Item(_f) = Dr.Item(_f)
+            If Not String.Equals(ColumnName, "id", StringComparison.OrdinalIgnoreCase) Then
+                If Me.DataRowView.Row.Table.Columns.Contains(ColumnName) Then
+                    Me.DataRowView.Item(ColumnName) = Dr.Item(ColumnName)
                 End If
             End If
         Next
