@@ -84,9 +84,9 @@ Public Class FktAllg
         ' In VB a Nothing string compares equal to "", so both skip the lookup. Nothing is also
         ' returned for an unmapped target or an unknown property name.
         If PropertyName <> "" Then
-            Dim _t As Type = GetTypeForTypImportTarget(TypImportTarget)
-            If _t IsNot Nothing Then
-                Dim TypeColumnInfos As DorraLor.Helpers.TypeColumnInfos = DorraLor.GlobalInfos.TypeColumnInfos.GetItemForType(_t)
+            Dim TypTarget As Type = GetTypeForTypImportTarget(TypImportTarget)
+            If TypTarget IsNot Nothing Then
+                Dim TypeColumnInfos As DorraLor.Helpers.TypeColumnInfos = DorraLor.GlobalInfos.TypeColumnInfos.GetItemForType(TypTarget)
                 If TypeColumnInfos.ColumnInfoDic.ContainsKey(PropertyName) Then
                     Return (TypeColumnInfos.ColumnInfoDic.Item(PropertyName))
                 End If
