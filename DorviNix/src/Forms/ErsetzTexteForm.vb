@@ -40,7 +40,7 @@ Public Class ErsetzTexteForm
 
         Dim l As New ErsetzValueForTypeList
         l.Create()
-        Dim vors = l.GetAllErsetzValues()
+        Dim AllErsetzValues = l.GetAllErsetzValues()
         ' One row per value and object type. Keys are not merged, so a key shared by several types
         ' appears once for each.
         For Each v In l
