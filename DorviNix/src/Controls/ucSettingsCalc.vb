@@ -108,7 +108,7 @@ Namespace Controls
         AddBaseEdit(Of RensaBex.OptiObjects.ParameterDim2)(LstEditors, BEsParameterD2)
     End Sub
     Private Sub AddBaseEdit(Of Tziel)(LstAll As List(Of BaseEdit), LstZiel As List(Of BaseEdit))
-        LstZiel.AddRange(LstAll.GetBindableControlsForPropertiesFromDataSource(Of Tziel).ToNewListOfT(Function(mPropInfVawa As PropertyInfoValuePair(Of Control)) CType(mPropInfVawa.Value, BaseEdit)))
+        LstZiel.AddRange(LstAll.GetBindableControlsForPropertiesFromDataSource(Of Tziel).ToNewListOfT(Function(PIV As PropertyInfoValuePair(Of Control)) CType(PIV.Value, BaseEdit)))
     End Sub
 
 
