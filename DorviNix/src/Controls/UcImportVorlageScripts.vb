@@ -65,9 +65,9 @@ Public Class UcImportVorlageScripts
             Dim LC As List(Of DorraLor.Dx.FktColumnInfoGridView.ColumnInfoGridColumn) = DorraLor.Dx.FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of DorviNix.DatenXpo.ImportVorlageScript)(Me.GvImportVorlageScripts, Nothing, Nothing)
 
             ' Für ColumnInfos vom TYPE ImportVorlageScript
-            Dim LacImportVorlageScripts As DorraLor.Dx.FktColumnInfoLayoutControl.ColumnInfoBaseEditLst = DorraLor.Dx.FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroup(Of DorviNix.DatenXpo.ImportVorlageScript)(Me.lcgAllg, Nothing, Nothing, Nothing)
+            Dim ColumnInfoBaseEdits As DorraLor.Dx.FktColumnInfoLayoutControl.ColumnInfoBaseEditLst = DorraLor.Dx.FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroup(Of DorviNix.DatenXpo.ImportVorlageScript)(Me.lcgAllg, Nothing, Nothing, Nothing)
             ' These editors follow the grid's focused row through the helper created next.
-            Dim beImportVorlageScripts As DevExpress.XtraEditors.BaseEdit() = LacImportVorlageScripts.GetBaseEdits().ToArray()
+            Dim beImportVorlageScripts As DevExpress.XtraEditors.BaseEdit() = ColumnInfoBaseEdits.GetBaseEdits().ToArray()
 
             ' Binden: Controls <-> GridVire
             Dim BindBaseEditsToGridView As New DorraLor.Dx.Helpers.BindBaseEditsToGridViewHelper(Me.GvImportVorlageScripts, beImportVorlageScripts, True)
