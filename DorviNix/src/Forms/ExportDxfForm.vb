@@ -77,8 +77,8 @@ Public Class ExportDxfForm
   End Sub
 
   Private Sub InitEditors()
-    Dim baZeilen = FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroup(Of SettingsExportDxf)(LcgSettings)
-    FktBaseEdits.BindBaseEditsToObject(baZeilen.GetBaseEdits, ArgsIn.SettingsExportDxf)
+    Dim ColumnInfoBaseEdits = FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroup(Of SettingsExportDxf)(LcgSettings)
+    FktBaseEdits.BindBaseEditsToObject(ColumnInfoBaseEdits.GetBaseEdits, ArgsIn.SettingsExportDxf)
 
     FktBaseEdits.BindBaseEditsToObject(New DevExpress.XtraEditors.BaseEdit() {FullFilename, Folder}, Model)
   End Sub
