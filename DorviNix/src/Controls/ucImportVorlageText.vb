@@ -59,13 +59,13 @@ Public Class ucImportVorlageText
 
     Private Sub InitViewAndEditors()
 
-        Dim colis = DorraLor.Dx.FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of
+        Dim baseEdits = DorraLor.Dx.FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of
                                  DatenXpo.ImportVorlage) _
                     ({Me.LacImportVorlageText.Root}, Nothing, True) _
                     .GetBaseEdits
 
         Dim Helper As New DorraLor.Dx.Helpers.BindBaseEditsToGridViewHelper(
-            Me.FormImportVorlage.UcImportVorlageLst1.GvVorlage, colis, True)
+            Me.FormImportVorlage.UcImportVorlageLst1.GvVorlage, baseEdits, True)
 
     End Sub
 
