@@ -81,8 +81,8 @@ Public Class ucImportVorlageText
         If Me.Current_DrVorlage Is Nothing Then Exit Sub
 
         ' Only the Datei source enables the file settings; every other value disables them.
-        Dim IstDtxt As Boolean = Me.Current_DrVorlage.TypImportSourceText = En.TypImportSourceTextEnum.Datei
-        Me.lcgDateiInfos.Enabled = IstDtxt
+        Dim IstDatei As Boolean = Me.Current_DrVorlage.TypImportSourceText = En.TypImportSourceTextEnum.Datei
+        Me.lcgDateiInfos.Enabled = IstDatei
 
     End Sub
 
