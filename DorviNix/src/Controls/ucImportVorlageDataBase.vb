@@ -64,8 +64,8 @@ Public Class ucImportVorlageDataBase
     End Sub
     Private Sub InitViewAndEditors()
 
-        Dim d As List(Of DorraLor.Dx.FktColumnInfoLayoutControl.LayoutControlItemColumnInfo) = DorraLor.Dx.FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of ImportVorlage)(New List(Of DevExpress.XtraLayout.LayoutControlGroup) From {LacImportVorlageDataBase.Root}, Nothing, True)
-        Dim baseEdits = DorraLor.Extensions.ExtensionsLayoutControlHilfen.GetBaseEdits(d)
+        Dim layoutControlItemColumnInfos As List(Of DorraLor.Dx.FktColumnInfoLayoutControl.LayoutControlItemColumnInfo) = DorraLor.Dx.FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of ImportVorlage)(New List(Of DevExpress.XtraLayout.LayoutControlGroup) From {LacImportVorlageDataBase.Root}, Nothing, True)
+        Dim baseEdits = DorraLor.Extensions.ExtensionsLayoutControlHilfen.GetBaseEdits(layoutControlItemColumnInfos)
         Dim BindeBaseEditsToGridViewHelper As New BindBaseEditsToGridViewHelper(FormImportVorlage.UcImportVorlageLst1.GvVorlage, baseEdits, True)
         Dim SaveHelper As New DorraLor.Xpo.WinForms.Helpers.SaveOnBaseEditsValidateHelper(baseEdits)
     End Sub
