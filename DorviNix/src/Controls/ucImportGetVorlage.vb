@@ -120,10 +120,10 @@ Partial Public Class ucImportGetVorlage
         Else
             ' This cast relies on each filter value other than Alle having the same number as the
             ' matching TypImportTargetEnum value.
-            Dim OptionIsActiv As En.TypImportTargetEnum = CType(OptionsForm.TypImportTargetFilter, En.TypImportTargetEnum)
+            Dim TypImportTarget As En.TypImportTargetEnum = CType(OptionsForm.TypImportTargetFilter, En.TypImportTargetEnum)
 
             ' Gefiltert nach ImportTarget
-            TbImportVorlage.Filter = New BinaryOperator(NameOf(ImportVorlage.TypImportTarget), CInt(OptionIsActiv))
+            TbImportVorlage.Filter = New BinaryOperator(NameOf(ImportVorlage.TypImportTarget), CInt(TypImportTarget))
         End If
     End Sub
 
