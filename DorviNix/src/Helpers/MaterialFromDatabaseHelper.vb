@@ -64,7 +64,7 @@ Namespace Helpers
             OptiOnlineProject.Source.OnlyOneMaterialUse = False
 
             Dim Materials As OptiOnlineMaterialLst = OptiOnlineProject.Source.Materials
-            Dim IsVorhanden As New List(Of MaterialDb)
+            Dim BereitsVorhanden As New List(Of MaterialDb)
 
             ' Grid refresh is held off while adding; Finally resumes it even when adding throws.
             GridView.BeginDataUpdate()
@@ -84,7 +84,7 @@ Namespace Helpers
                             }
                         Materials.Add(Material1)
                     Else
-                        IsVorhanden.Add(MaterialDb)
+                        BereitsVorhanden.Add(MaterialDb)
                     End If
                 Next
 
@@ -95,10 +95,10 @@ Namespace Helpers
             End Try
 
             ' The message lists each skipped key in quotes, one per line, below the heading.
-            If IsVorhanden.Count > 0 Then
+            If BereitsVorhanden.Count > 0 Then
                 Dim Msg As String
                 Msg = String.Format("Folgende Materialien waren bereits vorhanden.{0}", X2(vbCrLf))
-                Msg &= IsVorhanden.ToStringMatch(vbCrLf, Function(x) String.Format("'{0}'", x.MaterialKey))
+                Msg &= BereitsVorhanden.ToStringMatch(vbCrLf, Function(x) String.Format("'{0}'", x.MaterialKey))
                 mFktDirekt.MsgDX(Owner, Msg, MessageBoxIcon.Exclamation, Nothing, MessageBoxButtons.OK, MessageBoxDefaultButton.Button1)
             End If
 
