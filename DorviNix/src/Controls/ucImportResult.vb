@@ -195,16 +195,16 @@ Public Class ucImportResult
     Private Sub DoVisiblenOptions()
         ' With no result, both flags stay False, which hides the project options and disables the
         ' material option.
-        Dim HD = BindingSource1.DataSource IsNot Nothing
+        Dim HatDaten = BindingSource1.DataSource IsNot Nothing
         Dim IstProjekt = False
         Dim IstBlancCut = False
         If ImportResult IsNot Nothing Then
             IstProjekt = ImportResult.DrVorlage.TypImportTargetHolder = En.TypImportTargetHolderEnum.Project
             IstBlancCut = FktAllg.IsBlancOrCut(ImportResult.DrVorlage.TypImportTarget)
         End If
-        FktLayoutControl.Visiblen(HD And IstProjekt, LcgOptionsProject)
+        FktLayoutControl.Visiblen(HatDaten And IstProjekt, LcgOptionsProject)
 
-        FktLayoutControl.Enablen_LCIs(HD And IstBlancCut, LciCreateMaterialInProject)
+        FktLayoutControl.Enablen_LCIs(HatDaten And IstBlancCut, LciCreateMaterialInProject)
 
     End Sub
 #End Region
