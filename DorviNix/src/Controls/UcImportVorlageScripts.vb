@@ -48,8 +48,7 @@ Public Class UcImportVorlageScripts
     Private Sub ucImportVorlageField_LoadFirstRuntime(ByVal Sender As Object, ByVal e As EventArgs) Handles Me.LoadFirstRuntime
         ' Picks up the template that was already focused before this control subscribed. A missing
         ' form or list gives Nothing and leaves the grid empty.
-        Dim DrFocusedVorlage As DorviNix.DatenXpo.ImportVorlage = Me.FormImportVorlage?.UcImportVorlageLst1?.DrFocused
-        Me.DrFocusedVorlage = DrFocusedVorlage
+        Me.DrFocusedVorlage = Me.FormImportVorlage?.UcImportVorlageLst1?.DrFocused
 
         DorraLor.Extensions.ExtensionsGridView.Init_Allow(Me.GvImportVorlageScripts, True, True, DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom, True, False)
     End Sub
