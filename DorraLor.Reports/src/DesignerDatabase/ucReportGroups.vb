@@ -77,8 +77,8 @@ Public Class ucReportGroups
         With NavReportGroups
             .TxtHeader.Caption = "Gruppen"
             .Control = tlGroups
-            ._Add_NavButtonAddNew("BtnAddNew", "neue Zeile erzeugen", -1, Nothing, False, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", CType(1, DorraLor.En.EnablenWie), Nothing)
-            ._Add_NavButtonDelete("BtnDeleteCurrentItem", "markierte Zeilen löschen", -1, Nothing, False, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", CType(7, DorraLor.En.EnablenWie), Nothing)
+            ._Add_NavButtonAddNew("BtnAddNew", "neue Zeile erzeugen", -1, Nothing, False, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", DorraLor.En.EnablenWie.HasDataSource, Nothing)
+            ._Add_NavButtonDelete("BtnDeleteCurrentItem", "markierte Zeilen löschen", -1, Nothing, False, DevExpress.XtraBars.BarItemPaintStyle.Standard, "", DorraLor.En.EnablenWie.CanDeleteCurrentRow, Nothing)
 
         End With
 
