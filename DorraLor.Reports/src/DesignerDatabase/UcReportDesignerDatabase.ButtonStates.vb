@@ -11,9 +11,9 @@ Partial Public Class UcReportDesignerDatabase
     ''' </summary>
     Private Sub EnablenButtonsLautSelection()
         Dim SelTable As XRTable = GetSelectedTable
-        Dim hElemente_e As Boolean = (SelTable IsNot Nothing)
-        btnRahmenTBGes.Enabled = hElemente_e
-        btnRahmenTBCells.Enabled = hElemente_e
+        Dim IsTableSelected As Boolean = (SelTable IsNot Nothing)
+        btnRahmenTBGes.Enabled = IsTableSelected
+        btnRahmenTBCells.Enabled = IsTableSelected
 
         Dim SelectedTableRow As XRTableRow = Me.SelectedTableRow
         btnTableCells.Enabled = (SelectedTableRow IsNot Nothing)
@@ -26,10 +26,10 @@ Partial Public Class UcReportDesignerDatabase
     ''' Import, export and XML act on the active design panel, so they follow IsActiveDesignpanelOk.
     ''' </summary>
     Private Sub EnablenButtonsPanel()
-        Dim hElemente_e As Boolean = IsActiveDesignpanelOk
-        btnTrImport.Enabled = hElemente_e
-        btnTrExport.Enabled = hElemente_e
-        btnTrXml.Enabled = hElemente_e
+        Dim IsPanelOk As Boolean = IsActiveDesignpanelOk
+        btnTrImport.Enabled = IsPanelOk
+        btnTrExport.Enabled = IsPanelOk
+        btnTrXml.Enabled = IsPanelOk
 
     End Sub
 
