@@ -188,8 +188,7 @@ Partial Public Class UcReportDesignerDatabase
                     Dim obj As Object = Col(0)
                     Select Case GetType(DatabaseSubreport).IsAssignableFrom(obj.GetType)
                         Case True
-                            Dim Sub1 As DatabaseSubreport = DirectCast(obj, DatabaseSubreport)
-                            Return Sub1
+                            Return DirectCast(obj, DatabaseSubreport)
                     End Select
                 End If
             End If
@@ -205,8 +204,7 @@ Partial Public Class UcReportDesignerDatabase
                     Dim obj As Object = Col(0)
                     Select Case GetType(XRTable).IsAssignableFrom(obj.GetType)
                         Case True
-                            Dim Sub1 As XRTable = DirectCast(obj, XRTable)
-                            Return Sub1
+                            Return DirectCast(obj, XRTable)
                     End Select
                 End If
             End If
