@@ -440,8 +440,8 @@ Partial Public Class UcReportDesignerDatabase
 #End Region '      Ribbon
 
     Private Sub DoAnpassenRank()
-        Dim Rank As Boolean = FktPcInfo.IsDevPc
-        If Rank = False Then
+        Dim IsDevPc As Boolean = FktPcInfo.IsDevPc
+        If IsDevPc = False Then
             Remove_Alle_Items_Von_Page(pageRank, True)
         End If
     End Sub
