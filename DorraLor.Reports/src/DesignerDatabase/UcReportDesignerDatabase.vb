@@ -551,15 +551,15 @@ Partial Public Class UcReportDesignerDatabase
 
     Private Sub DoGetDbSubReportSourceId()
 
-        Dim TrSub1 = GetSelectedDbSubReport
+        Dim SelectedSubReport = GetSelectedDbSubReport
 
-        If TrSub1 Is Nothing Then Exit Sub
+        If SelectedSubReport Is Nothing Then Exit Sub
 
-        Dim Form As New Forms.fGetSubReportIdValue With {.DatabaseReportId = TrSub1.DatabaseReportId}
+        Dim Form As New Forms.fGetSubReportIdValue With {.DatabaseReportId = SelectedSubReport.DatabaseReportId}
         Form.ShowDialog(Me)
         ' The id is written back only when the dialog was confirmed.
         If Form.Uebernommen Then
-            TrSub1.DatabaseReportId = Form.DatabaseReportId
+            SelectedSubReport.DatabaseReportId = Form.DatabaseReportId
             PropertyGridDockPanel1.Refresh()
         End If
         Form.Dispose()
