@@ -505,8 +505,8 @@ Partial Public Class UcReportDesignerDatabase
     Private Sub DoImport()
 
         Dim NewReport As XtraReport = Fkt.Reports.mFktReports.GetDefaultReport()
-        Dim Info = Fkt.Reports.mFktReports.ImportFile(Me, NewReport)
-        If Info = True Then
+        Dim FileChosen = Fkt.Reports.mFktReports.ImportFile(Me, NewReport)
+        If FileChosen = True Then
             Dim DesignPanel As XRDesignPanel = GetActivePanel()
             DesignPanel.CloseReport()
             DesignPanel.OpenReport(NewReport)
