@@ -36,8 +36,8 @@ Public Class UcDesigner
         lblLoad.Width = 20
         lblSave.Width = 20
         Dim LoadItem As New DataBaseAccessItemBarStaticItem(lblLoad)
-        Dim IsItem As New DataBaseAccessItemBarStaticItem(lblSave)
-        LoadSaveChecker = New DataBaseAccessHelper(LoadItem, IsItem, New String() {})
+        Dim SaveItem As New DataBaseAccessItemBarStaticItem(lblSave)
+        LoadSaveChecker = New DataBaseAccessHelper(LoadItem, SaveItem, New String() {})
     End Sub
 
     Private Sub SetTextConn()
