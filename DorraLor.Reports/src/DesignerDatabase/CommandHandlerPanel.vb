@@ -59,7 +59,7 @@ Public Class CommandHandlerPanel
     Private Sub DoSaveFileAs(command As ReportCommand, args As Object())
 
         Components.DesignerMarker.DeMarkReport(Panel?.Report)
-        Dim xx = Panel.SaveReportAs
+        Dim Result = Panel.SaveReportAs
         UcReportDesignerDatabase.DoSetCurrentLastFile()
         GlobalEvents.OnCommandWithEventExecuted(Me, command, args, XrDesigner)
     End Sub
