@@ -36,8 +36,8 @@ Namespace Helpers
 			Dim tControl = x.GetType()
 			Select Case True
 				Case GetType(XRSubreport).IsAssignableFrom(tControl)
-					Dim xx As XRSubreport = CType(x, XRSubreport)
-					AddHandlerForReport(xx.ReportSource)
+					Dim Subreport As XRSubreport = CType(x, XRSubreport)
+					AddHandlerForReport(Subreport.ReportSource)
 			End Select
 		End Sub
 		Private Sub AddHandlerForReport(XrReport As XtraReport)
