@@ -259,12 +259,12 @@ Namespace Services
 		Private Sub DoSplitTableCell(e As CommandExecuteEventArgs)
 			' Relies on the status handler enabling the command only while exactly one cell is
 			' selected.
-			Dim dd As XRTableCell = GetSelected1Object(Of XRTableCell)()
+			Dim Cell As XRTableCell = GetSelected1Object(Of XRTableCell)()
 
-			Dim tbl As XRTable = dd.Row.Table
+			Dim tbl As XRTable = Cell.Row.Table
 			' Layout is suspended while the column is inserted and recomputed once afterwards.
 			tbl.SuspendLayout()
-			tbl.InsertColumnToRight(dd, False)
+			tbl.InsertColumnToRight(Cell, False)
 			tbl.PerformLayout()
 		End Sub
 
