@@ -237,10 +237,10 @@ Namespace Services
 			End If
 
 			If RowActive Then
-				Dim FillEmptySpace As MenuItemDescription = New MenuItemDescription("Spaltenbreiten anpassen", New ImageSource(My.Resources.columnwidth_16), Me.SetSpaltenbreitenCommandID)
+				Dim SetSpaltenbreiten As MenuItemDescription = New MenuItemDescription("Spaltenbreiten anpassen", New ImageSource(My.Resources.columnwidth_16), Me.SetSpaltenbreitenCommandID)
 				items.Insert(index, MenuItemDescription.Separator)
 				index += 1
-				items.Insert(index, FillEmptySpace)
+				items.Insert(index, SetSpaltenbreiten)
 			End If
 		End Sub
 
