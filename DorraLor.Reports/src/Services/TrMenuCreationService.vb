@@ -313,8 +313,7 @@ Namespace Services
 			If (selected IsNot Nothing) AndAlso (selected.Count = 1) Then
 				Dim tp As Type = selected(0).GetType()
 
-				Dim ReturnValue As Boolean = True
-				If (ReturnValue = GetType(T).IsAssignableFrom(tp)) Then
+				If (GetType(T).IsAssignableFrom(tp)) Then
 					Return DirectCast(selected(0), T)
 				End If
 			End If
