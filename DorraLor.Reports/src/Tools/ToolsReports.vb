@@ -22,8 +22,7 @@ Namespace Tools
         ''' <param name="Std_Null_or_Nothing"></param>
         ''' <returns></returns>
         Function GetBool(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As Boolean = False) As Boolean
-            Dim a As Boolean = GetValue(Of Boolean)(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of Boolean)(Row, FN, Std_Null_or_Nothing)
         End Function
 
         ''' <summary>
@@ -34,8 +33,7 @@ Namespace Tools
         ''' <param name="Std_Null_or_Nothing"></param>
         ''' <returns></returns>
         Function GetString(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As String = "") As String
-            Dim a As String = GetValue(Of String)(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of String)(Row, FN, Std_Null_or_Nothing)
         End Function
 
         ''' <summary>
@@ -46,27 +44,23 @@ Namespace Tools
         ''' <param name="Std_Null_or_Nothing"></param>
         ''' <returns></returns>
         Function GetDouble(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As Double = 0) As Double
-            Dim a As Double = GetValue(Of Double)(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of Double)(Row, FN, Std_Null_or_Nothing)
         End Function
 
 
         Function GetInteger(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As Integer = 0) As Integer
-            Dim a As Integer = GetValue(Of Integer)(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of Integer)(Row, FN, Std_Null_or_Nothing)
         End Function
 
         ''' <summary>
         ''' The default Nothing for Date is Date.MinValue, not a null.
         ''' </summary>
         Function GetDate(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As Date = Nothing) As Date
-            Dim a As Date = GetValue(Of Date)(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of Date)(Row, FN, Std_Null_or_Nothing)
         End Function
 
         Function GetBlob(ByVal Row As IRow, ByVal FN As String, Optional ByVal Std_Null_or_Nothing As Byte() = Nothing) As Byte()
-            Dim a As Byte() = GetValue(Of Byte())(Row, FN, Std_Null_or_Nothing)
-            Return a
+            Return GetValue(Of Byte())(Row, FN, Std_Null_or_Nothing)
         End Function
 
         ''' <summary>
