@@ -168,9 +168,7 @@ Namespace Tools
         Shared Function GetDefaultReport() As XtraReport
             ' Always requests defaults, though a report supplied by a CreatingNewReport handler
             ' stays as it is.
-            Dim r As XtraReport = CreateReport(True)
-
-            Return r
+            Return CreateReport(True)
         End Function
 
 
