@@ -184,7 +184,7 @@ Namespace Tools
 
                 Detail.Name = "Detail"
 
-                .BorderColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+                .BorderColor = System.Drawing.Color.FromArgb(64, 64, 64)
                 .ForeColor = System.Drawing.Color.DarkGray
                 CType(Report, XRControl).Dpi = 254.0!
 
