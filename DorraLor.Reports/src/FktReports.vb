@@ -67,8 +67,7 @@ Public Class FktReports
   End Function
 
   Public Shared Function GetDataSourceInstance(Of tResult)(ObjectDataSource As ObjectDataSource) As tResult
-    Dim RetV = GetDataSourceInstance(ObjectDataSource)
-    Return RetV
+    Return GetDataSourceInstance(ObjectDataSource)
   End Function
   ''' <summary>
   ''' Reads the non-public Result property through reflection and returns only the first item, so
