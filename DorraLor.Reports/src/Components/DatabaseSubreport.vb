@@ -128,8 +128,7 @@ Public Class DatabaseSubreport
             Return MyBase.CreatePresenter()
         End If
         If Me.IsDesign Then
-            Dim dbP As New DatabaseSubreportPresenterDesign(Me)
-            Return dbP
+            Return New DatabaseSubreportPresenterDesign(Me)
         Else
             Return MyBase.CreatePresenter
         End If
