@@ -42,8 +42,7 @@ Namespace Forms
             Public Shared Function FromXRTableCell(XrCell As XRTableCell) As cTableCell
                 ' Loaded cells start with Anpassen False and keep the original XRTableCell in Tag,
                 ' so applying reuses the existing cells.
-                Dim Cell As New cTableCell(XrCell.Name, XrCell.WidthF, False, XrCell)
-                Return Cell
+                Return New cTableCell(XrCell.Name, XrCell.WidthF, False, XrCell)
             End Function
 
             Public Function GetNewXrCell() As XRTableCell
