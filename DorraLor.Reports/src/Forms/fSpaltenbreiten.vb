@@ -15,8 +15,8 @@ Namespace Forms
             Public Sub FromXRTableRow(Row As XRTableRow)
                 ' Cleared first so that loading twice does not duplicate cells.
                 Columns.Clear()
-                For Each EntryX In Row.Cells
-                    Dim Cell As cTableCell = cTableCell.FromXRTableCell(EntryX)
+                For Each XrCell In Row.Cells
+                    Dim Cell As cTableCell = cTableCell.FromXRTableCell(XrCell)
                     Columns.Add(Cell)
                 Next
                 ' Called once, after all cells are in the list.
