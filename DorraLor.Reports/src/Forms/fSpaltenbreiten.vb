@@ -190,7 +190,7 @@ Namespace Forms
         Private Sub GvCells_RowDeleting(sender As Object, e As DevExpress.Data.RowDeletingEventArgs) Handles GvCells.RowDeleting
             ' If removing the row being deleted leaves no adjustable column, the delete is
             ' cancelled; a non-adjustable row leaves the count unchanged.
-            Dim Lst = TableCells.Columns.GetColumnsLautAnpassen(True) : Dim pRm As Boolean = Lst.Remove(e.Row)
+            Dim Lst = TableCells.Columns.GetColumnsLautAnpassen(True) : Dim lRemoved As Boolean = Lst.Remove(e.Row)
             If Lst.Count = 0 Then
                 e.Cancel = True : DoMsgExAnzahlAnpassen()
             End If
