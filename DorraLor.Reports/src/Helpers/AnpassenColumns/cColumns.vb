@@ -381,7 +381,7 @@ Namespace Helpers.AnpassenColumns
             Dim lProz As Double = (BreiteNeu) / BreiteBisher
             Dim lBreiteAnpassenTotal As Double = 0.0#
             For i = 0 To ColsAnpassen.Count - 1
-                Dim aCol As cColumn = CType(ColsAnpassen(i), cColumn)
+                Dim aCol As cColumn = ColsAnpassen(i)
                 If (Abs) Then
                     If (i = ColsAnpassen.Count - 1) Then
                         aCol.WitdhAbsolut = BreiteNeu - lBreiteAnpassenTotal
