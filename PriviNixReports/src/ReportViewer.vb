@@ -32,8 +32,8 @@ Public Class ReportViewer
         RS = DoCreateReport()
 
         ' CurrentProject is used only for this caption, and "-" stands in when it is not set.
-        Dim PPP = If(CurrentProject Is Nothing, "-", CurrentProject.Source.ProjectName)
-        Dim TXT = $"Vorschau - Projekt: {PPP}, Bericht: {IO.Path.GetFileName(Filename)}"
+        Dim ProjectName = If(CurrentProject Is Nothing, "-", CurrentProject.Source.ProjectName)
+        Dim TXT = $"Vorschau - Projekt: {ProjectName}, Bericht: {IO.Path.GetFileName(Filename)}"
 
         Dim printTool = New ReportPrintTool(RS, False)
         Dim PreviewForm As Form
