@@ -30,8 +30,8 @@ Public Class FktReports
     ''' throw.
     ''' </summary>
     Public Shared Sub DoTest(obj As Object)
-        Dim GRP = DirectCast(obj, XtraReport)
-        Dim ODS = DirectCast(GRP.DataSource, ObjectDataSource)
+        Dim XrReport = DirectCast(obj, XtraReport)
+        Dim ODS = DirectCast(XrReport.DataSource, ObjectDataSource)
         Dim OBJ1 = ODS.GetResultItem0
         ShowObjectProperties(OBJ1)
     End Sub
