@@ -111,15 +111,15 @@ Public Class ucReportGroups
 
         If targetNode IsNot Nothing Then
             Dim Report1 As tbReports
-            Dim t1 = GetType(tbReports)
-            Dim t2 = t1.FullName
+            Dim ReportType = GetType(tbReports)
+            Dim TypName = ReportType.FullName
             ' Dragged reports are read under the full type name of tbReports; without data in that
             ' format nothing is moved.
-            Dim t3 = e.Data.GetData(t2)
+            Dim DraggedData = e.Data.GetData(TypName)
 
-            Dim lstReports As List(Of tbReports) = TryCast(t3, List(Of tbReports))
+            Dim lstReports As List(Of tbReports) = TryCast(DraggedData, List(Of tbReports))
             Dim TargetGroup = CType(tlGroups.GetRow(targetNode.Id), tbReportGroups)
-            If t3 IsNot Nothing Then
+            If DraggedData IsNot Nothing Then
                 ' Each report is saved on its own, so if one save fails, the reports before it are
                 ' already in the new group.
                 For Each Report1 In lstReports
