@@ -47,10 +47,8 @@ Public Class FktReports
   End Function
 
   Public Shared Function GetAllComponents(Of tComponent As ComponentModel.IComponent)(Report As XtraReport) As List(Of tComponent)
-    Dim RetV As New List(Of tComponent)
     Dim lst = GetAllComponents(Report, GetType(tComponent))
-    RetV = lst.ToListOfT(Of tComponent)
-    Return RetV
+    Return lst.ToListOfT(Of tComponent)
   End Function
 
   ''' <summary>
