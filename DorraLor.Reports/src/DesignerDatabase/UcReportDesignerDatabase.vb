@@ -225,15 +225,15 @@ Partial Public Class UcReportDesignerDatabase
                             Return DirectCast(obj, XRTableRow)
 
                         Case GetType(XRTable).IsAssignableFrom(obj.GetType)
-                            Dim T1 As XRTable = DirectCast(obj, XRTable)
-                            If T1.Rows.Count = 1 Then
-                                Return T1.Rows.Item(0)
+                            Dim Table As XRTable = DirectCast(obj, XRTable)
+                            If Table.Rows.Count = 1 Then
+                                Return Table.Rows.Item(0)
                             End If
 
 
                         Case GetType(XRTableCell).IsAssignableFrom(obj.GetType)
-                            Dim T1 As XRTableCell = DirectCast(obj, XRTableCell)
-                            Return T1.Row
+                            Dim Cell As XRTableCell = DirectCast(obj, XRTableCell)
+                            Return Cell.Row
 
 
                     End Select
