@@ -106,8 +106,8 @@ Public Class ucReportGroups
     End Sub
 
     Private Sub TreeList1_DragDrop(sender As Object, e As DragEventArgs) Handles tlGroups.DragDrop
-        Dim i = DevExpress.XtraTreeList.DXDragEventArgsExtension.GetDXDragEventArgs(tlGroups, e)
-        Dim targetNode As TreeListNode = i.HitInfo.Node
+        Dim DxArgs = DevExpress.XtraTreeList.DXDragEventArgsExtension.GetDXDragEventArgs(tlGroups, e)
+        Dim targetNode As TreeListNode = DxArgs.HitInfo.Node
 
         If targetNode IsNot Nothing Then
             Dim Report1 As tbReports
