@@ -125,9 +125,9 @@ Public Class ucReports
             Dim Columnlst = PopulateGridColumnsFromColumnInfos(Of tbReports)(GvReports, Nothing, Nothing)
 
             Dim BaseEditLst = CreateControlsForTypeInLayoutControlGroup(Of tbReports)(lcgDetails, Nothing, Nothing, Nothing)
-            Dim Control() = BaseEditLst.GetBaseEdits.ToArray
+            Dim ControlsToBind() = BaseEditLst.GetBaseEdits.ToArray
 
-            Dim Tmp = New BindBaseEditsToGridViewHelper(GvReports, Control, True, GetType(tbReports))
+            Dim BindHelper = New BindBaseEditsToGridViewHelper(GvReports, ControlsToBind, True, GetType(tbReports))
 
             With NavReports
                 .Control = GvReports
