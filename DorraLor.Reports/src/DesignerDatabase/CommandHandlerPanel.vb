@@ -16,7 +16,7 @@ Public Class CommandHandlerPanel
         _LoadSaveTarget = LoadSaveTarget
     End Sub
     Public Sub HandleCommand(ByVal command As ReportCommand, ByVal args() As Object) Implements DevExpress.XtraReports.UserDesigner.ICommandHandler.HandleCommand
-        mFktDirekt.TrySub2(DirectCast(_Panel, Control).FindForm, AddressOf DoHandleCommand, command, args, True, Nothing)
+        mFktDirekt.TrySub2(_Panel.FindForm, AddressOf DoHandleCommand, command, args, True, Nothing)
     End Sub
 
     Private Sub DoHandleCommand(ByVal command As ReportCommand, ByVal args() As Object)
