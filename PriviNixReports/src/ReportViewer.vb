@@ -86,12 +86,11 @@ Public Class ReportViewer
     ''' </summary>
     Public Function DoCreateReport() As XtraReport
         Try
-            Dim RS As XtraReport, strFileName As String
+            Dim RS As XtraReport
 
             RS = New XtraReport()
 
-            strFileName = Filename
-            RS.LoadLayout(strFileName)
+            RS.LoadLayout(Filename)
             OnBeforeReportCreateDocument(RS)
             RS.CreateDocument()
 
