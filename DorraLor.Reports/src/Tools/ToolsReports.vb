@@ -75,9 +75,9 @@ Namespace Tools
             ' DBNull and Nothing become the default. Any other value is returned unconverted as
             ' Object. The typed wrappers rely on VB's implicit conversion, so a value that cannot
             ' convert throws InvalidCastException there.
-            Dim h As Object = Row.GetValue(Of Object)(FN)
-            If h.IsDbNullOrNothing Then h = Std_Null_or_Nothing
-            Return h
+            Dim val As Object = Row.GetValue(Of Object)(FN)
+            If val.IsDbNullOrNothing Then val = Std_Null_or_Nothing
+            Return val
         End Function
 
     End Module
