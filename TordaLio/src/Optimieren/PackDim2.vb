@@ -176,9 +176,9 @@ Friend Class PackDim2
             Dim utilizedDemandPiecesCutId As Integer = -1
             .NumberOfUtilizedDemandPieces(i, numUtilizedDemandPieces, UtilizedDemandPiecesHasNot_rotated, utilizedDemandPiecesCutId)
             For k As Integer = 0 To numUtilizedDemandPieces - 1
-               Dim tLeft As Integer = -2, tTop As Integer = -2, tRight As Integer = -2, tBottom As Integer = -2, notRotated As Integer = -2
+               Dim tLeft As Integer = -2, tTop As Integer = -2, tRight As Integer = -2, tBottom As Integer = -2, rotated As Integer = -2
                Dim utilizedDemandPieceCornerX As Integer = 0, demandPieceFlag As Integer = 0
-               .GetUtilizedDemandPiece(i, k, tLeft, tTop, tRight, tBottom, notRotated, utilizedDemandPieceCornerX, _
+               .GetUtilizedDemandPiece(i, k, tLeft, tTop, tRight, tBottom, rotated, utilizedDemandPieceCornerX, _
                   utilizedDemandPieceCornerY, demandPieceFlag, sourceCutId)
                Dim resultCut As IResultCut = Factory.CreateOptiObject(Of IResultCut)()
                resultCut.SourceCutId = sourceCutId
@@ -186,7 +186,7 @@ Friend Class PackDim2
                ' Coordinates are transposed back before being scaled to source units by dividing
                ' by Fak.
                Me.Transponieren(tafel_not_rotated_Height, tLeft, tTop, tRight, tBottom)
-               resultPos.Init_LTRB(tLeft / Fak, tTop / Fak, tRight / Fak, tBottom / Fak, notRotated <> 0)
+               resultPos.Init_LTRB(tLeft / Fak, tTop / Fak, tRight / Fak, tBottom / Fak, rotated <> 0)
                resultCut.Positions.AddItem(resultPos)
                pack.Cuts.AddItem(resultCut)
             Next
