@@ -156,15 +156,15 @@ Friend Class PackDim2
       subResult.Statistics.Iterations = Me.Iteration
       With CalcDxDim2
          For i As Integer = 0 To .TotalNumberOfUtilizedRepositoryPieces - 1
-            Dim y As Integer = -1, x As Integer = -1
+            Dim repositoryIndex As Integer = -1, blancId As Integer = -1
             Dim area As Double
-            .SurfaceCovered(i, area, y, x)
-            ' The x value from SurfaceCovered is used as the Blanc id.
-            Dim sourceBlanc = Source.Blancs.ItemById(x)
+            .SurfaceCovered(i, area, repositoryIndex, blancId)
+            ' The external id from SurfaceCovered is the Blanc id.
+            Dim sourceBlanc = Source.Blancs.ItemById(blancId)
             ' The unrotated sheet height is needed to map optimizer coordinates back to the sheet.
             Dim tafel_not_rotated_Height As Integer = CInt(sourceBlanc.CalculationHeight * Fak)
             Dim pack As IPackage = Factory.CreateOptiObject(Of IPackage)()
-            pack.SourceBlancId = x
+            pack.SourceBlancId = blancId
             ' Every used sheet becomes its own package with Count 1, even when the same blanc is
             ' used several times.
             pack.Count = 1
@@ -203,14 +203,14 @@ Friend Class PackDim2
                pack.RestsAll.AddItem(rest)
             Next
             Dim numUtilizedRepositoryPieces As Integer
-            ' These start from the sheet's y and x and are passed on by reference to GetCut.
-            Dim cuttingY As Integer = y
-            Dim cuttingX As Integer = x
-            .NumberOfCuttings(i, numUtilizedRepositoryPieces, cuttingY, cuttingX)
+            ' These start from the sheet's repository index and Blanc id, passed by reference to GetCut.
+            Dim cuttingRepositoryIndex As Integer = repositoryIndex
+            Dim cuttingBlancId As Integer = blancId
+            .NumberOfCuttings(i, numUtilizedRepositoryPieces, cuttingRepositoryIndex, cuttingBlancId)
             For k As Integer = 0 To numUtilizedRepositoryPieces - 1
                Dim tLeft As Integer, tTop As Integer, tRight As Integer, tBottom As Integer
                Dim thickness As Integer
-               .GetCut(i, k, tLeft, tTop, tRight, tBottom, thickness, cuttingY, cuttingX)
+               .GetCut(i, k, tLeft, tTop, tRight, tBottom, thickness, cuttingRepositoryIndex, cuttingBlancId)
                Me.Transponieren(tafel_not_rotated_Height, tLeft, tTop, tRight, tBottom)
                Dim guil As IGuillotineSnip = Factory.CreateOptiObject(Of IGuillotineSnip)()
                guil.Init_LTRB(Nothing, tLeft / Fak, tTop / Fak, tRight / Fak, tBottom / Fak, -1, -1)
