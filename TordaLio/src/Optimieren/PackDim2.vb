@@ -171,15 +171,15 @@ Friend Class PackDim2
             subResult.Packages.AddItem(pack)
             Dim numUtilizedDemandPieces As Integer = -1
             Dim sourceCutId As Integer = -1
-            Dim utilizedDemandPieceCornerY As Integer = -1
-            Dim UtilizedDemandPiecesHasNot_rotated As Integer = -1
-            Dim utilizedDemandPiecesCutId As Integer = -1
-            .NumberOfUtilizedDemandPieces(i, numUtilizedDemandPieces, UtilizedDemandPiecesHasNot_rotated, utilizedDemandPiecesCutId)
+            Dim demandIndex As Integer = -1
+            Dim piecesRepositoryIndex As Integer = -1
+            Dim piecesBlancId As Integer = -1
+            .NumberOfUtilizedDemandPieces(i, numUtilizedDemandPieces, piecesRepositoryIndex, piecesBlancId)
             For k As Integer = 0 To numUtilizedDemandPieces - 1
                Dim tLeft As Integer = -2, tTop As Integer = -2, tRight As Integer = -2, tBottom As Integer = -2, rotated As Integer = -2
-               Dim utilizedDemandPieceCornerX As Integer = 0, demandPieceFlag As Integer = 0
-               .GetUtilizedDemandPiece(i, k, tLeft, tTop, tRight, tBottom, rotated, utilizedDemandPieceCornerX, _
-                  utilizedDemandPieceCornerY, demandPieceFlag, sourceCutId)
+               Dim pieceRepositoryIndex As Integer = 0, pieceBlancId As Integer = 0
+               .GetUtilizedDemandPiece(i, k, tLeft, tTop, tRight, tBottom, rotated, pieceRepositoryIndex, _
+                  demandIndex, pieceBlancId, sourceCutId)
                Dim resultCut As IResultCut = Factory.CreateOptiObject(Of IResultCut)()
                resultCut.SourceCutId = sourceCutId
                Dim resultPos As IResultPosition = Factory.CreateOptiObject(Of IResultPosition)()
