@@ -202,12 +202,12 @@ Friend Class PackDim2
                rest.Init_LTRB(tLeft / Fak, tTop / Fak, tRight / Fak, tBottom / Fak)
                pack.RestsAll.AddItem(rest)
             Next
-            Dim numUtilizedRepositoryPieces As Integer
+            Dim numCuts As Integer
             ' These start from the sheet's repository index and Blanc id, passed by reference to GetCut.
             Dim cuttingRepositoryIndex As Integer = repositoryIndex
             Dim cuttingBlancId As Integer = blancId
-            .NumberOfCuttings(i, numUtilizedRepositoryPieces, cuttingRepositoryIndex, cuttingBlancId)
-            For k As Integer = 0 To numUtilizedRepositoryPieces - 1
+            .NumberOfCuttings(i, numCuts, cuttingRepositoryIndex, cuttingBlancId)
+            For k As Integer = 0 To numCuts - 1
                Dim tLeft As Integer, tTop As Integer, tRight As Integer, tBottom As Integer
                Dim thickness As Integer
                .GetCut(i, k, tLeft, tTop, tRight, tBottom, thickness, cuttingRepositoryIndex, cuttingBlancId)
