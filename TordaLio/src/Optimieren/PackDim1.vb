@@ -144,9 +144,9 @@ Friend Class PackDim1
                 Dim Count = 0
                 Dim DemandIndex As Integer
                 Dim DemandId As Integer
-                Dim DemandStart As Integer
-                Dim DemandEnd As Integer
-                Dim DemandRotated As Integer
+                Dim OxRotated As Integer
+                Dim OyRotated As Integer
+                Dim OzRotated As Integer
                 .GetNumberOfUtilizedDemandPieces(Blanc, Count, 0, 0)
                 Dim x As Double
                 Dim w As Double
@@ -159,7 +159,7 @@ Friend Class PackDim1
                 For z = 0 To Count - 1
                     Dim Cut = Factory.CreateOptiObject(Of IResultCut)
                     Pkg.Cuts.AddItem(Cut)
-                    .GetUtilizedDemandPiece(Blanc, z, RepoIndex, DemandIndex, DemandStart, DemandEnd, DemandRotated, RepoId, DemandId)
+                    .GetUtilizedDemandPiece(Blanc, z, RepoIndex, DemandIndex, OxRotated, OyRotated, OzRotated, RepoId, DemandId)
                     Dim zu = Cuts_Einzeln(DemandIndex)
                     Cut.SourceCutId = zu.Id
                     Dim pos = Factory.CreateOptiObject(Of IResultPosition)
