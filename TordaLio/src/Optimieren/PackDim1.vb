@@ -112,11 +112,11 @@ Friend Class PackDim1
             'Demand to write to dx
             .NumberOfDemandPieces = Cuts_Einzeln.Count
 
-            Dim Min As Double = 90
+            Dim Angle As Double = 90
             Dim Max As Double = 0
             For IndexZU = 0 To Cuts_Einzeln.Count - 1
                 Dim ZU = Cuts_Einzeln(IndexZU)
-                .SetDemandPiece(IndexZU, ZU.CalculationHeight * Fak, Min, Min, ZU.Id)
+                .SetDemandPiece(IndexZU, ZU.CalculationHeight * Fak, Angle, Angle, ZU.Id)
             Next
         End With 'Dx
     End Sub
