@@ -98,7 +98,7 @@ Friend Class FktSource
     Private Shared Function GetDecimalPlaces(Lst As IEnumerable(Of IHole)) As Integer
         Dim i = 0
         For Each Item In Lst
-            i = Math.Max(i, GetDecimalPlaces(CType(Item, IPosition)))
+            i = Math.Max(i, GetDecimalPlaces(Item))
         Next
         Return i
     End Function
