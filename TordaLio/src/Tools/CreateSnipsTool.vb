@@ -136,8 +136,8 @@ Namespace Tools
                                 Case DirectionFirstCutEnum.Max_Length
                                     Dim GsHorMaxLength As Double, GsVerMaxLength As Double
 
-                                    GsHorMaxLength = (From l In CType(GsHor, Generic.IEnumerable(Of IGuillotineSnip)) Select l.Length()).DefaultIfEmpty.Max
-                                    GsVerMaxLength = (From l In CType(GsVer, Generic.IEnumerable(Of IGuillotineSnip)) Select l.Length()).DefaultIfEmpty.Max
+                                    GsHorMaxLength = (From l In GsHor Select l.Length()).DefaultIfEmpty.Max
+                                    GsVerMaxLength = (From l In GsVer Select l.Length()).DefaultIfEmpty.Max
                                     ' On equal maximum length the vertical cuts are used.
                                     HoleZuNutzendeGsFuerParameter = If(GsHorMaxLength > GsVerMaxLength, GsHor, GsVer)
                                 Case DirectionFirstCutEnum.Max_Count
