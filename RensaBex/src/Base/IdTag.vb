@@ -62,9 +62,7 @@ Namespace Base
         ''' Falls back to Id's "Id=…" text.
         ''' </summary>
         Public Overrides Function ToString() As String
-            Dim S As String = ""
-            S = MyBase.ToString
-            Return S
+            Return MyBase.ToString
         End Function
     End Class
 End Namespace
