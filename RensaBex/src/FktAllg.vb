@@ -80,9 +80,7 @@ Public Class FktAllg
 
     Public Shared Function GetTextLength(ByVal Length As Double) As String
 
-        Dim Txt As String = GetFormatedValue(Length, IOptiObjects.TypFormatEnum.Laenge)
-
-        Return Txt
+        Return GetFormatedValue(Length, IOptiObjects.TypFormatEnum.Laenge)
     End Function
 
 End Class
