@@ -91,15 +91,13 @@ Namespace Helpers
         Public Property Height() As Double
 
         Public Function ToPointF() As System.Drawing.PointF
-            Dim Obj As New System.Drawing.PointF(x:=Me.Width, y:=Me.Height)
-            Return Obj
+            Return New System.Drawing.PointF(x:=Me.Width, y:=Me.Height)
         End Function
 
         Public Function ToPoint() As System.Drawing.Point
             ' CInt rounds to the nearest integer with ties to even, so 2.5 gives 2 and 3.5 gives
             ' 4; values outside the Integer range throw OverflowException.
-            Dim Obj As New Point(X:=CInt(Me.Width), Y:=CInt(Me.Height))
-            Return Obj
+            Return New Point(X:=CInt(Me.Width), Y:=CInt(Me.Height))
         End Function
 
     End Class
@@ -120,14 +118,12 @@ Namespace Helpers
         Public Property Height() As Double
 
         Public Function ToSizeF() As System.Drawing.SizeF
-            Dim Obj As New System.Drawing.SizeF(Me.Width, Me.Height)
-            Return Obj
+            Return New System.Drawing.SizeF(Me.Width, Me.Height)
         End Function
 
         Public Function ToSize() As System.Drawing.Size
             ' Same CInt rounding as ToPoint: ties go to even and out-of-range values throw.
-            Dim Obj As New System.Drawing.Size(Width:=CInt(Me.Width), Height:=CInt(Me.Height))
-            Return Obj
+            Return New System.Drawing.Size(Width:=CInt(Me.Width), Height:=CInt(Me.Height))
         End Function
 
     End Class
