@@ -28,7 +28,7 @@ Namespace Base
         ''' This DefaultValue is written in the ObjectBase constructor. The field initializer then
         ''' sets -1 again, so a new object starts at -1.
         ''' </summary>
-        <DefaultValue(-1)>
+        <DefaultValue(Co.NotSetInt)>
         <JsonIgnore()>
         <Display(Name:="Db-Id", ShortName:="Db-Id", Description:="die eindeutige Kennung des Objektes in der Datenbank")>
         <VarInfo("DbId", TypFormatEnum.Ganzzahl)>
