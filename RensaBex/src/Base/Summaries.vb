@@ -203,13 +203,13 @@ Namespace Base
     ''' Both Ids are excluded from XML and JSON, so they come back as -1 after loading and have to
     ''' be assigned again.
     ''' </summary>
-    <DefaultValue(-1)>
+    <DefaultValue(Co.NotSetInt)>
     <XmlIgnore>
     <JsonIgnore(Condition:=JsonIgnoreCondition.Always)>
     <DisplayAttribute(Name:="IdInSubProject", ShortName:="Id Sub\nPro", Description:="die eindeutige Kennung des Objektes in Bezug auf alle einzelnen Objekte im optimierten Projekt (wenn ein Packmuster 5x vorkommt, werden 5 Ids vergeben")>
     <Attributes.VarInfoAttribute("IdSubPro", TypFormatEnum.Ganzzahl)>
     Public Property IdInSubProject() As Integer
-    <DefaultValue(-1)>
+    <DefaultValue(Co.NotSetInt)>
     <XmlIgnore>
     <JsonIgnore(Condition:=JsonIgnoreCondition.Always)>
     <DisplayAttribute(Name:="IdInProject", ShortName:="Id\nTotal", Description:="die eindeutige Kennung des Objektes in Bezug auf alle einzelnen Objekte im Gesamtprojekt (wenn ein Packmuster 5x vorkommt, werden 5 Ids vergeben")>
