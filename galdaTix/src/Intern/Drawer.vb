@@ -771,28 +771,28 @@ Namespace Intern
         ''' the same factors.
         ''' </summary>
         Private Sub DO_Scale_PG(Pg As Package)
-            Dim bScaX = Args.DrawInfos.Scale_X
-            Dim bScaY = Args.DrawInfos.Scale_Y
-            If bScaX < 0.1 Then bScaX = 1
-            If bScaY < 0.1 Then bScaY = 1
+            Dim ScaX = Args.DrawInfos.Scale_X
+            Dim ScaY = Args.DrawInfos.Scale_Y
+            If ScaX < 0.1 Then ScaX = 1
+            If ScaY < 0.1 Then ScaY = 1
             For Each Ca In Pg.Cuts
                 For Each Cp In Ca.Positions
-                    Cp.Set_Scaled(bScaX, bScaY)
+                    Cp.Set_Scaled(ScaX, ScaY)
                 Next
             Next
             If Pg.GuillotineSnips IsNot Nothing Then
                 For Each Gs In Pg.GuillotineSnips
-                    Gs.Set_Scaled(bScaX, bScaY)
+                    Gs.Set_Scaled(ScaX, ScaY)
                 Next
             End If
             If Pg.RestsAll IsNot Nothing Then
                 For Each Re In Pg.RestsAll
-                    Re.Set_Scaled(bScaX, bScaY)
+                    Re.Set_Scaled(ScaX, ScaY)
                 Next
             End If
             If Pg.RestsAccordingToParameters IsNot Nothing Then
                 For Each Re In Pg.RestsAccordingToParameters
-                    Re.Set_Scaled(bScaX, bScaY)
+                    Re.Set_Scaled(ScaX, ScaY)
                 Next
             End If
             ' Left and right approaches lie along the height and so use the Y scale, while top and
@@ -800,22 +800,22 @@ Namespace Intern
             If Pg.CuttingApproaches IsNot Nothing Then
                 If Pg.CuttingApproaches.Left IsNot Nothing Then
                     For Each Ap In Pg.CuttingApproaches.Left
-                        Ap.Value_Scaled = Ap.Value * bScaY
+                        Ap.Value_Scaled = Ap.Value * ScaY
                     Next
                 End If
                 If Pg.CuttingApproaches.Right IsNot Nothing Then
                     For Each Ap In Pg.CuttingApproaches.Right
-                        Ap.Value_Scaled = Ap.Value * bScaY
+                        Ap.Value_Scaled = Ap.Value * ScaY
                     Next
                 End If
                 If Pg.CuttingApproaches.Top IsNot Nothing Then
                     For Each Ap In Pg.CuttingApproaches.Top
-                        Ap.Value_Scaled = Ap.Value * bScaX
+                        Ap.Value_Scaled = Ap.Value * ScaX
                     Next
                 End If
                 If Pg.CuttingApproaches.Bottom IsNot Nothing Then
                     For Each Ap In Pg.CuttingApproaches.Bottom
-                        Ap.Value_Scaled = Ap.Value * bScaX
+                        Ap.Value_Scaled = Ap.Value * ScaX
                     Next
                 End If
             End If
