@@ -356,9 +356,9 @@ Namespace Intern
             ' millimetre is added as a gap.
             If Args.DrawInfos.Show_PackageHeader Then
 
-                Dim wMM = DorraLor.Units.GraphicsUnitConverter.MMToPixel(Args.Bounds_MM.Width)
+                Dim wPix = DorraLor.Units.GraphicsUnitConverter.MMToPixel(Args.Bounds_MM.Width)
                 Dim fr = FontUnitConverter.MeasureString(Args.Graphics, Ar.Text_Replaced_Std,
-                                                         Appearance.Package.Text.Font.Get_Font, CInt(wMM))
+                                                         Appearance.Package.Text.Font.Get_Font, CInt(wPix))
                 B_Header_MM = fr.SizeMM.Height + 1
 
             End If
