@@ -528,9 +528,8 @@ Namespace Intern
                     For j = 0 To SB.Holes.Count - 1
                         Dim Ho = SB.Holes(j)
                         Ar.Text = Appearance.Hole.Text
-                        Dim Ho1 = Ho
                         Args.Ersetzlisten.DO_Replace_Text(Ar, Nothing, Ho)
-                        Dim R = Ho1.ToMyRect_Scaled
+                        Dim R = Ho.ToMyRect_Scaled
                         ArgsTrans.Convert_Rect(R, Pg.IsDim1, True)
 
                         ' FromArgb on an Int32 includes the alpha byte, so a value with alpha 0
