@@ -414,7 +414,7 @@ Namespace Intern
         Dim tempKolor As Color = Draw.Args.Appearances.BackColor
         If tempKolor = System.Drawing.Color.Transparent Then tempKolor = System.Drawing.Color.White
 
-        tempKolor = System.Drawing.Color.White '  tempweise für cm#1197
+        tempKolor = System.Drawing.Color.White '  tempweise
         Dim OT As galdaTix.Draw.OptiText
 
         OT = Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, ResSize.Font, sT, Args.Color,
