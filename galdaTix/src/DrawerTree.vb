@@ -79,8 +79,8 @@ Public Class DrawerTree
         Dim ResultItem As SubResult = Nothing
         Dim GainInfo As GainInfo = Nothing
 
-        Dim IResult As Result = Nothing
-        Dim ISource As Source = Nothing
+        Dim ProjectResult As Result = Nothing
+        Dim ProjectSource As Source = Nothing
 
         If IsOptiImTeilProjekt Then
             SourceItem = SubProject.Source
@@ -94,14 +94,14 @@ Public Class DrawerTree
             ' A sub-project has a single dimension, so DimUsed is never OneAnd2 here.
             DimUsed = If(IsDim1, DimensionMultiEnum.One, DimensionMultiEnum.Two)
         Else
-            IResult = Project.Result
-            ISource = Project.Source
+            ProjectResult = Project.Result
+            ProjectSource = Project.Source
 
             Result = Project.Result
             Source = Project.Source
-            If IResult IsNot Nothing Then
+            If ProjectResult IsNot Nothing Then
                 GainInfo = Project.Result.GainInfos.GainInfo
-                DimUsed = IResult.DimensionMulti
+                DimUsed = ProjectResult.DimensionMulti
             End If
         End If
 
@@ -128,7 +128,7 @@ Public Class DrawerTree
 
             Tx.ThRef(T.Optimization, " - ")
 
-            If IResult Is Nothing Then
+            If ProjectResult Is Nothing Then
                 Tx += " - "
             Else
                 Tx += $" ({T.Gain}={GetTextGain(GainInfo.GainWithRests)}%)"
@@ -201,7 +201,7 @@ Public Class DrawerTree
             Dim IsDim1_used As Boolean = False
             Dim IsDim2_used As Boolean = False
 
-            Select Case IResult.DimensionMulti
+            Select Case ProjectResult.DimensionMulti
                 Case DimensionMultiEnum.OneAnd2
                     IsDim1_used = True
                     IsDim2_used = True
@@ -214,8 +214,8 @@ Public Class DrawerTree
             ' With MitAusbeute False the GainInfo argument is not read, so these calls add
             ' only the summary node. For OneAnd2 both run on the same Summaries, one showing
             ' the rod values and one the sheet values.
-            If IsDim1_used Then AddSummaryDim1(NResult, Project, IResult.GainInfos.GainInfoDim1, IResult.Summaries, IsTotal:=False, MitAusbeute:=False)
-            If IsDim2_used Then AddSummaryDim2(NResult, Project, IResult.GainInfos.GainInfoDim1, IResult.Summaries, IsTotal:=False, MitAusbeute:=False)
+            If IsDim1_used Then AddSummaryDim1(NResult, Project, ProjectResult.GainInfos.GainInfoDim1, ProjectResult.Summaries, IsTotal:=False, MitAusbeute:=False)
+            If IsDim2_used Then AddSummaryDim2(NResult, Project, ProjectResult.GainInfos.GainInfoDim1, ProjectResult.Summaries, IsTotal:=False, MitAusbeute:=False)
         End If
 
         If IsOptiImTeilProjekt Then
@@ -297,11 +297,11 @@ Public Class DrawerTree
         'Teilprojekte
 
         If Not IsOptiImTeilProjekt Then
-            If IResult.SubProjects IsNot Nothing Then
-                If IResult.SubProjects.Count > 0 Then
+            If ProjectResult.SubProjects IsNot Nothing Then
+                If ProjectResult.SubProjects.Count > 0 Then
                     ' A Nothing parent makes AddNode put this node at the tree root, so
                     ' sub-projects appear beside the project node, not under it.
-                    Dim NTeilprojekt As TreeNode = AddNode(Nothing, $"{T.SubProjects} ({IResult.SubProjects.Count})", "Lupe")
+                    Dim NTeilprojekt As TreeNode = AddNode(Nothing, $"{T.SubProjects} ({ProjectResult.SubProjects.Count})", "Lupe")
                     For Each SI As SubProject In Project.Result.SubProjects
                         ' Each sub-project is drawn through the sub-project branch of Draw1,
                         ' which never recurses, so nesting stops at one level. The returned
