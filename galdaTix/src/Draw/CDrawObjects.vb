@@ -127,14 +127,12 @@ Public Class CDrawObjects
     Function Add_Rect(Flag As Flag, Rect As RectangleF, Optional Color As Color = Nothing, Optional BackColor As Color = Nothing, Optional BorderColor As Color = Nothing, Optional BorderWidth As Integer = 0, Optional BorderSide As BorderSide = BorderSide.All) As OptiText
         ' A rectangle is an OptiText with empty text and no font. TextAlignment 0 becomes TopLeft
         ' in Add_Text because the mode is AtRectLocation.
-        Dim R = Add_Text(Flag, "", Rect, Nothing, Color, BackColor, BorderColor, BorderWidth, BorderSide, False, TextMode.AtRectLocation, 0)
-        Return R
+        Return Add_Text(Flag, "", Rect, Nothing, Color, BackColor, BorderColor, BorderWidth, BorderSide, False, TextMode.AtRectLocation, 0)
     End Function
 
     Function Add_Rect(Flag As Flag, Rect As RectangleF, Border As OptiBorder, Optional Color As Color = Nothing, Optional BackColor As Color = Nothing) As OptiText
         ' Border supplies the colour and the pixel width, and all four sides are drawn.
-        Dim R = Add_Text(Flag, "", Rect, Nothing, Color, BackColor, Border.Color, Border.Width_Px, BorderSide.All, False, TextMode.AtRectLocation, 0)
-        Return R
+        Return Add_Text(Flag, "", Rect, Nothing, Color, BackColor, Border.Color, Border.Width_Px, BorderSide.All, False, TextMode.AtRectLocation, 0)
     End Function
 
 
@@ -179,8 +177,7 @@ Public Class CDrawObjects
 
         Dim R = New RectangleF(Mittelpunkt, SMM)
 
-        Dim resRi = Add_Text(Flag, TextValue, R, Font, Color, BackColor, Nothing, 0, BorderSide.None, Gedreht, TextMode.InLayoutRectangle, 0)
-        Return resRi
+        Return Add_Text(Flag, TextValue, R, Font, Color, BackColor, Nothing, 0, BorderSide.None, Gedreht, TextMode.InLayoutRectangle, 0)
     End Function
 
     Function Add_Text_an_Point_ausrichten(Flag As Flag, Font As Font, TextValue As String, Color As Color,
@@ -201,8 +198,7 @@ Public Class CDrawObjects
 
         Dim RmmArbeit = New RectangleF(P, SMM)
 
-        Dim resRi = Add_Text(Flag, TextValue, RmmArbeit, Font, Color, BackColor, Nothing, 0, BorderSide.None, Gedreht, TextMode.InLayoutRectangle, 0)
-        Return resRi
+        Return Add_Text(Flag, TextValue, RmmArbeit, Font, Color, BackColor, Nothing, 0, BorderSide.None, Gedreht, TextMode.InLayoutRectangle, 0)
     End Function
 
     ''' <summary>
