@@ -184,8 +184,7 @@ Namespace Intern.Tools
             If Pos < 1 Then Return "" 'kein Trenner
             Pos += FMT_Trenner.Length
             Dim L As Integer = SubText.Length - Pos
-            Dim res As String = Mid(SubText, Pos, L)
-            Return res
+            Return Mid(SubText, Pos, L)
         End Function
 
         ''' <summary>
