@@ -8,20 +8,17 @@ Public Module mExtensions
     <System.Runtime.CompilerServices.Extension()> _
         Public Function Drehen(Value As Size) As Size
         ' The result is the size turned by 90 degrees. For example, 100 x 40 becomes 40 x 100.
-        Dim res As New Size(Value.Height, Value.Width)
-        Return res
+        Return New Size(Value.Height, Value.Width)
     End Function
 
     <System.Runtime.CompilerServices.Extension()> _
         Public Function Drehen(Value As SizeF) As SizeF
-        Dim res As New SizeF(Value.Height, Value.Width)
-        Return res
+        Return New SizeF(Value.Height, Value.Width)
     End Function
 
     <System.Runtime.CompilerServices.Extension()> _
       Public Function Move(Value As PointF, dX As Single, dY As Single) As PointF
-        Dim res As New PointF(Value.X + dX, Value.Y + dY)
-        Return res
+        Return New PointF(Value.X + dX, Value.Y + dY)
     End Function
 
     ''' <summary>
@@ -123,8 +120,7 @@ Public Module mExtensions
    Public Function ToR(Value As RectangleF) As Rectangle
         ' Each component is rounded on its own, so the edges can shift. X 1.5 and Width 1.5 become
         ' X 2 and Width 2, which moves the right edge from 3.0 to 4.
-        Dim res As New Rectangle(Int(Value.X), Int(Value.Y), Int(Value.Width), Int(Value.Height))
-        Return res
+        Return New Rectangle(Int(Value.X), Int(Value.Y), Int(Value.Width), Int(Value.Height))
     End Function
 
 
@@ -157,8 +153,7 @@ Public Module mExtensions
     <System.Runtime.CompilerServices.Extension()> _
     Public Function Trans(Value As SizeF) As SizeF
         ' Gives the same result as Drehen for SizeF.
-        Dim res As New SizeF(Value.Height, Value.Width)
-        Return res
+        Return New SizeF(Value.Height, Value.Width)
     End Function
 
     <System.Runtime.CompilerServices.Extension()> _
