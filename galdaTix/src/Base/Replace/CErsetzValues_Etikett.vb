@@ -159,8 +159,7 @@ Public Class ErsetzValueForType
 	''' Example: the type name on one line, followed by one line per placeholder.
 	''' </summary>
 	Public Function Get_Text() As String
-		Dim Res As String = Me.ObjectTyp.ToString & vbCrLf & ErsetzValues.Get_Text()
-		Return Res
+		Return Me.ObjectTyp.ToString & vbCrLf & ErsetzValues.Get_Text()
 	End Function
 
 	Friend Sub DO_Replace_Text(Args_ReplaceText As CArgs_ReplaceText, OB_mit_Values As Object)
