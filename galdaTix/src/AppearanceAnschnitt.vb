@@ -44,9 +44,7 @@ Public Class AppearanceAnschnitt
 	''' object is expanded.
 	''' </summary>
 	Public Overrides Function ToString() As String
-		Dim Res As String = ""
-
-		Return Res
+		Return ""
 	End Function
 
 End Class
