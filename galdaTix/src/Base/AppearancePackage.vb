@@ -66,9 +66,7 @@ Public Class AppearancePackage
 	''' Same text as AppearanceRoZu. The header settings do not appear in it.
 	''' </summary>
 	Public Overrides Function ToString() As String
-		Dim Res As String = MyBase.ToString()
-
-		Return Res
+		Return MyBase.ToString()
 	End Function
 
 End Class

@@ -30,9 +30,7 @@ Public Class AppearanceRest
 	End Property
 
 	Public Overrides Function ToString() As String
-		Dim Res As String = MyBase.ToString()
-
-		Return Res
+		Return MyBase.ToString()
 	End Function
 
 End Class
