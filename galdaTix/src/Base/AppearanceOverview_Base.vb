@@ -32,9 +32,7 @@ Public Class AppearanceDetail_Dim1
 
 
 	Public Overrides Function ToString() As String
-		Dim Res As String = ""
-
-		Return Res
+		Return ""
 
 	End Function
 
@@ -137,9 +135,7 @@ Public Class AppearanceOverview_Base
 	''' Empty text keeps the collapsed property grid row blank.
 	''' </summary>
 	Public Overrides Function ToString() As String
-		Dim Res As String = ""
-
-		Return Res
+		Return ""
 
 	End Function
 
@@ -188,9 +184,7 @@ Public Class AppearanceOverview_Dim1
 
 
 	Public Overrides Function ToString() As String
-		Dim Res As String = ""
-
-		Return Res
+		Return ""
 	End Function
 
 End Class
@@ -208,9 +202,7 @@ Public Class AppearanceOverview_Dim2
 	End Sub
 
 	Public Overrides Function ToString() As String
-		Dim Res As String = ""
-
-		Return Res
+		Return ""
 	End Function
 
 End Class
