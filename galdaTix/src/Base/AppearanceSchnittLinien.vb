@@ -138,8 +138,7 @@ Public Class AppearanceSchnittLinien
 	''' Only the masked text is shown. Line colour and width are not part of it.
 	''' </summary>
 	Public Overrides Function ToString() As String
-		Dim Res = Text.Text_Masked
-		Return Res
+		Return Text.Text_Masked
 	End Function
 
 End Class
@@ -204,8 +203,7 @@ Public Class OptiBorder
 	''' Example: a border of width 2 shows as "2" in the property grid.
 	''' </summary>
 	Public Overrides Function ToString() As String
-		Dim Res = Width_Px.ToString()
-		Return Res
+		Return Width_Px.ToString()
 	End Function
 End Class
 End Namespace
