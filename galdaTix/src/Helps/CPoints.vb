@@ -26,8 +26,7 @@ Public Class CPoints
     ''' </summary>
     Function Hole_Extends() As RectangleF
         Dim mMinMax As CMinMax = Hole_MinMax()
-        Dim Ret As New RectangleF(mMinMax.Pmin, mMinMax.Size)
-        Return Ret
+        Return New RectangleF(mMinMax.Pmin, mMinMax.Size)
     End Function
 
     Sub DO_Subtract(P As PointF)
@@ -54,8 +53,7 @@ Public Class CPoints
         Public Pmax As New PointF(Single.MinValue, Single.MinValue)
         ReadOnly Property Size() As SizeF
             Get
-                Dim Ret As New SizeF(Pmax.X - Pmin.X, Pmax.Y - Pmin.Y)
-                Return Ret
+                Return New SizeF(Pmax.X - Pmin.X, Pmax.Y - Pmin.Y)
             End Get
         End Property
     End Class
