@@ -97,8 +97,7 @@ Public Class SerializableFont : Inherits PropertyChangedBaseDraw
     ''' A Size of 0 or less makes the Font constructor throw.
     ''' </summary>
     Function ToFont() As Drawing.Font
-        Dim F As New Drawing.Font(FontFamily, Size, Style, GraphicsUnit)
-        Return F
+        Return New Drawing.Font(FontFamily, Size, Style, GraphicsUnit)
     End Function
 End Class
 End Namespace
