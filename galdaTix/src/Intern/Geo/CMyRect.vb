@@ -28,15 +28,13 @@ Namespace Intern.Geo
 
         Public ReadOnly Property Pcenter As PointF
             Get
-                Dim res As New PointF(Center_X, Center_Y)
-                Return res
+                Return New PointF(Center_X, Center_Y)
             End Get
         End Property
 
         Public ReadOnly Property PX1Y1 As PointF
             Get
-                Dim res As New PointF(X1, Y1)
-                Return res
+                Return New PointF(X1, Y1)
             End Get
         End Property
 
@@ -264,8 +262,7 @@ Namespace Intern.Geo
         End Function
 
         Public Function To_Rf() As RectangleF
-            Dim res As New RectangleF(X1, Y1, dX, dY)
-            Return res
+            Return New RectangleF(X1, Y1, dX, dY)
         End Function
 
         ''' <summary>
