@@ -22,8 +22,7 @@ Public MustInherit Class CDrawObject
     Default Protected ReadOnly Property Ppix(dpi As Single, Pmm As PointF) As PointF
         Get
             Units.GraphicsDpi.SetGraphicsDpi(dpi)
-            Dim P1_Pix = Units.GraphicsUnitConverter.Convert_GraphicsUnit(Pmm, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
-            Return P1_Pix
+            Return Units.GraphicsUnitConverter.Convert_GraphicsUnit(Pmm, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
         End Get
 
     End Property
@@ -40,16 +39,14 @@ Public MustInherit Class CDrawObject
     Protected ReadOnly Property Rpix(dpi As Single, Rmm As RectangleF) As RectangleF
         Get
             Units.GraphicsDpi.SetGraphicsDpi(dpi)
-            Dim P1_Pix = Units.GraphicsUnitConverter.Convert_GraphicsUnit(Rmm, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
-            Return P1_Pix
+            Return Units.GraphicsUnitConverter.Convert_GraphicsUnit(Rmm, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
         End Get
     End Property
 
     Protected ReadOnly Property PsPix(dpi As Single, PsMM() As PointF) As PointF()
         Get
             Units.GraphicsDpi.SetGraphicsDpi(dpi)
-            Dim P1_Pix = Units.GraphicsUnitConverter.Convert_GraphicsUnit(PsMM, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
-            Return P1_Pix
+            Return Units.GraphicsUnitConverter.Convert_GraphicsUnit(PsMM, GraphicsUnit.Millimeter, GraphicsUnit.Pixel)
         End Get
     End Property
 End Class
