@@ -104,8 +104,7 @@ Namespace OptiObjects
     ''' system. Values are narrowed to Single.
     ''' </summary>
     Function GetRectangle() As RectangleF
-      Dim P As New RectangleF(CSng(Left), CSng(Bottom), CSng(Width), CSng(Height))
-      Return P
+      Return New RectangleF(CSng(Left), CSng(Bottom), CSng(Width), CSng(Height))
     End Function
 
     Function GetPosition(ByVal Position As DorraLor.En.ContentAlignment) As PointF
@@ -223,8 +222,7 @@ Namespace OptiObjects
     End Function
 
     Function Get_SizeF() As SizeF
-      Dim S As New SizeF(CSng(Width), CSng(Height))
-      Return S
+      Return New SizeF(CSng(Width), CSng(Height))
     End Function
 
     ''' <summary>
@@ -269,8 +267,7 @@ Namespace OptiObjects
     <Browsable(False)>
     ReadOnly Property Pcenter() As PointF
       Get
-        Dim P As New PointF(Si(Left + Width / 2), Si(Bottom + Height / 2))
-        Return P
+        Return New PointF(Si(Left + Width / 2), Si(Bottom + Height / 2))
       End Get
     End Property
   End Class
