@@ -293,8 +293,8 @@ Namespace OptiObjects
                     ' Reading Cuts here creates an empty list if none exists, so a package without
                     ' cuts yields an empty list, not Nothing.
                     For Each zs As ResultCut In Me.Cuts
-                        For Each ac As ResultPosition In zs.Positions
-                            Me._CutPositionsTotal.AddItem(ac)
+                        For Each cp As ResultPosition In zs.Positions
+                            Me._CutPositionsTotal.AddItem(cp)
                         Next
                     Next
                 End If
