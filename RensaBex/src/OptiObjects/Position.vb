@@ -528,9 +528,7 @@ Namespace OptiObjects
     End Sub
 
     Public Overrides Function ToString() As String
-      Dim C As String
-      C = String.Format("Source: {0}, Result: {1},", Source?.ToString(), Result?.ToString())
-      Return C
+      Return String.Format("Source: {0}, Result: {1},", Source?.ToString(), Result?.ToString())
     End Function
   End Class
 
