@@ -64,7 +64,7 @@ Namespace OptiObjects
         ''' The interface setter converts IGainInfo to GainInfo at run time, and any other
         ''' implementation throws an InvalidCastException.
         ''' </summary>
-        Private Property _GainInfo1() As IGainInfo Implements IGainInfos.GainInfo
+        Private Property GainInfo_() As IGainInfo Implements IGainInfos.GainInfo
             Get
                 Return Me.GainInfo
             End Get
