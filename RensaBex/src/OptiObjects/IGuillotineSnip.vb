@@ -53,7 +53,7 @@ Namespace OptiObjects
         ''' Unlike Box, this getter can return Nothing, and the setter writes the field directly
         ''' without SetValue. A value that is not a Position throws an InvalidCastException.
         ''' </summary>
-        Private Property _Box1() As IPosition Implements IGuillotineSnip.Box
+        Private Property IGuillotineSnip_Box() As IPosition Implements IGuillotineSnip.Box
             Get
                 Return _Box
             End Get
