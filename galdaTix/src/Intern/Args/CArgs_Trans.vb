@@ -36,7 +36,7 @@ Class CArgs_Trans
     ''' Mirroring and turning use MaxX and the blank height, so they come before scaling by Scal and
     ''' shifting by the box's bottom-left point.
     ''' </summary>
-    Sub Convert_Rect(Rf As CMyRect, IsDim1 As Boolean, Optional AuchSiegelnY As Boolean = True)
+    Sub Convert_Rect(Rf As CMyRect, IsDim1 As Boolean, Optional AuchSpiegelnY As Boolean = True)
         Converted_R = Rf.Clone
         With Converted_R
             Dim MaxX As Double = SB.CalcWidth_Scaled
@@ -47,13 +47,13 @@ Class CArgs_Trans
                 Converted_R.X2 = MaxX.ToSingle
             End If
             If Spiegeln Then Converted_R.Spiegle_X(MaxX.ToSingle)
-            ' In the lying view Y is always mirrored with MaxX. AuchSiegelnY only affects the
+            ' In the lying view Y is always mirrored with MaxX. AuchSpiegelnY only affects the
             ' standing view.
             If Ansicht = EN.Ansicht.Liegend Then
                 .Drehen90Re(MaxX.ToSingle)
                 Converted_R.Spiegle_Y(MaxX.ToSingle)
             Else
-                If AuchSiegelnY Then _
+                If AuchSpiegelnY Then _
                     Converted_R.Spiegle_Y(SB.CalcHeight_Scaled.ToSingle)
             End If
             .Scale_Bas0(Scal)
