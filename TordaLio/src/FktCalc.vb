@@ -69,7 +69,7 @@ Friend Class FktCalc
 
   Private Shared Sub CreateRests(ByVal Project As rso.ISubProject)
 
-    Dim Souce As rso.ISubSource = Project.Source
+    Dim Source As rso.ISubSource = Project.Source
     Dim IsDim2 As Boolean = Project.Source.Dimension = rso.DimensionEnum.Two
 
     For Each Pack As rso.IPackage In Project.Result.Packages
@@ -85,7 +85,7 @@ Friend Class FktCalc
 
         If IsDim2 Then
 
-          Dim ParDim2 As rso.IParameterDim2 = Souce.Parameter.Dim2
+          Dim ParDim2 As rso.IParameterDim2 = Source.Parameter.Dim2
 
           ' A 2D rest must meet both the side-length limits and the area limit.
           If IsOkDim2SideLengths(ParDim2, Rest) AndAlso
@@ -93,7 +93,7 @@ Friend Class FktCalc
 
         Else
 
-          Dim ParDim1 As rso.IParameterDim1 = Souce.Parameter.Dim1
+          Dim ParDim1 As rso.IParameterDim1 = Source.Parameter.Dim1
 
           ' A 1D rest is judged by its height alone.
           If Rest.Height >= ParDim1.CutsMinimalHeightToBeRest Then IsOk = True
