@@ -236,7 +236,7 @@ Namespace Intern
               Dim Pend As PointF = PointF.Add(DiffP_Papier, PDIff_Pos_Mode)
               Draw.DrawObjects.Add_Line(Flag.Bemassung, Args.Color, DiffP_Papier, Pend, 1, DashStyle.Solid, Nothing)
 
-              Dim LeftOrTop As Boolean = Args.IsLeftOrRight_Papier
+              Dim LeftOrRight As Boolean = Args.IsLeftOrRight_Papier
               Dim Font = Args.MeasureInfos.Font.Get_Font(0)
               Dim sT = HoleFormatedValueZahl(CuttingApproach.Value, "", Draw.Args.Appearances.UnitFormats.FormatUnitLength)
 
@@ -247,7 +247,7 @@ Namespace Intern
               Add_DiffToP(Pend, CSng(TextSizeResult.SizeMM.Height / 2 + 1)) ' nur weil Ls aber in Text in Breite und nicht Höhe gemässen wird....'
 
               Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, Font, sT, Args.Color,
-                                                   Pend, LeftOrTop, 1, Draw.Args.Appearances.BackColor, TextAnhaengenFuerMeasure)
+                                                   Pend, LeftOrRight, 1, Draw.Args.Appearances.BackColor, TextAnhaengenFuerMeasure)
             End If
         End Select
 
@@ -327,10 +327,10 @@ Namespace Intern
     ''' <param name="P1">kleinerer Punkt</param>
     Private Sub Draw_Text(P1 As PointF, P2 As PointF, Value As Double, sT As String)
 
-      Dim LeftOrTop As Boolean = Args.IsLeftOrRight_Papier
+      Dim LeftOrRight As Boolean = Args.IsLeftOrRight_Papier
 
-      ' LeftOrTop is true for vertical dimension lines, so their length is along Y.
-      Dim BreiteHoehe_cm_cur As Double = If(LeftOrTop, P2.Y - P1.Y, P2.X - P1.X)
+      ' LeftOrRight is true for vertical dimension lines, so their length is along Y.
+      Dim BreiteHoehe_cm_cur As Double = If(LeftOrRight, P2.Y - P1.Y, P2.X - P1.X)
       BreiteHoehe_cm_cur = mExtensions.Abs(BreiteHoehe_cm_cur)
 
       ' The DPI must be set before conversion, so that the maximum text width equals the line
@@ -366,7 +366,7 @@ Namespace Intern
 
 #Region "Text Draw"
 
-        If LeftOrTop Then
+        If LeftOrRight Then
           Select Case Args.MeasureInfos.MeasureTextPosition
             Case EN.MeasureTextPosition.InLine
               ' The background rectangle covers the text plus 0.3 mm on each end. For example,
@@ -418,7 +418,7 @@ Namespace Intern
         Dim OT As galdaTix.Draw.OptiText
 
         OT = Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, ResSize.Font, sT, Args.Color,
-                                                            TextP, LeftOrTop, 0, tempKolor, TextAnhaengenFuerMeasure)
+                                                            TextP, LeftOrRight, 0, tempKolor, TextAnhaengenFuerMeasure)
 
 #End Region
 
