@@ -59,9 +59,9 @@ Namespace Intern
 
       Dim TotalLines As Boolean = False ' ist Bemassung für die Gesamt länge.
 
-      Dim LineAbstand_Beg_MM As Single = Args.MeasureInfos.Helpline_Length1 + Args.MeasureInfos.Helpline1_Offset
+      Dim LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg As Single = Args.MeasureInfos.Helpline_Length1 + Args.MeasureInfos.Helpline1_Offset
 
-      Dim LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg As Single = Args.Helpline1_Offset_MM
+      Dim LineAbstand_Beg_MM As Single = Args.Helpline1_Offset_MM
 
       Dim Values As CuttingApproachLst = Hole_Values_Fuer_Side_PgValues(True, True)
       ' enhält die Seite auch schon gespiegelt.... man muss nur die Seite bei PgValues umswitchen...
@@ -72,7 +72,7 @@ Namespace Intern
           ' This is a bit-flag test. It holds when every bit of Side_PgValues is also set in
           ' Show_Details.
           If (Args.MeasureInfos.Show_Details And Args.Side_PgValues) = Args.Side_PgValues Then
-            DO_Draw1(True, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, LineAbstand_Beg_MM, Values)
+            DO_Draw1(True, LineAbstand_Beg_MM, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, Values)
             ' Only two values means the detail chain is one overall span, so drawing the total
             ' would repeat it. Exiting also skips the offset step below.
             If Values.Count = 2 Then
@@ -81,12 +81,12 @@ Namespace Intern
             End If
             ' The total line moves further out only when a detail line sits in front of it, so the
             ' two never overlap.
-            LineAbstand_Beg_MM = LineAbstand_Beg_MM + Args.MeasureInfos.Helplines_Differenz     ' nur wenn Details gezeichnet sind...'
+            LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg = LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg + Args.MeasureInfos.Helplines_Differenz     ' nur wenn Details gezeichnet sind...'
           End If
           If (Args.MeasureInfos.Show_Total And Args.Side_PgValues) = Args.Side_PgValues Then
             ' This refetch has no cut values, so it returns just the two end values 0 and Length.
             Values = Hole_Values_Fuer_Side_PgValues(False, True)
-            DO_Draw1(True, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, LineAbstand_Beg_MM, Values)
+            DO_Draw1(True, LineAbstand_Beg_MM, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, Values)
           End If
 
         Case EN.MeasureTyp.Positions
@@ -95,7 +95,7 @@ Namespace Intern
             ' Position mode labels each cut position, so equal values would stack labels on one
             ' spot.
             Values.RemoveDuplicates
-            DO_Draw1(True, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, LineAbstand_Beg_MM, Values)
+            DO_Draw1(True, LineAbstand_Beg_MM, LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, Values)
           End If
       End Select
 
