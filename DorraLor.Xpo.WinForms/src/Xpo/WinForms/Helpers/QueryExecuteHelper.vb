@@ -42,17 +42,17 @@ Namespace Xpo.WinForms.Helpers
         ''' </summary>
         ''' <returns></returns>
         Public Function DoExecute(Of T As {DataTable, New})() As T
-            Dim KK = FktSqlQuery.DoExecuteSqlDataSource(Me.ConnectionString,
+            Dim Result = FktSqlQuery.DoExecuteSqlDataSource(Me.ConnectionString,
                                                         "QueryResult",
                                                         SqlQueryXml,
                                                         False,
                                                         AddressOf QueryAnpassen)
 
             ' If the execution returns Nothing, Nothing is passed on to the conversion.
-            Dim TT = KK?.ResultTable
+            Dim rt = Result?.ResultTable
             ' The result is converted into the typed table T, which needs a parameterless
             ' constructor.
-            Return DorraLor.Dx.FktData.ConvertToDataTable(Of T)(TT)
+            Return DorraLor.Dx.FktData.ConvertToDataTable(Of T)(rt)
         End Function
 
         ''' <summary>
