@@ -48,9 +48,9 @@ Public Class GetModelHelper
     ' extra hint and hidden details; later errors are rethrown unchanged.
     Dim IsFrist As Boolean = True
     Try
-      Using UnitOfWork = FktConnections.GetDataLayer(ConnectionStringConnections, Me.AutoCreateOption)
+      Using Dal = FktConnections.GetDataLayer(ConnectionStringConnections, Me.AutoCreateOption)
         IsFrist = False
-        Return GetModelFromConnectionsDAL(Of T)(UnitOfWork)
+        Return GetModelFromConnectionsDAL(Of T)(Dal)
       End Using
     Catch ex As Exception
       If IsFrist Then
@@ -100,7 +100,7 @@ Public Class GetModelHelper
                 XMC.ConnectionString = .ConnectionString
 
                 ' Opening the data layer is the connection check; it is disposed right away.
-                Using UnitOfWork = FktDataLayer.GetDataLayer(.ConnectionString, Me.AutoCreateOptionEveryConnection, True)
+                Using layer = FktDataLayer.GetDataLayer(.ConnectionString, Me.AutoCreateOptionEveryConnection, True)
                     Using dsess As New Session(Dal)
                     End Using
 
