@@ -125,12 +125,12 @@ Public Class GetModelHelper
     End Using
   End Function
 
-  Private Sub ThrowEx(ModelConn As XpoModelConnection, sH As String)
+  Private Sub ThrowEx(ModelConn As XpoModelConnection, EntryString As String)
     ' The connection string goes through DoMakeConnectionStringObscure before it is put into the
     ' exception.
     Dim ModelConnStr As String = FktConnectionString.DoMakeConnectionStringObscure(ModelConn.ConnectionString)
     Dim text As String = $"Die Verbindung für{vbCrLf.X2} Key = '{ModelConn.Key}' konnte nicht erstellt werden."
-    text.ThRef(sH, ", ")
+    text.ThRef(EntryString, ", ")
     Throw New NoConnectionException(ModelConnStr, text)
   End Sub
 
