@@ -84,12 +84,12 @@ Public Class GetModelHelper
         Try
           Dim EntryString As String = ""
 
-          Dim fx = tbConnections_Lst.FindAll(Function(x) String.Equals(x.ConnectionKey, XMC.Key, StringComparison.OrdinalIgnoreCase))
+          Dim Found = tbConnections_Lst.FindAll(Function(x) String.Equals(x.ConnectionKey, XMC.Key, StringComparison.OrdinalIgnoreCase))
           ' Exactly one usable row per key is required; none or several raise a
           ' NoConnectionException with the reason.
-          Select Case fx.Count
+          Select Case Found.Count
             Case 1 'OK
-              Dim dbConnectionData As tbConnections = fx(0)
+              Dim dbConnectionData As tbConnections = Found(0)
               ' A row with an empty connection string is rejected as a failed connection.
               If dbConnectionData.ConnectionString = "" Then ThrowEx(XMC, EntryString)
               XMC.Tags.Add("tbConnections", dbConnectionData)
@@ -111,7 +111,7 @@ Public Class GetModelHelper
             Case Else
               EntryString = "es gibt mehrere zu nutzende Datensätze für diese Verbindung"
           End Select
-          If fx.Count <> 1 Then
+          If Found.Count <> 1 Then
             ThrowEx(XMC, EntryString)
           End If
         Catch ex As UnableToOpenDatabaseException
