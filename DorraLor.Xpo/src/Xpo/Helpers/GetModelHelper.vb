@@ -46,14 +46,14 @@ Public Class GetModelHelper
     Global.DorraLor.GlobalEvents.OnSendText(Owner, "Datenverbindungen herstellen")
     ' Stays True until the connections data layer is open, so only a failure to open it gets the
     ' extra hint and hidden details; later errors are rethrown unchanged.
-    Dim IsFrist As Boolean = True
+    Dim IsFirst As Boolean = True
     Try
       Using Dal = FktConnections.GetDataLayer(ConnectionStringConnections, Me.AutoCreateOption)
-        IsFrist = False
+        IsFirst = False
         Return GetModelFromConnectionsDAL(Of T)(Dal)
       End Using
     Catch ex As Exception
-      If IsFrist Then
+      If IsFirst Then
         Dim sException = New Exception(ex.Message + $"{vbCrLf.X2} Prüfen Sie die Existens der Verbindung.")
         sException.SetKeyDoNotShowDetail
         Throw sException
