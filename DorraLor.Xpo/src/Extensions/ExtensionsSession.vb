@@ -131,9 +131,7 @@ Public Module ExtensionsSession
     <Runtime.CompilerServices.Extension()>
     Public Function AddDataBaseAccessEventHelper(Session As Session, Key As String) As DorraLor.Xpo.Helpers.SessionDataBaseAccessEventHelper
 
-        Dim DataBaseAccessEventHelper As New DorraLor.Xpo.Helpers.SessionDataBaseAccessEventHelper(Key, Session)
-
-        Return DataBaseAccessEventHelper
+        Return New DorraLor.Xpo.Helpers.SessionDataBaseAccessEventHelper(Key, Session)
 
     End Function
 
