@@ -102,9 +102,7 @@ Namespace Attributes
                                 Where Not r.TwoLetterISORegionName(0).IsDigit
 
             ' Copied into a List, because the method must return an ICollection.
-            Dim l As New List(Of RegionInfo)(regionsFilter)
-
-            Return l
+            Return New List(Of RegionInfo)(regionsFilter)
 
         End Function
 

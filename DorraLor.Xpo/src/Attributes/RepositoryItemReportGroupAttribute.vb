@@ -22,8 +22,7 @@ Namespace Attributes
             ' Throws when no handler supplied a session.
             FktConnections.CheckAndThrowSessionNotFoundInOnNeedSessionForType(es.Session, "RepositoryItemReportGroup")
             ' Every report group in that session, without any criteria.
-            Dim Coll As New XPCollection(Of tbReportGroups)(es.Session)
-            Return Coll
+            Return New XPCollection(Of tbReportGroups)(es.Session)
         End Function
     End Class
 End Namespace
