@@ -30,8 +30,7 @@ Public Class FontUnitConverter
                                        As cFontSizeResult
 
         '''Funktion nochmals aufrufen ohne Breite zu beschränken!
-        Dim res As cFontSizeResult = MeasureString(GR, Text, Font, Integer.MaxValue)
-        Return res
+        Return MeasureString(GR, Text, Font, Integer.MaxValue)
 
     End Function
 
@@ -141,14 +140,12 @@ Ende:
     End Function
 
     Public Shared Function GetFontSize(SizeF_Pixel As SizeF, toUnit As GraphicsUnit) As SizeF
-        Dim myRes As SizeF = GraphicsUnitConverter.Convert_GraphicsUnit(SizeF_Pixel, GraphicsUnit.Pixel, toUnit)
-        Return myRes
+        Return GraphicsUnitConverter.Convert_GraphicsUnit(SizeF_Pixel, GraphicsUnit.Pixel, toUnit)
     End Function
 
     Public Shared Function GetFontSizeMM(SizeF As SizeF) As SizeF
 
-        Dim myRes As SizeF = GetFontSize(SizeF, GraphicsUnit.Millimeter)
-        Return myRes
+        Return GetFontSize(SizeF, GraphicsUnit.Millimeter)
     End Function
 
 End Class
