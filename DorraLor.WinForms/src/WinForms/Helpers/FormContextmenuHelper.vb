@@ -92,8 +92,7 @@ Public Class FormContextmenuHelper
     If Bitmap Is Nothing Then
       Bitmap = My.Resources.layout_center_16
     End If
-    Dim m = AddMenuButton(Position, Text, WParam, Action, Bitmap)
-    Return m
+    Return AddMenuButton(Position, Text, WParam, Action, Bitmap)
   End Function
   Const IDM_Center = 1000
   Dim Form As Form
