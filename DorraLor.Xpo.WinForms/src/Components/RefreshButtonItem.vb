@@ -29,8 +29,7 @@ Partial Friend Class RefreshButtonItem
     ''' Creates a refresh button bound to the given collection and returns it to the caller.
     ''' </summary>
     Public Shared Function AddToBarmanager(ByVal NavBar As Dx.Controls.NavBar.TNavBar, ByVal XpColl As XPBaseCollection) As RefreshButtonItem
-        Dim RefreshButtonItem As New RefreshButtonItem(XpColl)
-        Return RefreshButtonItem
+        Return New RefreshButtonItem(XpColl)
     End Function
 
 End Class
