@@ -199,8 +199,7 @@ Public Class UcBuildQuery
 
     Private Function DoEditDxQueryXml(ByVal Owner As IWin32Window, ByVal DxQueryXml As String) As String
 
-        Dim sRetV = FktSqlQuery.DoEditQuery(Owner, ConnectionString, "Test", DxQueryXml)
-        Return sRetV
+        Return FktSqlQuery.DoEditQuery(Owner, ConnectionString, "Test", DxQueryXml)
     End Function
 
     Private Sub DoDelete()
