@@ -39,8 +39,7 @@ Public Module mExtensionsGridView
 
 
     Private Function SetGridRelationXpo(TView As GridView, RowType As Type) As GridRelationXpoHelper
-        Dim R As New GridRelationXpoHelper(TView.GridControl, RowType, Nothing)
-        Return R
+        Return New GridRelationXpoHelper(TView.GridControl, RowType, Nothing)
     End Function
 
 End Module
