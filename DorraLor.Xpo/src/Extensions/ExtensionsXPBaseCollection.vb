@@ -87,8 +87,7 @@ Namespace Extensions
             Dim oProp As PropertyInfo = FktClasses.GetProperties_Fuer_Attribute(Of IsSortColumn)(XPClassInfo.ClassType, BindingFlags.Instance Or BindingFlags.Public).FirstOrNothing
 
             If oProp IsNot Nothing Then
-                Dim Sort As New SortingCollection(New SortProperty(oProp.Name, DevExpress.Xpo.DB.SortingDirection.Ascending))
-                Return Sort
+                Return New SortingCollection(New SortProperty(oProp.Name, DevExpress.Xpo.DB.SortingDirection.Ascending))
             End If
             Return Nothing
         End Function
