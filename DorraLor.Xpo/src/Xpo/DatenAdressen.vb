@@ -325,8 +325,7 @@ Namespace Xpo
     <Display(Name:="Nachname, Vorname", ShortName:="Name", Description:="", GroupName:="Texte", Order:=3)>
     Public Overridable ReadOnly Property Text_LastNameFirstName As String
       Get
-        Dim text As String = Ths(", ", New String() {LastName, FirstName})
-        Return text
+        Return Ths(", ", New String() {LastName, FirstName})
       End Get
     End Property
 
@@ -335,8 +334,7 @@ Namespace Xpo
     ''' </summary>
     Public Overridable ReadOnly Property Text_Address1Line As String
       Get
-        Dim addr1 = Ths(", ", New String() {Text_City, Text_Street})
-        Return addr1
+        Return Ths(", ", New String() {Text_City, Text_Street})
       End Get
     End Property
 
@@ -345,9 +343,7 @@ Namespace Xpo
     ''' </summary>
     Public Overridable ReadOnly Property Text_Address As String
       Get
-        Dim addr1 = Ths(vbCrLf, New String() {Text_City, Text_Street})
-
-        Return addr1
+        Return Ths(vbCrLf, New String() {Text_City, Text_Street})
       End Get
     End Property
     ''' <summary>
@@ -356,8 +352,7 @@ Namespace Xpo
     Public Overridable ReadOnly Property Text_Address3Lines As String
       Get
         Dim addr1 As String = Ths(" ", New String() {PostCode, City})
-        Dim addr3 As String = Ths(vbCrLf, New String() {addr1, Text_Street, Country})
-        Return addr3
+        Return Ths(vbCrLf, New String() {addr1, Text_Street, Country})
       End Get
     End Property
 
