@@ -35,9 +35,7 @@ Namespace Xpo
             ' Adjust before XPO sees the string, so changes made by the handlers reach the
             ' provider.
             ApassenConnectionStringRef(ConnectionString)
-            Dim r As IDataStore = XpoDefault.GetConnectionProvider(ConnectionString, autoCreationOption)
-
-            Return r
+            Return XpoDefault.GetConnectionProvider(ConnectionString, autoCreationOption)
         End Function
         Public Shared Function GetDataLayer(ByVal ConnectionString As String, ByVal AutoCreateOption As DevExpress.Xpo.DB.AutoCreateOption) As IDataLayer
 
@@ -46,9 +44,7 @@ Namespace Xpo
             ApassenConnectionStringRef(ConnectionString)
             CheckAndAddXpoProvider(ConnectionString)
 
-            Dim dl As IDataLayer = FktDataLayer.GetDataLayer(ConnectionString, AutoCreateOption, True)
-
-            Return dl
+            Return FktDataLayer.GetDataLayer(ConnectionString, AutoCreateOption, True)
         End Function
 
         ''' <summary>
@@ -139,8 +135,7 @@ Namespace Xpo
 
             Dim p As New ConnectionStringParser(ConnectionString)
             ' The returned path is lower-cased, so compare it case-insensitively.
-            Dim r As String = p.GetPartByName("Data Source").ToLower(CultureInfo.InvariantCulture)
-            Return r
+            Return p.GetPartByName("Data Source").ToLower(CultureInfo.InvariantCulture)
         End Function
 
         Friend Shared Sub CheckAndThrowSessionNotFoundInOnNeedSessionForType(ByVal Session As Session, ByVal Wofuer As String)
