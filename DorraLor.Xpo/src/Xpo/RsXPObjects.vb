@@ -142,8 +142,7 @@ Public MustInherit Class RsXPObject
 	''' </summary>
 	Public Overridable Function Validate(ByVal validationContext As System.ComponentModel.DataAnnotations.ValidationContext) As System.Collections.Generic.IEnumerable(Of ValidationResult) Implements IValidatableObject.Validate
 		Me.ValidationResultLst.Clear()
-		Dim Results = New ValidationResult() {}
-		Return Results
+		Return New ValidationResult() {}
 	End Function
 
 	Default Public Overridable ReadOnly Property Item(ByVal columnName As String) As String Implements IDataErrorInfo.Item
@@ -492,8 +491,7 @@ Public MustInherit Class RsXPObjectId
 	''' Looks the object up by Id, so it only finds the same row once this object has been saved.
 	''' </summary>
 	Public Function GetThisObjectInOtherSession(Of T As {RsXPObjectId})(ByVal OtherSession As Session) As T
-		Dim neu = OtherSession.GetObjectByKey(Of T)(Me.Id)
-		Return neu
+		Return OtherSession.GetObjectByKey(Of T)(Me.Id)
 	End Function
 
 #End Region
