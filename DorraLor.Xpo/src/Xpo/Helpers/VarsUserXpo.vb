@@ -61,11 +61,11 @@ Namespace Xpo.Helpers
                 Var.NameVariable = pi.Name
             End If
 
-            Dim neuerWert = Var.SetValue(pi.PropertyType, Value)
+            Dim WasChanged = Var.SetValue(pi.PropertyType, Value)
             ' Saved on every call, but PropertyChanged only fires when the row reports a changed
             ' value.
             Var.Save()
-            If neuerWert Then
+            If WasChanged Then
                 RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(PropertyName))
             End If
         End Sub
