@@ -29,9 +29,7 @@ Public Class cFontSizeResultRotate
 
     Public ReadOnly Property SizeMMGedreht As SizeF
         Get
-            Dim Size As New SizeF
-            Size = FontUnitConverter.GetFontSize(SizePixelGedreht, GraphicsUnit.Millimeter)
-            Return Size
+            Return FontUnitConverter.GetFontSize(SizePixelGedreht, GraphicsUnit.Millimeter)
         End Get
     End Property
 End Class
