@@ -22,9 +22,9 @@ Public Class UniversalCollectionTypeEditor
 	''' </summary>
 	Private Sub collection_FormClosed(sender As Object, e As FormClosedEventArgs)
 		Dim contextType As System.Type = Me.Context.GetType
-		Dim PropertyGrid1 As System.Reflection.PropertyInfo = contextType.GetProperty("OwnerGrid", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public)
+		Dim OwnerGridInfo As System.Reflection.PropertyInfo = contextType.GetProperty("OwnerGrid", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public)
 
-		Dim pg = TryCast(PropertyGrid1.GetValue(Me.Context), PropertyGrid)
+		Dim pg = TryCast(OwnerGridInfo.GetValue(Me.Context), PropertyGrid)
 		pg.Refresh()
 
 		' This runs on every close, cancelled or not, so a ucPropertyGridSave is marked as changed
