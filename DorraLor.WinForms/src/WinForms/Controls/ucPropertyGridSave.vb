@@ -133,12 +133,12 @@ Partial Public Class ucPropertyGridSave
         'Property ToolStrip Mode protected
         'https://stackoverflow.com/questions/14386140/find-a-controls-javascript-via-reflection
         'https://stackoverflow.com/questions/27744355/vb-net-changing-a-private-variable-with-reflection
-        Dim MTF As FieldInfo
+        Dim ToolStripField As FieldInfo
         ' Reads the grid's non-public toolStrip field once and caches it. Every added button
         ' depends on this lookup.
-        MTF = GetType(PropertyGrid).GetField("toolStrip", BindingFlags.Instance Or BindingFlags.NonPublic)
+        ToolStripField = GetType(PropertyGrid).GetField("toolStrip", BindingFlags.Instance Or BindingFlags.NonPublic)
         ' Mono's PropertyGrid names that field otherwise; its tool strip is the grid's child there.
-        mToolStrip = If(MTF Is Nothing, Controls.OfType(Of ToolStrip).First, MTF.GetValue(Me))
+        mToolStrip = If(ToolStripField Is Nothing, Controls.OfType(Of ToolStrip).First, ToolStripField.GetValue(Me))
       End If
       Return mToolStrip
     End Get
