@@ -209,8 +209,8 @@ Partial Public Class ucPropertyGridSave
 
   Public Function GetInternalLabelWidth() As Integer
     Dim view As Object = GetPropertyGridView()
-    Dim iGrid As Object = view.[GetType]().GetProperty("InternalLabelWidth", BindingFlags.Instance Or BindingFlags.NonPublic).[GetValue](view)
-    Return CInt(iGrid)
+    Dim LabelWidth As Object = view.[GetType]().GetProperty("InternalLabelWidth", BindingFlags.Instance Or BindingFlags.NonPublic).[GetValue](view)
+    Return CInt(LabelWidth)
   End Function
 
   Public Sub MoveSplitterTo(xpos As Integer)
