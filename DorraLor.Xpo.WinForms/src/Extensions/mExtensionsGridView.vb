@@ -26,9 +26,9 @@ Public Module mExtensionsGridView
             ' A TView caches one helper per view; a plain GridView gets a new helper on every
             ' call.
             If t.RsTags.ContainsKey(Key) Then Return t.RsTags(Key)
-            Dim New1 As GridRelationXpoHelper = SetGridRelationXpo(t, RowType)
-            t.RsTags.Add(Key, New1)
-            Return New1
+            Dim Helper As GridRelationXpoHelper = SetGridRelationXpo(t, RowType)
+            t.RsTags.Add(Key, Helper)
+            Return Helper
 
         Else
             Return SetGridRelationXpo(GridView, RowType)
