@@ -44,10 +44,10 @@ Public Module mExtensionstNavbar
         Dim Grid As GridView = TryCast(e.Item.Tag, GridView)
         If Grid Is Nothing Then Return
         Dim tGrid As GridControl = Grid.GridControl
-        Dim Pr As XPBaseObject = Grid.GetFocusedRow(Of XPBaseObject)()
+        Dim FocusedRow As XPBaseObject = Grid.GetFocusedRow(Of XPBaseObject)()
         Dim Key As Object = Nothing
         ' The focused key is saved before the reload so that row can be focused again afterwards.
-        If Pr IsNot Nothing Then Key = Pr.GetKeyFieldValue()
+        If FocusedRow IsNot Nothing Then Key = FocusedRow.GetKeyFieldValue()
         ' Every view of the GridControl is reloaded, but only if bound directly to an
         ' XPBaseCollection.
         For Each V As BaseView In tGrid.Views
@@ -68,7 +68,7 @@ Public Module mExtensionstNavbar
             End If
         Next
         ' Only the original grid gets its focus back, by key property name.
-        If Key IsNot Nothing Then Grid._Find_RowIndex(Pr.ClassInfo.KeyProperty.Name, Key, True, "", False, 0)
+        If Key IsNot Nothing Then Grid._Find_RowIndex(FocusedRow.ClassInfo.KeyProperty.Name, Key, True, "", False, 0)
 
     End Sub
 End Module
