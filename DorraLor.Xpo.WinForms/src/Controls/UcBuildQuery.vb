@@ -167,11 +167,11 @@ Public Class UcBuildQuery
 
     Public Sub DoTest()
         Call ValidateChildren()
-        Dim dlg As New QueryExecuteHelper
+        Dim Helper As New QueryExecuteHelper
 
-        dlg.ConnectionString = ConnectionString
-        dlg.SqlQueryXml = QueryStringClone
-        Dim ds = dlg.DoExecute(Of RsTable)()
+        Helper.ConnectionString = ConnectionString
+        Helper.SqlQueryXml = QueryStringClone
+        Dim ds = Helper.DoExecute(Of RsTable)()
         If ds IsNot Nothing Then
             Call Dx.Forms.fShowDataEndUser.DoShowDataSource(Me, ds)
         End If
