@@ -242,10 +242,10 @@ Public Class ucBasisDataTree
             ' loaded, which stops the whole item load.
             Dim types As Type() = ass.GetTypes()
             For i = 0 To types.Length - 1
-                Dim gf As Type = types(i)
-                Dim attrs As [BasisDataAttribute] = gf.GetFirstCustomAttribute(Of [BasisDataAttribute])(True)
-                If attrs IsNot Nothing Then
-                    ListOfItemWithAttributs.Add(New ItemWithAtt(gf, attrs))
+                Dim ItemType As Type = types(i)
+                Dim Att As [BasisDataAttribute] = ItemType.GetFirstCustomAttribute(Of [BasisDataAttribute])(True)
+                If Att IsNot Nothing Then
+                    ListOfItemWithAttributs.Add(New ItemWithAtt(ItemType, Att))
                 End If
             Next
         Next
