@@ -32,7 +32,7 @@ Public Class CheckNotUsedFieldsInDbForm
     Property NamespaceParts As IEnumerable(Of String)
 
     Public Sub InitView()
-        Dim lst As List(Of FktColumnInfoGridView.ColumnInfoGridColumn) = PopulateGridColumnsFromColumnInfos(Of TableField)(CType(GvFieldsLst, GridView), Nothing, Nothing)
+        Dim lst As List(Of FktColumnInfoGridView.ColumnInfoGridColumn) = PopulateGridColumnsFromColumnInfos(Of TableField)(GvFieldsLst, Nothing, Nothing)
 
         With NavFieldsLst
             .Control = GvFieldsLst
