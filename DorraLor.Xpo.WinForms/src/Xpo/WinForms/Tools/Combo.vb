@@ -23,8 +23,8 @@ Namespace Xpo.WinForms.Tools
                 For Each XpObj As Object In XpCollection
                     Dim MemberInfo = ClassInfo.GetMember(DisplayMember)
                     ' Values go in as read, including Nothing and repeated values.
-                    Dim K1 = MemberInfo.GetValue(XpObj)
-                    RepItem.Items.Add(K1)
+                    Dim DisplayValue = MemberInfo.GetValue(XpObj)
+                    RepItem.Items.Add(DisplayValue)
                 Next
             Next
         End Sub
