@@ -115,7 +115,7 @@ Namespace Xpo.WinForms.Helpers
             Dim MembersToUse = HoleMemberInfosToUse(ClassInfo)
             'Nur die Collections werden verwendet
             For Each PropXp In MembersToUse
-                Dim IstAssociationList = PropXp.Attributes.FindFirstOfT(Of AssociationAttribute)()
+                Dim AssociationAtt = PropXp.Attributes.FindFirstOfT(Of AssociationAttribute)()
 
                 Dim NewView As New TView()
 
