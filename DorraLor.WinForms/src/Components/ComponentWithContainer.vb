@@ -59,17 +59,17 @@ Public Class ComponentWithContainer
             ' ContainerControl.
             Dim NewContainControl As Control = Nothing
             If Not value Is Nothing Then
-                ' A site that does not offer IDesignerHost leaves DesignS as Nothing and
+                ' A site that does not offer IDesignerHost leaves DesignerHost as Nothing and
                 ' ContainerControl as Nothing.
-                Dim DesignS As System.ComponentModel.Design.IDesignerHost = _
+                Dim DesignerHost As System.ComponentModel.Design.IDesignerHost = _
                     DirectCast(value.GetService(GetType(System.ComponentModel.Design.IDesignerHost)), _
                     System.ComponentModel.Design.IDesignerHost)
-                Dim _Comp As IComponent = Nothing
-                If DesignS IsNot Nothing Then _Comp = DesignS.RootComponent
+                Dim RootComponent As IComponent = Nothing
+                If DesignerHost IsNot Nothing Then RootComponent = DesignerHost.RootComponent
                 ' A root that is not a ContainerControl, such as a plain Component, leaves
                 ' ContainerControl as Nothing.
-                If TypeOf _Comp Is System.Windows.Forms.ContainerControl Then
-                    NewContainControl = DirectCast(_Comp, System.Windows.Forms.ContainerControl)
+                If TypeOf RootComponent Is System.Windows.Forms.ContainerControl Then
+                    NewContainControl = DirectCast(RootComponent, System.Windows.Forms.ContainerControl)
                 End If
             End If
             Me.ContainerControl = NewContainControl
