@@ -203,8 +203,8 @@ Public Class ucBasisDataTree
         ' Only top-level groups are in this list, because the recursive LoadGroups result is
         ' discarded. ExpandedOnStart therefore affects top-level groups only.
         For Each GroupElement As AccordionControlElement In ListOfGroups
-            Dim bl As Group = CType(GroupElement.Tag, Group)
-            GroupElement.Expanded = bl.ExpandedOnStart
+            Dim Grp As Group = CType(GroupElement.Tag, Group)
+            GroupElement.Expanded = Grp.ExpandedOnStart
         Next
         ' The header shows "-" until an entry is selected.
         LgcHeader.Text = "-"
@@ -213,18 +213,18 @@ Public Class ucBasisDataTree
     Public Function LoadGroups(Elements As AccordionControlElementCollection, Groups As IEnumerable(Of Group)) As List(Of AccordionControlElement)
         Dim ListOfNewGroups As New List(Of AccordionControlElement)
         If Groups IsNot Nothing Then
-            For Each Dr As Group In Groups
+            For Each Grp As Group In Groups
                 Dim NewGroup As New AccordionControlElement(ElementStyle.Group)
-                NewGroup.Name = Dr.Name
-                NewGroup.Text = Dr.Caption
-                NewGroup.Hint = Dr.ToolTip
-                NewGroup.Image = Dr.Image
-                NewGroup.Tag = Dr
+                NewGroup.Name = Grp.Name
+                NewGroup.Text = Grp.Caption
+                NewGroup.Hint = Grp.ToolTip
+                NewGroup.Image = Grp.Image
+                NewGroup.Tag = Grp
                 Elements.Add(NewGroup)
                 ListOfNewGroups.Add(NewGroup)
                 ' Subgroups are added depth-first under their parent. Only elements of this level
                 ' are returned.
-                LoadGroups(NewGroup.Elements, Dr.SubGroups)
+                LoadGroups(NewGroup.Elements, Grp.SubGroups)
             Next
         End If
         Return ListOfNewGroups
