@@ -136,10 +136,10 @@ Public Class fShowProps
           Select Case SGI.GridItemType
             Case System.Windows.Forms.GridItemType.Property, System.Windows.Forms.GridItemType.ArrayValue
               If SGI.Label <> String.Empty Then
-                Dim xW = SGI.PropertyDescriptor.PropertyType
+                Dim PropertyType = SGI.PropertyDescriptor.PropertyType
                 ' Only reference-type properties offer the drill-down. Value types have no further
                 ' object to open.
-                If xW.IsValueType = False Then
+                If PropertyType.IsValueType = False Then
                   Dim cms As New ContextMenuStrip
                   If mCms IsNot Nothing Then mCms.Dispose()
                   mCms = cms
