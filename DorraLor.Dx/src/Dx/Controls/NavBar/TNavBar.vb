@@ -212,7 +212,7 @@ Partial Public Class TNavBar
     End If
     NeuerLnk.BeginGroup = BeginGroup
     ' A value of 0 registers nothing, so the item keeps whatever enabled state it has.
-    If EnablenWie <> 0 Then ButtonsToSetEnable.Add_Btn(BarItem, EnablenWie)
+    If EnablenWie <> EnablenWie.None Then ButtonsToSetEnable.Add_Btn(BarItem, EnablenWie)
     If ItemClickEventHandler IsNot Nothing Then AddHandler BarItem.ItemClick, ItemClickEventHandler
     Return NeuerLnk
   End Function
