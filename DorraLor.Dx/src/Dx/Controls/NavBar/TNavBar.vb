@@ -43,11 +43,11 @@ Partial Public Class TNavBar
         If Bm_NavBar2 Is Nothing Then
           Return 30
         Else
-          Dim int As Integer = Bm_NavBar2.GetBarSize(bar_TOP, False).Height
-          If int < 0 Then
+          Dim BarHeight As Integer = Bm_NavBar2.GetBarSize(bar_TOP, False).Height
+          If BarHeight < 0 Then
             Return 20
           Else
-            Return int
+            Return BarHeight
           End If
         End If
       Else
