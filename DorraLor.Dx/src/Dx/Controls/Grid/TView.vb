@@ -502,10 +502,9 @@ Namespace Dx.Controls.Grid
                             ColumnOptions.FixedWidth = False
                             hi.Column.BestFit()
                             ColumnOptions.FixedWidth = fixW
-                            Dim DXMouseEventArgs1 = CType(e, DevExpress.Utils.DXMouseEventArgs)
                             ' Marked handled so the grid does not also run its own double-click
                             ' action.
-                            DXMouseEventArgs1.Handled = True
+                            MouseEventArgs.Handled = True
                         End If
                     End If
             End Select
