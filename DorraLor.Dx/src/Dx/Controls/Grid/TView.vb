@@ -612,7 +612,7 @@ Namespace Dx.Controls.Grid
                     Case GridHitTest.RowCell
                         ' A click on a cell of the already focused row commits that row's pending
                         ' edit.
-                        If DirectCast(View, DevExpress.XtraGrid.Views.Base.ColumnView).FocusedRowHandle = hi.RowHandle Then
+                        If View.FocusedRowHandle = hi.RowHandle Then
                             If View.IsDataRowOrNewRow Then View.CloseAndUpdate()
                         End If
                 End Select
