@@ -533,8 +533,7 @@ Namespace Dx.Controls.Grid
             End Sub
 
             Public Function GetRow(Of tRow)() As tRow
-                Dim Row As Object = GetRow()
-                Return CType(Row, tRow)
+                Return CType(GetRow(), tRow)
             End Function
             Public Function GetRow() As Object
                 ' Resolves the row through the view that was hit, which may be a detail view
