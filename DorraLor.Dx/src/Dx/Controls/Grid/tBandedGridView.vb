@@ -222,27 +222,27 @@ Public Class tBandedGridView
     ''' </summary>
     Public Overrides Sub BestFitColumns()
         Me.BeginUpdate()
-        Dim re As New List(Of DevExpress.XtraGrid.Columns.GridColumn)
+        Dim fixValues As New List(Of DevExpress.XtraGrid.Columns.GridColumn)
         For Each col As DevExpress.XtraGrid.Columns.GridColumn In Me.Columns
             ' Fixed-width columns are unlocked only for the fit and locked again afterwards, so
             ' they are sized too.
             If col.OptionsColumn.FixedWidth Then
-                re.Add(col)
+                fixValues.Add(col)
                 col.OptionsColumn.FixedWidth = False
             End If
         Next
-        Dim bs As Boolean = Me.OptionsView.ColumnAutoWidth
+        Dim columnAutoWidth As Boolean = Me.OptionsView.ColumnAutoWidth
         ' Auto width would stretch the fitted widths to the view width, so it is off during the
         ' fit and restored after.
         Me.OptionsView.ColumnAutoWidth = False
 
 
         MyBase.BestFitColumns()
-        For Each col As DevExpress.XtraGrid.Columns.GridColumn In re
+        For Each col As DevExpress.XtraGrid.Columns.GridColumn In fixValues
             col.OptionsColumn.FixedWidth = True
         Next
 
-        Me.OptionsView.ColumnAutoWidth = bs
+        Me.OptionsView.ColumnAutoWidth = columnAutoWidth
         Me.EndUpdate()
 
 
