@@ -265,7 +265,7 @@ Public Class tBandedGridView
     Private Sub tView_PopupMenuShowing(ByVal sender As Object, ByVal e As PopupMenuShowingEventArgs) Handles Me.PopupMenuShowing
         ' No menu is supplied for some hit areas, and then there is nothing to extend.
         If e.Menu Is Nothing Then Return
-        Dim tcm As New Helpers.ContextMenu.GridViewPopupMenueHelper(Me, e)
+        Dim MenueHelper As New Helpers.ContextMenu.GridViewPopupMenueHelper(Me, e)
     End Sub
 
     Public Overrides Function ToString() As String
