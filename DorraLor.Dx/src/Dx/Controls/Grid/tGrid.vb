@@ -81,13 +81,9 @@ Public Class tGrid
 
     'erzeugt beim Einfügen eines Gridcontrols auf das Form eine Grid mit view tView
     Protected Overrides Function CreateDefaultView() As BaseView
-        Dim aView As TView
-
         ' This works only because RegisterAvailableViewsCore added "TView". CType throws if
         ' another view type comes back.
-        aView = CType(Me.CreateView("TView"), TView)
-
-        Return aView
+        Return CType(Me.CreateView("TView"), TView)
 
 
     End Function
