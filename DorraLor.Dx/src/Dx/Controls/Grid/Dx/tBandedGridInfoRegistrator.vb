@@ -15,8 +15,7 @@ Public Class tBandedGridInfoRegistrator
         End Get
     End Property
     Public Overrides Function CreateView(ByVal grid As GridControl) As BaseView
-        Dim aview As New tBandedGridView()
-        Return aview
+        Return New tBandedGridView()
     End Function
 
     Public Overrides Function CreateViewInfo(ByVal view As BaseView) As DevExpress.XtraGrid.Views.Base.ViewInfo.BaseViewInfo
