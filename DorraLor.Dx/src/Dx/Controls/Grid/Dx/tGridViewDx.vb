@@ -44,8 +44,7 @@ Public Class tView_InfoRegistrator
     End Property
 
     Public Overrides Function CreateView(ByVal grid As GridControl) As BaseView
-        Dim aView As New TView(grid)
-        Return aView
+        Return New TView(grid)
     End Function
 
     Public Overrides Function CreateViewInfo(view As BaseView) As DevExpress.XtraGrid.Views.Base.ViewInfo.BaseViewInfo
