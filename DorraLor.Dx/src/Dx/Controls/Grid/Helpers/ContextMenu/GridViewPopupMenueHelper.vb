@@ -137,7 +137,7 @@ Public Class GridViewPopupMenueHelper
                         Dim Ribbon As Boolean = False
                         Dim PrinterImg As Bitmap = FktIcons.GetIconWithSize(My.Resources.PrinterPreviewIco, 16).ToBitmap
                         Dim PrintMenu = DXMenu.Add_SubItem("Drucken",
-                                                           DirectCast(PrinterImg, Image),
+                                                           PrinterImg,
                                                            Nothing, 1, Nothing, False, Nothing)
 
                         DXMenu.Add_Item(PrintMenu.Items, New ViewPrintMenuItem(GridView, RowUmfangView.All, Ribbon), -1
