@@ -64,10 +64,10 @@ Namespace Dx.Controls.Grid.Helpers
 			' An empty or Nothing SourceFieldname makes the whole source row the value, which is
 			' then looked up in TargetFieldname.
 			Dim Wert As Object = If(SourceFieldname = "", CObj(RowConfig), SourceView.GetFocusedRowCellValue(SourceFieldname))
-			Dim wx = TargetView.FindFirstRow(TargetFieldname, Wert, False, -1)
+			Dim VorhandeneZeile = TargetView.FindFirstRow(TargetFieldname, Wert, False, -1)
 			' A row is created when the lookup returns Nothing or duplicates are allowed;
 			' otherwise only the notice can appear.
-			If wx Is Nothing OrElse AllowMultipleRowsWithValue Then
+			If VorhandeneZeile Is Nothing OrElse AllowMultipleRowsWithValue Then
 				Dim neueZeile = CreateNewRow(RowConfig, Wert)
 				' CreateNewRow may return Nothing to skip; then focus stays and AddedToTarget is
 				' not raised.
