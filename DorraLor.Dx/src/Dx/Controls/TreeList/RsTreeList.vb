@@ -88,12 +88,10 @@ Namespace Dx.Controls.TreeList
       End Property
 
       Private Sub tView_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
-         Dim DragBoxFromMouseDown = Rectangle.Empty
          Dim dd = SystemInformation.DragSize
          ' This is a drag-size box centered on the press point. Example: DragSize 4x4 at (100,50)
          ' gives a rectangle at (98,48), 4 wide and 4 high.
-         DragBoxFromMouseDown = New Rectangle(New Point(CInt(e.X - dd.Width / 2), CInt(e.Y - dd.Height / 2)), dd)
-         Me.DragBoxFromMouseDown = DragBoxFromMouseDown
+         Me.DragBoxFromMouseDown = New Rectangle(New Point(CInt(e.X - dd.Width / 2), CInt(e.Y - dd.Height / 2)), dd)
          PMouseDown = e.Location
          DoMouseDown(Me, e)
       End Sub
