@@ -88,10 +88,10 @@ Namespace Dx.Controls.TreeList
       End Property
 
       Private Sub tView_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
-         Dim dd = SystemInformation.DragSize
+         Dim dragSize = SystemInformation.DragSize
          ' This is a drag-size box centered on the press point. Example: DragSize 4x4 at (100,50)
          ' gives a rectangle at (98,48), 4 wide and 4 high.
-         Me.DragBoxFromMouseDown = New Rectangle(New Point(CInt(e.X - dd.Width / 2), CInt(e.Y - dd.Height / 2)), dd)
+         Me.DragBoxFromMouseDown = New Rectangle(New Point(CInt(e.X - dragSize.Width / 2), CInt(e.Y - dragSize.Height / 2)), dragSize)
          PMouseDown = e.Location
          DoMouseDown(Me, e)
       End Sub
