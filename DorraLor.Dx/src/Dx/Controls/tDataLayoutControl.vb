@@ -35,8 +35,7 @@ Namespace Dx.Controls
       Private ReadOnly Property SplitterCenter(SPL As SplitterItem) As Integer
          Get
             ' CInt rounds half to even. Example: 291 / 2 = 145.5 gives 146.
-            Dim m = CInt(SplitterParentWidthHeigth(SPL) / 2)
-            Return m
+            Return CInt(SplitterParentWidthHeigth(SPL) / 2)
          End Get
       End Property
       Private Property SplitterPosition(SPL As SplitterItem) As Integer
