@@ -15,8 +15,8 @@ Public Class PropsGridView
     Private Sub AssignFromGridView()
         ' ZeilenOffset is read and written only for a TView. For any other view it stays 0 and is
         ' not applied.
-        Dim GridView As TView = TryCast(Me.GridView, TView)
-        If GridView IsNot Nothing Then ZeilenOffset = GridView._SettingsTRS.ZeilenOffset
+        Dim aTView As TView = TryCast(Me.GridView, TView)
+        If aTView IsNot Nothing Then ZeilenOffset = aTView._SettingsTRS.ZeilenOffset
         RowHeight = Me.GridView.RowHeight
         RowAutoHeight = Me.GridView.OptionsView.RowAutoHeight
         ColumnAutoWidth = Me.GridView.OptionsView.ColumnAutoWidth
@@ -27,8 +27,8 @@ Public Class PropsGridView
         ShowFootePanel = Me.GridView.OptionsView.ShowFooter
     End Sub
     Public Sub AssignToGridView()
-        Dim GridView As TView = TryCast(Me.GridView, TView)
-        If GridView IsNot Nothing Then GridView._SettingsTRS.ZeilenOffset = ZeilenOffset
+        Dim aTView As TView = TryCast(Me.GridView, TView)
+        If aTView IsNot Nothing Then aTView._SettingsTRS.ZeilenOffset = ZeilenOffset
         Me.GridView.RowHeight = RowHeight
         Me.GridView.OptionsView.RowAutoHeight = RowAutoHeight
         Me.GridView.OptionsView.ColumnAutoWidth = ColumnAutoWidth
