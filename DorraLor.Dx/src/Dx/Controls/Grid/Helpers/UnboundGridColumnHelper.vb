@@ -106,8 +106,8 @@ Public Class UnboundGridColumnHelper(Of tRow As XPBaseObject)
 
         If e.Row Is Nothing Then Exit Sub
 
-        Dim spa As New SetUnboundDataEventArgs(e)
-        RaiseEvent SetUnboundData(Me, spa)
+        Dim Args As New SetUnboundDataEventArgs(e)
+        RaiseEvent SetUnboundData(Me, Args)
 
     End Sub
 
