@@ -93,8 +93,8 @@ Public Class GridViewDragHelper(Of TypRows)
 
                                 ' The callback gets the same list that was put into the
                                 ' DataObject, plus the row that was focused before the drag began.
-                                Dim spa As New AfterDropArgs(e2, lst, CType(currentRow, TypRows))
-                                AfterDrop?.Invoke(spa)
+                                Dim Args As New AfterDropArgs(e2, lst, CType(currentRow, TypRows))
+                                AfterDrop?.Invoke(Args)
                             End If
 
                         End If
