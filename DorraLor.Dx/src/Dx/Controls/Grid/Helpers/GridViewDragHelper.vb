@@ -87,13 +87,13 @@ Public Class GridViewDragHelper(Of TypRows)
 
                             ' DoDragDrop returns only after the drag ends. A cancelled or refused
                             ' drop returns None, and AfterDrop is then not called.
-                            Dim e2 = GridView.GridControl.DoDragDrop(data, DragEffects)
+                            Dim DropEffect = GridView.GridControl.DoDragDrop(data, DragEffects)
 
-                            If e2 <> DragDropEffects.None Then
+                            If DropEffect <> DragDropEffects.None Then
 
                                 ' The callback gets the same list that was put into the
                                 ' DataObject, plus the row that was focused before the drag began.
-                                Dim Args As New AfterDropArgs(e2, lst, CType(currentRow, TypRows))
+                                Dim Args As New AfterDropArgs(DropEffect, lst, CType(currentRow, TypRows))
                                 AfterDrop?.Invoke(Args)
                             End If
 
