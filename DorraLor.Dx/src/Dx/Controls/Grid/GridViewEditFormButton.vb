@@ -90,9 +90,9 @@ Public Class GridViewEditFormButton(Of T As {New, GridViewEditForm})
 
     Private Sub DoGridViewDoubleClick(ByVal e As EventArgs)
 
-        Dim edxe As DevExpress.Utils.DXMouseEventArgs = CType(e, DevExpress.Utils.DXMouseEventArgs)
+        Dim MouseEventArgs As DevExpress.Utils.DXMouseEventArgs = CType(e, DevExpress.Utils.DXMouseEventArgs)
 
-        Dim hi As GridHitInfo = GridView.CalcHitInfo(edxe.Location)
+        Dim hi As GridHitInfo = GridView.CalcHitInfo(MouseEventArgs.Location)
 
         ' Double-clicks on headers, group rows or empty space do not open the form.
         If hi.InDataRow = False Then Exit Sub
