@@ -132,7 +132,7 @@ Namespace Dx.Controls.Repository
             If Edit.Properties Is Me Then
                 DoButtoClick(Button)
             Else
-                Dim aControlGrid As GridControl = TryCast(TryCast(Edit, Control).Parent, GridControl)
+                Dim aControlGrid As GridControl = TryCast(Edit.Parent, GridControl)
                 If Not aControlGrid Is Nothing Then
                     Dim aGridView As GridView = TryCast(aControlGrid.FocusedView, GridView)
                     If Not aGridView Is Nothing Then
