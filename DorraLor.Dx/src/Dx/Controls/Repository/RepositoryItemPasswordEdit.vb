@@ -90,8 +90,7 @@ Namespace Dx.Controls.Repository
         ''' The display text is the decrypted value, and format is not applied.
         ''' </summary>
         Public Overrides Function GetDisplayText(ByVal format As DevExpress.Utils.FormatInfo, ByVal editValue As Object) As String
-            Dim Ret As String = GetDeCrypt(editValue)
-            Return Ret
+            Return GetDeCrypt(editValue)
         End Function
 
         ' = normale Interface ================================================
