@@ -73,8 +73,7 @@ Namespace Dx.Controls
             Public Overrides Function GetEditValue() As Object
                 Dim OwnerEdit1 As PasswordEdit = CType(OwnerEdit, PasswordEdit)
                 Dim RetObject As Object = MyBase.GetEditValue()
-                Dim NewValue As String = OwnerEdit1.Properties.GetEnCrypt(RetObject)
-                Return NewValue
+                Return OwnerEdit1.Properties.GetEnCrypt(RetObject)
             End Function
 
             Public Overrides Sub SetEditValue(ByVal editValue As Object, ByVal displayText As String, ByVal ignoreMask As Boolean)
