@@ -99,8 +99,7 @@ Namespace Dx.Controls
                 ' Mirrors the mask box: Password is plain text and EditValue is the encrypted
                 ' form. With CRT Nothing, both hold the same text.
                 Dim RetObject As Object = Me.EditValue
-                Dim Text As String = Properties.GetDeCrypt(RetObject)
-                Return Text
+                Return Properties.GetDeCrypt(RetObject)
             End Get
             Set(value As String)
                 Me.EditValue = Properties.GetEnCrypt(value)
