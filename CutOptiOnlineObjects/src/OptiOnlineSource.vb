@@ -289,8 +289,8 @@ Imports DorraLor
         ' item's material.
         Dim OB As TypDimensionEnum = TypDimensionEnum.nix
         If OnlyOneMaterialUse Then OB = OnlyOneMaterialDimension
-        FktInfoValues.SetInfoValues_RoZu(CType(Blancs, IEnumerable(Of ISourceItem)), Materials, OB)
-        FktInfoValues.SetInfoValues_RoZu(CType(Cuts, IEnumerable(Of ISourceItem)), Materials, OB)
+        FktInfoValues.SetInfoValues_RoZu(Blancs, Materials, OB)
+        FktInfoValues.SetInfoValues_RoZu(Cuts, Materials, OB)
     End Sub
 
     Sub SetInfoValuesToItem(SourceItem As Base.SourceItem)
