@@ -287,16 +287,16 @@ Imports DorraLor
     Sub SetInfoValues_RoZu()
         ' Stays nix unless single-material mode is on, so the info values come from each
         ' item's material.
-        Dim OB As TypDimensionEnum = TypDimensionEnum.nix
-        If OnlyOneMaterialUse Then OB = OnlyOneMaterialDimension
-        FktInfoValues.SetInfoValues_RoZu(Blancs, Materials, OB)
-        FktInfoValues.SetInfoValues_RoZu(Cuts, Materials, OB)
+        Dim TypDimensionMaterialNotFound As TypDimensionEnum = TypDimensionEnum.nix
+        If OnlyOneMaterialUse Then TypDimensionMaterialNotFound = OnlyOneMaterialDimension
+        FktInfoValues.SetInfoValues_RoZu(Blancs, Materials, TypDimensionMaterialNotFound)
+        FktInfoValues.SetInfoValues_RoZu(Cuts, Materials, TypDimensionMaterialNotFound)
     End Sub
 
     Sub SetInfoValuesToItem(SourceItem As Base.SourceItem)
-        Dim OB As TypDimensionEnum = TypDimensionEnum.nix
-        If OnlyOneMaterialUse Then OB = OnlyOneMaterialDimension
-        FktInfoValues.SetInfoValues_SourceItem(SourceItem, Materials, OB)
+        Dim TypDimensionMaterialNotFound As TypDimensionEnum = TypDimensionEnum.nix
+        If OnlyOneMaterialUse Then TypDimensionMaterialNotFound = OnlyOneMaterialDimension
+        FktInfoValues.SetInfoValues_SourceItem(SourceItem, Materials, TypDimensionMaterialNotFound)
     End Sub
 
 
