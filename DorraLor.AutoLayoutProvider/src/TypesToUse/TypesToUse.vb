@@ -11,7 +11,7 @@ Namespace TypesToUse
         Public Function Add(Of tTypeToUse As {New, TypeToUse})() As TypeToUse
             Dim TypeToUse As TypeToUse = Me(GetType(tTypeToUse))
             If TypeToUse Is Nothing Then
-                TypeToUse = DirectCast(Activator.CreateInstance(Of tTypeToUse)(), TypeToUse)
+                TypeToUse = Activator.CreateInstance(Of tTypeToUse)()
                 MyBase.Add(TypeToUse)
             End If
             Return TypeToUse
