@@ -204,9 +204,7 @@ Public MustInherit Class cUseComponent
     End Function
 
     Public Function DoLayoutDelete() As Boolean
-        Dim Erg As Boolean = False
-        Erg = BlobDelete(Me)
-        Return Erg
+        Return BlobDelete(Me)
     End Function
 
     Public Sub DoLayoutItemInfo()
