@@ -194,13 +194,11 @@ Public Class AutoLayoutProvider
 
     Public Function DoLayoutRestore() As component()
         If UseComponents Is Nothing Then Return New component() {}
-        Dim ERet As component() = UseComponents.DoLayoutRestore
-        Return ERet
+        Return UseComponents.DoLayoutRestore
     End Function
     Public Function DoLayoutSave() As component()
         If UseComponents Is Nothing Then Return New component() {}
-        Dim ERet As component() = UseComponents.DoLayoutSave
-        Return ERet
+        Return UseComponents.DoLayoutSave
     End Function
 
     Public Sub DoSetzeZusatzInAlleItems(Zusatz As String)
