@@ -165,8 +165,8 @@ Public MustInherit Class cUseComponent
 
     Public Function DoRestore() As Boolean
         ' The same event args instance goes to both the restoring and the restored event.
-        Dim a As New GlobalEvents.LayoutRestoredEventArgs(Me, Component)
-        Provider.OnRestoringComponent(a)
+        Dim Args As New GlobalEvents.LayoutRestoredEventArgs(Me, Component)
+        Provider.OnRestoringComponent(Args)
 
         Dim Erg As Boolean = False
         Dim oLayout As Infos.PropsToSave = Nothing
@@ -180,7 +180,7 @@ Public MustInherit Class cUseComponent
             oLayout.ComponentTo(Me, Component)
             IsRestored = True
             Erg = True
-            Provider.OnRestoredComponent(a)
+            Provider.OnRestoredComponent(Args)
         End If
         Return Erg
     End Function
