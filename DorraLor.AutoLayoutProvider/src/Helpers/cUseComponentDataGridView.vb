@@ -37,12 +37,12 @@ Public Class cUseComponentDataGridView
 
     Private Sub DataGridView_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim b As DataGridView.HitTestInfo = DataGridView.HitTest(e.X, e.Y)
-            ' Only column headers open the menu, so b.ColumnIndex always refers to a real column
+            Dim HitInfo As DataGridView.HitTestInfo = DataGridView.HitTest(e.X, e.Y)
+            ' Only column headers open the menu, so HitInfo.ColumnIndex always refers to a real column
             ' here.
-            If b.Type = DataGridViewHitTestType.ColumnHeader Then
+            If HitInfo.Type = DataGridViewHitTestType.ColumnHeader Then
                 Dim ContextMenuStrip As New ContextMenuStrip
-                Dim DataGridViewColumn As DataGridViewColumn = DataGridView.Columns(b.ColumnIndex)
+                Dim DataGridViewColumn As DataGridViewColumn = DataGridView.Columns(HitInfo.ColumnIndex)
                 Dim MenuItem As New ToolStripButton(String.Format("'{0}' anpassen", DataGridViewColumn.HeaderText),
                                                     Nothing, AddressOf EhColumnAutoWidth)
                 ' The check image marks a column currently in Fill mode.
