@@ -50,8 +50,8 @@ Public Class cUseComponentDataGridView
                 ' The Tag carries the column to EhColumnAutoWidth.
                 MenuItem.Tag = DataGridViewColumn
                 ContextMenuStrip.Items.Add(MenuItem)
-                Dim pp As Point = DataGridView.PointToScreen(e.Location)
-                CreateAndShowLayoutContextMenu(Me, pp, AddressOf DoClickSave, Nothing, AddressOf DoClickDelete, AddressOf DoClickInfo, DataGridView, ContextMenuStrip)
+                Dim Position As Point = DataGridView.PointToScreen(e.Location)
+                CreateAndShowLayoutContextMenu(Me, Position, AddressOf DoClickSave, Nothing, AddressOf DoClickDelete, AddressOf DoClickInfo, DataGridView, ContextMenuStrip)
             End If
         End If
     End Sub

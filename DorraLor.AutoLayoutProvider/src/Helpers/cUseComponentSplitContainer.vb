@@ -46,8 +46,8 @@ Public Class cUseComponentSplitContainer
     ''' </summary>
     Private Sub SplitContainer_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SplitContainer.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim pp As Point = SplitContainer.PointToScreen(e.Location)
-            CreateAndShowLayoutContextMenu(Me, pp, AddressOf DoClickSave, Nothing, AddressOf DoClickDelete, AddressOf DoClickInfo, SplitContainer, Nothing)
+            Dim Position As Point = SplitContainer.PointToScreen(e.Location)
+            CreateAndShowLayoutContextMenu(Me, Position, AddressOf DoClickSave, Nothing, AddressOf DoClickDelete, AddressOf DoClickInfo, SplitContainer, Nothing)
         End If
     End Sub
 
