@@ -69,8 +69,7 @@ Public Module ExtensionIEnumerable
     ''' Arrays pass the cast, but Add, Clear and RemoveAt throw NotSupportedException on them.
     ''' </summary>
     Friend Function GetIList(Lst As IEnumerable) As IList
-        Dim O As Object = Lst
-        Return CType(O, IList)
+        Return CType(Lst, IList)
     End Function
     Friend Function GetNewListOfT(Of T)(Lst As IEnumerable(Of T)) As List(Of T)
         Return New List(Of T)(Lst)
