@@ -67,8 +67,7 @@ Namespace Infos
             Dim FldInfo As FieldInfo = GetType(Form).GetField(FieldName, BindingFlags.NonPublic Or BindingFlags.Instance)
             ' Mono's Form has none of these .NET Framework fields: then only Bounds/WindowState count.
             If FldInfo Is Nothing Then Return Nothing
-            Dim Value As Object = FldInfo.GetValue(F)
-            Return DirectCast(Value, T)
+            Return DirectCast(FldInfo.GetValue(F), T)
         End Function
         Private Sub SetPrivateFieldValue(ByVal F As Form, ByVal FieldName As String, ByVal Value As Object)
             Dim FldInfo As FieldInfo = GetType(Form).GetField(FieldName, BindingFlags.NonPublic Or BindingFlags.Instance)
