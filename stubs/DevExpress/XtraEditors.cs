@@ -1096,8 +1096,7 @@ namespace DevExpress.XtraEditors.Repository
             var e = new ConvertEditValueEventArgs(editValue);
             RaiseFormatEditValue(ownerEdit ?? (object)this, e);
             var v = e.Handled ? e.Value : editValue;
-            string text = v == null || v is DBNull ? NullText ?? "" : (format ?? DisplayFormat).GetDisplayText(v);
-            return text;
+            return v == null || v is DBNull ? NullText ?? "" : (format ?? DisplayFormat).GetDisplayText(v);
         }
 
         internal static readonly object evEditValueChanged = new object(), evFormat = new object(), evParse = new object(),

@@ -418,8 +418,7 @@ namespace DevExpress.XtraTreeList
         {
             var c = ColumnOf(columnOrField);
             var v = GetNodeValue(n, columnOrField);
-            string text = c == null ? Convert.ToString(v) : c.ColumnEdit != null ? c.ColumnEdit.GetDisplayText(c.Format.FormatType != FormatType.None ? c.Format : c.ColumnEdit.DisplayFormat, v) : c.Format.GetDisplayText(v);
-            return text;
+            return c == null ? Convert.ToString(v) : c.ColumnEdit != null ? c.ColumnEdit.GetDisplayText(c.Format.FormatType != FormatType.None ? c.Format : c.ColumnEdit.DisplayFormat, v) : c.Format.GetDisplayText(v);
         }
         public object GetRowCellValue(TreeListNode node, TreeListColumn column) => GetNodeValue(node, column);
         public object GetRowCellValue(TreeListNode node, string fieldName) => GetNodeValue(node, fieldName);
