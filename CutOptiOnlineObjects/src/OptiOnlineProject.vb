@@ -63,9 +63,9 @@ Public Class OptiOnlineProject
     Public ReadOnly Property GainPercent As Double
         Get
             ' Any missing level in the chain yields Nothing instead of throwing.
-            Dim I = CalcProject?.Result?.GainInfos?.GainInfo
-            If I Is Nothing Then Return 0
-            Return I.GainProz
+            Dim GainInfo = CalcProject?.Result?.GainInfos?.GainInfo
+            If GainInfo Is Nothing Then Return 0
+            Return GainInfo.GainProz
         End Get
     End Property
 
