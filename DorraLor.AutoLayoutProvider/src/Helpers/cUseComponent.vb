@@ -63,18 +63,18 @@ Public MustInherit Class cUseComponent
     ''' </summary>
     Private ReadOnly Property KeyReal0 As String
         Get
-            Dim a = AutoLayout.Key
-            If a = String.Empty Then
+            Dim Key = AutoLayout.Key
+            If Key = String.Empty Then
                 Select Case Component.IsControl
-                    Case True : a = CType(Component, Control).Name
-                    Case Else : a = Component.GetType.Name
+                    Case True : Key = CType(Component, Control).Name
+                    Case Else : Key = Component.GetType.Name
                 End Select
             End If
 
             If Provider.ZusatzAll = "" Then
-                Return a
+                Return Key
             Else
-                Return String.Concat(Provider.ZusatzAll, "_", a)
+                Return String.Concat(Provider.ZusatzAll, "_", Key)
             End If
         End Get
     End Property
@@ -86,20 +86,20 @@ Public MustInherit Class cUseComponent
     ''' </summary>
     Public ReadOnly Property KeyReal As String
         Get
-            Dim a As String = String.Empty
+            Dim Key As String = String.Empty
             Select Case AutoLayout.ModeKeyReal
-                Case En.ModeKeyRealEnum.Key : a = KeyReal0
-                Case En.ModeKeyRealEnum.ContainerKey : a = String.Concat(Provider.ContainerControl.Name, GlobalSettings.KeyPathLimiter, KeyReal0)
+                Case En.ModeKeyRealEnum.Key : Key = KeyReal0
+                Case En.ModeKeyRealEnum.ContainerKey : Key = String.Concat(Provider.ContainerControl.Name, GlobalSettings.KeyPathLimiter, KeyReal0)
                 Case En.ModeKeyRealEnum.CompletePath
                     Dim con As Control = Provider.ContainerControl
                     Do Until con Is Nothing
-                        If Not con Is Component Then a.TvorRef(con.Name, GlobalSettings.KeyPathLimiter)
+                        If Not con Is Component Then Key.TvorRef(con.Name, GlobalSettings.KeyPathLimiter)
                         con = con.Parent
                     Loop
-                    a.ThRef(AutoLayout.Key, GlobalSettings.KeyPathLimiter)
+                    Key.ThRef(AutoLayout.Key, GlobalSettings.KeyPathLimiter)
             End Select
-            a &= AutoLayout.Zusatz
-            Return a
+            Key &= AutoLayout.Zusatz
+            Return Key
         End Get
     End Property
 
