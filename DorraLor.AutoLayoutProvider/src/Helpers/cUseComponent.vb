@@ -122,15 +122,15 @@ Public MustInherit Class cUseComponent
     Friend Sub Init()
         Select Case Component.IsControl
             Case True
-                Dim a As Control = Component
-                If a.IsHandleCreated Then
+                Dim Ctrl As Control = Component
+                If Ctrl.IsHandleCreated Then
                     IsHandleCreated = True
                 Else
-                    AddHandler a.HandleCreated, AddressOf Eh_Control_HandleCreated
+                    AddHandler Ctrl.HandleCreated, AddressOf Eh_Control_HandleCreated
                 End If
                 ' Passes IsAutoSave, so a destroyed handle writes only when the layout was
                 ' changed.
-                If AutoLayout.SaveOnHandleDestroyed Then AddHandler a.HandleDestroyed, AddressOf Eh_ControlHandleDestroyed
+                If AutoLayout.SaveOnHandleDestroyed Then AddHandler Ctrl.HandleDestroyed, AddressOf Eh_ControlHandleDestroyed
             Case Else
                 IsHandleCreated = True
                 Eh_Control_HandleCreated(Component, EventArgs.Empty)
@@ -241,8 +241,8 @@ Public MustInherit Class cUseComponent
         If IsRestored Then Exit Sub
         DoLayoutRestore()
         IsLayoutChanged = False
-        Dim a As Control = TryCast(sender, Control)
-        If Not a Is Nothing Then RemoveHandler a.HandleCreated, AddressOf Eh_Control_HandleCreated
+        Dim Ctrl As Control = TryCast(sender, Control)
+        If Not Ctrl Is Nothing Then RemoveHandler Ctrl.HandleCreated, AddressOf Eh_Control_HandleCreated
     End Sub
 
     Private Sub Eh_ControlHandleDestroyed(ByVal sender As Object, ByVal e As EventArgs)
