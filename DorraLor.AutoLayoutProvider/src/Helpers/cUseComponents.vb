@@ -18,9 +18,9 @@ Public Class cUseComponents
     Public Sub BuildTreeInItems(ByVal Provider As AutoLayoutProvider)
         ' Only entries with Use set are added. Each one is initialised right after adding, so
         ' restoring can already happen while the list is being built.
-        For Each a In Provider.InnerDictionary
-            Dim Component As Component = a.Key
-            Dim AutoLayout As AutoLayout = a.Value
+        For Each Entry In Provider.InnerDictionary
+            Dim Component As Component = Entry.Key
+            Dim AutoLayout As AutoLayout = Entry.Value
             If AutoLayout.Use Then
                 Dim AddedItem = AddNode(Provider, Component, AutoLayout)
                 AddedItem.Init()
