@@ -3,7 +3,7 @@ Imports DorraLor.En
 
 ''' <summary>
 ''' Code half of the rich text editor control (its InitializeComponent is split over
-''' RsRichtextEdit.designer.vb, .Bars.Designer.vb, .BarItems.Designer.vb and RsRichtextEditDesigner.Designer.vb).
+''' RsRichtextEdit.designer.vb, .Bars.Designer.vb, .BarItems.Designer.vb and .BarController.Designer.vb).
 ''' EditValue gives/takes the text in the format TextFormat names; OnSave (the bar's "Speichern")
 ''' raises Saved and clears IsChanged; any edit of the text sets IsChanged.
 ''' </summary>
