@@ -28,8 +28,7 @@ Public Class ProjectResultUsedBlancLst
         For Each packGroup In packs.GroupBy(Function(x) x.SourceBlanc)
             Dim prj As New ProjectUsedBlanc
             prj.SourceBlanc = packGroup.Key
-            Dim packs1 = packGroup.ToList
-            For Each pack In packs1
+            For Each pack In packGroup.ToList
                 prj.CountOfBlanc += pack.Count
                 ' Each pattern's gain is weighted by how often it is used. Dividing by
                 ' CountOfBlanc later gives the weighted average, e.g. gains 0.8 x2 and 0.5 x1 give
