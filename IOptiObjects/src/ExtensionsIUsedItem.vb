@@ -43,9 +43,9 @@ Public Module ExtensionsIUsedItem
         Dim MaxIndex As Integer = Lst.Count - 1
         ' Runs back to front, so RemoveAt never shifts an index that has not been visited yet.
         For Index As Integer = MaxIndex To 0 Step -1
-            Dim Snip = CType(Lst(Index), T)
+            Dim UItem = CType(Lst(Index), T)
             ' Only a Count of exactly 0 is removed. Negative counts stay.
-            If Snip.Count = 0 Then Lst.RemoveAt(Index)
+            If UItem.Count = 0 Then Lst.RemoveAt(Index)
         Next
     End Sub
 
