@@ -21,7 +21,7 @@ Public Class tLayoutControl
     Inherits LayoutControl
     Public Event LayoutRestored(Sender As tLayoutControl, ByVal e As EventArgs)
 
-#Region "Ãķffnen persÃķnl. Layouts"
+#Region "Öffnen persönl. Layouts"
     Public Overrides Sub RestoreLayoutFromRegistry(ByVal path As String)
         Try
             MyBase.RestoreLayoutFromRegistry(path)
