@@ -18,8 +18,8 @@ Namespace Dx.Components.Helpers
 			Dim Abbruch As Boolean = True
 			' Components that are not a BarManager are ignored and get no toolbar menu entries.
 			If Abbruch = GetType(BarManager).IsAssignableFrom(Component.GetType) Then
-				Dim DockMan As BarManager = DirectCast(Component, BarManager)
-				AddHandler DockMan.ShowToolbarsContextMenu, AddressOf EhShowToolbarsContextMenu
+				Dim BarMan As BarManager = DirectCast(Component, BarManager)
+				AddHandler BarMan.ShowToolbarsContextMenu, AddressOf EhShowToolbarsContextMenu
 			End If
 		End Sub
 
