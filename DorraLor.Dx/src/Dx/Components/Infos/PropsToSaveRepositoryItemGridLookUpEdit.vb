@@ -30,9 +30,9 @@ Namespace Dx.Components.Infos
       ' The repository item has no popup of its own, so the size comes from the popup of the
       ' active editor. UseComponent must be a CUseComponentRepositoryItemGridLookUpEdit whose
       ' ActiveEditor is set.
-      Dim Component2 As Components.Helpers.CUseComponentRepositoryItemGridLookUpEdit = UseComponent
+      Dim UseComponentRpi As Components.Helpers.CUseComponentRepositoryItemGridLookUpEdit = UseComponent
       Dim RepoGridLkpEdit As RepositoryItemGridLookUpEdit = Component
-      Dim GridLkpEdit As GridLookUpEdit = Component2.ActiveEditor
+      Dim GridLkpEdit As GridLookUpEdit = UseComponentRpi.ActiveEditor
       Dim PopUpForm As PopupGridLookUpEditForm = FktBaseEdits.Hole_PopupForm(GridLkpEdit)
       Me.PopupFormSize = PopUpForm.Size
       Dim ViewProps As CPropsView = New CPropsView
