@@ -55,7 +55,7 @@ Partial Public Class FktColumnInfoRepositoryItem
     ''' raised in every case.
     ''' </summary>
     Public Shared Function GetRepositoryItemFromColumnInfo(ByVal TypeColumnInfos As TypeColumnInfos, ColumnInfo As ColumnInfo, ByVal IsForColumn As Boolean, ByVal AuchAssignColumnInfo As Boolean) As RepositoryItem
-        Dim ReCreateResult As RepositoryItem = Nothing
+        Dim Result As RepositoryItem = Nothing
 
         Dim e As RepositoryItemCreatingEventArgs = OnRepositoryItemCreating(TypeColumnInfos, ColumnInfo, IsForColumn)
         If e.RepositoryItem Is Nothing Then
@@ -105,17 +105,17 @@ Partial Public Class FktColumnInfoRepositoryItem
             ' & "Kunde".
             Rpi.Name = GetPraefix(IsForColumn) & ColumnInfo.FieldName
 
-            ReCreateResult = Rpi
+            Result = Rpi
         Else
-            ReCreateResult = e.RepositoryItem
+            Result = e.RepositoryItem
         End If
 
-        OnRepositoryItemCreated(TypeColumnInfos, ColumnInfo, IsForColumn, ReCreateResult)
+        OnRepositoryItemCreated(TypeColumnInfos, ColumnInfo, IsForColumn, Result)
 
-        Return ReCreateResult
+        Return Result
     End Function
     Public Shared Function GetRepositoryItemFromDataType(ByVal DataType As System.Type, ByVal StringAlsMemo As Boolean) As RepositoryItem
-        Dim ReCreateResult As RepositoryItem = Nothing
+        Dim Result As RepositoryItem = Nothing
 
         ' Nullable types are unwrapped, so Integer? gets the same editor as Integer.
         If DataType.IsNullableOf Then
@@ -126,9 +126,9 @@ Partial Public Class FktColumnInfoRepositoryItem
         ' checks decides the editor.
         Select Case True
             Case DataType.IsEnum
-                ReCreateResult = New RepositoryItemLookUpEdit
+                Result = New RepositoryItemLookUpEdit
             Case DataType.IsDate
-                ReCreateResult = New RepositoryItemDateEdit
+                Result = New RepositoryItemDateEdit
             Case DataType.IsNumeric_Int
                 Dim RpiSpin As RepositoryItemSpinEdit = New RepositoryItemSpinEdit
                 ' Whole numbers: the spinner steps without decimals, and both the mask and the
@@ -136,27 +136,27 @@ Partial Public Class FktColumnInfoRepositoryItem
                 RpiSpin.IsFloatValue = False
                 RpiSpin.EditMask = "n0"
                 AssignFormatInfo(RpiSpin.EditFormat, DevExpress.Utils.FormatType.Numeric, "n0")
-                ReCreateResult = RpiSpin
+                Result = RpiSpin
             Case DataType.IsNumeric_Float
-                ReCreateResult = New RepositoryItemSpinEdit
+                Result = New RepositoryItemSpinEdit
             Case DataType.IsBoolean
-                ReCreateResult = New RepositoryItemCheckEdit
+                Result = New RepositoryItemCheckEdit
             Case DataType.IsTimeSpan
-                ReCreateResult = New RepositoryItemTimeSpanEdit
+                Result = New RepositoryItemTimeSpanEdit
             Case DataType.IsColor
                 Dim RpiColor As RepositoryItemColorEdit = New RepositoryItemColorEdit
-                ReCreateResult = RpiColor
+                Result = RpiColor
             Case DataType.IsString
                 If StringAlsMemo Then
-                    ReCreateResult = New RepositoryItemMemoEdit
+                    Result = New RepositoryItemMemoEdit
                 Else
-                    ReCreateResult = New RepositoryItemTextEdit
+                    Result = New RepositoryItemTextEdit
                 End If
             Case Else
-                ReCreateResult = New RepositoryItemTextEdit
+                Result = New RepositoryItemTextEdit
         End Select
 
-        Return ReCreateResult
+        Return Result
     End Function
     Private Shared Sub CheckSetRpiDataSource(ColInfo As ColumnInfo, ByVal Rpi As RepositoryItemLookUpEditBase)
         Dim Values = ColInfo.RepositoryInfo.GetDataSource()
