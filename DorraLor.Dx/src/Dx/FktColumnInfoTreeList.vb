@@ -162,13 +162,13 @@ Partial Public Class FktColumnInfoTreeList
    TreeList.CreateControl()
 
    For Each CItm In TypeColumnInfos.GridViewSortColumns
-    Dim SortIfo = CItm.GridColumnInfo.GridColumnSortInfo
+    Dim SortInfo = CItm.GridColumnInfo.GridColumnSortInfo
     Dim Col = TreeList.Columns.ColumnByFieldName(CItm.FieldName)
     ' A sort column whose field has no tree list column is ignored.
     If Col Is Nothing Then Continue For
-    Col.SortOrder = SortIfo.SortOrder
-    Col.SortMode = SortIfo.SortMode
-    Col.SortIndex = SortIfo.SortIndex
+    Col.SortOrder = SortInfo.SortOrder
+    Col.SortMode = SortInfo.SortMode
+    Col.SortIndex = SortInfo.SortIndex
    Next
 
   End If
