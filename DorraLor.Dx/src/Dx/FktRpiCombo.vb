@@ -66,12 +66,12 @@ Public Class FktRpiCombo
   End Sub
   ' ************************************************
   Public Shared Function Hole_CVs_Limiter() As ComboValueList
-    Dim LW As New ComboValueList
+    Dim CVs As New ComboValueList
     ' Each separator from Std_SeparatorCsv is used both as value and as text.
     For Each sTrenner In Std_SeparatorCsv
-      LW.Add_CV(sTrenner, sTrenner)
+      CVs.Add_CV(sTrenner, sTrenner)
     Next
-    Return LW
+    Return CVs
   End Function
 
   Public Shared Sub Combo_CVsText(RepItems() As RepositoryItemComboBox,
