@@ -39,34 +39,34 @@ Public Module ExtensionGridLookUpInfo
                 ' their given order.
                 .Clear()
                 Dim ColsWOWidth As Integer = 0
-                For Each gc In Info.LookUpFelder
+                For Each Feld In Info.LookUpFelder
                     Dim Col As New GridColumn
                     .Add(Col)
-                    Col.FieldName = gc.Name
-                    Col.Name = gc.Name
-                    Col.SortOrder = gc.SortOrder
-                    Col.Caption = gc.Caption
+                    Col.FieldName = Feld.Name
+                    Col.Name = Feld.Name
+                    Col.SortOrder = Feld.SortOrder
+                    Col.Caption = Feld.Caption
                     Col.Visible = True
                     Col.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
 
-                    Col.DisplayFormat.FormatType = gc.FormatType
-                    Col.DisplayFormat.FormatString = gc.FormatString
-                    Col.OptionsColumn.FixedWidth = gc.FixedWidth
+                    Col.DisplayFormat.FormatType = Feld.FormatType
+                    Col.DisplayFormat.FormatString = Feld.FormatString
+                    Col.OptionsColumn.FixedWidth = Feld.FixedWidth
 
-                    If gc.ColumnFilterInfoString <> "" Then
-                        Col.FilterInfo = New ColumnFilterInfo(gc.ColumnFilterInfoString)
+                    If Feld.ColumnFilterInfoString <> "" Then
+                        Col.FilterInfo = New ColumnFilterInfo(Feld.ColumnFilterInfoString)
                     End If
 
-                    If gc.Width > 0 Then
-                        Col.Width = gc.Width
-                        WidthGridLookUpEdit += gc.Width
+                    If Feld.Width > 0 Then
+                        Col.Width = Feld.Width
+                        WidthGridLookUpEdit += Feld.Width
                     Else
                         ColsWOWidth += 1
                     End If
 
                     ' EhGridLookUpEditPopup casts Tag back to GridLookUpFeld, so every column must
                     ' keep one here.
-                    Col.Tag = gc
+                    Col.Tag = Feld
                 Next
                 WidthGridLookUpEdit += ColsWOWidth * 150
             End With
