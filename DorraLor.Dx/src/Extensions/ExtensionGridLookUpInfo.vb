@@ -90,21 +90,21 @@ Public Module ExtensionGridLookUpInfo
     ''' <param name="Sender"></param>
     ''' <param name="e"></param>
     Private Sub EhGridLookUpEditPopup(Sender As Object, e As EventArgs)
-        Dim trl = DirectCast(Sender, GridLookUpEdit)
-        Dim Props = trl.Properties
+        Dim Edit = DirectCast(Sender, GridLookUpEdit)
+        Dim Props = Edit.Properties
         ' Detached before the work, so the layout setup runs only on the first popup of this
         ' editor.
         RemoveHandler Props.BeforePopup, AddressOf EhGridLookUpEditPopup
 
         '*** AutoLayout des Popup
         Dim FormName = DorraLor.FktString.Hole_ErstenNichtLeerenText(
-        {Props.Name, trl.Name})
+        {Props.Name, Edit.Name})
         ' The layout key comes from the repository item name, or else the editor name. If both are
         ' empty, no layout is restored.
         If FormName <> "" Then
             With New DorraLor.Dx.Components.AutoLayoutProviderDx
                 FormName = $"GridLookUp_{FormName}"
-                .SetAutoLayout(trl,
+                .SetAutoLayout(Edit,
                                New DorraLor.AutoLayoutProvider.Helpers.AutoLayout(
                                FormName,
                                True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.Empty, FormName, False, False))
