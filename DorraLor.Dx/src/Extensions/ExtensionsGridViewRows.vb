@@ -120,10 +120,10 @@ Public Module ExtensionsGridViewRows
       resGroupRowIndex = Integer.MinValue
       resRowIndex_FirstChild = Integer.MinValue
 
-      Const NAX As Integer = 100
+      Const MaxGroupRows As Integer = 100
       ' Group handles run -1, -2, … without gaps. The scan stops at the first handle that is not a
       ' group row, and groups past the 100th are never found.
-      For i = -1 To -NAX Step -1
+      For i = -1 To -MaxGroupRows Step -1
         If (.IsGroupRow(i)) Then
           Dim grpcellvalue As Object = .GetGroupRowValue(i)
           If Equals(grpcellvalue, Value) Then
