@@ -157,10 +157,10 @@ Public Class CustomFormPainter
         ' behaviour, and only custom buttons raise CustomButtonClick.
         If handled Then
             Dim Button = CType(MyBase.Buttons.GetButton(e, Me), DevExpress.Skins.XtraForm.FormCaptionButton)
-            Dim sender = TryCast(Button, CustomFormCaptionButton)
-            If (sender IsNot Nothing) Then
+            Dim captionButton = TryCast(Button, CustomFormCaptionButton)
+            If (captionButton IsNot Nothing) Then
                 Dim Form1 = CType(XtraFormOwner, fBaseDx)
-                Form1.OnCustomButtonClick(New eCustomButtonClick(sender.CustomButton))
+                Form1.OnCustomButtonClick(New eCustomButtonClick(captionButton.CustomButton))
             End If
         End If
         Return handled
