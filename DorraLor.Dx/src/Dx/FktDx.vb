@@ -8,8 +8,7 @@ Public Class FktDx
             Dim skin As DevExpress.Skins.SkinElement
             skin = DevExpress.Skins.EditorsSkins.GetSkin(DevExpress.LookAndFeel.UserLookAndFeel.Default.ActiveLookAndFeel)(Name)
             If skin.Image IsNot Nothing Then
-                Dim images As DevExpress.Utils.ImageCollection = skin.Image.GetImages()
-                Return images
+                Return skin.Image.GetImages()
             End If
         End If
         Return Nothing
