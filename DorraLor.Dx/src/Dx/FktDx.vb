@@ -79,10 +79,8 @@ Public Class FktDx
     Public Shared Function Hole_Images_DataNavigator() As ImageCollection
         Dim Resource As String
         Resource = "DevExpress.XtraEditors.Images.Navigator.png"
-        Dim Images As DevExpress.Utils.ImageCollection
         ' The navigator image strip from the XtraEditors assembly is cut into 11 x 11 images.
-        Images = DevExpress.Utils.Controls.ImageHelper.CreateImageCollectionFromResources(Resource, GetType(DevExpress.XtraEditors.NavigatorButtonsBase).Assembly, New Size(11, 11))
-        Return Images
+        Return DevExpress.Utils.Controls.ImageHelper.CreateImageCollectionFromResources(Resource, GetType(DevExpress.XtraEditors.NavigatorButtonsBase).Assembly, New Size(11, 11))
     End Function
 End Class
 End Namespace
