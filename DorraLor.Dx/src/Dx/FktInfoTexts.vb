@@ -76,8 +76,7 @@ Public Class FktInfoTexts
   End Function
 
   Public Shared Function GetInfoTextQueryParameter(QueryParameter As QueryParameter) As String
-    Dim Result As String = $"Name: '{QueryParameter.Name} ({QueryParameter.Type.Name}) = {DorraLor.Extensions.ExtensionsObject.ToStringOb(QueryParameter.Value, "Nothing")}"
-    Return Result
+    Return $"Name: '{QueryParameter.Name} ({QueryParameter.Type.Name}) = {DorraLor.Extensions.ExtensionsObject.ToStringOb(QueryParameter.Value, "Nothing")}"
   End Function
 
 
