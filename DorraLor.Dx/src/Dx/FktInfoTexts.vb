@@ -86,8 +86,7 @@ Public Class FktInfoTexts
       ' DataSource is a non-public instance property read by reflection. If it is not found, info
       ' is Nothing and GetValue throws a NullReferenceException.
       Dim info As Reflection.PropertyInfo = GetType(SqlQuery).GetProperty("DataSource", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-      Dim res As SqlDataSource = info.GetValue(SqlQuery)
-      Return res
+      Return info.GetValue(SqlQuery)
 
     End With
 
