@@ -141,8 +141,7 @@ Public Class CustomFormPainter
     ''' buttons.
     ''' </summary>
     Protected Overrides Function CreateFormCaptionButtonCollection() As DevExpress.Skins.XtraForm.FormCaptionButtonCollection
-        Dim buttons = New CustomFormCaptionButtons(Me)
-        Return buttons
+        Return New CustomFormCaptionButtons(Me)
     End Function
 
 
