@@ -146,8 +146,7 @@ Public Class CustomFormPainter
 
 
     Protected Overrides Function CalcButtonsBounds(ByVal captionClient As Rectangle) As Rectangle
-        Dim bounds = MyBase.CalcButtonsBounds(captionClient)
-        Return bounds
+        Return MyBase.CalcButtonsBounds(captionClient)
     End Function
 
     Public Overrides Function OnMouseDown(ByVal e As MouseEventArgs) As Boolean
