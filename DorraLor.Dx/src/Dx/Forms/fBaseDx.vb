@@ -199,9 +199,7 @@ Namespace Dx.Forms
 #End Region
 
         Protected Overrides Function CreateFormBorderPainter() As FormPainter
-            Dim painter As FormPainter
-            painter = New CustomFormPainter(Me, Me.LookAndFeel)
-            Return painter
+            Return New CustomFormPainter(Me, Me.LookAndFeel)
         End Function
 
         Public Sub DoSub(TheSub As Action, Optional NurWenn_LastExexption_Nothing As Boolean = True, Optional ShowErrorMsg As Boolean = True)
