@@ -10,9 +10,7 @@ Namespace DxFw.Extensions
             Static s_Collection As New System.Runtime.CompilerServices.ConditionalWeakTable(Of SvgImageCollection, DevExpress.Utils.ImageCollection)()
             ' The first call for a given SvgImageCollection creates an empty ImageCollection.
             ' Later calls return that same instance.
-            Dim Result = s_Collection.GetValue(SvgImage, Function(d) New DevExpress.Utils.ImageCollection())
-
-            Return Result
+            Return s_Collection.GetValue(SvgImage, Function(d) New DevExpress.Utils.ImageCollection())
         End Function
     End Module
 End Namespace
