@@ -17,8 +17,7 @@ Public Module ExtensionObjectDataSource
         ' Reads the non-public "Result" property by reflection. If the property is not found, pi
         ' is Nothing and GetValue throws.
         Dim pi = GetType(ObjectDataSource).GetProperty("Result", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim oResult = CType(pi.GetValue(Value), ResultTypedList)
-        Return oResult
+        Return CType(pi.GetValue(Value), ResultTypedList)
     End Function
 
     ''' <summary>
