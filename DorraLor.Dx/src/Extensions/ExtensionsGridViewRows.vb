@@ -464,8 +464,7 @@ Ende:
 
   <Extension()>
   Public Function Init_CellValueToAllRows(ByVal View As GridView, ByVal Mode As DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper.enMode, ByVal FieldNames As IEnumerable(Of String)) As Controls.Grid.Helpers.CellValueToAllRowsHelper
-    Dim CellValueToAllRowsHelper As New Controls.Grid.Helpers.CellValueToAllRowsHelper(View, Mode, FieldNames)
-    Return CellValueToAllRowsHelper
+    Return New Controls.Grid.Helpers.CellValueToAllRowsHelper(View, Mode, FieldNames)
 
   End Function
 
