@@ -516,8 +516,7 @@ ProcAll: 'GOTO Ziel
   <Extension()>
   Public Function GetRowsForUmfang(Of tRow)(ByVal View As GridView, ByVal RowUmfangView As En.RowUmfangView) As List(Of tRow)
     Dim RowHandles As List(Of Integer) = View.GetRowHandlesForUmfang(RowUmfangView)
-    Dim res As List(Of tRow) = View.GetRowsFromHandles(Of tRow)(RowHandles)
-    Return res
+    Return View.GetRowsFromHandles(Of tRow)(RowHandles)
   End Function
   <Extension()>
   Public Function PopulateGridColumnsFromColumnInfos(Of T)(ByVal View As GridView, Optional ByVal ColumnNamesUse As IEnumerable(Of String) = Nothing, Optional ByVal ColumnNamesNotUse As IEnumerable(Of String) = Nothing) As List(Of DorraLor.Dx.FktColumnInfoGridView.ColumnInfoGridColumn)
