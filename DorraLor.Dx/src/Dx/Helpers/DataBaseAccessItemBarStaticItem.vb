@@ -30,10 +30,8 @@ Public Class DataBaseAccessItemBarStaticItem
     ''' exceptions are dropped. Nothing happens while the form is closing or disposed.
     ''' </summary>
     Private Sub DoSetOnOff(IsOn As Boolean)
-        Dim OBJ As Object = Nothing
         Dim frm As Control = Bsi?.Manager?.Form
-        OBJ = frm
-        Dim fr As Global.DorraLor.Dx.Forms.fBaseDx = TryCast(OBJ, Global.DorraLor.Dx.Forms.fBaseDx)
+        Dim fr As Global.DorraLor.Dx.Forms.fBaseDx = TryCast(frm, Global.DorraLor.Dx.Forms.fBaseDx)
         ' When the form is missing or not fBaseDx, these checks yield Nothing, which If treats as
         ' False.
         If fr?.IsClosing Then Exit Sub
