@@ -82,14 +82,13 @@ Public Class LayoutSaverRepositoryItemGridLookUpEdit
     ''' Caption stay fixed for the instance.
     ''' </summary>
     Private Function GetUseComponente() As CUseComponentGridLookUpEdit
-        Dim Us As New CUseComponentGridLookUpEdit With
+        Return New CUseComponentGridLookUpEdit With
             {
             .Provider = New AutoLayoutProvider.AutoLayoutProvider _
                             With {.ContainerControl = GridControl},
               .Component = CurrentEditor,
               .AutoLayout = New AutoLayout(Key, True, ModeKeyRealEnum.Suffix, Caption, True)
             }
-        Return Us
     End Function
 
 End Class
