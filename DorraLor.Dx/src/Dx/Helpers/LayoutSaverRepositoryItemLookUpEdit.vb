@@ -75,14 +75,13 @@ Public Class LayoutSaverRepositoryItemLookUpEdit
     End Sub
 
     Private Function GetUseComponente() As CUseComponentLookUpEdit
-        Dim Us As New CUseComponentLookUpEdit With
+        Return New CUseComponentLookUpEdit With
             {
             .Provider = New AutoLayoutProvider.AutoLayoutProvider _
                             With {.ContainerControl = EditForm},
               .Component = CurrentEditor,
               .AutoLayout = New AutoLayout(Key, True, ModeKeyRealEnum.Suffix, Caption, True)
             }
-        Return Us
     End Function
     Private Sub EditForm_MouseDown(sender As Object, e As MouseEventArgs) Handles EditForm.MouseDown
         If e.Button <> MouseButtons.Right Then Exit Sub
