@@ -138,17 +138,17 @@ Public Class FktBaseEdits
         Dim result As New List(Of Binding)
         Dim Controls As List(Of T) = FktLayoutControl.GetAllControlsInLayoutControlItems(Of T)(LayoutControlItems)
 
-        For Each CtrI As Windows.Forms.Control In Controls
+        For Each Ctrl As Windows.Forms.Control In Controls
 
             ' TryCast yields Nothing for a control that is not a BaseEdit, which sends it to the
             ' name-based binding below.
-            Dim BE = TryCast(CtrI, BaseEdit)
+            Dim BE = TryCast(Ctrl, BaseEdit)
 
             Dim Binding As Binding
 
             If Nothing Is BE Then
                 'Wegen CheckedComboBox
-                Binding = FktDataBinding.Bind_Control_To_DataSource_LautName(CtrI, DataSource)
+                Binding = FktDataBinding.Bind_Control_To_DataSource_LautName(Ctrl, DataSource)
             Else
                 Binding = BindBaseEditToObject(BE, DataSource)
             End If
