@@ -23,8 +23,8 @@ Namespace Dx.Helpers
 ''' </summary>
 Public Class DXSkinsButtonLoadSave
 
-    Private Const sV As String = "devexpress"
-    Private Const sM As String = "Standard"
+    Private Const coDevExpress As String = "devexpress"
+    Private Const coStandard As String = "Standard"
 
     Public Property Owner As IWin32Window
 
@@ -50,7 +50,7 @@ Public Class DXSkinsButtonLoadSave
     Public Property VarnameSkinMaskColor() As String = "SkinMaskColor"
     Public Property VarnameSkinSkinMaskColor2() As String = "SkinMaskColor2"
     Public Property ShowGalerie As Boolean = True
-    Public Property StandardSkinName As String = sM
+    Public Property StandardSkinName As String = coStandard
     Public Property SizeGalerie As New System.Drawing.Size(600, 400)
 
 #End Region
@@ -397,7 +397,7 @@ Public Class DXSkinsButtonLoadSave
     Private Sub Set_Text_BTN()
         Dim sTitle As String = UserLookAndFeel.Default.ActiveSkinName
         ' Display only: the applied and stored skin name stays unchanged.
-        BTN_SKIN.Caption = "Skin: " & sTitle.RplN(sV, sM)
+        BTN_SKIN.Caption = "Skin: " & sTitle.RplN(coDevExpress, coStandard)
 
         Dim ic As System.Drawing.Image = SkinCollectionHelper.GetSkinIcon(sTitle, SkinIconsSize.Small)
         BTN_SKIN.Glyph = ic
@@ -411,9 +411,9 @@ Public Class DXSkinsButtonLoadSave
     ''' </summary>
     Private Sub RenameSkins(bsiSkins As BarSubItem)
         For Each Link As BarInListItemLink In bsiSkins.ItemLinks
-            If Link.Caption.Contains(sV, StringComparison.OrdinalIgnoreCase) Then
+            If Link.Caption.Contains(coDevExpress, StringComparison.OrdinalIgnoreCase) Then
                 Dim Item As BarButtonItem = Link.Item
-                Item.Caption = Item.Caption.RplN(sV, sM)
+                Item.Caption = Item.Caption.RplN(coDevExpress, coStandard)
                 Item.Hint = Item.Caption
             End If
         Next
@@ -422,8 +422,8 @@ Public Class DXSkinsButtonLoadSave
     Private Sub RenameSkins(GC As GalleryControl)
         For Each grp As GalleryItemGroup In GC.Gallery.Groups
             For Each Item As GalleryItem In grp.Items
-                If Item.Caption.Contains(sV, StringComparison.OrdinalIgnoreCase) Then
-                    Item.Caption = Item.Caption.RplN(sV, sM)
+                If Item.Caption.Contains(coDevExpress, StringComparison.OrdinalIgnoreCase) Then
+                    Item.Caption = Item.Caption.RplN(coDevExpress, coStandard)
                     Item.Hint = Item.Caption
                 End If
             Next
