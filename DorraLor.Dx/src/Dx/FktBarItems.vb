@@ -58,7 +58,7 @@ Public Class FktBarItems
   Public Shared Function Get_BarSubItems_Items(ByVal BSI As BarSubItem) As List(Of BarItem)
     Dim Liste As New List(Of BarItem)
     ' An item linked more than once is listed once per link.
-    For Each l As BarItemLink In DirectCast(BSI, BarCustomContainerItem).ItemLinks
+    For Each l As BarItemLink In BSI.ItemLinks
       Liste.Add(l.Item)
     Next
     Return Liste
