@@ -96,15 +96,15 @@ Namespace Dx.Components.Infos
     Property [BLOB] As Byte()
 
     Protected Overrides Sub DoComponentFrom(ByVal UseComponent As cUseComponent, Component As Component)
-      Dim bm As DockManager = CType(Component, DockManager)
+      Dim DockMan As DockManager = CType(Component, DockManager)
       Using ms As New IO.MemoryStream
-        bm.SaveLayoutToStream(ms)
+        DockMan.SaveLayoutToStream(ms)
         BLOB = ms.ToArray
       End Using
 
       ' The list is cleared first so that saving twice does not add a second set of entries.
       Me.PropsPanels.Clear()
-      For Each dp As DockPanel In bm.Panels
+      For Each dp As DockPanel In DockMan.Panels
         Dim Props As New PropsPanel
         Props.DoComponentFrom(dp)
         Me.PropsPanels.Add(Props)
@@ -114,16 +114,16 @@ Namespace Dx.Components.Infos
       ' This returns before BeginUpdate, so no EndUpdate is left without a partner.
       If Me.BLOB Is Nothing Then Exit Sub
 
-      Dim bm As DockManager = CType(Component, DockManager)
-      bm.BeginUpdate()
+      Dim DockMan As DockManager = CType(Component, DockManager)
+      DockMan.BeginUpdate()
       Try
         Using ms As New IO.MemoryStream(BLOB)
-          bm.RestoreLayoutFromStream(ms)
+          DockMan.RestoreLayoutFromStream(ms)
         End Using
 
         ' This runs after RestoreLayoutFromStream so the stored sizes override the ones from the
         ' stream. A panel whose name has no entry keeps its restored size.
-        For Each dp As DockPanel In bm.Panels
+        For Each dp As DockPanel In DockMan.Panels
           Dim Props As PropsPanel = Me.PropsPanels.ItemByViewName(dp.Name)
           If Props IsNot Nothing Then
             Props.DoComponentTo(dp)
@@ -133,7 +133,7 @@ Namespace Dx.Components.Infos
         Global.DorraLor.GlobalEvents.OnException(Component, ex)
       Finally
         ' EndUpdate sits in Finally so the manager is unlocked even when the restore throws.
-        bm.EndUpdate()
+        DockMan.EndUpdate()
       End Try
 
     End Sub
