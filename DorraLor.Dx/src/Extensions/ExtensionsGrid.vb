@@ -22,8 +22,8 @@ Public Module ExtensionsGrid
 
     <Runtime.CompilerServices.Extension()>
     Public Sub CenterBandCaptions(ByVal Value As DevExpress.XtraGrid.Views.BandedGrid.BandedGridView)
-        For Each gc As DevExpress.XtraGrid.Views.BandedGrid.GridBand In Value.Bands
-            With gc.AppearanceHeader
+        For Each Band As DevExpress.XtraGrid.Views.BandedGrid.GridBand In Value.Bands
+            With Band.AppearanceHeader
                 .TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
                 .Options.UseTextOptions = True
             End With
