@@ -62,8 +62,8 @@ Public Module ExtensionsGrid
         Dim RowHandles As New List(Of Integer)
         ' Hits for each value are joined in order; repeated values add their rows again.
         For Each ValueToFind In Values
-            Dim rowhandles_del As Integer() = Find_RowHandles(View, ColumnName, ValueToFind)
-            RowHandles.AddRange(rowhandles_del)
+            Dim FoundRowHandles As Integer() = Find_RowHandles(View, ColumnName, ValueToFind)
+            RowHandles.AddRange(FoundRowHandles)
         Next
         SelectRows(View, RowHandles.ToArray)
     End Sub
