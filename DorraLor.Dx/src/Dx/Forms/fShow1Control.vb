@@ -72,8 +72,8 @@ Public Class fShow1Control
     End Function
 
     Public Shared Function DoShow(Of T As {Control, New})(Owner As IWin32Window, Caption As String, Icon As System.Drawing.Icon) As fShow1Control
-        Dim ce As New T
-        Return DoShow(Owner, Caption, Icon, ce)
+        Dim ControlToLoad As New T
+        Return DoShow(Owner, Caption, Icon, ControlToLoad)
     End Function
 
     Public Shared Function DoShow(Owner As IWin32Window, ControlToLoad As Control) As fShow1Control
