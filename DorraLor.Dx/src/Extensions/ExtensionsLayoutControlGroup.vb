@@ -22,8 +22,8 @@ Public Module ExtensionsLayoutControlGroup
         ' searched. The search is depth-first, and the first match is returned.
         Select Case True
           Case ty Is GetType(LayoutControlGroup)
-            Dim lcg1 As BaseLayoutItem = DirectCast(bll, LayoutControlGroup).GetItemByName(ItemName, True)
-            If Not lcg1 Is Nothing Then Return lcg1
+            Dim bl As BaseLayoutItem = DirectCast(bll, LayoutControlGroup).GetItemByName(ItemName, True)
+            If Not bl Is Nothing Then Return bl
           Case ty Is GetType(TabbedControlGroup)
             Dim tcg As TabbedControlGroup = DirectCast(bll, TabbedControlGroup)
             For Each lcg1 As LayoutControlGroup In tcg.TabPages
