@@ -587,15 +587,15 @@ Public Class FktClasses
 		Return FField
 	End Function
 	''' <summary>
-	''' The field must exist somewhere in the chain, otherwise FHistoryReader is Nothing and
+	''' The field must exist somewhere in the chain, otherwise FField is Nothing and
 	''' GetValue throws.
 	''' </summary>
 	Public Shared Function GetNonePublicFieldObject(obj As Object, Fieldname As String, Optional ByVal BF As Reflection.BindingFlags =
 										 Reflection.BindingFlags.NonPublic _
 									 Or Reflection.BindingFlags.Instance) As Object
 		Dim Typ = obj.GetType
-		Dim FHistoryReader = GetField_All(Typ, Fieldname, BF)
-		Dim v = FHistoryReader.GetValue(obj)
+		Dim FField = GetField_All(Typ, Fieldname, BF)
+		Dim v = FField.GetValue(obj)
 		Return v
 	End Function
 	''' <summary>
