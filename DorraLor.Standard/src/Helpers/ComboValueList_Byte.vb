@@ -6,10 +6,10 @@ Namespace Helpers
 
       Public Sub New(Optional Umlaute_und_TueffStrich_ersetzen As Boolean = False)
          Dim TEnum = GetType(TypEnum)
-         Dim Tzv = GetType(Byte)
+         Dim Ziel_Type = GetType(Byte)
          ' The values are stored as Byte. Unlike the other enum lists, the fourth Init argument is
          ' True here.
-         Me.Init(TEnum, Tzv, Umlaute_und_TueffStrich_ersetzen, True, True)
+         Me.Init(TEnum, Ziel_Type, Umlaute_und_TueffStrich_ersetzen, True, True)
       End Sub
 
    End Class

@@ -17,8 +17,8 @@ Namespace Helpers
       Inherits ComboValueList
       Public Sub New(TEnum As Type, Optional Umlaute_und_TueffStrich_ersetzen As Boolean = False, Optional ZielTyp As TypEnumInLookUp = TypEnumInLookUp.Byte)
          ' The stored value type is chosen from ZielTyp together with the enum type.
-         Dim Tzv = En.Subs.mEnSubs.Hole_TypEnumInLookUp(ZielTyp, TEnum)
-         Me.Init(TEnum, Tzv, Umlaute_und_TueffStrich_ersetzen, False, True)
+         Dim Ziel_Type = En.Subs.mEnSubs.Hole_TypEnumInLookUp(ZielTyp, TEnum)
+         Me.Init(TEnum, Ziel_Type, Umlaute_und_TueffStrich_ersetzen, False, True)
       End Sub
 
    End Class
