@@ -10,8 +10,8 @@ Public Class UniqueLayoutGroupLst
     ''' a List(Of) reference skip this check.
     ''' </summary>
     Public Sub Add(Group As LayoutGroupAttribute)
-        Dim aaa = GetItemWithGroupName(Group.Key)
-        If aaa Is Nothing Then
+        Dim Existing = GetItemWithGroupName(Group.Key)
+        If Existing Is Nothing Then
             MyBase.Add(Group)
         End If
     End Sub
