@@ -829,8 +829,7 @@ Public Module ExtensionsString
     Dim bg = Value.GetDeterministicHashCodeBigInt()
     ' VB's Mod keeps the sign of the dividend, so the result lies between -90329433 and 90329433
     ' and always fits into Integer.
-    Dim byFinCode = CInt(bg Mod 90329434)
-    Return byFinCode
+    Return CInt(bg Mod 90329434)
   End Function
 
   <Runtime.CompilerServices.Extension>
