@@ -50,8 +50,7 @@ Public Module ExtensionsSingle
     ''' Konvertiert in Nullable
     ''' </summary>
     <Extension()> Public Function ToNullable(Value As Single) As Single?
-        Dim Value_NULL_OWN As Single? = Value
-        Return Value_NULL_OWN
+        Return Value
     End Function
 
     ''' <summary>
