@@ -123,16 +123,16 @@ Public Class FktDb
           ByVal Standard_Fuer_dbNull As Double, ByVal sWhere As String, ByVal WHERE_ParametersDB As IEnumerable(Of ParameterDB), Optional MindestWert As Double = 0) As Double
 
     ' An empty result counts as Standard_Fuer_dbNull here.
-    Dim AkrWert = Hole_DB_AggregatValue(DBConn, Transaction, En.Aggregat.MAX, Tablename, ColumnName, Standard_Fuer_dbNull, sWhere, WHERE_ParametersDB)
+    Dim AktWert = Hole_DB_AggregatValue(DBConn, Transaction, En.Aggregat.MAX, Tablename, ColumnName, Standard_Fuer_dbNull, sWhere, WHERE_ParametersDB)
     ' Below MindestWert the minimum itself is returned, not minimum + 1. For example, with
     ' MindestWert 1000 a max of 5 gives 1000 and a max of 1200 gives 1201. With the default 0 and
     ' Standard_Fuer_dbNull 0, an empty table gives 1.
-    If AkrWert < MindestWert Then
-      AkrWert = MindestWert
+    If AktWert < MindestWert Then
+      AktWert = MindestWert
     Else
-      AkrWert += 1
+      AktWert += 1
     End If
-    Return AkrWert
+    Return AktWert
   End Function
   ''' <summary>
   ''' INSERTs the record.
