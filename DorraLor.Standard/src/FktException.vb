@@ -22,8 +22,8 @@ Public Class FktException
       If t.IsAssignableFrom(pInfo.PropertyType) Then
         Dim value = pInfo.GetValue(EX, Nothing)
         If (value IsNot Nothing) Then
-          Dim test = CType(value, Exception)
-          Dim x = Hole_ExText_ALL(test, Einzug & "  ", NurMessages)
+          Dim InnerEx = CType(value, Exception)
+          Dim x = Hole_ExText_ALL(InnerEx, Einzug & "  ", NurMessages)
           Ausgabe.ThRef(x, vbCrLf)
         End If
       End If
