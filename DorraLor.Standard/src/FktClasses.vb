@@ -612,8 +612,8 @@ Public Class FktClasses
 		Dim L As New List(Of InterfaceToFind)
 
 		For Each Item In FS
-			Dim Interfaces = Item.FieldType.GetInterface(iName)
-			If Interfaces IsNot Nothing Then
+			Dim FoundInterface = Item.FieldType.GetInterface(iName)
+			If FoundInterface IsNot Nothing Then
 				Dim Obj = Item.GetValue(ObjToCheck)
 				L.Add(CType(Obj, InterfaceToFind))
 
