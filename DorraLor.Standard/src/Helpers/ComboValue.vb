@@ -38,8 +38,7 @@ Public Class ComboValueList
                     Text2 = y.Text
             End Select
 
-            Dim Result As Integer = Text1.CompareTo(Text2)
-            Return Result
+            Return Text1.CompareTo(Text2)
         End Function
 
         Private Function WieVonDiff(ByVal Diff As Double) As En.CompareResultEnum
