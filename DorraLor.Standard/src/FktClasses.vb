@@ -420,8 +420,7 @@ Public Class FktClasses
 	Public Shared Function GetPropertyNames(Typ_Objekt As Type, Optional ByVal BindingFlags As System.Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Optional ByVal MitBaseClasses As Boolean = False) As List(Of String)
 		Dim L = GetProperties_ALL(Typ_Objekt, BindingFlags, MitBaseClasses)
 		L = L.GroupBy(Function(P) P.Name).Select(Function(G) G.First).ToList
-		Dim L2 = L.GetNames
-		Return L2
+		Return L.GetNames
 	End Function
 	''' <summary>
 	''' Without DeclaredOnly in BindingFlags, GetProperties already returns inherited members, so
@@ -595,8 +594,7 @@ Public Class FktClasses
 									 Or Reflection.BindingFlags.Instance) As Object
 		Dim Typ = obj.GetType
 		Dim FField = GetField_All(Typ, Fieldname, BF)
-		Dim v = FField.GetValue(obj)
-		Return v
+		Return FField.GetValue(obj)
 	End Function
 	''' <summary>
 	''' Matching goes by the interface's simple name only, so a same-named interface from another
