@@ -7,8 +7,7 @@ Public Class FktRectangleF
 	''' <param name="width">Width</param>
 	''' <param name="height">Height</param>
 	Public Shared Function FromDoubles(x As Double, y As Double, width As Double, height As Double) As Drawing.RectangleF
-		Dim rect As Drawing.RectangleF = New Drawing.RectangleF(CSng(x), CSng(y), CSng(width), CSng(height))
-		Return rect
+		Return New Drawing.RectangleF(CSng(x), CSng(y), CSng(width), CSng(height))
 	End Function
 End Class
 
