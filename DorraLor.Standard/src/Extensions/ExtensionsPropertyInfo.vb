@@ -34,8 +34,7 @@ Public Module ExtensionsPropertyInfo
         ' Any exception during the lookup becomes Nothing, so a failure looks like a missing
         ' attribute. Without <Extension>, this is called as a plain function.
         Try
-            Dim att = PropertyInfo.GetFirstCustomAttribute(Of T)(True)
-            Return att
+            Return PropertyInfo.GetFirstCustomAttribute(Of T)(True)
         Catch ex As Exception
             Return Nothing
         End Try
