@@ -14,8 +14,7 @@ Public Module ExtensionsDbParameter
 
          ' Lists the public instance properties of the parameter, one per line. Nothing yields the
          ' text "Nothing" instead of throwing.
-         Dim erg = FktObject.GetTextInfosForProperties(Parameter, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public, vbCrLf, True)
-         Return erg
+         Return FktObject.GetTextInfosForProperties(Parameter, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public, vbCrLf, True)
       End Function
 
 End Module
