@@ -118,9 +118,7 @@ Namespace Extensions
             Dim CloneMethod As MethodInfo = T.GetMethod("Clone", BindingFlags.Instance Or BindingFlags.NonPublic)
 
             '' Methode starten
-            Dim ClonedDc As DataColumn = CType(CloneMethod.Invoke(DataColumn, Nothing), DataColumn)
-
-            Return ClonedDc
+            Return CType(CloneMethod.Invoke(DataColumn, Nothing), DataColumn)
 
         End Function
 
