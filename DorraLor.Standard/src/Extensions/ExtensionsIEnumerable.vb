@@ -73,8 +73,7 @@ Namespace Extensions
                     Lst.Add(Item)
                 End If
             Next
-            Dim Res As TSource() = Lst.ToArray
-            Return Res
+            Return Lst.ToArray
         End Function
 
 #End Region 'Differenz ...
