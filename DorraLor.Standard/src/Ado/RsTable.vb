@@ -27,8 +27,7 @@ Public Class RsTable
         Return RowType
     End Function
     Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-        Dim Obj As DataRow = New RsDataRow(builder)
-        Return Obj
+        Return New RsDataRow(builder)
     End Function
 
     Public Overrides Function ToString() As String
