@@ -90,11 +90,9 @@ Namespace Ado
 		Public Function Add_OB(ByVal Name As String, ByVal Value As Object) As ParameterDB
 
 			If Value.IsDbNullOrNothing Then
-				Dim P As ParameterDB = Add_OB(Name, Value, GetType(String))
-				Return P
+				Return Add_OB(Name, Value, GetType(String))
 			Else
-				Dim P As ParameterDB = Add_OB(Name, Value, Value.GetType)
-				Return P
+				Return Add_OB(Name, Value, Value.GetType)
 			End If
 		End Function
 
