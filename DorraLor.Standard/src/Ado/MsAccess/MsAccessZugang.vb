@@ -89,8 +89,7 @@ Public Class MsAccessZugang
         ' Share Deny None lets other connections open the same file at the same time.
         CSB("Mode") = "Share Deny None"
 
-        Dim ConnectionString As String = CSB.ToString
-        Return ConnectionString
+        Return CSB.ToString
     End Function
 #End Region
 
