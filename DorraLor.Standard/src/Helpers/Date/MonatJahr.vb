@@ -53,8 +53,7 @@ Public Class MonatJahr
     <ComponentModel.DataAnnotations.Display(Name:="Erster Tag", ShortName:="Beginn", Description:="")>
     Public ReadOnly Property FirstDay As Date
         Get
-            Dim ret = New Date(Jahr, Monat, 1)
-            Return ret
+            Return New Date(Jahr, Monat, 1)
         End Get
     End Property
 

@@ -55,8 +55,7 @@ Public Class QuartalJahr
     Public ReadOnly Property FirstDay As Date
         Get
             ' First month of the quarter: quarter 3 gives (3 - 1) * 3 + 1 = 7.
-            Dim ret = New Date(Jahr, (Quartal - 1) * 3 + 1, 1)
-            Return ret
+            Return New Date(Jahr, (Quartal - 1) * 3 + 1, 1)
         End Get
     End Property
 
