@@ -419,12 +419,10 @@ Public Class KalenderWoche
     Public Function GetWeekNext() As KalenderWoche
         ' Trimming carries over. After a MonatEnde part, the next week is the MonatBegin part with
         ' the same week number.
-        Dim tmp As KalenderWoche = New KalenderWoche(VonBis.BisIncl.AddDays(1), If(IsTrimmed = TypTrim.None, False, True))
-        Return tmp
+        Return New KalenderWoche(VonBis.BisIncl.AddDays(1), If(IsTrimmed = TypTrim.None, False, True))
     End Function
     Public Function GetWeekBefore() As KalenderWoche
-        Dim tmp As KalenderWoche = New KalenderWoche(VonBis.Von.AddDays(-1), If(IsTrimmed = TypTrim.None, False, True))
-        Return tmp
+        Return New KalenderWoche(VonBis.Von.AddDays(-1), If(IsTrimmed = TypTrim.None, False, True))
     End Function
 
     Public Function GetMonatJahr() As MonatJahr
