@@ -13,8 +13,7 @@ Public Class ConnectionInfo
     ''' parameterless constructor, and load errors are thrown to the caller.
     ''' </summary>
     Public Shared Function FromFilename(Of T As {New, ConnectionInfo})(ByVal FullFilename As String) As T
-        Dim Result = FktXml.ObjectLoadFromXmlFile(Of T)(FullFilename, En.ModeError.ThrowError, Nothing, Nothing)
-        Return Result
+        Return FktXml.ObjectLoadFromXmlFile(Of T)(FullFilename, En.ModeError.ThrowError, Nothing, Nothing)
     End Function
 
 End Class
