@@ -9,14 +9,12 @@ Namespace Extensions
     Public Module ExtensionsPoint
 
         <Extension()> Public Function ToPf(P As Point) As PointF
-            Dim R As New PointF(P.X, P.Y)
-            Return R
+            Return New PointF(P.X, P.Y)
         End Function
 
         <Extension()> Public Function MoveNew(P As Point, dX As Integer, dY As Integer) As Point
             ' Returns a new point and leaves P unchanged.
-            Dim R As New Point(P.X + dX, P.Y + dY)
-            Return R
+            Return New Point(P.X + dX, P.Y + dY)
         End Function
 
         ''' <summary>
