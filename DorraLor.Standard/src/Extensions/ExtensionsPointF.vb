@@ -10,8 +10,7 @@ Namespace Extensions
 
         <Extension()> Public Function ToP(Pf As PointF) As Point
             ' CInt rounds half to even, so 2.5 becomes 2 and 3.5 becomes 4.
-            Dim R As New Point(CInt(Pf.X), CInt(Pf.Y))
-            Return R
+            Return New Point(CInt(Pf.X), CInt(Pf.Y))
         End Function
 
     End Module
