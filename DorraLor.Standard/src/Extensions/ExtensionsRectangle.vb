@@ -9,8 +9,7 @@ Namespace Extensions
     Public Module ExtensionsRectangle
 
         <Extension()> Public Function ToRf(R As Rectangle) As RectangleF
-            Dim Rf As New RectangleF(R.X, R.Y, R.Width, R.Height)
-            Return Rf
+            Return New RectangleF(R.X, R.Y, R.Width, R.Height)
         End Function
 
         <Extension()> Public Function CenterH(R As Rectangle) As Integer
