@@ -12,8 +12,7 @@ Namespace Extensions
             ' Each value is rounded half to even on its own, so the Right of the result can differ
             ' from the original: X 0.5 and Width 0.5 give X 0 and Width 0, and Right drops from 1
             ' to 0.
-            Dim R As New Rectangle(CInt(Rf.X), CInt(Rf.Y), CInt(Rf.Width), CInt(Rf.Height))
-            Return R
+            Return New Rectangle(CInt(Rf.X), CInt(Rf.Y), CInt(Rf.Width), CInt(Rf.Height))
         End Function
 
         ' Anstelle von: Public Function CenterH(R As Rectangle) As Integer
