@@ -21,8 +21,7 @@ Namespace Extensions
 
         <Extension()> Public Function ToS(Sf As SizeF) As Size
             ' CInt rounds half to even, so 2.5 becomes 2 and 3.5 becomes 4.
-            Dim S As New Size(CInt(Sf.Width), CInt(Sf.Height))
-            Return S
+            Return New Size(CInt(Sf.Width), CInt(Sf.Height))
         End Function
 
         ''' <summary>
