@@ -989,8 +989,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
         Return retVal
     End Function
     Public Shared Function GetFirstDayOfMonth(Datum As Date) As Date
-        Dim d As New DateTime(Datum.Year, Datum.Month, 1)
-        Return d
+        Return New DateTime(Datum.Year, Datum.Month, 1)
     End Function
 
     Public Shared Function GetLastDayOfMonth(Datum As Date) As Date
@@ -998,8 +997,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     End Function
 
     Public Shared Function GetFirstDayOfYear(Datum As Date) As Date
-        Dim d As New DateTime(Datum.Year, 1, 1)
-        Return d
+        Return New DateTime(Datum.Year, 1, 1)
     End Function
 
     Public Shared Function GetLastDayOfYear(Datum As Date) As Date
