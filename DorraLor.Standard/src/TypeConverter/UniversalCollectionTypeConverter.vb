@@ -49,8 +49,7 @@ Namespace TypeConverter
             Next
 
             'Return PropertyDescriptorCollection
-            Dim classPDC As New PropertyDescriptorCollection(pd)
-            Return classPDC
+            Return New PropertyDescriptorCollection(pd)
         End Function
 
         Public Overrides Function GetPropertiesSupported(context As ITypeDescriptorContext) As Boolean
