@@ -882,8 +882,7 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
 
     Public Shared Function Hole_Sonntag_Danach(Datum As Date) As Date
         Dim mon As Date = Hole_Montag_Davor(Datum)
-        Dim sun As Date = mon.AddDays(6)
-        Return sun
+        Return mon.AddDays(6)
     End Function
 #End Region
 
