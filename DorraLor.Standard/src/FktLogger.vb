@@ -6,7 +6,6 @@ Public Class FktLogger
 		FktFiles.CheckCreateDir(LogDir)
 		Dim datumstring = System.DateTime.UtcNow.ToString(DataFormatString)
 		Dim LogFilename = $"{FilenameStart}_{datumstring}.{Extension}"
-		Dim LogPath = Path.Combine(LogDir, LogFilename)
-		Return LogPath
+		Return Path.Combine(LogDir, LogFilename)
 	End Function
 End Class
