@@ -26,7 +26,7 @@ Namespace Helpers.XML
             ' we can't explicitly name it in the signature 
             ' i.e. TKey and TValue could be custom types deriving from
             ' the types specified here
-            Dim xmls As New System.Xml.Serialization.XmlSerializer(pairs.GetType(), EytraTypes)
+            Dim xmls As New System.Xml.Serialization.XmlSerializer(pairs.GetType(), ExtraTypes)
 
             ' Writes the list as a child of the element the writer is currently in.
             xmls.Serialize(writer, pairs)
@@ -44,7 +44,7 @@ Namespace Helpers.XML
             ' we can't explicitly name it in the signature 
             ' i.e. TKey and TValue could be custom types deriving from
             ' the types specified here
-            Dim xmls As New System.Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of Pair(Of TKey, TValue))), EytraTypes)
+            Dim xmls As New System.Xml.Serialization.XmlSerializer(GetType(System.Collections.Generic.List(Of Pair(Of TKey, TValue))), ExtraTypes)
 
             ' With no extra types, an Object-typed key or value of a type XmlSerializer does not
             ' already know fails here or on writing.
@@ -65,7 +65,7 @@ Namespace Helpers.XML
             reader.Read()
         End Sub
 
-        Private Shared ReadOnly Property EytraTypes() As System.Type()
+        Private Shared ReadOnly Property ExtraTypes() As System.Type()
             Get
                 Return {}
             End Get
