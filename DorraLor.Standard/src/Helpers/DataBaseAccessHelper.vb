@@ -76,7 +76,7 @@ Public Class DataBaseAccessHelper
             Set(ByVal Value As Boolean)
                 If _IsOnTimer = Value Then Exit Property
                 _IsOnTimer = Value
-                SoSetIsOn()
+                DoSetIsOn()
             End Set
         End Property
         Private _IsOnDataBase As Boolean
@@ -87,7 +87,7 @@ Public Class DataBaseAccessHelper
             Set(ByVal Value As Boolean)
                 If _IsOnDataBase = Value Then Exit Property
                 _IsOnDataBase = Value
-                SoSetIsOn()
+                DoSetIsOn()
             End Set
         End Property
         Private _IsOn As Boolean
@@ -101,7 +101,7 @@ Public Class DataBaseAccessHelper
                 DoIsOnChanged()
             End Set
         End Property
-        Private Sub SoSetIsOn()
+        Private Sub DoSetIsOn()
             IsOn = IsOnTimer Or IsOnDataBase
         End Sub
         ''' <summary>
