@@ -188,7 +188,7 @@ Public Class FktDb
           Case Else
             Throw New Ex.ExceptionInfo(String.Format("Kein AutoReset-Sql für {0} vorhanden.", Connection.GetType.Name))
         End Select
-        Dim AC = CMD.ExecuteNonQuery()
+        CMD.ExecuteNonQuery()
       End Using
     Catch ex As Exception
       If ThrowEx Then Throw
