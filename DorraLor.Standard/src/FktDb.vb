@@ -141,7 +141,6 @@ Public Class FktDb
   Public Shared Sub AssignCommandInsert(ByVal CMD As Common.DbCommand, ByVal TableName As String, ByVal ColumnsWithValues As IEnumerable(Of ParameterDB), ByVal FNsNicht() As String)
     Dim sFNs = ""
     Dim sValues = ""
-    Dim x = 0
     For Each dbp In ColumnsWithValues
       Dim FN As String = dbp.FieldName
       Dim ParamName As String = dbp.ParameterName
