@@ -39,7 +39,6 @@ Public Module ExtensionsDbCommand
     ' A missing command yields the text "Nothing" instead of throwing.
     If CMD Is Nothing Then Return "Nothing"
     Dim Result As String = CMD.CommandText
-    Dim I As Integer = 0
     Result.ThRef(String.Format("Parameters = {0}", CMD.Parameters.Count), ", ")
     For Each DbParameter As DbParameter In CMD.Parameters
       Result.ThRef(DbParameter.GetTextInfos, ", ")
