@@ -386,8 +386,6 @@ Public Module ExtensionsDbConnection
          Cmd.Connection = Connection
          Cmd.Transaction = Transaction
 
-         Dim stColumnNames As String = "" 'Column-Names
-         Dim stValues As String = "" 'Values
          ' Each name in WhereParameterNames must match a marker in Where, and its value is taken
          ' from WhereParameterValues at the same index.
          For i As Integer = 0 To WhereParameterNames.Count - 1
