@@ -134,14 +134,14 @@ Namespace Infos.Mail
     ''' </summary>
     Public Sub AssignFrom(SmtpServerInfo As ISmtpServer)
       ' SmtpServerInfo is the source and Me the target; AssignTo swaps the two.
-      Dim Result = FktClasses.UebernehmeProperties(Of ISmtpServer)(SmtpServerInfo, Me)
+      FktClasses.UebernehmeProperties(Of ISmtpServer)(SmtpServerInfo, Me)
     End Sub
 
     ''' <summary>
     ''' Überträgt die Werte in die angegebene Smtp-Server-Info.
     ''' </summary>
     Public Sub AssignTo(SmtpServerInfo As ISmtpServer)
-      Dim Result = FktClasses.UebernehmeProperties(Of ISmtpServer)(Me, SmtpServerInfo)
+      FktClasses.UebernehmeProperties(Of ISmtpServer)(Me, SmtpServerInfo)
     End Sub
 
     ''' <summary>
