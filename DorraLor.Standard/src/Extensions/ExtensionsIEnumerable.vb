@@ -100,7 +100,6 @@ Namespace Extensions
         ''' </summary>
         <System.Runtime.CompilerServices.Extension()> _
         Function FindFirst(Of TSource)(Items As IEnumerable(Of TSource), Match As Func(Of TSource, Boolean)) As TSource
-            Dim tmplist As New List(Of TSource)
             For Each Item In Items
                 If Match(Item) Then
                     Return Item
@@ -114,7 +113,6 @@ Namespace Extensions
         ''' </summary>
         <System.Runtime.CompilerServices.Extension()> _
         Function FindFirstOfT(Of TSource)(Items As IEnumerable(Of TSource), Match As Func(Of TSource, Boolean)) As TSource
-            Dim tmplist As New List(Of TSource)
             For Each Item In Items
                 If Match(Item) Then
                     Return Item
@@ -368,7 +366,6 @@ Namespace Extensions
                 Func As Func(Of T, Double)
         ) As T
             Dim Result As Double = Double.MaxValue
-            Dim Cnt As Integer = 0
             Dim ResultItem As T
             ResultItem = Nothing
             For Each Item As T In Lst
@@ -392,7 +389,6 @@ Namespace Extensions
                 Func As Func(Of T, Double)
         ) As T
             Dim Result As Double = Double.MinValue
-            Dim Cnt As Integer = 0
             Dim ResultItem As T
             ResultItem = Nothing
             For Each Item As T In Lst
