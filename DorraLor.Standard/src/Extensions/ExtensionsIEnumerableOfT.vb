@@ -66,7 +66,6 @@ Public Module ExtensionsIEnumerableOfT
     ''' </summary>
     <System.Runtime.CompilerServices.Extension()> _
     Public Function FindFirstObjectByMatch(Of T)(List As IList(Of T), Match As Func(Of T, Boolean)) As T
-        Dim ListTgt As New List(Of T)
         For Each Item In List
             ' With no match the default of T comes back (Nothing, or 0 for Integer), which looks
             ' the same as a matching default item.
@@ -165,7 +164,6 @@ Public Module ExtensionsIEnumerableOfT
 
     <System.Runtime.CompilerServices.Extension()> _
     Public Function GetTexts(Of T)(TheList As IEnumerable(Of T), GetText As Func(Of T, String), Separator As String) As String
-        Dim Cnt = 0
         Dim tReturn = ""
         ' An empty TheList gives "".
         For Each Item In TheList
