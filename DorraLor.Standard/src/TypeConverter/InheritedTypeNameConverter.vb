@@ -31,7 +31,6 @@ Namespace TypeConverter
     Private Function GetMyAssFromAppDomain() As List(Of System.Reflection.Assembly)
       Dim MyAsses As New List(Of System.Reflection.Assembly)
       Dim AllesAssemblies As System.Reflection.Assembly() = AppDomain.CurrentDomain.GetAssemblies
-      Dim testobject As String = ""
       For Each Assembly In AllesAssemblies
         Dim fullName As String = Assembly.FullName
         ' An assembly is skipped when its full name contains any of these fragments, ignoring
