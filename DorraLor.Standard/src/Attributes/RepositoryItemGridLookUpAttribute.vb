@@ -106,7 +106,6 @@ Namespace Attributes
 
                 Dim typeInf = GlobalInfos.TypeColumnInfos.GetItemForType(TypeOfRow)
 
-                Dim neueLst As New List(Of GridLookUpFeld)
 
                 For Each columnInfo As ColumnInfo In typeInf.ColumnInfoLst
 
