@@ -54,7 +54,6 @@ Public Class EnumValueListT(Of EnumTyp)
 
     Public Function ToNameValues(Of Tvalue)() As NameValueLst
         Dim Liste As New NameValueLst
-        Dim Typ As Type = GetType(Tvalue)
 
         For Each ev In Me
             Dim v As Object = ev.Value
