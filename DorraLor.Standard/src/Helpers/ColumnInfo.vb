@@ -386,7 +386,6 @@ Namespace Helpers
                 Exit Sub
             End If
 
-            Dim IstObjName As Boolean = False
 
             Dim t As Type = PropertyInfo.PropertyType
 
