@@ -50,7 +50,6 @@ Public Class QuotedLineSplitter
         Dim Result As New List(Of String)
         Dim QuoteActiv As New QuoteActivLst(QuoteChars)
         Dim SeparatorList As New List(Of Integer)
-        Dim Builder As New StringBuilder(s.Length) ' save max length
 
         'search separator and switch quoteactiv
         Dim Quote As Boolean = False
