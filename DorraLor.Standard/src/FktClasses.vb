@@ -779,10 +779,10 @@ Public Class FktClasses
 		''' Overloads only adds the typed signatures, and the untyped base methods stay callable.
 		''' </summary>
 		Public Overloads Sub SetValue1To2(obj1 As T1, obj2 As T2)
-			Call MyBase.SetValue1To2(CType(obj1, Object), CType(obj2, Object))
+			Call MyBase.SetValue1To2(obj1, obj2)
 		End Sub
 		Public Overloads Sub SetValue2To1(obj1 As T1, obj2 As T2)
-			Call MyBase.SetValue2To1(CType(obj1, Object), CType(obj2, Object))
+			Call MyBase.SetValue2To1(obj1, obj2)
 		End Sub
 	End Class
 	''' <summary>
