@@ -225,8 +225,8 @@ Namespace Helpers
                   UsePI = True
                 Case ModeUseProperties.ColumnInfoAttribute
                   For Each Item In ColumnInfo.AttributTypesToUseProperty
-                    Dim u As Attribute = PI.GetFirstCustomAttribute(Item, True)
-                    If u IsNot Nothing Then
+                    Dim Att As Attribute = PI.GetFirstCustomAttribute(Item, True)
+                    If Att IsNot Nothing Then
                       UsePI = True
                       Exit For
                     End If
