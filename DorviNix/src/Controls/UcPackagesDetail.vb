@@ -97,10 +97,10 @@ Partial Public Class UcPackagesDetail
 
         If IsOkCoProjekt And IsOkDrawingInfos Then
 
-            ' ModeDimension is True only for Multi_1. Together with Ansicht_Layout, it selects
+            ' IsDim1 is True only for Multi_1. Together with Ansicht_Layout, it selects
             ' which DrawInfos SettingsDraw hands out.
-            Dim ModeDimension As Boolean = Me.Project.Result.DimensionMulti = IOptiObjects.DimensionMultiEnum.Multi_1
-            CurrentDrawInfos = SettingsDraw.DrawInfosByInfos(Ansicht_Layout, ModeDimension)
+            Dim IsDim1 As Boolean = Me.Project.Result.DimensionMulti = IOptiObjects.DimensionMultiEnum.Multi_1
+            CurrentDrawInfos = SettingsDraw.DrawInfosByInfos(Ansicht_Layout, IsDim1)
         End If
     End Sub
 
