@@ -110,9 +110,9 @@ Partial Public Class UcOptiListRests
         CreateRpiAbfall()
         ' The filter editor is bound to Args. A selection raises Args.PropertyChanged, which
         ' re-applies the filter.
-        Dim bei2 As BarEditItem = New BarEditItem With {.Edit = Rpi_Abfall, .EditValue = TypWasteEnum.IstReststück, .EditWidth = 85}
-        NavResultDetailRests._Add_BarItem(bei2, "TypWaste", "Filter:", holePos, True, My.Resources.Funnel_16, BarItemPaintStyle.CaptionGlyph, "", EnablenWie.Immer, Nothing, Nothing)
-        FktBarItems.BindBarEditItemToDataSource(bei2, Args)
+        Dim bie_TypWaste As BarEditItem = New BarEditItem With {.Edit = Rpi_Abfall, .EditValue = TypWasteEnum.IstReststück, .EditWidth = 85}
+        NavResultDetailRests._Add_BarItem(bie_TypWaste, "TypWaste", "Filter:", holePos, True, My.Resources.Funnel_16, BarItemPaintStyle.CaptionGlyph, "", EnablenWie.Immer, Nothing, Nothing)
+        FktBarItems.BindBarEditItemToDataSource(bie_TypWaste, Args)
     End Sub
 
     Protected Overrides Sub DoRefreshReal()
