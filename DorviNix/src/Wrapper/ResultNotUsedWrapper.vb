@@ -12,8 +12,8 @@ Public Class ResultNotUsedCutWrapperList
 		' grid can bind before any result exists.
 		If Project Is Nothing OrElse Project.Result Is Nothing OrElse Project.Result.NotUsedCuts Is Nothing Then Exit Sub
 
-		For Each usedItem In Project.Result.NotUsedCuts
-			Me.Add(New ResultNotUsedCutWrapper(usedItem))
+		For Each NotUsedCut In Project.Result.NotUsedCuts
+			Me.Add(New ResultNotUsedCutWrapper(NotUsedCut))
 		Next
 	End Sub
 
