@@ -123,9 +123,9 @@ Public Class ExportDxfForm
   ''' otherwise.
   ''' </summary>
   Private Sub DoVisiblen()
-    Dim je As Boolean = ArgsIn.SettingsExportDxf.FileJePackage
-    FktLayoutControl.Visiblen(je, LciFolder)
-    FktLayoutControl.Visiblen(Not je, LciFullFilename)
+    Dim FileJePackage As Boolean = ArgsIn.SettingsExportDxf.FileJePackage
+    FktLayoutControl.Visiblen(FileJePackage, LciFolder)
+    FktLayoutControl.Visiblen(Not FileJePackage, LciFullFilename)
   End Sub
 
 End Class
