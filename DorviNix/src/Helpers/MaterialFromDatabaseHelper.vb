@@ -77,12 +77,12 @@ Namespace Helpers
                     Dim Material As OptiOnlineMaterial = (From x In Materials
                                Where x.Key = MaterialDb.MaterialKey).FirstOrDefault
                     If Material Is Nothing Then
-                        Dim Material1 As New OptiOnlineMaterial With {
+                        Dim NewMaterial As New OptiOnlineMaterial With {
                                 .Key = MaterialDb.MaterialKey,
                                 .Dimension = MaterialDb.Dimension,
                                 .CutWidth = MaterialDb.CutWidth
                             }
-                        Materials.Add(Material1)
+                        Materials.Add(NewMaterial)
                     Else
                         BereitsVorhanden.Add(MaterialDb)
                     End If
