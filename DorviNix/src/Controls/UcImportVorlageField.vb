@@ -112,10 +112,10 @@ Public Class UcImportVorlageField
     ''' View und Editors initialisieren
     ''' </summary>
     Private Sub InitViewAndEditors()
-        Dim vv As Grid.TView = Me.GvImportVorlageField
+        Dim View As Grid.TView = Me.GvImportVorlageField
         '==================================================================
-        vv.BeginUpdate
-        ExtensionsGridView.Init_Allow(vv, True, True, DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom, True, False)
+        View.BeginUpdate
+        ExtensionsGridView.Init_Allow(View, True, True, DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom, True, False)
         '==================================================================
 
         '==================================================================
@@ -145,7 +145,7 @@ Public Class UcImportVorlageField
         End With
 
         ' Endupdate
-        vv.EndUpdate
+        View.EndUpdate
     End Sub
 
     Private Sub AnpassenWoDrin()
