@@ -344,9 +344,9 @@ Public Class UcImportVorlageField
 
         Dim lstFn As New List(Of String)
 
-        Dim dbv As DorraLor.Daten.DatabaseQuery = Me.DrFocusedVorlage.GetDatabaseQuery
+        Dim DbQuery As DorraLor.Daten.DatabaseQuery = Me.DrFocusedVorlage.GetDatabaseQuery
         Dim rt As DevExpress.DataAccess.Native.Sql.ResultTable _
-            = FktSqlQuery.DoExecuteSqlDataSource(drV.DbConnectionString, "Import", dbv.DxQueryXml, True, Nothing, Nothing).ResultTable
+            = FktSqlQuery.DoExecuteSqlDataSource(drV.DbConnectionString, "Import", DbQuery.DxQueryXml, True, Nothing, Nothing).ResultTable
 
         For Each fieldName As String In lst
             Dim col As DevExpress.DataAccess.Native.Sql.ResultColumn = rt.Columns.ItemByName(fieldName)
