@@ -48,8 +48,8 @@ Public Class EtikettenErmittelnArgumentsCurrent
         Dim RetVal As New List(Of ResultCutLabel)
 
         For Each Pm In Pms
-            For Each Sc In Pm.Cuts
-                For Each Pos In Sc.Positions
+            For Each ResultCut In Pm.Cuts
+                For Each Pos In ResultCut.Positions
                     Dim rel As New ResultCutLabel With {.ResultPosition = Pos}
                     RetVal.Add(rel)
                 Next
