@@ -581,7 +581,7 @@ Public Module ExtensionsDbConnection
       ''' </summary>
       <Runtime.CompilerServices.Extension()> _
       Public Function CreateTableFromCommand(Of tDataAdapter As {New, DbDataAdapter})(ByVal Command As DbCommand) As DataTable
-         Using DataAdapter As DbDataAdapter = CType(New tDataAdapter(), DbDataAdapter)
+         Using DataAdapter As DbDataAdapter = New tDataAdapter()
             DataAdapter.SelectCommand = Command
             Dim t = New DataTable()
             DataAdapter.Fill(t)
@@ -594,7 +594,7 @@ Public Module ExtensionsDbConnection
       ''' </summary>
       <Runtime.CompilerServices.Extension()> _
       Public Function CreateTableFromCommand(Of tDataAdapter As {New, DbDataAdapter}, tTable As {New, DataTable})(ByVal Command As DbCommand) As tTable
-         Using DataAdapter As DbDataAdapter = CType(New tDataAdapter(), DbDataAdapter)
+         Using DataAdapter As DbDataAdapter = New tDataAdapter()
             DataAdapter.SelectCommand = Command
             Dim t As tTable = New tTable()
             DataAdapter.Fill(t)
