@@ -336,10 +336,10 @@ Public Module ExtensionsDbConnection
          Dim Relations(Bedingungen.Count - 1) As String
          Dim Values(Bedingungen.Count - 1) As Object
          For i As Integer = 0 To Bedingungen.Count - 1
-            Dim Value = Bedingungen(i)
-            ColumnNames(i) = Value.ColumnName
-            Relations(i) = Value.Relation
-            Values(i) = Value.Value
+            Dim Bedingung = Bedingungen(i)
+            ColumnNames(i) = Bedingung.ColumnName
+            Relations(i) = Bedingung.Relation
+            Values(i) = Bedingung.Value
          Next
          Return DeleteDbRows(Connection, Transaction, From, ColumnNames, Relations, Values)
       End Function
