@@ -118,8 +118,8 @@ Public Class DbValueLst
     ''' </summary>
     Public Sub New(ByVal ColumnNames As String(), ByVal Values As Object())
         For index = 0 To ColumnNames.Count - 1
-            Dim dbb = New DbValue(ColumnNames(index), Values(index))
-            MyBase.Add(dbb)
+            Dim dbv = New DbValue(ColumnNames(index), Values(index))
+            MyBase.Add(dbv)
         Next
     End Sub
 
