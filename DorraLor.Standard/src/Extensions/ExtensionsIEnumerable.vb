@@ -459,9 +459,9 @@ Namespace Extensions
                                                         Match As Func(Of tItem, Boolean),
                                                         ItemsErlaubt As IEnumerable(Of tItem)
     ) As Boolean
-            Dim Mit1 As tItem = ExtensionsIEnumerable.FindFirst(Of tItem)(List, Match)
-            If Mit1 Is Nothing Then Return False
-            If ItemsErlaubt.Contains(Mit1) Then Return False
+            Dim FirstMatch As tItem = ExtensionsIEnumerable.FindFirst(Of tItem)(List, Match)
+            If FirstMatch Is Nothing Then Return False
+            If ItemsErlaubt.Contains(FirstMatch) Then Return False
             Return True
         End Function
 
