@@ -635,16 +635,16 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
         Dim retVal As New Helpers.Date.DateVonBis
         Erster_Letzter_Tag_Datum(Datum, Intervall, retVal.Von, retVal.BisIncl) 'immer auf Anfang
         Dim intv As DateAddUnit
-        Dim inttm As Integer = 1
+        Dim UnitsProIntervall As Integer = 1
         Select Case Intervall
-            Case DateIntervall.Tag : intv = FktDate.DateAddUnit.Days : inttm = 1
-            Case DateIntervall.Monat : intv = FktDate.DateAddUnit.Months : inttm = 1
-            Case DateIntervall.Woche : intv = FktDate.DateAddUnit.Days : inttm = 7
-            Case DateIntervall.Quartal : intv = FktDate.DateAddUnit.Months : inttm = 3
-            Case DateIntervall.Jahr : intv = FktDate.DateAddUnit.Years : inttm = 1
+            Case DateIntervall.Tag : intv = FktDate.DateAddUnit.Days : UnitsProIntervall = 1
+            Case DateIntervall.Monat : intv = FktDate.DateAddUnit.Months : UnitsProIntervall = 1
+            Case DateIntervall.Woche : intv = FktDate.DateAddUnit.Days : UnitsProIntervall = 7
+            Case DateIntervall.Quartal : intv = FktDate.DateAddUnit.Months : UnitsProIntervall = 3
+            Case DateIntervall.Jahr : intv = FktDate.DateAddUnit.Years : UnitsProIntervall = 1
         End Select
         ' Span in the unit of intv: two quarters are 6 months, two weeks 14 days.
-        Dim dAnzahl As Integer = Anzahl * inttm
+        Dim dAnzahl As Integer = Anzahl * UnitsProIntervall
         Select Case Richtung
             Case Richtung.Vor
                 retVal.Von = Add_DateUnit(retVal.BisIncl, intv, 1)
