@@ -411,9 +411,9 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
         'Fronleichnam ist 60 Tage nach Ostern 
         'Pfingsten ist 10 Tage nach Christi Himmelfahrt 50 Tage nach Ostern
 
-        Dim eostern As Date = EasterSunday(Jahr)
-        OsterMontag = eostern.AddDays(1)
-        KarFreitag = eostern.AddDays(-2)
+        Dim OsterSonntag As Date = EasterSunday(Jahr)
+        OsterMontag = OsterSonntag.AddDays(1)
+        KarFreitag = OsterSonntag.AddDays(-2)
         OsterMontag = KarFreitag.AddDays(3)
         ' Easter Monday plus 49 is Whit Monday, which is Easter Sunday plus 50.
         PfingstMontag = OsterMontag.AddDays(49)
