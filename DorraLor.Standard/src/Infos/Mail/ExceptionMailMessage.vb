@@ -13,12 +13,12 @@ Namespace Infos.Mail
     ''' failures never reach it. False blocks until SendEmail returns.
     ''' </summary>
     Public Shared Sub SendToMe(Ex As Exception, Optional SubjectPraefix As String = "Fehler", Optional InNewTask As Boolean = True)
-      Dim MaiInfo As New ExceptionMailMessage(Ex, SubjectPraefix)
-      Dim Mails As New SmtpSendNetMail
+      Dim ErrorMail As New ExceptionMailMessage(Ex, SubjectPraefix)
+      Dim client As New SmtpSendNetMail
       If InNewTask Then
-        Task.Run(Sub() Mails.SendEmail(New SmtpServerInfoMy(), New MailMessage() {MaiInfo}))
+        Task.Run(Sub() client.SendEmail(New SmtpServerInfoMy(), New MailMessage() {ErrorMail}))
       Else
-        Mails.SendEmail(New SmtpServerInfoMy(), New MailMessage() {MaiInfo})
+        client.SendEmail(New SmtpServerInfoMy(), New MailMessage() {ErrorMail})
       End If
     End Sub
     Public Sub New(Ex As Exception, Optional SubjectPraefix As String = "Fehler", Optional ToAdress As String = Nothing)
