@@ -169,8 +169,8 @@ Namespace Helpers
       Private Function GetAllGroups(TypeColumnInfos As TypeColumnInfos) As UniqueLayoutGroupLst
         Dim Result As New UniqueLayoutGroupLst
         Dim GroupsAttributes As List(Of LayoutGroupAttribute) = TypeColumnInfos.ClassAttributes.FindAllOfT(Of LayoutGroupAttribute)(False)
-        For Each GroupAttributes In GroupsAttributes
-          Result.Add(GroupAttributes)
+        For Each GroupAttribute In GroupsAttributes
+          Result.Add(GroupAttribute)
         Next
 
         For Each ColumnInfo In TypeColumnInfos.ColumnInfoLst
