@@ -138,14 +138,14 @@ Public Class PropertyInfo_Attr_Lst(Of Tatt As Attribute)
 #Region "Hole_Item"
 
   ''' <summary>
-  ''' An empty list gives Dim Item(-1), a zero-length array.
+  ''' An empty list gives Dim PropNames(-1), a zero-length array.
   ''' </summary>
   Public Function Hole_PropNames() As String()
-    Dim Item(Me.Count - 1) As String
-    For i As Integer = 0 To Item.Length - 1
-      Item(i) = Me.Item(i).PropertyInfo.Name
+    Dim PropNames(Me.Count - 1) As String
+    For i As Integer = 0 To PropNames.Length - 1
+      PropNames(i) = Me.Item(i).PropertyInfo.Name
     Next
-    Return Item
+    Return PropNames
   End Function
 
   Public Function Hole_ItemMitPropName(PropName As String) As PropertyInfo_Attr(Of Tatt)
