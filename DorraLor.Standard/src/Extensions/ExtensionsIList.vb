@@ -142,15 +142,15 @@ Public Module ExtensionsIList
 
     <System.Runtime.CompilerServices.Extension()> _
     Public Function ConvertItemsToType(Of T)(Lst() As Object) As T()
-        Dim Types(Lst.Count - 1) As T
+        Dim Converted(Lst.Count - 1) As T
         Dim tumzutypen = GetType(T)
         For i = 0 To Lst.Count - 1
             Dim Value = Lst(i)
             ' DBNull or Nothing entries keep the default of T. Example with T Integer: {"5",
             ' DBNull.Value} gives {5, 0}.
-            If IsDbNullOrNothing(Value) = False Then Types(i) = Convert.ChangeType(Value, tumzutypen)
+            If IsDbNullOrNothing(Value) = False Then Converted(i) = Convert.ChangeType(Value, tumzutypen)
         Next
-        Return Types
+        Return Converted
     End Function
 
 #End Region
