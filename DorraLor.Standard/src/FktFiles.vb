@@ -129,13 +129,13 @@ Public Class FktFiles
     Const LinkerTimestampOffset As Integer = 8
     ' Only the first 2048 bytes are read, so the PE header plus 12 bytes must lie within them.
     Dim HeaderBytes(2047) As Byte
-    Dim ein As IO.Stream = Nothing
+    Dim fs As IO.Stream = Nothing
     Try
-      ein = New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-      ein.Read(HeaderBytes, 0, 2048)
+      fs = New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
+      fs.Read(HeaderBytes, 0, 2048)
     Finally
-      If ein IsNot Nothing Then
-        ein.Close()
+      If fs IsNot Nothing Then
+        fs.Close()
       End If
     End Try
     Dim z = BitConverter.ToInt32(HeaderBytes, HeaderOffset)
