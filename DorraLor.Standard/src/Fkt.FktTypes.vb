@@ -5,11 +5,11 @@ Imports DorraLor.Extensions
 Public Class FktTypes
 
     Public Shared Function GetDescription(ByVal Type As Type) As String
-        Dim _List As List(Of DescriptionAttribute) = Type.GetCustomAttributes(Of DescriptionAttribute)(False)
+        Dim Descriptions As List(Of DescriptionAttribute) = Type.GetCustomAttributes(Of DescriptionAttribute)(False)
         ' Returns an empty string when the type has no Description attribute. Only the first one
         ' found is used.
-        If _List.Count = 0 Then Return ""
-        Return _List(0).Description
+        If Descriptions.Count = 0 Then Return ""
+        Return Descriptions(0).Description
     End Function
 
     ''' <summary>
