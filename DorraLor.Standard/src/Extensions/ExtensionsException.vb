@@ -28,8 +28,8 @@ Namespace Extensions
         Public Sub SetExMessage(EX As Exception, Message As String)
             Dim t = GetType(Exception)
             Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-            Dim _message = t.GetField("_message", flags)
-            _message.SetValue(EX, Message)
+            Dim MessageField = t.GetField("_message", flags)
+            MessageField.SetValue(EX, Message)
         End Sub
 
 
