@@ -638,10 +638,9 @@ Public Module ExtensionsDbConnection
                ' contains this text takes this branch.
                Case t.Name.Contains("OleDbConnection")
                   pi_Tr = InnC.GetType().GetProperty("LocalTransaction", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
-                  Dim ltr As Object = If(pi_Tr Is Nothing, Nothing, pi_Tr.GetValue(InnC, Nothing))
                   ' The object is converted implicitly to DbTransaction on return, so a value of
                   ' another type makes the conversion throw.
-                  Return ltr
+                  Return If(pi_Tr Is Nothing, Nothing, pi_Tr.GetValue(InnC, Nothing))
                Case t.Name.Contains("SqlConnection")
                   pi_Tr = InnC.GetType().GetProperty("CurrentTransaction", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
                   Dim ct As Object = If(pi_Tr Is Nothing, Nothing, pi_Tr.GetValue(InnC, Nothing))
@@ -649,8 +648,7 @@ Public Module ExtensionsDbConnection
                   ' Parent property supplies the value, which is converted implicitly to
                   ' DbTransaction on return.
                   Dim pi_P As System.Reflection.PropertyInfo = ct?.GetType().GetProperty("Parent", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
-                  Dim pct As Object = If(pi_P Is Nothing, Nothing, pi_P.GetValue(ct, Nothing))
-                  Return pct
+                  Return If(pi_P Is Nothing, Nothing, pi_P.GetValue(ct, Nothing))
             End Select
          End If
          Return Nothing
