@@ -30,13 +30,13 @@ Public Class DataBaseAccessHelper
         End If
         ' Any mode other than Load goes to the save indicator. If that indicator is Nothing, the
         ' event is dropped.
-        Dim va As DataBaseAccessItem = If(e.ModeDataBaseAction = ModeDataBaseAction.Load, LblLoad, LblSave)
-        If va Is Nothing Then Exit Sub
+        Dim AccessItem As DataBaseAccessItem = If(e.ModeDataBaseAction = ModeDataBaseAction.Load, LblLoad, LblSave)
+        If AccessItem Is Nothing Then Exit Sub
         Select Case e.Wann
             Case En.Wann.Before
-                va.DoSetOnFromDb()
+                AccessItem.DoSetOnFromDb()
             Case En.Wann.After
-                va.DoSetOffFromDb()
+                AccessItem.DoSetOffFromDb()
             Case Else
                 Return
         End Select
