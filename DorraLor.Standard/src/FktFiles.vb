@@ -141,7 +141,7 @@ Public Class FktFiles
     Dim z = BitConverter.ToInt32(HeaderBytes, HeaderOffset)
     ' The value counts seconds since the Unix epoch in UTC.
     Dim s = BitConverter.ToInt32(HeaderBytes, z + LinkerTimestampOffset)
-    Dim dt = New DateTime(1970, 1, 1, 0, 0, 0)
+    Dim dt = Co.UnixTimestampBaseDate
     dt = dt.AddSeconds(s)
     ' Adds the local UTC offset at that moment. For example, 86400 seconds in a
     ' UTC+1 zone gives one day and one hour past the epoch.
