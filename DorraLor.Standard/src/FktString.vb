@@ -853,20 +853,20 @@ Public Class FktString
     End Function
 
     Public Shared Function Hole_Encoding_Von_Name(EncodingName As String) As Text.Encoding
-        Dim resRes As Text.Encoding = Nothing
+        Dim Result As Text.Encoding = Nothing
         If EncodingName <> "" Then
             Try
                 ' An unknown name makes GetEncoding throw, and the exception is swallowed.
                 ' Encoding.Default then applies, which is UTF-8 on .NET Core and the ANSI code
                 ' page on .NET Framework.
-                resRes = Text.Encoding.GetEncoding(EncodingName)
+                Result = Text.Encoding.GetEncoding(EncodingName)
             Catch ex As Exception
             End Try
         End If
-        If resRes Is Nothing Then
-            resRes = Text.Encoding.Default
+        If Result Is Nothing Then
+            Result = Text.Encoding.Default
         End If
-        Return resRes
+        Return Result
     End Function
 
     Public Shared Function GetAllLinesFromFileInKopie(FullFilename As String, Encoding As Text.Encoding) As IEnumerable(Of String)
@@ -879,15 +879,15 @@ Public Class FktString
         Return Result
     End Function
     Public Shared Function TextToStream(Text As String, Optional SetPositionTo0 As Boolean = True) As IO.MemoryStream
-        Dim resRes As New IO.MemoryStream
+        Dim Result As New IO.MemoryStream
         ' UTF-8 is written without a BOM. leaveOpen = True keeps the MemoryStream usable after the
         ' writer is disposed, and the caller owns it.
-        Using w As New IO.StreamWriter(resRes, New System.Text.UTF8Encoding(False), 1024, True)
+        Using w As New IO.StreamWriter(Result, New System.Text.UTF8Encoding(False), 1024, True)
             w.Write(Text)
             w.Flush()
         End Using
-        If SetPositionTo0 = True Then resRes.Position = 0
-        Return resRes
+        If SetPositionTo0 = True Then Result.Position = 0
+        Return Result
     End Function
 
     Public Shared Function GetStringsToUseReal(ItemsSource As IEnumerable(Of String), Optional ItemsUse As IEnumerable(Of String) = Nothing, Optional ItemsNotUse As IEnumerable(Of String) = Nothing) As List(Of String)
