@@ -807,12 +807,12 @@ Public Module ExtensionsString
   Public Function GetDeterministicHashCodeBlob16(Value As String) As Byte()
     ' MD5 gives the same 16 bytes for the same input in every process, unlike String.GetHashCode,
     ' which is randomized per process on .NET Core.
-    Using ch = MD5.Create
+    Using Hasher = MD5.Create
       ' Encoding.ASCII turns every non-ASCII character into '?', so all such characters contribute
       ' the same byte to the hash.
       Dim tmp() As Byte = Encoding.ASCII.GetBytes(Value)
-      ch.ComputeHash(tmp)
-      Return ch.Hash
+      Hasher.ComputeHash(tmp)
+      Return Hasher.Hash
     End Using
   End Function
 
