@@ -97,10 +97,10 @@ Public Class Type_Attr(Of tAtt As Attribute)
   ''' </summary>
   Public Function CompareTo(other As Type_Attr(Of tAtt)) As Integer Implements IComparable(Of Type_Attr(Of tAtt)).CompareTo
     If Attribute IsNot Nothing Then
-      Dim iComp As Type = Attribute.GetType().GetInterface("IComparable")
-      If iComp IsNot Nothing Then
-        Dim iComp2 As IComparable = Attribute
-        Return iComp2.CompareTo(other.Attribute)
+      Dim FoundInterface As Type = Attribute.GetType().GetInterface("IComparable")
+      If FoundInterface IsNot Nothing Then
+        Dim Comparable As IComparable = Attribute
+        Return Comparable.CompareTo(other.Attribute)
       End If
     End If
     Return 0
