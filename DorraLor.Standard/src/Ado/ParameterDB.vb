@@ -323,10 +323,10 @@ Namespace Ado
 			Me.New(Name, Value, Type, RelationString)
 			' "T.F" sets Tablename T and FieldName F, and only the first two segments are used.
 			' Without a dot, the whole text is the field name.
-			Dim [In] As String() = FieldName.Ok.Split(CChar("."))
-			If [In].Length > 1 Then
-				Me.Tablename = [In](0)
-				Me.FieldName = [In](1)
+			Dim Parts As String() = FieldName.Ok.Split(CChar("."))
+			If Parts.Length > 1 Then
+				Me.Tablename = Parts(0)
+				Me.FieldName = Parts(1)
 			Else
 				Me.FieldName = FieldName
 			End If
