@@ -25,10 +25,10 @@ Namespace TypeConverter
       Dim cAnzahl As Integer = DezimalConzBis - DezimalConzVon + 1
       Dim Items(2 * cAnzahl - 1) As String
       For i As Integer = 0 To cAnzahl - 1
-        Dim zp = 2 * i
-        Dim zpn = DezimalConzVon + i
-        Items(zp) = "n" & zpn
-        Items(zp + 1) = "f" & zpn
+        Dim ItemIndex = 2 * i
+        Dim Dezimalen = DezimalConzVon + i
+        Items(ItemIndex) = "n" & Dezimalen
+        Items(ItemIndex + 1) = "f" & Dezimalen
       Next
 
       Return Items
