@@ -282,8 +282,8 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
         If ModeRunden = FktDate.ModeRunden.Before Then Return Date.FromOADate(before)
         Dim after As Double = before + dblFaktor_zu_Tag
         If ModeRunden = FktDate.ModeRunden.After Then Return Date.FromOADate(after)
-        Dim dblFaktorHalb As Double = (before + after) / 2
-        If iOADate < dblFaktorHalb Then Return Date.FromOADate(before)
+        Dim midpoint As Double = (before + after) / 2
+        If iOADate < midpoint Then Return Date.FromOADate(before)
         Return Date.FromOADate(after)
     End Function
 
