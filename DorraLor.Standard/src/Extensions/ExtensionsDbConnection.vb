@@ -111,22 +111,22 @@ Public Module ExtensionsDbConnection
             If strUpdate <> "" Then
                strUpdate = strUpdate & ", "
             End If
-            Dim bd As DbValue = ValuesUpdate(i)
-            If bd.UseValueAsParameter Then
+            Dim dbv As DbValue = ValuesUpdate(i)
+            If dbv.UseValueAsParameter Then
                ' The name uses the index in ValuesUpdate, so inline values leave gaps. Entries 0
                ' and 2 as parameters with entry 1 inline give ParUp0 and ParUp2. The ParUp and
                ' ParWh prefixes keep SET and WHERE names apart.
                Dim ParName = "ParUp" & i
                Dim PUp = Cmd.CreateParameter()
                PUp.ParameterName = ParName
-               PUp.Value = bd.Value
+               PUp.Value = dbv.Value
                Cmd.Parameters.Add(PUp)
-               strUpdate &= EK(bd.ColumnName) & " = @" & ParName
+               strUpdate &= EK(dbv.ColumnName) & " = @" & ParName
             Else
                ' The value is written into the SQL text as is, so it can be an expression the
                ' database evaluates per row, such as the increment in
                ' DoIncOptimisticLockFieldDbRows.
-               strUpdate &= EK(bd.ColumnName) & " = " & bd.Value.ToString()
+               strUpdate &= EK(dbv.ColumnName) & " = " & dbv.Value.ToString()
             End If
          Next
 
