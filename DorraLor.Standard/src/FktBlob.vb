@@ -11,8 +11,8 @@ Public Class FktBlob
         Using ms As New MemoryStream(0)
             Dim bf As New BinaryFormatter()
             bf.Serialize(ms, SerialisierbaresObject)
-            Dim siz As Integer = CInt(ms.Length - 1)
-            Dim barr(siz) As Byte
+            Dim LastIndex As Integer = CInt(ms.Length - 1)
+            Dim barr(LastIndex) As Byte
             ms.Position = 0
             ms.Read(barr, 0, barr.Length)
             If Pack Then barr = CompressByteArray(barr)
