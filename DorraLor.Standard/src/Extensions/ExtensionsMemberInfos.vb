@@ -10,9 +10,9 @@ Public Module ExtensionsMemberInfos
         ' The array has Count slots, and an empty input gives a zero-length array.
         ' ElementAtOrDefault re-enumerates non-list sources for each index, so the sequence must
         ' yield the same items every time.
-        Dim iCount = MemberInfos.Count - 1
-        Dim retvalue(iCount) As String
-        For c = 0 To iCount
+        Dim LastIndex = MemberInfos.Count - 1
+        Dim retvalue(LastIndex) As String
+        For c = 0 To LastIndex
             retvalue(c) = MemberInfos.ElementAtOrDefault(c).Name
         Next
 
@@ -21,9 +21,9 @@ Public Module ExtensionsMemberInfos
 
     <Extension()>
     Public Function HoleNameValues(PropertyInfos As IEnumerable(Of PropertyInfo), Ob As Object, Optional Limiter As String = "=") As String()
-        Dim iCount = PropertyInfos.Count - 1
-        Dim retvalue(iCount) As String
-        For c = 0 To iCount
+        Dim LastIndex = PropertyInfos.Count - 1
+        Dim retvalue(LastIndex) As String
+        For c = 0 To LastIndex
             Dim Value As String = ""
             If Ob IsNot Nothing Then
                 Dim n = PropertyInfos.ElementAtOrDefault(c).GetValue(Ob)
