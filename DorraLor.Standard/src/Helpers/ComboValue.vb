@@ -294,8 +294,8 @@ Public Class ComboValueList
     Public Sub Init_Nur_Values(ByVal ParamArray Values() As Object)
         Clear()
 
-        Dim Count As Integer = Values.Length - 1
-        For II As Integer = 0 To Count
+        Dim LastIndex As Integer = Values.Length - 1
+        For II As Integer = 0 To LastIndex
             ' Text is the value's ToString, so a Nothing value throws.
             Add(New ComboValue(Values(II), Values(II).ToString))
         Next
