@@ -23,22 +23,22 @@ Public Class ComboValueList
             Me.SortMode = SortMode
         End Sub
         Function Compare(ByVal x As ComboValue, ByVal y As ComboValue) As Integer Implements System.Collections.Generic.IComparer(Of ComboValue).Compare
-            Dim Text1 As IComparable = Nothing
-            Dim Text2 As IComparable = Nothing
+            Dim CompValueX As IComparable = Nothing
+            Dim CompValueY As IComparable = Nothing
 
             Select Case Me.SortMode
                 Case SortMode.Value
                     ' In Value mode, every value must implement IComparable, and x's value must
                     ' not be Nothing, or the cast or the CompareTo call throws.
-                    Text1 = CType(x.Value, IComparable)
-                    Text2 = CType(y.Value, IComparable)
+                    CompValueX = CType(x.Value, IComparable)
+                    CompValueY = CType(y.Value, IComparable)
 
                 Case SortMode.Text
-                    Text1 = x.Text
-                    Text2 = y.Text
+                    CompValueX = x.Text
+                    CompValueY = y.Text
             End Select
 
-            Return Text1.CompareTo(Text2)
+            Return CompValueX.CompareTo(CompValueY)
         End Function
 
         Private Function WieVonDiff(ByVal Diff As Double) As En.CompareResultEnum
