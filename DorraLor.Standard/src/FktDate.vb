@@ -449,19 +449,19 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     ''' 30.12.2024 gives 1 with year 2025; 01.01.2021 gives 53 with year 2020.
     ''' </summary>
     Public Shared Function Kalenderwoche(vDatum As Date, Optional ByRef Jahr_der_KW As Integer = -1) As Integer
-        Dim bmonat As Integer
+        Dim Monat As Integer
         Dim iKW As Integer
         Jahr_der_KW = vDatum.Year
 
         iKW = WeekNumber(vDatum)
         If iKW < 2 Then
-            bmonat = vDatum.Month
-            If bmonat = 12 Then
+            Monat = vDatum.Month
+            If Monat = 12 Then
                 Jahr_der_KW = Jahr_der_KW + 1
             End If
         ElseIf iKW > 52 Then
-            bmonat = vDatum.Month
-            If bmonat = 1 Then Jahr_der_KW = Jahr_der_KW - 1
+            Monat = vDatum.Month
+            If Monat = 1 Then Jahr_der_KW = Jahr_der_KW - 1
 
         End If
         Return iKW
