@@ -277,13 +277,13 @@ Public Class FktDate 'Datetime GOOGELbar !!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!!
     Public Shared Function DateTimeRoundFak(DateTime_Value As Date, dblFaktor_zu_Tag As Double, ModeRunden As ModeRunden) As Date
         If ModeRunden = FktDate.ModeRunden.None Then Return DateTime_Value
         'Von http://www.vbforums.com/showthread.php?p=792467
-        Dim iOADate As Double = DateTime_Value.ToOADate
-        Dim before As Double = Math.Truncate(iOADate / dblFaktor_zu_Tag) * dblFaktor_zu_Tag
+        Dim OADate As Double = DateTime_Value.ToOADate
+        Dim before As Double = Math.Truncate(OADate / dblFaktor_zu_Tag) * dblFaktor_zu_Tag
         If ModeRunden = FktDate.ModeRunden.Before Then Return Date.FromOADate(before)
         Dim after As Double = before + dblFaktor_zu_Tag
         If ModeRunden = FktDate.ModeRunden.After Then Return Date.FromOADate(after)
         Dim midpoint As Double = (before + after) / 2
-        If iOADate < midpoint Then Return Date.FromOADate(before)
+        If OADate < midpoint Then Return Date.FromOADate(before)
         Return Date.FromOADate(after)
     End Function
 
