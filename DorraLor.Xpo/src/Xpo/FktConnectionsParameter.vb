@@ -101,9 +101,9 @@ Public Class FktConnectionsParameter
         Dim r As New MsSqlConnectionParameters
 
         '### Parameter und deren ConnectionString-Parts :https://www.connectionstrings.com/ ###
-        Dim InntegratedSecurity As String = Parser.GetPartByName("integrated security")
+        Dim IntegratedSecurity As String = Parser.GetPartByName("integrated security")
         ' Any non-empty value other than "false" or "no" selects Windows authentication.
-        If InntegratedSecurity <> "" AndAlso Not InntegratedSecurity.Trim().Equals("false", StringComparison.OrdinalIgnoreCase) AndAlso Not InntegratedSecurity.Trim().Equals("no", StringComparison.OrdinalIgnoreCase) Then
+        If IntegratedSecurity <> "" AndAlso Not IntegratedSecurity.Trim().Equals("false", StringComparison.OrdinalIgnoreCase) AndAlso Not IntegratedSecurity.Trim().Equals("no", StringComparison.OrdinalIgnoreCase) Then
             r.AuthorizationType = MsSqlAuthorizationType.Windows
         Else
             r.AuthorizationType = MsSqlAuthorizationType.SqlServer
