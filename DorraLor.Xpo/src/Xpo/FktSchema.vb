@@ -67,12 +67,12 @@ Public Class FktSchema
    End Function
    Public Shared Function GetAllTypesFromRsXpObjectInAssemblies(Assemblies As IEnumerable(Of Reflection.Assembly)) As List(Of Type)
       Dim Ergebnis As New List(Of Type)
-      Dim typeXPBaseObject As Type = GetType(RsXPObject)
+      Dim typeRsXPObject As Type = GetType(RsXPObject)
       For Each Assembly In Assemblies
          Dim TypeList As List(Of Type) = FktAssembly.GetAllSubTypesOf(Of XPBaseObject)(Assembly)
          For Each T In TypeList
             ' Only types assignable to RsXPObject are kept.
-            If typeXPBaseObject.IsAssignableFrom(T) Then
+            If typeRsXPObject.IsAssignableFrom(T) Then
                Ergebnis.Add(T)
             End If
          Next
