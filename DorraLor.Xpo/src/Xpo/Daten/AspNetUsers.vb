@@ -120,9 +120,9 @@ Namespace Xpo.Daten
 
 
         ''' <summary>
-        ''' Size(-1) means unlimited length, matching nvarchar(max).
+        ''' SizeAttribute.Unlimited (-1) means unlimited length, matching nvarchar(max).
         ''' </summary>
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display()>
         Public Property PasswordHash As String 'nvarchar(Max)
             Get
@@ -135,7 +135,7 @@ Namespace Xpo.Daten
         Dim fPasswordHash As String 'nvarchar(Max)
 
 
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display()>
         Public Property SecurityStamp As String 'nvarchar(Max)
             Get
@@ -148,7 +148,7 @@ Namespace Xpo.Daten
         Dim fSecurityStamp As String 'nvarchar(Max)
 
 
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display()>
         Public Property ConcurrencyStamp As String 'nvarchar(Max)
             Get
@@ -161,7 +161,7 @@ Namespace Xpo.Daten
         Dim fConcurrencyStamp As String 'nvarchar(Max)
 
 
-        <Size(-1)>
+        <Size(SizeAttribute.Unlimited)>
         <Display()>
         Public Property PhoneNumber As String 'nvarchar(Max)
             Get
