@@ -107,7 +107,7 @@ Namespace Xpo.Daten
                 Return ts
             End If
 
-            Return l.ToList()(0)
+            Return l(0)
         End Function
 
         Public Shared Sub StateAdd(ByVal XpObj As RsXPObjectId)
