@@ -264,8 +264,7 @@ Namespace Xpo.Daten
                 ' halves going to the even one: 89.5 gives 90, and 90.5 also gives 90. A time more
                 ' than Integer.MaxValue seconds (about 68 years) from the base date throws
                 ' OverflowException.
-                Dim d = T.Subtract(UnixTimestampBaseDate).TotalSeconds
-                Return CInt(d)
+                Return CInt(T.Subtract(UnixTimestampBaseDate).TotalSeconds)
             End Get
         End Property
 
