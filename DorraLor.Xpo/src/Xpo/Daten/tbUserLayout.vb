@@ -110,8 +110,7 @@ Namespace Xpo.Daten
             Dim sql As String = $"Delete From {NameOf(tbUserLayout)} WHERE {NameOf(tbUserLayout.LayoutKey)}=@P1"
             Dim p = New QueryParameterCollection
             p.Add(New OperandValue(Key))
-            Dim i = Session.ExecuteNonQuery(sql, {"P1"}, p)
-            Return i > 0
+            Return Session.ExecuteNonQuery(sql, {"P1"}, p) > 0
         End Function
 
     End Class
