@@ -55,7 +55,6 @@ Namespace Attributes
             If ColumnsToShow Is Nothing Then ColumnsToShow = {}
             ' A null or empty column list falls back to one DisplayName column.
             If ColumnsToShow.Count = 0 Then ColumnsToShow = {ModeEnum.DisplayName}
-            Dim t As Type = GetType(RegionInfo)
             For Each tsh As ModeEnum In ColumnsToShow
                 Select Case tsh
                     Case ModeEnum.TwoLetter
