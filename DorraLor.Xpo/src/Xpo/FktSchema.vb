@@ -53,8 +53,7 @@ Public Class FktSchema
       ' InvalidCastException.
       Dim Wrapper As DevExpress.Xpo.Helpers.DataLayerWrapperS18452 = DataLayer
       Dim SimpleDataLayer As SimpleDataLayer = Wrapper.Nested
-      Dim ConnectionProvider As IDataStore = SimpleDataLayer.ConnectionProvider
-      Return ConnectionProvider
+      Return SimpleDataLayer.ConnectionProvider
    End Function
    Public Shared Function GetAllRsXpObjectTypesFromTypeInAssembly(Types As IEnumerable(Of Type)) As List(Of Type)
       Dim AssemblyLst As New List(Of Reflection.Assembly)
