@@ -144,11 +144,11 @@ Namespace Dx.Controls
 		Private Sub _DataSource_CollectionChanged(sender As Object, e As DevExpress.Xpo.XPCollectionChangedEventArgs) Handles _DataSource.CollectionChanged
 			Select Case e.CollectionChangedType
 				Case DevExpress.Xpo.XPCollectionChangedType.AfterAdd
-					DoSetMaterValue(CType(e.ChangedObject, XPBaseObject))
+					DoSetMasterValue(CType(e.ChangedObject, XPBaseObject))
 			End Select
 		End Sub
 
-		Private Sub DoSetMaterValue(ByVal Row As XPBaseObject)
+		Private Sub DoSetMasterValue(ByVal Row As XPBaseObject)
 			' With no MasterKeyFieldname, or a master row that is not an RsXPObject, the new row
 			' keeps its master member unset.
 			If Not Me.MasterKeyFieldname = "" Then
