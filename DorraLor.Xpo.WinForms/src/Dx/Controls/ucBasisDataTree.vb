@@ -346,29 +346,29 @@ Public Class ucBasisDataTree
                 Exit Sub
             End If
 
-            Dim DoShow As Control = Args.Control
+            Dim ControlToShow As Control = Args.Control
             ' A Control set by a ControlCreating handler takes priority over the Mode from the
             ' attribute.
-            If DoShow Is Nothing Then
+            If ControlToShow Is Nothing Then
                 Select Case ItemWithAtt.Attribute.Mode
                     Case [BasisDataAttribute].ModeEnum.List
                         Dim ucl As New Controls.ucListBase
                         ucl.RowType = ItemWithAtt.ItemType
-                        DoShow = ucl
-                        DoShow.Dock = DockStyle.Fill
-                        DoShow.Visible = True
+                        ControlToShow = ucl
+                        ControlToShow.Dock = DockStyle.Fill
+                        ControlToShow.Visible = True
                     Case [BasisDataAttribute].ModeEnum.ListEdit
                         Dim ucl As New Controls.ucListAndEditorBase
                         ucl.RowType = ItemWithAtt.ItemType
-                        DoShow = ucl
-                        DoShow.Dock = DockStyle.Fill
-                        DoShow.Visible = True
+                        ControlToShow = ucl
+                        ControlToShow.Dock = DockStyle.Fill
+                        ControlToShow.Visible = True
                     Case [BasisDataAttribute].ModeEnum.ItemType
                         ' This needs a public parameterless constructor on the marked type, and
                         ' the type must be a Control.
-                        DoShow = Activator.CreateInstance(ItemWithAtt.ItemType)
-                        DoShow.Dock = DockStyle.Fill
-                        DoShow.Visible = True
+                        ControlToShow = Activator.CreateInstance(ItemWithAtt.ItemType)
+                        ControlToShow.Dock = DockStyle.Fill
+                        ControlToShow.Visible = True
                     Case [BasisDataAttribute].ModeEnum.Manual
                         'Raise Creating Own
                         Dim LoadingManualTypeEventArgs As New LoadingManualTypeEventArgs(ItemWithAtt)
@@ -376,22 +376,22 @@ Public Class ucBasisDataTree
                         ' A LoadingManualType handler must set Control, otherwise the Dock
                         ' assignment below fails on Nothing and the exception is rethrown to the
                         ' caller.
-                        DoShow = LoadingManualTypeEventArgs.Control
-                        DoShow.Dock = DockStyle.Fill
-                        DoShow.Visible = True
+                        ControlToShow = LoadingManualTypeEventArgs.Control
+                        ControlToShow.Dock = DockStyle.Fill
+                        ControlToShow.Visible = True
                 End Select
             Else
-                DoShow.Dock = DockStyle.Fill
-                DoShow.Visible = True
+                ControlToShow.Dock = DockStyle.Fill
+                ControlToShow.Visible = True
             End If
-            Dim LoadedControl As New LoadedControl(ItemWithAtt, DoShow)
+            Dim LoadedControl As New LoadedControl(ItemWithAtt, ControlToShow)
             ' The item is cached before it is added to the container, so a failure in the Invoke
             ' below still leaves it marked as loaded.
             LoadedControls.Add(ItemWithAtt.Key, LoadedControl)
             Invoke(Sub()
                        Me.LgcHeader.Text = LoadedControl.ItemWithAtt.Description
-                       Me.ControlContainer.Controls.Add(DoShow)
-                       DoShow.BringToFront()
+                       Me.ControlContainer.Controls.Add(ControlToShow)
+                       ControlToShow.BringToFront()
                    End Sub)
 
             Invoke(Sub() OnControlCreated(LoadedControl))
