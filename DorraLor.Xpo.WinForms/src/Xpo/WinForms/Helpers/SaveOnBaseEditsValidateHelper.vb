@@ -37,7 +37,7 @@ Namespace Xpo.WinForms.Helpers
             End If
 
             For Each Be In BaseEdits
-                Dim OK As Boolean = False
+                Dim SaveOnValidating As Boolean = False
                 ' Check edits, lookups and radio groups save on EditValueChanged, as soon as the
                 ' value changes; all other editors save on Validating, when focus leaves.
                 Select Case True
@@ -45,10 +45,10 @@ Namespace Xpo.WinForms.Helpers
                     Case Be.IsLookUpEdit
                     Case Be.IsRadioGroup
                     Case Else
-                        OK = True
+                        SaveOnValidating = True
                 End Select
 
-                If OK Then
+                If SaveOnValidating Then
                     If Add Then
                         AddHandler Be.Validating, AddressOf Eh_Validating
                     Else
