@@ -38,8 +38,8 @@ Public Module mExtensionsGridView
     End Function
 
 
-    Private Function SetGridRelationXpo(TView As GridView, RowType As Type) As GridRelationXpoHelper
-        Return New GridRelationXpoHelper(TView.GridControl, RowType, Nothing)
+    Private Function SetGridRelationXpo(GridView As GridView, RowType As Type) As GridRelationXpoHelper
+        Return New GridRelationXpoHelper(GridView.GridControl, RowType, Nothing)
     End Function
 
 End Module
