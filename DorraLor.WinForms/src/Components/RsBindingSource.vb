@@ -50,9 +50,9 @@ Public Class RsBindingSource
     Public Overrides Sub RemoveAt(index As Integer)
         ' The item must be read before the base removal: afterwards the index points at the next
         ' item or is out of range.
-        Dim DS As Object = Me.Item(index)
+        Dim RemovedItem As Object = Me.Item(index)
         MyBase.RemoveAt(index)
-        OnItemChangedRs(DS, En.ItemChangedType.Remove)
+        OnItemChangedRs(RemovedItem, En.ItemChangedType.Remove)
 
     End Sub
     Public Overrides Function Add(value As Object) As Integer
@@ -67,8 +67,8 @@ Public Class RsBindingSource
     ''' </summary>
     Private Sub RsBindingSource_ListChanged(sender As Object, e As ListChangedEventArgs) Handles Me.ListChanged
         If e.ListChangedType = ListChangedType.ItemChanged Then
-            Dim xDS As Object = Me.Item(e.NewIndex)
-            OnItemChangedRs(xDS, En.ItemChangedType.Change)
+            Dim ChangedItem As Object = Me.Item(e.NewIndex)
+            OnItemChangedRs(ChangedItem, En.ItemChangedType.Change)
         End If
     End Sub
 
