@@ -14,7 +14,6 @@ Public Module ExtensionsBinding
     Function GetAllBindingsMitControlTyp(Of TTT As Control) _
         (Bindings As IEnumerable(Of Binding)) As List(Of Binding)
 
-        Dim Ty As Type = GetType(TTT)
         Dim Result As New List(Of Binding)
 
         For Each B As Binding In Bindings
@@ -35,7 +34,6 @@ Public Module ExtensionsBinding
     Function GetAllControls(Of TTT As Control) _
         (Bindings As IEnumerable(Of Binding)) As List(Of TTT)
 
-        Dim Ty As Type = GetType(TTT)
         Dim Result As New List(Of TTT)
 
         For Each B As Binding In Bindings
