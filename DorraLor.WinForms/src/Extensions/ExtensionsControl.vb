@@ -103,9 +103,9 @@ Namespace Extensions
                 End If
 
                 If SeachChildren Then
-                    Dim gefundenesControls = FindByBinding(C.Controls, BindingMember, PropertyName, True)
-                    If Not gefundenesControls Is Nothing Then
-                        Return gefundenesControls
+                    Dim gefundenesControl = FindByBinding(C.Controls, BindingMember, PropertyName, True)
+                    If Not gefundenesControl Is Nothing Then
+                        Return gefundenesControl
                     End If
 
                 End If
