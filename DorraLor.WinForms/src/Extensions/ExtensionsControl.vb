@@ -161,15 +161,15 @@ Namespace Extensions
             Dim pis = Typ.GetProperties(BindingFlags.Instance Or BindingFlags.Public)
             Dim props = pis.ToSortedDictionary(Function(x) x.Name)
 
-            Dim ControlsForProperites = New DorraLor.WinForms.Helpers.PropertyInfoControlList
+            Dim ControlsForProperties = New DorraLor.WinForms.Helpers.PropertyInfoControlList
 
             For Each C As Control In ControlLst
                 If props.ContainsKey(C.Name) Then
-                    ControlsForProperites.Add(props(C.Name), C)
+                    ControlsForProperties.Add(props(C.Name), C)
                 End If
             Next
 
-            Return ControlsForProperites
+            Return ControlsForProperties
 
         End Function
 
