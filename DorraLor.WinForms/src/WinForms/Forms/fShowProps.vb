@@ -118,7 +118,7 @@ Public Class fShowProps
 
   Private Sub Eh_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     If e.Button = Windows.Forms.MouseButtons.Right Then
-      Dim tmpMsg = FktTry.TrySub2(sender, AddressOf DoGPgClick, sender, e, True, Nothing)
+      FktTry.TrySub2(sender, AddressOf DoGPgClick, sender, e, True, Nothing)
     End If
 
   End Sub
