@@ -27,9 +27,9 @@ Public Class FktApi
   ''' </summary>
   Public Shared Function GetAPIErrorMessageDescription(ApiErrNumber As Integer) As String
     Dim chrSysMsg As New StringBuilder(260)
-    Dim intSysMsgPtr As Int32
-    intSysMsgPtr = FormatMessage(Format_Message_Flags.FORMAT_MESSAGE_FROM_SYSTEM, 0, ApiErrNumber, 0, chrSysMsg, chrSysMsg.Capacity, 0)
-    If intSysMsgPtr > 0 Then
+    Dim intSysMsgLength As Int32
+    intSysMsgLength = FormatMessage(Format_Message_Flags.FORMAT_MESSAGE_FROM_SYSTEM, 0, ApiErrNumber, 0, chrSysMsg, chrSysMsg.Capacity, 0)
+    If intSysMsgLength > 0 Then
       Return chrSysMsg.ToString()
     Else
       Return ""
