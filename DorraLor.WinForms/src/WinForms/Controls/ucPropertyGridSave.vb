@@ -371,8 +371,8 @@ Partial Public Class ucPropertyGridSave
     If e.IsHandled = False Then
       ' Used only when no handler claimed the save. A Nothing result from TrySub counts as
       ' success.
-      Dim ErrMsg = TrySub(Me, AddressOf DoSave, True, Nothing)
-      e.IsHandled = (ErrMsg Is Nothing)
+      Dim SaveException = TrySub(Me, AddressOf DoSave, True, Nothing)
+      e.IsHandled = (SaveException Is Nothing)
     End If
   End Sub
 
