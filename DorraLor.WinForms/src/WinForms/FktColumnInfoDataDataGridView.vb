@@ -72,7 +72,7 @@ Public Class FktColumnInfoDataDataGridView
 
         Dim AllFieldNames As String() = TypeColumnInfos.ColumnInfoLst.GetAllFieldNames
 
-        Dim ColumnNamesUseReal = FktString.GetStringsToUseReal(AllFieldNames.ToArray, ColumnNamesUse, ColumnNamesNotUse).ToArray
+        Dim ColumnNamesUseReal = FktString.GetStringsToUseReal(AllFieldNames, ColumnNamesUse, ColumnNamesNotUse).ToArray
 
         Return PopulateColumnsFromColumnInfosDataGridView(DataGridView, TypeColumnInfos, ColumnNamesUseReal, AuchTableInfosToView)
 
@@ -208,7 +208,7 @@ Public Class FktColumnInfoDataDataGridView
 
         Dim AllFieldNames As String() = TypeColumnInfos.ColumnInfoLst.GetAllFieldNames
 
-        Dim ColumnNamesUseReal = FktString.GetStringsToUseReal(AllFieldNames.ToArray, ColumnNamesUse, ColumnNamesNotUse).ToArray
+        Dim ColumnNamesUseReal = FktString.GetStringsToUseReal(AllFieldNames, ColumnNamesUse, ColumnNamesNotUse).ToArray
 
         Dim Ret As New List(Of ColumnInfoDataGridViewColumn)
 
