@@ -185,7 +185,7 @@ Namespace Extensions
             ' equals Use.
             Dim CO As New DevExpress.Data.Filtering.BinaryOperator(FielNameUse, Use)
 
-            Dim XpC As New DevExpress.Xpo.XPCollection(Of T)(DirectCast(XpColl, XPBaseCollection), CO)
+            Dim XpC As New DevExpress.Xpo.XPCollection(Of T)(XpColl, CO)
             ' Removing an item from the returned view then does not delete the object.
             XpC.DeleteObjectOnRemove = False
             Return XpC
