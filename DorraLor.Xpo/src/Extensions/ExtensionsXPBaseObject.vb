@@ -107,14 +107,14 @@ Namespace Extensions
             ' Like GetRowsWithUseFilter, but DeleteObjectOnRemove is chosen by the caller and
             ' defaults to False.
             Dim CO As BinaryOperator = New BinaryOperator(FilterFieldname, Use)
-            Dim XpC As New DevExpress.Xpo.XPCollection(Of T)(DirectCast(XpColl, XPBaseCollection), CO)
+            Dim XpC As New DevExpress.Xpo.XPCollection(Of T)(XpColl, CO)
             XpC.DeleteObjectOnRemove = DeleteObjectOnRemove
             Return XpC
         End Function
 
         <System.Runtime.CompilerServices.Extension>
         Public Function CreateNewCollection(Of T As XPBaseObject)(ByVal XpC As XPCollection(Of T), ByVal Filter As CriteriaOperator, ByVal DeleteObjectOnRemove As Boolean) As XPCollection(Of T)
-            Dim NewXpC As New XPCollection(Of T)(DirectCast(XpC, XPBaseCollection), Filter)
+            Dim NewXpC As New XPCollection(Of T)(XpC, Filter)
             NewXpC.DeleteObjectOnRemove = DeleteObjectOnRemove
             Return NewXpC
         End Function
