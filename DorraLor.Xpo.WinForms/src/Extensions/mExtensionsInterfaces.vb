@@ -24,40 +24,40 @@ Public Module mExtensionsInterfaces
         Dim GetProp As PropertyInfo = GetType(Control).GetProperty("ParentInternal", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim X As Control = C
         'Stack der Example
-        Dim StackEx As New Stack(Of Control)({C}) 'Stack For Searching Userdefinierten Control
+        Dim ParentChain As New Stack(Of Control)({C}) 'Stack For Searching Userdefinierten Control
         While X IsNot Nothing
             If Not X Is C Then
                 If HatIHasRowOfType(X, Type) Then Return X
-                StackEx.Push(X)
+                ParentChain.Push(X)
             End If
             X = GetProp.GetValue(X)
         End While
 
 
         ' Falls back to searching the subtrees of C and its ancestors.
-        Return CheckUserControl(StackEx.ToArray, Type)
+        Return CheckUserControl(ParentChain.ToArray, Type)
     End Function
 
     Private Function CheckUserControl(ControlLst As IEnumerable(Of Control), Type As Type) As IHasRowOfType
-        Dim StackEx As New Stack(Of Control)(ControlLst) 'Stack For Searching Userdefinierten Control
-        Dim stack As New Stack(Of Control)(ControlLst)
+        Dim ToSearch As New Stack(Of Control)(ControlLst) 'Stack For Searching Userdefinierten Control
+        Dim ParentChain As New Stack(Of Control)(ControlLst)
 
         Dim CheckedControls As New Stack(Of Control)
         Dim ctrl As Control
-        While StackEx.Count > 0
+        While ToSearch.Count > 0
 
             'One Not System Control
-            ctrl = StackEx.Pop
+            ctrl = ToSearch.Pop
 
             ' Each ancestor's Controls holds the next chain member again; this stops revisiting.
             If Not CheckedControls.Contains(ctrl) Then
                 CheckedControls.Push(ctrl)
                 ' Chain members are not tested again, only their children are searched.
-                If Not stack.Contains(ctrl) Then
+                If Not ParentChain.Contains(ctrl) Then
                     If HatIHasRowOfType(ctrl, Type) Then Return ctrl
                 End If
                 For Each c As Control In ctrl.Controls
-                    StackEx.Push(c)
+                    ToSearch.Push(c)
                 Next
             End If
         End While
