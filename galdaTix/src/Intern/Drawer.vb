@@ -734,8 +734,8 @@ Namespace Intern
             mTools.Order(x1, x2)
             mTools.Order(y1, y2)
 
-            resP1 = New PointF(CSng(x1), CSng(y1))
-            resP2 = New PointF(CSng(x2), CSng(y2))
+            resP1 = New PointF(x1, y1)
+            resP2 = New PointF(x2, y2)
         End Sub
         ''' <summary>
         ''' Scales below 0.1, including zero and negative values, count as 1. Example: Scale_X 0.5
