@@ -124,25 +124,25 @@ Namespace Intern
       ' draw nothing.
       Select Case Args.Side_Papier
         Case ToolStripStatusLabelBorderSides.Left
-          PointEndsAt_Papier = New PointF(CSng(Args.Box.X2 - LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg), 0) '   Vertikal...'
+          PointEndsAt_Papier = New PointF(Args.Box.X2 - LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, 0) '   Vertikal...'
           Box.X1 = PointEndsAt_Papier.X - Args.Ueberstand_MM
           Box.X2 -= LineAbstand_Beg_MM
-          DiffP_Papier.X = CSng(Box.X2)
+          DiffP_Papier.X = Box.X2
 
         Case ToolStripStatusLabelBorderSides.Top
 
-          PointEndsAt_Papier = New PointF(0, CSng(Args.Box.Y2 - LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg))
+          PointEndsAt_Papier = New PointF(0, Args.Box.Y2 - LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg)
           Box.Y1 = Args.Box.Y2 - LineAbstand_Beg_MM
           Box.Y2 = PointEndsAt_Papier.Y - Args.Ueberstand_MM
           DiffP_Papier.Y = Box.Y1
 
         Case ToolStripStatusLabelBorderSides.Right
-          PointEndsAt_Papier = New PointF(CSng(Args.Box.X1 + LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg), 0)   ' Vertikal...'
+          PointEndsAt_Papier = New PointF(Args.Box.X1 + LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg, 0)   ' Vertikal...'
           Box.X1 = Args.Box.X1 + LineAbstand_Beg_MM
           Box.X2 = PointEndsAt_Papier.X + Args.Ueberstand_MM
           DiffP_Papier.X = Box.X1
         Case ToolStripStatusLabelBorderSides.Bottom
-          PointEndsAt_Papier = New PointF(0, CSng(Args.Box.Y1 + LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg))
+          PointEndsAt_Papier = New PointF(0, Args.Box.Y1 + LineAbstand_End_MM_Ohne_Ueberstand_MitOffsetzuPg)
           Box.Y1 = Args.Box.Y1 + LineAbstand_Beg_MM
           Box.Y2 = PointEndsAt_Papier.Y + Args.Ueberstand_MM
           DiffP_Papier.Y = Box.Y1
@@ -162,22 +162,22 @@ Namespace Intern
         ' that position.
         Select Case Args.Side_Papier
           Case ToolStripStatusLabelBorderSides.Left
-            PointEndsAt_Papier.Y = CSng(Args.Box.Y2 - CurDiff)
+            PointEndsAt_Papier.Y = Args.Box.Y2 - CurDiff
             LineBox.Y1 = PointEndsAt_Papier.Y
             LineBox.Y2 = PointEndsAt_Papier.Y
             DiffP_Papier.Y = LineBox.Y1
           Case ToolStripStatusLabelBorderSides.Top
-            PointEndsAt_Papier.X = CSng(Args.Box.X1 + CSng(CurDiff))
+            PointEndsAt_Papier.X = Args.Box.X1 + CurDiff
             LineBox.X1 = PointEndsAt_Papier.X
             LineBox.X2 = PointEndsAt_Papier.X
             DiffP_Papier.X = LineBox.X1
           Case ToolStripStatusLabelBorderSides.Right
-            PointEndsAt_Papier.Y = CSng(Args.Box.Y2 - CurDiff)
+            PointEndsAt_Papier.Y = Args.Box.Y2 - CurDiff
             LineBox.Y1 = PointEndsAt_Papier.Y
             LineBox.Y2 = PointEndsAt_Papier.Y
             DiffP_Papier.Y = LineBox.Y1
           Case ToolStripStatusLabelBorderSides.Bottom
-            PointEndsAt_Papier.X = CSng(Args.Box.X1 + CurDiff)
+            PointEndsAt_Papier.X = Args.Box.X1 + CurDiff
             LineBox.X1 = PointEndsAt_Papier.X
             LineBox.X2 = PointEndsAt_Papier.X
             DiffP_Papier.X = LineBox.X1
@@ -244,7 +244,7 @@ Namespace Intern
 
               ' The label centre moves past the tick end by half the text height plus 1 mm. For
               ' example, height 3 gives 2.5 mm.
-              Add_DiffToP(Pend, CSng(TextSizeResult.SizeMM.Height / 2 + 1)) ' nur weil Ls aber in Text in Breite und nicht Höhe gemässen wird....'
+              Add_DiffToP(Pend, TextSizeResult.SizeMM.Height / 2 + 1) ' nur weil Ls aber in Text in Breite und nicht Höhe gemässen wird....'
 
               Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, Font, sT, Args.Color,
                                                    Pend, LeftOrRight, 1, Draw.Args.Appearances.BackColor, TextAnhaengenFuerMeasure)
