@@ -372,9 +372,9 @@ Namespace Intern
               ' The background rectangle covers the text plus 0.3 mm on each end. For example,
               ' text 8 mm wide gives 8.6 mm. On vertical lines width and height are swapped
               ' because the text runs along the line.
-              Dim diff As Single = CSng(TextSize.Width / 2 + Extra_Weiss_MM)
-              Dim Hoehe As Single = CSng(ResSize.SizeMM.Height / 2)
-              rect = New RectangleF(CSng(TextP.X - Hoehe), CSng(TextP.Y - diff), CSng(Hoehe * 2), CSng(diff * 2))
+              Dim diff As Single = TextSize.Width / 2 + Extra_Weiss_MM
+              Dim Hoehe As Single = ResSize.SizeMM.Height / 2
+              rect = New RectangleF(TextP.X - Hoehe, TextP.Y - diff, Hoehe * 2, diff * 2)
 
             Case EN.MeasureTextPosition.AboveLine
               ' AboveLine moves the text half its height away from the panel on either side, and
@@ -391,9 +391,9 @@ Namespace Intern
         Else
           Select Case Args.MeasureInfos.MeasureTextPosition
             Case EN.MeasureTextPosition.InLine
-              Dim diff As Single = CSng(TextSize.Width / 2 + Extra_Weiss_MM)
-              Dim Hoehe As Single = CSng(ResSize.SizeMM.Height / 2)
-              rect = New RectangleF(CSng(TextP.X - diff), CSng(TextP.Y - Hoehe), CSng(diff * 2), CSng(Hoehe * 2))
+              Dim diff As Single = TextSize.Width / 2 + Extra_Weiss_MM
+              Dim Hoehe As Single = ResSize.SizeMM.Height / 2
+              rect = New RectangleF(TextP.X - diff, TextP.Y - Hoehe, diff * 2, Hoehe * 2)
 
             Case EN.MeasureTextPosition.AboveLine
               TextP.Y = TextP.Y + CSng(TextSize.Height * 0.5 * (If(Args.Side_Papier = ToolStripStatusLabelBorderSides.Top, -1, 1)))
