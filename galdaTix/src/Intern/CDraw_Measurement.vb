@@ -484,19 +484,19 @@ Namespace Intern
         ' Left means the line runs from P toward larger X. The arrow base therefore lies inside
         ' the line and the tip sits at P.
         Case SideEnum.Left  ' Ist Right
-          A = New PointF(P.X + Size.Width, CSng(P.Y + W2))
-          B = New PointF(P.X + Size.Width, CSng(P.Y - W2))
+          A = New PointF(P.X + Size.Width, P.Y + W2)
+          B = New PointF(P.X + Size.Width, P.Y - W2)
 
         Case SideEnum.Right ' ist left
-          A = New PointF(P.X - Size.Width, CSng(P.Y + W2))
-          B = New PointF(P.X - Size.Width, CSng(P.Y - W2))
+          A = New PointF(P.X - Size.Width, P.Y + W2)
+          B = New PointF(P.X - Size.Width, P.Y - W2)
 
         Case SideEnum.Top
-          A = New PointF(P.X + W2, CSng(P.Y - Size.Width))
-          B = New PointF(P.X - W2, CSng(P.Y - Size.Width))
+          A = New PointF(P.X + W2, P.Y - Size.Width)
+          B = New PointF(P.X - W2, P.Y - Size.Width)
         Case SideEnum.Bottom
-          A = New PointF(P.X + W2, CSng(P.Y + Size.Width))
-          B = New PointF(P.X - W2, CSng(P.Y + Size.Width))
+          A = New PointF(P.X + W2, P.Y + Size.Width)
+          B = New PointF(P.X - W2, P.Y + Size.Width)
         Case Else
           Exit Sub
       End Select
