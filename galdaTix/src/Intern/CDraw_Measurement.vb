@@ -411,14 +411,14 @@ Namespace Intern
           Draw.DrawObjects.Add_Rect(Flag.Bemassung, rect, System.Drawing.Color.Red, HintergrundFarbe, Draw.Args.Appearances.BackColor, 0, BorderSide.All)
         End If
 
-        Dim tempKolor As Color = Draw.Args.Appearances.BackColor
-        If tempKolor = System.Drawing.Color.Transparent Then tempKolor = System.Drawing.Color.White
+        Dim TextBackColor As Color = Draw.Args.Appearances.BackColor
+        If TextBackColor = System.Drawing.Color.Transparent Then TextBackColor = System.Drawing.Color.White
 
-        tempKolor = System.Drawing.Color.White '  tempweise
+        TextBackColor = System.Drawing.Color.White '  tempweise
         Dim OT As galdaTix.Draw.OptiText
 
         OT = Draw.DrawObjects.Add_Text_MidPoint(Flag.Bemassung, ResSize.Font, sT, Args.Color,
-                                                            TextP, LeftOrRight, 0, tempKolor, TextAnhaengenFuerMeasure)
+                                                            TextP, LeftOrRight, 0, TextBackColor, TextAnhaengenFuerMeasure)
 
 #End Region
 
