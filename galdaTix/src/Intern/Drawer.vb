@@ -610,10 +610,10 @@ Namespace Intern
                             Pz = P1
                         End If
 
-                        Dim bIsAngTrans = Args.DrawInfos.Ansicht = Ansicht.Liegend
-                        bIsAngTrans = False
+                        Dim Gedreht = Args.DrawInfos.Ansicht = Ansicht.Liegend
+                        Gedreht = False
 
-                        DrawObjects.Add_Text_an_Point_ausrichten(Draw.Flag.SchnittlinieText, Ap.Text.Font.Get_Font, TextP, Ap.Text.Color, Pz, bIsAngTrans, Align, OffX, OffY)
+                        DrawObjects.Add_Text_an_Point_ausrichten(Draw.Flag.SchnittlinieText, Ap.Text.Font.Get_Font, TextP, Ap.Text.Color, Pz, Gedreht, Align, OffX, OffY)
                     End If
 
                 Next
