@@ -505,8 +505,8 @@ Public Class DrawerTree
     ''' Rods show only the length; sheets append the width, e.g. 3000 and 1500 give "3000 x
     ''' 1500".
     ''' </summary>
-    Private Function GetText_LxB(Lengh As Double, Width As Double, IsDim1 As Boolean) As String
-        Dim Tx = GetTextZahl(Lengh)
+    Private Function GetText_LxB(Length As Double, Width As Double, IsDim1 As Boolean) As String
+        Dim Tx = GetTextZahl(Length)
         If Not IsDim1 Then Tx += " x " & GetTextZahl(Width)
         Return Tx
 
