@@ -59,8 +59,8 @@ Namespace Helpers
 
         Public Function ItemWithValuesOfSegement(Segment As CSegment) As CSegment
             With Me
-                For Each aSegement As CSegment In .ToArray
-                    If aSegement.Equals(Segment) Then Return aSegement
+                For Each Seg As CSegment In .ToArray
+                    If Seg.Equals(Segment) Then Return Seg
                 Next
             End With
             Return Nothing
