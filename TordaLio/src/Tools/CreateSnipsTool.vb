@@ -427,20 +427,20 @@ Namespace Tools
         ''' </summary>
         Private Function Hole_Alle_Segmente(Box As IPosition, SB As ISourceBlanc) As CSegments
             Dim Alle_Segs As CSegments
-            Dim Delta_Brnd As Double
+            Dim Thickness As Double
 
             Alle_Segs = New CSegments
-            Delta_Brnd = Project.Source.CutWidth
+            Thickness = Project.Source.CutWidth
 
             ' Add all Segments from all cuts
             For Each Cut As IResultCut In PG.Cuts
                 For Each P As IResultPosition In Cut.Positions
                     Alle_Segs.Add_SG(Factory, P.Left, P.Right, True, P.Top)
-                    Alle_Segs.Add_SG(Factory, P.Left, P.Right, True, P.Bottom - Delta_Brnd)
+                    Alle_Segs.Add_SG(Factory, P.Left, P.Right, True, P.Bottom - Thickness)
 
                     ' Add_SG drops negative positions, so a part at the left or bottom sheet edge
                     ' adds no edge there.
-                    Alle_Segs.Add_SG(Factory, P.Bottom, P.Top, False, P.Left - Delta_Brnd)
+                    Alle_Segs.Add_SG(Factory, P.Bottom, P.Top, False, P.Left - Thickness)
                     Alle_Segs.Add_SG(Factory, P.Bottom, P.Top, False, P.Right)
                 Next
             Next
@@ -450,9 +450,9 @@ Namespace Tools
 
                 R = Rest
                 Alle_Segs.Add_SG(Factory, R.Left, R.Right, True, R.Top)
-                Alle_Segs.Add_SG(Factory, R.Left, R.Right, True, R.Bottom - Delta_Brnd)
+                Alle_Segs.Add_SG(Factory, R.Left, R.Right, True, R.Bottom - Thickness)
 
-                Alle_Segs.Add_SG(Factory, R.Bottom, R.Top, False, R.Left - Delta_Brnd)
+                Alle_Segs.Add_SG(Factory, R.Bottom, R.Top, False, R.Left - Thickness)
                 Alle_Segs.Add_SG(Factory, R.Bottom, R.Top, False, R.Right)
             Next
 
