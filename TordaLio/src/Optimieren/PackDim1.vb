@@ -130,13 +130,13 @@ Friend Class PackDim1
         With CalcDxDim1
             ' Subtracting 1 leaves the loop empty when no piece was used.
             Dim countUtilized = .TotalNumberOfUtilizedRepositoryPieces - 1
-            For Blanc = 0 To countUtilized
+            For BarIndex = 0 To countUtilized
                 Dim Pkg = Factory.CreateOptiObject(Of IPackage)
                 result.Packages.AddItem(Pkg)
                 Pkg.Count = 1
                 Dim RepoIndex As Integer
                 Dim RepoId As Integer
-                .GetUtilizedRepositoryPiece(Blanc, RepoIndex, RepoId)
+                .GetUtilizedRepositoryPiece(BarIndex, RepoIndex, RepoId)
                 ' RepoIndex indexes Blancs_Einzeln because repository slots were filled in that
                 ' list's order.
                 Dim rb = Blancs_Einzeln(RepoIndex)
@@ -147,7 +147,7 @@ Friend Class PackDim1
                 Dim OxRotated As Integer
                 Dim OyRotated As Integer
                 Dim OzRotated As Integer
-                .GetNumberOfUtilizedDemandPieces(Blanc, Count, 0, 0)
+                .GetNumberOfUtilizedDemandPieces(BarIndex, Count, 0, 0)
                 Dim x As Double
                 Dim w As Double
 
@@ -159,7 +159,7 @@ Friend Class PackDim1
                 For z = 0 To Count - 1
                     Dim Cut = Factory.CreateOptiObject(Of IResultCut)
                     Pkg.Cuts.AddItem(Cut)
-                    .GetUtilizedDemandPiece(Blanc, z, RepoIndex, DemandIndex, OxRotated, OyRotated, OzRotated, RepoId, DemandId)
+                    .GetUtilizedDemandPiece(BarIndex, z, RepoIndex, DemandIndex, OxRotated, OyRotated, OzRotated, RepoId, DemandId)
                     Dim zu = Cuts_Einzeln(DemandIndex)
                     Cut.SourceCutId = zu.Id
                     Dim pos = Factory.CreateOptiObject(Of IResultPosition)
