@@ -129,8 +129,8 @@ Friend Class PackDim1
         result.Statistics.Iterations = Iteration
         With CalcDxDim1
             ' Subtracting 1 leaves the loop empty when no piece was used.
-            Dim countUtilized = .TotalNumberOfUtilizedRepositoryPieces - 1
-            For BarIndex = 0 To countUtilized
+            Dim LastBarIndex = .TotalNumberOfUtilizedRepositoryPieces - 1
+            For BarIndex = 0 To LastBarIndex
                 Dim Pkg = Factory.CreateOptiObject(Of IPackage)
                 result.Packages.AddItem(Pkg)
                 Pkg.Count = 1
