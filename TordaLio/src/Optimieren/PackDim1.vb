@@ -21,15 +21,15 @@ Friend Class PackDim1
         'Daraus sollte nur ein Konstrukor mit New Keyword gestartet werden
         'Die Interne Funktionen sind für ByRef Aufruf und als Sub
         If Environment.Is64BitProcess Then
-            Dim IterDxDim1 As New CalcDx64BitDim1
-            AddHandler IterDxDim1.OnFinish, AddressOf Calculator_OnFinish
-            Calculator = IterDxDim1
-            CalcDxDim1 = IterDxDim1
+            Dim calc As New CalcDx64BitDim1
+            AddHandler calc.OnFinish, AddressOf Calculator_OnFinish
+            Calculator = calc
+            CalcDxDim1 = calc
         Else
-            Dim IterDxDim1 As New CalcDx32BitDim1
-            AddHandler IterDxDim1.OnFinish, AddressOf Calculator_OnFinish
-            Calculator = IterDxDim1
-            CalcDxDim1 = IterDxDim1
+            Dim calc As New CalcDx32BitDim1
+            AddHandler calc.OnFinish, AddressOf Calculator_OnFinish
+            Calculator = calc
+            CalcDxDim1 = calc
         End If
     End Sub
 
