@@ -46,12 +46,12 @@ Friend Class FktResult
         Next
         For Each Pg In Result.Packages
             For Each Fertigteil In Pg.Cuts
-                Dim UsedCut = Result.NotUsedCuts.ItemBySourceItemId(Fertigteil.SourceCutId)
+                Dim NotUsedCut = Result.NotUsedCuts.ItemBySourceItemId(Fertigteil.SourceCutId)
                 ' This relies on every SourceCutId in the packages also being in Source.Cuts.
-                UsedCut.Count -= (Fertigteil.Positions.Count * Pg.Count)
+                NotUsedCut.Count -= (Fertigteil.Positions.Count * Pg.Count)
             Next
-            Dim UsedBlanc = Result.NotUsedBlancs.ItemBySourceItemId(Pg.SourceBlancId)
-            UsedBlanc.Count -= Pg.Count
+            Dim NotUsedBlanc = Result.NotUsedBlancs.ItemBySourceItemId(Pg.SourceBlancId)
+            NotUsedBlanc.Count -= Pg.Count
         Next
         ' alles löschen wo der Bedarf 0 ist
         Result.NotUsedBlancs.RemoveItemsWithCount0
