@@ -26,35 +26,35 @@ Public Class ProjectResultUsedBlancLst
         Dim packs = calcPrj.Result.Packages.Where(Function(x) x.Dimension = Dimension)
 
         For Each packGroup In packs.GroupBy(Function(x) x.SourceBlanc)
-            Dim prj As New ProjectUsedBlanc
-            prj.SourceBlanc = packGroup.Key
+            Dim ublanc As New ProjectUsedBlanc
+            ublanc.SourceBlanc = packGroup.Key
             For Each pack In packGroup.ToList
-                prj.CountOfBlanc += pack.Count
+                ublanc.CountOfBlanc += pack.Count
                 ' Each pattern's gain is weighted by how often it is used. Dividing by
                 ' CountOfBlanc later gives the weighted average, e.g. gains 0.8 x2 and 0.5 x1 give
                 ' (1.6 + 0.5) / 3 = 0.7.
-                prj.GainPercent += pack.GainInfo.Gain * pack.Count
+                ublanc.GainPercent += pack.GainInfo.Gain * pack.Count
                 For Each cut In pack.Cuts
                     ' Cuts per pattern times the number of times the pattern is used.
-                    prj.CountCutsTotal += cut.Count * pack.Count
+                    ublanc.CountCutsTotal += cut.Count * pack.Count
                 Next
                 If Dimension = DimensionEnum.dim1 Then
-                    prj.AreaOrLengthTotal += pack.SummariesTotal.SumDim1CalcHeightBlancs
-                    prj.AreaOrLengthPacked += pack.SummariesTotal.SumDim1HeightPacked
+                    ublanc.AreaOrLengthTotal += pack.SummariesTotal.SumDim1CalcHeightBlancs
+                    ublanc.AreaOrLengthPacked += pack.SummariesTotal.SumDim1HeightPacked
                 Else
-                    prj.AreaOrLengthTotal += pack.SummariesTotal.SumDim2CalcAreaBlancs
-                    prj.AreaOrLengthPacked += pack.SummariesTotal.SumDim2AreaPacked
+                    ublanc.AreaOrLengthTotal += pack.SummariesTotal.SumDim2CalcAreaBlancs
+                    ublanc.AreaOrLengthPacked += pack.SummariesTotal.SumDim2AreaPacked
                 End If
 
             Next
             ' Lengths are scaled by 1000 and areas by 1,000,000, e.g. 2500 becomes 2.5.
             Dim Umr As Integer = If(Dimension = DimensionEnum.dim1, 1000, 1000000)
-            prj.AreaOrLengthTotal /= Umr
-            prj.AreaOrLengthPacked /= Umr
-            prj.GainPercent = prj.GainPercent / prj.CountOfBlanc
+            ublanc.AreaOrLengthTotal /= Umr
+            ublanc.AreaOrLengthPacked /= Umr
+            ublanc.GainPercent = ublanc.GainPercent / ublanc.CountOfBlanc
             ' Converts the weighted fraction to a percentage, e.g. 0.7 becomes 70.
-            prj.GainPercent *= 100
-            ProjectUsedBlancs.Add(prj)
+            ublanc.GainPercent *= 100
+            ProjectUsedBlancs.Add(ublanc)
         Next
 
 
