@@ -251,18 +251,18 @@ Imports DorraLor
             Ret.Materials.Add(New OptiObjects.Material With {.Key = "", .Dimension = OnlyOneMaterialDimension, .CutWidth = OnlyOneMaterialCutWidth})
         Else
             ' Every material is added, whether or not any used blank or cut refers to it.
-            For Each get_mat In Materials
-                Ret.Materials.Add(get_mat)
+            For Each Mat In Materials
+                Ret.Materials.Add(Mat)
             Next
         End If
 
-        For Each get_Blanc In Blancs
-            If get_Blanc.Use Then Ret.Blancs.Add(get_Blanc)
+        For Each Blanc In Blancs
+            If Blanc.Use Then Ret.Blancs.Add(Blanc)
         Next
 
         ' durch alle ein- und Ausschnitte durchgehen und die hinzufügen, daaus soll dann der Optischnitt entstehen
-        For Each get_Cut In Cuts
-            If get_Cut.Use Then Ret.Cuts.Add(get_Cut)
+        For Each Cut In Cuts
+            If Cut.Use Then Ret.Cuts.Add(Cut)
         Next
 
         ' die Umfangparameter
@@ -272,11 +272,11 @@ Imports DorraLor
 
         ' wenn wir einen Material nur zu verwenden, dann geben wir die Keys in Ein und Aussschnitte frei 
         If OnlyOneMaterialUse Then
-            For Each get_Blanc In RetCopy.Blancs
-                get_Blanc.MaterialKey = ""
+            For Each Blanc In RetCopy.Blancs
+                Blanc.MaterialKey = ""
             Next
-            For Each get_Cut In RetCopy.Cuts
-                get_Cut.MaterialKey = ""
+            For Each Cut In RetCopy.Cuts
+                Cut.MaterialKey = ""
             Next
         End If
 
@@ -383,8 +383,8 @@ Imports DorraLor
         If OnlyOneMaterialUse Then
             CheckDimensionMulti(Ret, OnlyOneMaterialDimension)
         Else
-            For Each get_Mat In Materials
-                CheckDimensionMulti(Ret, get_Mat.Dimension)
+            For Each Mat In Materials
+                CheckDimensionMulti(Ret, Mat.Dimension)
             Next
         End If
 
