@@ -326,25 +326,25 @@ Imports DorraLor
     Sub CheckValidElements()
         ' zuerst prüfen, ob die Bestandteile überhaupt eine Menge > 0 haben
 
-        Dim tmp As String = ""
+        Dim Msg As String = ""
 
         ' Select Case True takes the first matching case, so only the first missing part is
         ' reported. Counts include items whose Use is off, so all-unused blanks still pass.
         Select Case True
             Case Blancs.Count = 0
-                tmp = "Keine Rohlinge angegeben"
+                Msg = "Keine Rohlinge angegeben"
 
             Case Cuts.Count = 0
-                tmp = "Keine Zuschnitte angegeben"
+                Msg = "Keine Zuschnitte angegeben"
 
             ' Materials are not required in single-material mode, because ToCalcSource then
             ' supplies its own material.
             Case Not OnlyOneMaterialUse AndAlso Materials.Count = 0
-                tmp = "Keine Materialien angegeben"
+                Msg = "Keine Materialien angegeben"
 
         End Select
 
-        If tmp <> "" Then Throw New ExceptionInfo(tmp, Typ.Info)
+        If Msg <> "" Then Throw New ExceptionInfo(Msg, Typ.Info)
 
     End Sub
 
