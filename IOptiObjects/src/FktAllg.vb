@@ -28,13 +28,13 @@ Public Class FktAllg
     ''' One line per message, from the outer exception to the innermost. Empty messages are skipped.
     ''' </summary>
     Public Shared Function HoleErrText(ByVal EX As Exception) As String
-        Dim o As String = ""
+        Dim ErrText As String = ""
         While Not EX Is Nothing
             Dim FehlerText As String = EX.Message
-            TH(o, FehlerText, vbNewLine)
+            TH(ErrText, FehlerText, vbNewLine)
             EX = EX.InnerException
         End While
-        Return o
+        Return ErrText
     End Function
 
     ''' <summary>
