@@ -20,8 +20,8 @@ Public Module ExtensionsIPosition
     <Extension> Public Function Get_Total_Dim2(Of T As IPosition)(Lst As IEnumerable(Of T)) As Double
         ' Sums Width times Height, e.g. boxes 2x3 and 4x5 give 26.
         Dim Value As Double = 0
-        For Each Pack In Lst
-            Value += Pack.Area
+        For Each Item In Lst
+            Value += Item.Area
         Next
         Return Value
     End Function
