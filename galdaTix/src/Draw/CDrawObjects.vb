@@ -241,9 +241,9 @@ Public Class CDrawObjects
     End Function
 
     Function Add_Text(Flag As Flag, Text As String, Rect As RectangleF, Font As Font, Color As Color) As OptiText
-        ' Border width 0 and BorderSide 0 mean no border, and alignment 0 becomes MiddleCenter in
+        ' Border width 0 and BorderSide.None mean no border, and alignment 0 becomes MiddleCenter in
         ' the full overload.
-        Return Add_Text(Flag, Text, Rect, Font, Color, Nothing, Nothing, 0, 0, False, TextMode.InLayoutRectangle, 0)
+        Return Add_Text(Flag, Text, Rect, Font, Color, Nothing, Nothing, 0, BorderSide.None, False, TextMode.InLayoutRectangle, 0)
     End Function
 
 
