@@ -29,11 +29,11 @@ Public Class FktInfoValues
 
         ' The item's dimension comes from the material with the same key, or from the caller's
         ' fallback when none is found.
-        Dim X As RensaBex.OptiObjects.Material = Materials.FindFirst(Function(x1) x1.Key = SourceItem.MaterialKey)
-        If X Is Nothing Then
+        Dim Mat As RensaBex.OptiObjects.Material = Materials.FindFirst(Function(x1) x1.Key = SourceItem.MaterialKey)
+        If Mat Is Nothing Then
             SourceItem.CalculationDimension = TypDimensionMaterialNotFound
         Else
-            SourceItem.CalculationDimension = X.Dimension
+            SourceItem.CalculationDimension = Mat.Dimension
         End If
 
     End Sub
