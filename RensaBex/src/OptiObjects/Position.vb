@@ -87,8 +87,7 @@ Namespace OptiObjects
     End Property
 
     Public Overrides Function ToString() As String
-      Dim C As String = MyBase.ToString()
-      Return String.Format("{0} - LTWH: {1}, {2}, {3}, {4}", C, Left, Top, Width, Height)
+      Return String.Format("{0} - LTWH: {1}, {2}, {3}, {4}", MyBase.ToString(), Left, Top, Width, Height)
     End Function
 
     ''' <summary>
