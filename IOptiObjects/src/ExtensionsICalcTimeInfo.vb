@@ -21,8 +21,7 @@ Public Module ExtensionsICalcTimeInfo
     ''' E.g. a difference of 0.5 days gives 43,200,000 ms.
     ''' </summary>
     <Extension> Public Function TimeCalculatedInMs(Value As ICalcTimeInfo) As Double
-        Dim TimeSpan As TimeSpan = Value.EndDateUtc.Subtract(Value.BeginDateUtc)
-        Return TimeSpan.TotalMilliseconds
+        Return Value.EndDateUtc.Subtract(Value.BeginDateUtc).TotalMilliseconds
     End Function
 
 End Module
