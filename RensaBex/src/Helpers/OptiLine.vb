@@ -83,9 +83,9 @@ Namespace Helpers
         Public ReadOnly Property Length() As Double
             Get
                 ' Euclidean distance, e.g. from (0,0) to (3,4) gives 5.
-                Dim dX As Double = Me.dX
-                Dim dY As Double = Me.dY
-                Return Math.Sqrt(dX * dX + dY * dY)
+                Dim deltaX As Double = Me.dX
+                Dim deltaY As Double = Me.dY
+                Return Math.Sqrt(deltaX * deltaX + deltaY * deltaY)
             End Get
         End Property
 
