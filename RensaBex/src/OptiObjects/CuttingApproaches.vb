@@ -188,7 +188,7 @@ Namespace OptiObjects
         End Property
         Private _Left As CuttingApproachLst
 
-        Private Property _Left1() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Left
+        Private Property ICuttingApproaches_Left() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Left
             Get
                 Return Me.Left
             End Get
@@ -208,7 +208,7 @@ Namespace OptiObjects
         End Property
         Private _Top As CuttingApproachLst
 
-        Private Property _Top1() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Top
+        Private Property ICuttingApproaches_Top() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Top
             Get
                 Return Me.Top
             End Get
@@ -228,7 +228,7 @@ Namespace OptiObjects
         End Property
         Private _Right As CuttingApproachLst
 
-        Private Property _Right1() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Right
+        Private Property ICuttingApproaches_Right() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Right
             Get
                 Return Me.Right
             End Get
@@ -248,7 +248,7 @@ Namespace OptiObjects
         End Property
         Private _Bottom As CuttingApproachLst
 
-        Private Property _Bottom1() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Bottom
+        Private Property ICuttingApproaches_Bottom() As IEnumerable(Of ICuttingApproach) Implements ICuttingApproaches.Bottom
             Get
                 Return Me.Bottom
             End Get
