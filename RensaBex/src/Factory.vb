@@ -11,11 +11,11 @@ Public Class Factory
     ''' falls to the exception.
     ''' </summary>
     Public Overridable Function CreateOptiObject(Of T)() As T Implements IFactory.CreateOptiObject
-        Dim T1 As Type = GetType(T)
+        Dim TypeToCreate As Type = GetType(T)
 
         Dim Obj As Object = Nothing
 
-        Select Case T1
+        Select Case TypeToCreate
             Case GetType(IGainInfo)
                 Obj = New GainInfo
             Case GetType(IGuillotineSnip)
@@ -66,7 +66,7 @@ Public Class Factory
             ' Any unlisted type throws instead of returning Nothing, so every new interface needs
             ' its own case here.
             Case Else
-                Throw New Exception(String.Format("Nocht nicht implentiert {0}", T1.Name))
+                Throw New Exception(String.Format("Nocht nicht implentiert {0}", TypeToCreate.Name))
 
         End Select
         Return DirectCast(Obj, T)
