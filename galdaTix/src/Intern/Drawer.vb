@@ -513,8 +513,8 @@ Namespace Intern
 
                         Trimp.Set_Scaled(ScaX, ScaY)
 
-                        Dim To_R = Trimp.ToMyRect_Scaled
-                        ArgsTrans.Convert_Rect(To_R, Pg.IsDim1, True)
+                        Dim TrimRect = Trimp.ToMyRect_Scaled
+                        ArgsTrans.Convert_Rect(TrimRect, Pg.IsDim1, True)
 
                         DrawObjects.Add_Rect(Draw.Flag.Anschnitt, ArgsTrans.Converted_R, Appearance_Anschnitte.BackColor, Appearance_Anschnitte.BorderColor, 1, True)
 
