@@ -122,28 +122,28 @@ Class CLayoutPackage
                     .X2 -= MA_RE_MM
                     .Y2 -= MA_UN_MM
 
-                    Dim _Width_Maximal_For_Package As Single
+                    Dim Width_Maximal_For_Package As Single
 
                     If blnDim1 Then
                         If Draw.IsUebersicht Then
-                            _Width_Maximal_For_Package = Draw.Args.Appearances.Overview_Dim1.Width_Maximal_For_Package
+                            Width_Maximal_For_Package = Draw.Args.Appearances.Overview_Dim1.Width_Maximal_For_Package
                         Else
-                            _Width_Maximal_For_Package = Draw.Args.Appearances.Detail_Dim1.Width_Maximal_For_Package
+                            Width_Maximal_For_Package = Draw.Args.Appearances.Detail_Dim1.Width_Maximal_For_Package
                         End If
 
                         If Draw.IsGedreht Then
                             resScal = .dX / SB_Size.Width
                             ' The strip width is capped at the height left after the margins.
-                            If _Width_Maximal_For_Package > .dY Then _Width_Maximal_For_Package = mExtensions.Abs(.dY)
+                            If Width_Maximal_For_Package > .dY Then Width_Maximal_For_Package = mExtensions.Abs(.dY)
                             ' SB_Size is a local copy, so the strip's world width is passed on
                             ' only through SB_Width_Dim1_World. For example, dX 200 mm over 2000
                             ' units gives a scale of 0.1, so a 30 mm strip becomes 300 units.
-                            SB_Size.Height = _Width_Maximal_For_Package / resScal
+                            SB_Size.Height = Width_Maximal_For_Package / resScal
                             Draw.SB_Width_Dim1_World = SB_Size.Height
                         Else
                             resScal = .dY / SB_Size.Height
-                            If _Width_Maximal_For_Package > .dX Then _Width_Maximal_For_Package = .dX
-                            SB_Size.Width = _Width_Maximal_For_Package / resScal
+                            If Width_Maximal_For_Package > .dX Then Width_Maximal_For_Package = .dX
+                            SB_Size.Width = Width_Maximal_For_Package / resScal
                             Draw.SB_Width_Dim1_World = SB_Size.Width
                         End If
 
