@@ -121,32 +121,32 @@ Friend Class PackDim2
       With CalcDxDim2
          .NumberOfRepositoryPieces() = Blancs_Einzeln.Count
          For i As Integer = 0 To Blancs_Einzeln.Count - 1
-            Dim _Blanc As ISourceBlanc = Blancs_Einzeln(i)
+            Dim Blanc As ISourceBlanc = Blancs_Einzeln(i)
             Dim numHoles As Integer = 0
-            If _Blanc.Holes IsNot Nothing Then numHoles = _Blanc.Holes.Count
-            Dim IdBlanc As Integer = _Blanc.Id
+            If Blanc.Holes IsNot Nothing Then numHoles = Blanc.Holes.Count
+            Dim IdBlanc As Integer = Blanc.Id
             ' The optimizer takes height before width.
-            .SetRepositoryPiece(i, CInt(_Blanc.CalculationHeight * Fak), CInt(_Blanc.CalculationWidth * Fak), 0, 0, 0, 0, IdBlanc, _Blanc.Priority, numHoles)
+            .SetRepositoryPiece(i, CInt(Blanc.CalculationHeight * Fak), CInt(Blanc.CalculationWidth * Fak), 0, 0, 0, 0, IdBlanc, Blanc.Priority, numHoles)
             For ih As Integer = 0 To numHoles - 1
-               Dim _hole As IHole = _Blanc.Holes(ih)
+               Dim Hole As IHole = Blanc.Holes(ih)
                ' not switch
-               Dim x1 As Integer = CInt(_hole.Left * Fak)
-               Dim y1 As Integer = CInt(_hole.Top * Fak)
-               Dim x2 As Integer = CInt(_hole.Right * Fak)
-               Dim y2 As Integer = CInt(_hole.Bottom * Fak)
+               Dim x1 As Integer = CInt(Hole.Left * Fak)
+               Dim y1 As Integer = CInt(Hole.Top * Fak)
+               Dim x2 As Integer = CInt(Hole.Right * Fak)
+               Dim y2 As Integer = CInt(Hole.Bottom * Fak)
                ' switch
                FktAllg.Tauschen(x1, y1)
                FktAllg.Tauschen(x2, y2)
-               .SetRepositoryHole(i, ih, x1, y1, x2, y2, _hole.Id)
+               .SetRepositoryHole(i, ih, x1, y1, x2, y2, Hole.Id)
             Next
          Next
          ' Demand pieces are expanded the same way, one entry per unit of Count.
          .NumberOfDemandPieces() = Cuts_Einzeln.Count
          For i As Integer = 0 To Cuts_Einzeln.Count - 1
-            Dim _Cut As ISourceCut = Cuts_Einzeln(i)
-            Dim IdCut As Integer = _Cut.Id
-            Dim bRot As Integer = CInt(IIf(_Cut.CanRotate, 1, 0))
-            .SetDemandPiece(i, CInt(_Cut.CalculationHeight * Fak), CInt(_Cut.CalculationWidth * Fak), bRot, IdCut, _Cut.Priority)
+            Dim Cut As ISourceCut = Cuts_Einzeln(i)
+            Dim IdCut As Integer = Cut.Id
+            Dim bRot As Integer = CInt(IIf(Cut.CanRotate, 1, 0))
+            .SetDemandPiece(i, CInt(Cut.CalculationHeight * Fak), CInt(Cut.CalculationWidth * Fak), bRot, IdCut, Cut.Priority)
          Next
       End With
    End Sub
