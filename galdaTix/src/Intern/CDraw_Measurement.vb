@@ -553,7 +553,7 @@ Namespace Intern
       Dim Res As New CuttingApproachLst
 
       Dim Invert As Boolean = False ' rechts_nach_Hier
-      Dim Side_Side_PgValues As ToolStripStatusLabelBorderSides = Args.Side_PgValues
+      Dim Side_PgValues As ToolStripStatusLabelBorderSides = Args.Side_PgValues
 
       Select Case Args.Side_Papier
         Case ToolStripStatusLabelBorderSides.Left
@@ -567,7 +567,7 @@ Namespace Intern
           Else
 
             If Draw.Args.DrawInfos.Show_Mirrored Then
-              Side_Side_PgValues = mExtensions.Invers(Side_Side_PgValues)
+              Side_PgValues = mExtensions.Invers(Side_PgValues)
             End If
 
           End If
@@ -578,7 +578,7 @@ Namespace Intern
           If Args.IstGedreht Then ' top
             If Draw.Args.DrawInfos.Show_Mirrored Then
               ' keine
-              Side_Side_PgValues = mExtensions.Invers(Side_Side_PgValues)
+              Side_PgValues = mExtensions.Invers(Side_PgValues)
             Else
               Invert = True
             End If
@@ -602,14 +602,14 @@ Namespace Intern
             End If
           Else
             If Draw.Args.DrawInfos.Show_Mirrored Then
-              Side_Side_PgValues = mExtensions.Invers(Side_Side_PgValues)
+              Side_PgValues = mExtensions.Invers(Side_PgValues)
             Else
             End If
           End If
         Case ToolStripStatusLabelBorderSides.Bottom
           If Args.IstGedreht Then
             If Draw.Args.DrawInfos.Show_Mirrored Then
-              Side_Side_PgValues = mExtensions.Invers(Side_Side_PgValues)
+              Side_PgValues = mExtensions.Invers(Side_PgValues)
             Else
               ' keine
             End If
@@ -625,7 +625,7 @@ Namespace Intern
         Case Else
           Exit Function
       End Select
-      Dim Side = CType(Side_Side_PgValues, SideEnum)
+      Dim Side = CType(Side_PgValues, SideEnum)
       Dim Approaches As CuttingApproachLst
       ' bei up and down xxx
       Approaches = Args.Package.CuttingApproaches?.Item_By_Side(Side)
