@@ -58,7 +58,7 @@ Namespace TypesToUse
         ''' first.
         ''' </summary>
         Public Sub SortForIndex()
-            Me.SortItems(Function(x) CType(x.SortIndex, IComparable))
+            Me.SortItems(Function(x) x.SortIndex)
         End Sub
 
     End Class
