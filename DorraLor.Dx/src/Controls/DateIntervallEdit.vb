@@ -224,8 +224,7 @@ Namespace Controls
     End Class
 
     Private Function GetNewBarSubItem(Name As String, Caption As String) As DXSubMenuItemDateVonBis
-        Dim BarSubItem As New DXSubMenuItemDateVonBis(Name, Caption, Nothing)
-        Return BarSubItem
+        Return New DXSubMenuItemDateVonBis(Name, Caption, Nothing)
     End Function
 
     ''' <summary>
