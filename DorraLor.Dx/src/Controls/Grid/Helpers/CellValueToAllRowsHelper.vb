@@ -25,8 +25,8 @@ Public Class CellValueToAllRowsHelper
         Public ReadOnly Property RowHandles As List(Of Integer)
         Public ReadOnly Property Value As Object
 
-        Friend Sub New(RowhHandles As List(Of Integer), Value As Object)
-            Me.RowHandles = RowhHandles
+        Friend Sub New(RowHandles As List(Of Integer), Value As Object)
+            Me.RowHandles = RowHandles
             Me.Value = Value
         End Sub
     End Class
