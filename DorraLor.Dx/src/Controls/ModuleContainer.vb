@@ -80,7 +80,7 @@ Namespace Controls
                     Invoke(Sub() lc.BringToFront())
                 Else
                     ' Read before the Add below, so it is true only for the first module.
-                    Dim mustdezDummi As Boolean = LoadedModules.Count = 0
+                    Dim MustRemoveDummi As Boolean = LoadedModules.Count = 0
                     DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(FindForm, GetType(Dx.Forms.WaitFormWithoutCancel), False, True, False)
                     OnAction(ModulInfo, ActionEnum.Loading, Nothing)
                     ' ControlType needs a parameterless constructor and must produce a Control;
@@ -92,7 +92,7 @@ Namespace Controls
                     Invoke(Sub()
                                Me.Controls.Add(lc)
                                Invoke(Sub() lc.BringToFront())
-                               If mustdezDummi Then
+                               If MustRemoveDummi Then
                                    Me.Controls.Remove(Dummi0)
                                End If
                            End Sub)
