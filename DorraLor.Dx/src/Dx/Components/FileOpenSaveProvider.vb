@@ -176,8 +176,8 @@ Public Class FileOpenSaveProvider
 
         ' Goes backwards so that RemoveAt does not shift buttons that are still to be checked.
         For i As Integer = Rpi.Buttons.Count - 1 To 0 Step -1
-            Dim s As EditorButton = Rpi.Buttons(i)
-            If coTagName.Equals(s.Tag) Then
+            Dim but As EditorButton = Rpi.Buttons(i)
+            If coTagName.Equals(but.Tag) Then
                 ' nix machen
             Else
                 Rpi.Buttons.RemoveAt(i)
