@@ -188,15 +188,15 @@ Public Class FileOpenSaveProvider
     Private Sub EhButtonPressed(sender As Object, e As ButtonPressedEventArgs)
         Dim tag As String = DorraLor.Extensions.ExtensionsString.Ok(TryCast(e.Button.Tag, String))
         If tag.StartsWith(coTagName, StringComparison.OrdinalIgnoreCase) Then
-            Dim Ser As ButtonEdit = sender
+            Dim ButtonEdit As ButtonEdit = sender
             Dim Info As COpenSaveInfo = Nothing
             ' Info is used below without a null check, so an InfoNotFound handler that does not
             ' cancel has to set Info.
-            If Me.InnerDictionary.ContainsKey(Ser) Then
+            If Me.InnerDictionary.ContainsKey(ButtonEdit) Then
                 Info = Me.InnerDictionary.Item(sender)
 
             Else ' --- PropsInfo nicht in Liste
-                Dim iNotFound As New eInfoNotFound(Ser)
+                Dim iNotFound As New eInfoNotFound(ButtonEdit)
                 RaiseEvent InfoNotFound(Me, iNotFound)
                 If iNotFound.Cancel Then Exit Sub
 
@@ -206,7 +206,7 @@ Public Class FileOpenSaveProvider
             Select Case Info.Mode
                 Case enMode.Open, enMode.Save
 
-                    Dim Text As String = Ser.Text
+                    Dim Text As String = ButtonEdit.Text
                     Dim FileName As String = String.Empty
                     Dim FileTitel As String = String.Empty
                     Dim Path As String = String.Empty
@@ -223,30 +223,30 @@ Public Class FileOpenSaveProvider
                     End If
                     ' Handlers may cancel or change InitDirectory; the dialog uses their
                     ' InitDirectory, not Path.
-                    Dim iShowing As New eShowingBefore(Ser, Info, Path)
+                    Dim iShowing As New eShowingBefore(ButtonEdit, Info, Path)
                     OnShowingBefore(iShowing)
                     If iShowing.Cancel Then Exit Sub
 
                     If Info.Mode = enMode.Open Then
                         FileName = WinForms.FktDialogs.Hole_Dateiname_Open(Info.Filter, 0, Info.StandardErweiterung,
                                                                             iShowing.InitDirectory, Info.CheckFileExist,
-                                                                           Ser, FileTitel, Info.Titel)
+                                                                           ButtonEdit, FileTitel, Info.Titel)
                     Else
                         FileName = WinForms.FktDialogs.Hole_Dateiname_Save("", Info.Filter, 0,
                                                                 Info.StandardErweiterung, iShowing.InitDirectory,
-                                                            Ser, Info.Titel, FileTitel, True)
+                                                            ButtonEdit, Info.Titel, FileTitel, True)
                     End If
 
                     ' The text changes only for a non-empty result. DoValidate then pushes the new
                     ' value through the editor validation.
                     If FileName <> "" Then
-                        Ser.Text = FileName
-                        Ser.DoValidate()
+                        ButtonEdit.Text = FileName
+                        ButtonEdit.DoValidate()
                     End If
 
                 Case enMode.Folder
 
-                    Dim Text As String = Ser.Text
+                    Dim Text As String = ButtonEdit.Text
                     Dim Path As String = String.Empty
 
                     If Text <> String.Empty Then
@@ -258,21 +258,21 @@ Public Class FileOpenSaveProvider
                         Catch ex As Exception
                         End Try
                     End If
-                    Dim iShowing As New eShowingBefore(Ser, Info, Path)
+                    Dim iShowing As New eShowingBefore(ButtonEdit, Info, Path)
                     OnShowingBefore(iShowing)
                     If iShowing.Cancel Then Exit Sub
 
                     Dim FolderDlg As New DorraLor.WinForms.Components.cFolderSelectDialog()
                     FolderDlg.Title = Info.Titel
                     FolderDlg.InitialDirectory = iShowing.InitDirectory
-                    If FolderDlg.ShowDialog(Ser) Then
-                        Ser.Text = FolderDlg.FileName
-                        Ser.DoValidate()
+                    If FolderDlg.ShowDialog(ButtonEdit) Then
+                        ButtonEdit.Text = FolderDlg.FileName
+                        ButtonEdit.DoValidate()
                     End If
 
                 ' Any other mode only shows a message and leaves the text unchanged.
                 Case Else
-                    mFktDirekt.MsgDxEx(Ser, $"Info.Mode not valid!")
+                    mFktDirekt.MsgDxEx(ButtonEdit, $"Info.Mode not valid!")
 
             End Select
         End If
