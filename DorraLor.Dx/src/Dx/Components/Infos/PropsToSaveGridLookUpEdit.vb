@@ -36,7 +36,6 @@ Namespace Dx.Components.Infos
       ' The size is read from the live popup form, not from the repository item.
       Dim PopUpForm As PopupGridLookUpEditForm = FktBaseEdits.Hole_PopupForm(GridLkpEdit)
       Me.PopupFormSize = PopUpForm.Size
-      Dim ViewProps As CPropsView = New CPropsView
       Me.PropsView.DoComponentFrom(UseComponent, RepoGridLkpEdit.View)
     End Sub
     Protected Overrides Sub DoComponentTo(UseComponent As cUseComponent, Component As System.ComponentModel.Component)

@@ -35,7 +35,6 @@ Namespace Dx.Components.Infos
       Dim GridLkpEdit As GridLookUpEdit = UseComponentRpi.ActiveEditor
       Dim PopUpForm As PopupGridLookUpEditForm = FktBaseEdits.Hole_PopupForm(GridLkpEdit)
       Me.PopupFormSize = PopUpForm.Size
-      Dim ViewProps As CPropsView = New CPropsView
       Me.PropsView.DoComponentFrom(UseComponent, RepoGridLkpEdit.View)
     End Sub
     ''' <summary>
