@@ -79,7 +79,6 @@ Public Class GridViewEditForm : Inherits fBaseDx
         ' DoSetData in Load iterates these editors, so they must exist before Load.
         Me.EditoInfos = FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroup(Me.LacMain.Root, Me.RowType, Nothing, Nothing, Nothing)
         Me.LblInfoRowTyp.Caption = $"RowType: '{Me.RowType?.Name}', {Me.EditoInfos?.Count} Editors"
-        Dim Row = Me.EditableRowClone
         For Each x In Me.EditoInfos
             AddHandler x.BaseEdit.EditValueChanged, AddressOf Me.EhEditValueChanged
         Next
