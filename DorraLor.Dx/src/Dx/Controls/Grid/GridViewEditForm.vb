@@ -171,8 +171,8 @@ Public Class GridViewEditForm : Inherits fBaseDx
         Dim Werte = Me.FocusedRow
         ' Rows implementing IEditableObject get all changed values inside one BeginEdit/EndEdit
         ' pair.
-        Dim ws As System.ComponentModel.IEditableObject = TryCast(Werte, System.ComponentModel.IEditableObject)
-        If ws IsNot Nothing Then ws.BeginEdit()
+        Dim EditableRow As System.ComponentModel.IEditableObject = TryCast(Werte, System.ComponentModel.IEditableObject)
+        If EditableRow IsNot Nothing Then EditableRow.BeginEdit()
         For Each p In Me.ChangedProperties
             ' Looked up by the FieldName recorded in EhEditValueChanged.
             Dim Eo = Me.EditoInfos.Item(p)
@@ -182,7 +182,7 @@ Public Class GridViewEditForm : Inherits fBaseDx
                 Eo.ColumnInfo.PropertyInfo.SetValue(Werte, Wert)
             End If
         Next
-        If ws IsNot Nothing Then ws.EndEdit()
+        If EditableRow IsNot Nothing Then EditableRow.EndEdit()
         Me.GridView.RefreshRow(Me.GridView.FocusedRowHandle)
         Me.RaiseRowUpdated()
         Me.IsChanged = False
