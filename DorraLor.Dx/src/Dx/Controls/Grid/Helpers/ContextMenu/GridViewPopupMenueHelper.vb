@@ -91,11 +91,11 @@ Public Class GridViewPopupMenueHelper
                     Dim hi As GridHitInfo = GridView.GetCurrentHitInfo
 
                     If hi.Column IsNot Nothing Then
-                        Dim bwi As New BreiteSetzenCurrentColumnMenuItem(hi.Column)
-                        bwi.BeginGroup = True
-                        DXMenu.Add_Item(Spalten.Items, bwi, -1)
-                        Dim imi As New ToogleAnpassenCurrentColumnMenuItem(hi.Column)
-                        DXMenu.Add_Item(Spalten.Items, imi, -1)
+                        Dim BreiteItem As New BreiteSetzenCurrentColumnMenuItem(hi.Column)
+                        BreiteItem.BeginGroup = True
+                        DXMenu.Add_Item(Spalten.Items, BreiteItem, -1)
+                        Dim AnpassenItem As New ToogleAnpassenCurrentColumnMenuItem(hi.Column)
+                        DXMenu.Add_Item(Spalten.Items, AnpassenItem, -1)
                     End If
 
 
