@@ -59,28 +59,28 @@ Namespace Dx.Controls.Grid.Helpers
 		Private Sub DoAdd1()
 			' Without a data source on the target, a double-click does nothing.
 			If TargetView.DataSource Is Nothing Then Return
-			Dim RowConfig = SourceView.GetFocusedRow(Of tSource)()
-			If RowConfig Is Nothing Then Return
+			Dim SourceRow = SourceView.GetFocusedRow(Of tSource)()
+			If SourceRow Is Nothing Then Return
 			' An empty or Nothing SourceFieldname makes the whole source row the value, which is
 			' then looked up in TargetFieldname.
-			Dim Wert As Object = If(SourceFieldname = "", CObj(RowConfig), SourceView.GetFocusedRowCellValue(SourceFieldname))
+			Dim Wert As Object = If(SourceFieldname = "", CObj(SourceRow), SourceView.GetFocusedRowCellValue(SourceFieldname))
 			Dim VorhandeneZeile = TargetView.FindFirstRow(TargetFieldname, Wert, False, -1)
 			' A row is created when the lookup returns Nothing or duplicates are allowed;
 			' otherwise only the notice can appear.
 			If VorhandeneZeile Is Nothing OrElse AllowMultipleRowsWithValue Then
-				Dim neueZeile = CreateNewRow(RowConfig, Wert)
+				Dim neueZeile = CreateNewRow(SourceRow, Wert)
 				' CreateNewRow may return Nothing to skip; then focus stays and AddedToTarget is
 				' not raised.
 				If Not neueZeile Is Nothing Then
 					If GotoNewRowInTargetView Then TargetView.FindRowAndGoto(neueZeile)
-					OnAddedToTarget(RowConfig, neueZeile, Wert)
+					OnAddedToTarget(SourceRow, neueZeile, Wert)
 				End If
 			Else
 				If ShowMessageVorhanden Then
 					Dim WertZeigen As Object
 					' An empty field name shows the whole source row's text in the notice.
 					If FieldnameMessageVorhanden = "" Then
-						WertZeigen = RowConfig
+						WertZeigen = SourceRow
 					Else
 						WertZeigen = SourceView.GetFocusedRowCellValue(FieldnameMessageVorhanden)
 					End If
