@@ -58,17 +58,17 @@ Public Class UnboundGridColumnHelper(Of tRow As XPBaseObject)
             Dim pname As String = arr(i)
             Dim pinf = pt.GetProperty(pname)
             Dim ti = GlobalInfos.TypeColumnInfos.GetItemForType(pt)
-            Dim cix = ti.ColumnInfoDic(pinf.Name)
-            Dim uc = View.AddUnboundColumnRs(pinf.Name, "", pinf.PropertyType, False)
-            Dim cix_uc = New FktColumnInfoGridView.ColumnInfoGridColumn(cix, uc)
-            FktColumnInfoGridView.AssignColumnInfoToGridColumn(View, ti, cix_uc, False)
+            Dim ColInfo = ti.ColumnInfoDic(pinf.Name)
+            Dim Column = View.AddUnboundColumnRs(pinf.Name, "", pinf.PropertyType, False)
+            Dim ColumnInfoGridColumn = New FktColumnInfoGridView.ColumnInfoGridColumn(ColInfo, Column)
+            FktColumnInfoGridView.AssignColumnInfoToGridColumn(View, ti, ColumnInfoGridColumn, False)
             pt = pinf.PropertyType
             pi = pinf
-            uc.OptionsColumn.ReadOnly = True
+            Column.OptionsColumn.ReadOnly = True
             ' Set after the column is created, so it replaces the property type passed to
             ' AddUnboundColumnRs.
             If UnboundDataTypeIsString Then
-                uc.UnboundDataType = GetType(String)
+                Column.UnboundDataType = GetType(String)
             End If
         Next
 
