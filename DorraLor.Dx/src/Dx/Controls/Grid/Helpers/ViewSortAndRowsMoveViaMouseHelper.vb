@@ -282,7 +282,7 @@ Public Class ViewSortAndRowsMoveViaMouseHelper
 
     Private Sub DrawPfeileInBmp(Gr As Graphics, R As Rectangle, PosY As Integer)
 
-        Dim PenWith As Integer = 1
+        Dim PenWidth As Integer = 1
         Dim BackColor As Color = Color.LightGray
         Dim PenColor As Color = Color.Black
 
@@ -333,7 +333,7 @@ Public Class ViewSortAndRowsMoveViaMouseHelper
         Dim Strich_Y As Integer = PosY - d / 2
         Using thisPen As New Pen(ColorPfeil, d)
             If doLiniere Then Gr.DrawLine(thisPen, Von, Strich_Y, Bis, Strich_Y)
-            thisPen.Width = PenWith
+            thisPen.Width = PenWidth
             thisPen.Color = PenColor
             Using thisBrush As New System.Drawing.SolidBrush(BackColor)
                 Gr.FillPath(thisBrush, PathPfeil)
