@@ -491,13 +491,13 @@ Partial Public Class TNavBar
   End Function
 
   Public Function _Add_BarEditItem_CheckEdit(Name As String, Caption As String, Index As Integer, Optional Checked As Boolean = False, Optional Image As Image = Nothing, Optional BeginGroup As Boolean = False, Optional PaintStyle As BarItemPaintStyle = BarItemPaintStyle.CaptionGlyph, Optional Hint As String = "", Optional EnablenWie As EnablenWie = EnablenWie.None, Optional EditValueChangedEventHandler As EventHandler = Nothing) As BarEditItem
-    Dim NeueItem As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit With {.Caption = Caption}
-    NeueItem.GlyphAlignment = HorzAlignment.Near
+    Dim RpiCheckEdit As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit With {.Caption = Caption}
+    RpiCheckEdit.GlyphAlignment = HorzAlignment.Near
 
 
     ' The editor draws the caption itself, so the bar item's caption is left empty. The width is
     ' the measured caption text plus 13 pixels; a 60 pixel caption gives 73.
-    Dim NeuerItem As New BarEditItem With {.EditWidth = TextRenderer.MeasureText(Caption, NeueItem.Appearance.Font).Width + 13, .Edit = NeueItem, .EditValue = Checked}
+    Dim NeuerItem As New BarEditItem With {.EditWidth = TextRenderer.MeasureText(Caption, RpiCheckEdit.Appearance.Font).Width + 13, .Edit = RpiCheckEdit, .EditValue = Checked}
     _Add_BarItem(NeuerItem, Name, "", Index, BeginGroup, Image, PaintStyle, Hint, EnablenWie, Nothing)
     If EditValueChangedEventHandler IsNot Nothing Then AddHandler NeuerItem.EditValueChanged, EditValueChangedEventHandler
     Return NeuerItem
