@@ -129,7 +129,7 @@ Namespace Dx.Controls.Repository
             ' to this item, and the grid's editor is closed and refreshed so it shows the new
             ' mask.
             If Edit.Properties Is Me Then
-                DoButtoClick(Button)
+                DoButtonClick(Button)
             Else
                 Dim aControlGrid As GridControl = TryCast(Edit.Parent, GridControl)
                 If Not aControlGrid Is Nothing Then
@@ -139,7 +139,7 @@ Namespace Dx.Controls.Repository
                         ' Batches the close, toggle and refresh into one update of the view.
                         aGridView.BeginUpdate()
                         If vEditState Then aGridView.CloseEditor()
-                        DoButtoClick(Button)
+                        DoButtonClick(Button)
                         aGridView.RefreshEditor(True)
                         aGridView.EndUpdate()
                     End If
@@ -147,7 +147,7 @@ Namespace Dx.Controls.Repository
             End If
         End Sub
 
-        Private Sub DoButtoClick(ByVal Btn As DevExpress.XtraEditors.Controls.EditorButton)
+        Private Sub DoButtonClick(ByVal Btn As DevExpress.XtraEditors.Controls.EditorButton)
             ' A set mask char means hidden. Showing raises the cancellable event, while hiding
             ' never does.
             If PasswordChar <> Nothing Then
