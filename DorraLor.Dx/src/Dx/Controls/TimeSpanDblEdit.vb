@@ -496,7 +496,7 @@ Namespace Dx.Controls
 
 
           If Anzeigen(Einheit) Then
-            Me.ErsezteWert(res, TS_Rest, Einheit)
+            Me.ErsetzeWert(res, TS_Rest, Einheit)
 
             TS_zugewiesen = TS_zugewiesen.Subtract(TS_Rest)
             TS_Rest = New TimeSpan()
@@ -518,7 +518,7 @@ Namespace Dx.Controls
         Return res
       End If
     End Function
-    Private Sub ErsezteWert(ByRef Res As String, ByVal TS As TimeSpan, ByVal Einheit As TimeSpanUnit)
+    Private Sub ErsetzeWert(ByRef Res As String, ByVal TS As TimeSpan, ByVal Einheit As TimeSpanUnit)
 
       Dim oldTeil = Me._PlatzHalter(Einheit, True)
       Dim DblWert = Me.Hole_TotalWert(TS, Einheit)
