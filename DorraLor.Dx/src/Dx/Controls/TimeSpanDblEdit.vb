@@ -725,8 +725,7 @@ Namespace Dx.Controls
 
     End Sub
     Private Function TextGleich(Text1 As String, Text2 As String) As Boolean
-      Dim V As Integer = String.Compare(Text1, Text2, True)
-      Return (V = 0)
+      Return (String.Compare(Text1, Text2, True) = 0)
     End Function
   End Class 'RepositoryItem
 
