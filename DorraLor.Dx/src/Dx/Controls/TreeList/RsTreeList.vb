@@ -254,22 +254,22 @@ Namespace Dx.Controls.TreeList
       Public Overrides Sub BestFitColumns()
          ' Begin/EndUpdate keep the intermediate widths from being painted.
          Me.BeginUpdate()
-         Dim ls As New List(Of DevExpress.XtraTreeList.Columns.TreeListColumn)
-         For Each co As DevExpress.XtraTreeList.Columns.TreeListColumn In Me.Columns
-            If co.OptionsColumn.FixedWidth Then
-               ls.Add(co)
-               co.OptionsColumn.FixedWidth = False
+         Dim fixValues As New List(Of DevExpress.XtraTreeList.Columns.TreeListColumn)
+         For Each col As DevExpress.XtraTreeList.Columns.TreeListColumn In Me.Columns
+            If col.OptionsColumn.FixedWidth Then
+               fixValues.Add(col)
+               col.OptionsColumn.FixedWidth = False
             End If
          Next
-         Dim b = Me.OptionsView.AutoWidth
+         Dim columnAutoWidth = Me.OptionsView.AutoWidth
          ' AutoWidth is off during the fit so columns take their content width instead of being
          ' stretched to the control. The saved value is restored afterwards.
          Me.OptionsView.AutoWidth = False
          MyBase.BestFitColumns()
-         For Each co As DevExpress.XtraTreeList.Columns.TreeListColumn In ls
-            co.OptionsColumn.FixedWidth = True
+         For Each col As DevExpress.XtraTreeList.Columns.TreeListColumn In fixValues
+            col.OptionsColumn.FixedWidth = True
          Next
-         Me.OptionsView.AutoWidth = b
+         Me.OptionsView.AutoWidth = columnAutoWidth
          Me.EndUpdate()
       End Sub
 
