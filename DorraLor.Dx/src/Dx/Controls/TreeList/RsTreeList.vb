@@ -242,7 +242,7 @@ Namespace Dx.Controls.TreeList
 #Region "Popupmenu"
       Private Sub RsTreeList_PopupMenuShowing(sender As Object, e As DevExpress.XtraTreeList.PopupMenuShowingEventArgs) Handles Me.PopupMenuShowing
          If e.Menu Is Nothing Then Return
-         Dim H = New Helpers.ContextMenu.TreeListPopupMenueHelper(Me, e)
+         Dim MenueHelper = New Helpers.ContextMenu.TreeListPopupMenueHelper(Me, e)
       End Sub
 #End Region
 
