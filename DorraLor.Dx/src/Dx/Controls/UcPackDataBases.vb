@@ -685,8 +685,8 @@ Public Class UcPackDataBases
         ''' the packing.
         ''' </summary>
         Private Sub DoPack(DatabaseToPack As DatabaseToPack)
-            Dim ClosedOpen = DatabaseToPack.IsOpen
-            If ClosedOpen Then
+            Dim WasOpen = DatabaseToPack.IsOpen
+            If WasOpen Then
                 DatabaseToPack.Connection.Close()
             End If
 
@@ -707,7 +707,7 @@ Public Class UcPackDataBases
                 Throw
 
             Finally
-                If ClosedOpen Then
+                If WasOpen Then
                     Try
                         DatabaseToPack.Connection.Open()
                     Catch ex As Exception
