@@ -85,20 +85,20 @@ Namespace Dx.Controls
       Private Sub DoSetSplitterPosition(sender As Object, e As EventArgs)
          Dim spl = CType(CType(sender, DXMenuItem).Tag, DevExpress.XtraLayout.SplitterItem)
          Dim akPos = SplitterPosition(spl)
-         Dim X = New XtraInputBoxArgs
+         Dim inputBoxArgs = New XtraInputBoxArgs
          Dim SE As New SpinEdit
          SE.Properties.IsFloatValue = False
          ' The allowed range keeps 10 from each edge. Example: extent 290 allows 10 to 280.
          SE.Properties.MinValue = 10
          SE.Properties.MaxValue = Me(spl) - 10
-         X.Caption = "Neue Splitterposition"
-         X.Prompt = "Position ([MAX]-[MIN]):".RplN("[MAX]", SE.Properties.MinValue.ToString, "[MIN]", SE.Properties.MaxValue.ToString)
-         X.DefaultButtonIndex = 0
-         X.Editor = SE
+         inputBoxArgs.Caption = "Neue Splitterposition"
+         inputBoxArgs.Prompt = "Position ([MAX]-[MIN]):".RplN("[MAX]", SE.Properties.MinValue.ToString, "[MIN]", SE.Properties.MaxValue.ToString)
+         inputBoxArgs.DefaultButtonIndex = 0
+         inputBoxArgs.Editor = SE
          SE.EditValue = akPos
-         X.Owner = Me
-         X.DefaultResponse = akPos
-         Dim st = Convert.ToString(XtraInputBox.Show(X))
+         inputBoxArgs.Owner = Me
+         inputBoxArgs.DefaultResponse = akPos
+         Dim st = Convert.ToString(XtraInputBox.Show(inputBoxArgs))
          Dim ns As Integer
          ' A result that does not parse as an integer, or an unchanged value, leaves the splitter
          ' where it is.
