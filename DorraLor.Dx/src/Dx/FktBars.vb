@@ -30,7 +30,7 @@ Public Class FktBars
     Public Shared Function GetBoll_von_Vis(ByVal Vis As BarItemVisibility) As Boolean
         ' Compares the underlying enum number: only the member whose value is 0 yields True, and
         ' every other visibility yields False.
-        GetBoll_von_Vis = Vis = 0
+        GetBoll_von_Vis = Vis = BarItemVisibility.Always
     End Function
     Public Shared Function Add_BarButton_Unter_BarSubItem(ByVal wo As BarSubItem,
                                    ByVal Name As String, ByVal Caption As String,
