@@ -51,7 +51,7 @@ Public Class FktDx
     Public Shared Sub SetHorzAlignmentToAppearance(HorzAlignment As HorzAlignment, Appearance As DevExpress.Utils.AppearanceObject)
         ' A value of 0 leaves the appearance untouched, including its existing UseTextOptions
         ' setting.
-        If CInt(HorzAlignment) <> 0 Then
+        If HorzAlignment <> DevExpress.Utils.HorzAlignment.Default Then
             Appearance.TextOptions.HAlignment = HorzAlignment
             ' Without UseTextOptions the HAlignment just set would not take effect.
             Appearance.Options.UseTextOptions = True
