@@ -80,16 +80,16 @@ Public Class EditSizeForm
 
 #Region "Formatting"
     Private Sub DoFormat(ByVal SpEdLst As IEnumerable(Of DevExpress.XtraEditors.SpinEdit))
-        For Each e In SpEdLst
-            e.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Numeric
-            e.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        For Each SpEd In SpEdLst
+            SpEd.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+            SpEd.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
             ' An empty FormatString leaves the editors' own format strings unchanged.
             If Arg.FormatString <> "" Then
-                e.Properties.EditFormat.FormatString = Arg.FormatString
-                e.Properties.DisplayFormat.FormatString = Arg.FormatString
+                SpEd.Properties.EditFormat.FormatString = Arg.FormatString
+                SpEd.Properties.DisplayFormat.FormatString = Arg.FormatString
             End If
-            e.Properties.IsFloatValue = (Arg.IsFloatValue)
-        Next e
+            SpEd.Properties.IsFloatValue = (Arg.IsFloatValue)
+        Next SpEd
     End Sub
 #End Region
 
