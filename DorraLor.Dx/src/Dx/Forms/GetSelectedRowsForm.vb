@@ -110,13 +110,13 @@ Public Class GetSelectedRowsForm
 		' SelectionChanged can fire before the first load, when BTN_Uebernehmen does not exist
 		' yet, so nothing is enabled until loading has finished.
 		If IsLoadedFirstRuntime = False Then Exit Sub
-		Dim RE As Boolean = Me.View.DataSource IsNot Nothing
+		Dim EnableUebernehmen As Boolean = Me.View.DataSource IsNot Nothing
 		' With AllowEmptySelection the button only needs a data source, so the event can carry an
 		' empty row list.
 		If _ArgsIn.AllowEmptySelection = False Then
-			RE = RE And View.SelectedRowsCount > 0
+			EnableUebernehmen = EnableUebernehmen And View.SelectedRowsCount > 0
 		End If
-		BTN_Uebernehmen.Enabled = RE
+		BTN_Uebernehmen.Enabled = EnableUebernehmen
 	End Sub
 
 	Private _ArgsIn As MyArgsIn
