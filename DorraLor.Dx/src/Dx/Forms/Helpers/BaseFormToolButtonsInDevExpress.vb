@@ -157,8 +157,8 @@ Public Class CustomFormPainter
             Dim Button = CType(MyBase.Buttons.GetButton(e, Me), DevExpress.Skins.XtraForm.FormCaptionButton)
             Dim captionButton = TryCast(Button, CustomFormCaptionButton)
             If (captionButton IsNot Nothing) Then
-                Dim Form1 = CType(XtraFormOwner, fBaseDx)
-                Form1.OnCustomButtonClick(New eCustomButtonClick(captionButton.CustomButton))
+                Dim fb = CType(XtraFormOwner, fBaseDx)
+                fb.OnCustomButtonClick(New eCustomButtonClick(captionButton.CustomButton))
             End If
         End If
         Return handled
