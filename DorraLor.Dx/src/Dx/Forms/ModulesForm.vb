@@ -54,19 +54,19 @@ Public Class ModulesForm
                 .ImageOptions.Image = Group1.ItemInfo.Image
             End With
             AccordionControl1.Elements.Add(groupElement)
-            For Each Group2 In Group1.ModulInfos
-                Dim e2 As New AccordionControlElement
-                With e2
-                    .Name = Group2.Name
-                    .Text = Group2.ItemInfo.Text
-                    .Hint = Group2.ItemInfo.Tooltip
+            For Each moduleInfo In Group1.ModulInfos
+                Dim moduleElement As New AccordionControlElement
+                With moduleElement
+                    .Name = moduleInfo.Name
+                    .Text = moduleInfo.ItemInfo.Text
+                    .Hint = moduleInfo.ItemInfo.Tooltip
                     ' The click handler reads the module from Tag. Group elements get no Tag, so
                     ' clicks on group headers load nothing.
-                    .Tag = Group2
-                    .ImageOptions.Image = Group2.ItemInfo.Image
+                    .Tag = moduleInfo
+                    .ImageOptions.Image = moduleInfo.ItemInfo.Image
                     .Style = ElementStyle.Item
                 End With
-                groupElement.Elements.Add(e2)
+                groupElement.Elements.Add(moduleElement)
             Next
         Next
     End Sub
