@@ -51,12 +51,12 @@ Public Class fSettingsColumnView
       Dim lst1 = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of PropsGridView)(lcgLst, Nothing, False)
       Me.BaseEdits = lst1.GetBaseEdits
 
-      Dim lockFields = New String() {
+      Dim FieldNames = New String() {
           NameOf(ColumnValue.Visible),
           NameOf(ColumnValue.Width),
           NameOf(ColumnValue.Fixed)
       }
-      .Init_CellValueToAllRows(DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper.enMode.Feldnamen, lockFields)
+      .Init_CellValueToAllRows(DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper.enMode.Feldnamen, FieldNames)
 
       .EndInit()
     End With
