@@ -197,9 +197,9 @@ Public Class DXSkinsButtonLoadSave
     Private Sub btnGalerie_Click(sender As Object, e As ItemClickEventArgs)
         Dim GC As New GalleryControl()
         SkinHelper.InitSkinGallery(GC, True, False, True)
-        Dim ParentPopupContol As New PopupControlContainer
+        Dim ParentPopupControl As New PopupControlContainer
 
-        With ParentPopupContol
+        With ParentPopupControl
             .ShowSizeGrip = True
             .ShowCloseButton = True
 
@@ -218,8 +218,8 @@ Public Class DXSkinsButtonLoadSave
         GC.Dock = DockStyle.Fill
 
         RenameSkins(GC)
-        AddHandler ParentPopupContol.CloseUp, Sub(s, a) ParentPopupContol.BeginInvoke(New MethodInvoker(AddressOf ParentPopupContol.Dispose))
-        ParentPopupContol.ShowPopup(Control.MousePosition)
+        AddHandler ParentPopupControl.CloseUp, Sub(s, a) ParentPopupControl.BeginInvoke(New MethodInvoker(AddressOf ParentPopupControl.Dispose))
+        ParentPopupControl.ShowPopup(Control.MousePosition)
     End Sub
 
     Public Sub btnColors_Click(sender As Object, e As ItemClickEventArgs)
