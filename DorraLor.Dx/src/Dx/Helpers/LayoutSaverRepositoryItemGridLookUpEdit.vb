@@ -66,15 +66,15 @@ Public Class LayoutSaverRepositoryItemGridLookUpEdit
         Select Case e.MenuType
             ' Only row menus get the layout entries. Other menu types are left as they are.
             Case GridMenuType.Row
-                Dim Us As CUseComponentGridLookUpEdit = GetUseComponente()
-                Us.AddMenue(e)
+                Dim UseComponent As CUseComponentGridLookUpEdit = GetUseComponente()
+                UseComponent.AddMenue(e)
         End Select
 
     End Sub
 
     Private Sub DoLoadFromDb()
-        Dim Us As CUseComponentGridLookUpEdit = GetUseComponente()
-        Us.DoRestore() 'AllLayouts
+        Dim UseComponent As CUseComponentGridLookUpEdit = GetUseComponente()
+        UseComponent.DoRestore() 'AllLayouts
     End Sub
 
     ''' <summary>

@@ -63,14 +63,14 @@ Public Class LayoutSaverRepositoryItemLookUpEdit
     End Sub
 
     Private Sub DoLoadFromDb()
-        Dim Us As CUseComponentLookUpEdit = GetUseComponente()
-        Us.DoRestore()  'AllLayouts
+        Dim UseComponent As CUseComponentLookUpEdit = GetUseComponente()
+        UseComponent.DoRestore()  'AllLayouts
     End Sub
     Private Sub DoShowMenu(e As MouseEventArgs)
         ' A new menu each time, opened at the click point in EditForm coordinates.
         Dim pm As New DevExpress.Utils.Menu.DXPopupMenu()
-        Dim Us As CUseComponentLookUpEdit = GetUseComponente()
-        Us.AddMenue(pm.Items)
+        Dim UseComponent As CUseComponentLookUpEdit = GetUseComponente()
+        UseComponent.AddMenue(pm.Items)
         pm.ShowPopup(EditForm, e.Location)
     End Sub
 
