@@ -28,13 +28,13 @@ Public Class CLayoutPropsBandedGridView
 		' Base column settings are read first and bands second; when writing, bands go first so
 		' the base has the last word on shared settings.
 		MyBase.DoComponentFrom(UseComponent, Component)
-		Dim dx As BandedGridView = Component
-		Bands.FromBandsDx(dx.Bands)
+		Dim BandedView As BandedGridView = Component
+		Bands.FromBandsDx(BandedView.Bands)
 	End Sub
 
 	Protected Overrides Sub DoComponentTo(UseComponent As cUseComponent, Component As ComponentModel.Component)
-		Dim dx As BandedGridView = Component
-		Bands.ToBandsDx(dx.Bands)
+		Dim BandedView As BandedGridView = Component
+		Bands.ToBandsDx(BandedView.Bands)
 		MyBase.DoComponentTo(UseComponent, Component)
 	End Sub
 End Class
@@ -54,12 +54,12 @@ Public Class CBands
 		Next
 	End Sub
 	Friend Sub ToBandsDx(BandsDx As GridBandCollection)
-		For Each dx As GridBand In BandsDx
+		For Each dxBand As GridBand In BandsDx
 			' Matched by name; grid bands without a saved entry are left unchanged, and saved
 			' entries without a grid band are ignored.
-			Dim Band As CBand = Me(dx.Name)
+			Dim Band As CBand = Me(dxBand.Name)
 			If Band IsNot Nothing Then
-				Band.ToBandDx(dx)
+				Band.ToBandDx(dxBand)
 			End If
 		Next
 	End Sub
