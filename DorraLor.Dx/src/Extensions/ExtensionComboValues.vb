@@ -93,8 +93,8 @@ Public Module ExtensionComboValues
     <System.Runtime.CompilerServices.Extension()>
     Public Sub To_LookUpEdits(ByVal Value As Helpers.ComboValueList, ParamArray LookUpEdits() As DevExpress.XtraEditors.LookUpEdit)
         ' The ParamArray leaves no room for AllowNullInput, so each editor gets the default False.
-        For Each leu In LookUpEdits
-            To_LookUpEdit(Value, leu)
+        For Each Lue In LookUpEdits
+            To_LookUpEdit(Value, Lue)
         Next
     End Sub
 
