@@ -16,8 +16,8 @@ Public Module ExtensionsBandedGridView
         ' siblings, so the first match in that order is returned.
         For Each b As GridBand In Bands
             If b.Name = BandName Then Return b
-            Dim bs = FindBandByName(b.Children, BandName)
-            If bs IsNot Nothing Then Return bs
+            Dim ChildBand = FindBandByName(b.Children, BandName)
+            If ChildBand IsNot Nothing Then Return ChildBand
         Next
         Return Nothing
     End Function
