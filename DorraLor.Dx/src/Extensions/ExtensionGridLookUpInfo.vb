@@ -116,9 +116,9 @@ Public Module ExtensionGridLookUpInfo
                 If Cps.Count = 0 Then
                     '***Wenn nicht vorhanden, dann Spaltenbreite optimieren
                     For Each C As GridColumn In Props.View.Columns
-                        Dim Li = DirectCast(C.Tag, GridLookUpFeld)
-                        If Li.FixedWidth Then
-                            If Li.Width < 0 Then
+                        Dim Feld = DirectCast(C.Tag, GridLookUpFeld)
+                        If Feld.FixedWidth Then
+                            If Feld.Width < 0 Then
                                 C.Width = C.GetBestWidth
                             End If
                         End If
