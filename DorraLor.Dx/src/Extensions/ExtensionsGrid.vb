@@ -112,8 +112,8 @@ Public Module ExtensionsGrid
         ' column.
         Dim r As Rectangle = GetCellRect(GridView, GridView.FocusedRowHandle, GridView.FocusedColumn)
         Dim p As Point = r.GetPosition(En.ContentAlignment.BottomLeft)
-        Dim CH As GridHitInfo = GridView.CalcHitInfo(p)
-        Dim args As New Views.Grid.PopupMenuShowingEventArgs(ColumnMenu, CH)
+        Dim hi As GridHitInfo = GridView.CalcHitInfo(p)
+        Dim args As New Views.Grid.PopupMenuShowingEventArgs(ColumnMenu, hi)
         Dim bindFlags As System.Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         ' RaisePopupMenuShowing is non-public, so it is reached by reflection. PopupMenuShowing
         ' handlers can then change the menu as on a real right-click. If the library renames the
