@@ -293,10 +293,10 @@ Ende:
 
   <Extension()>
   Public Function IsDataRowOrNewRow(ByVal View As GridView, ByVal RowHandle As Integer) As Boolean
-    Const FIrstCondition As Boolean = True
+    Const FirstCondition As Boolean = True
     ' True for a data row or the new-item row, false for group rows and invalid handles.
-    If (FIrstCondition = View.IsDataRow(RowHandle)) Then Return True
-    If (FIrstCondition = View.IsNewItemRow(RowHandle)) Then Return True
+    If (FirstCondition = View.IsDataRow(RowHandle)) Then Return True
+    If (FirstCondition = View.IsNewItemRow(RowHandle)) Then Return True
 
     Return False
   End Function
