@@ -95,8 +95,7 @@ Namespace Dx.Controls.Grid.Helpers
         Private Function Add_BTN(ByVal BM As DevExpress.XtraBars.BarManager, ByVal Name As String,
                                  ByVal Caption As String, ByVal Glyph As Image) As BarButtonItem
 
-            Dim BTN As BarButtonItem = New BarButtonItem()
-            BTN = New BarButtonItem(BM, Caption)
+            Dim BTN As BarButtonItem = New BarButtonItem(BM, Caption)
             With BTN
                 ' SORT_ItemClick dispatches on this name, so it must match the cases there.
                 .Name = Name
