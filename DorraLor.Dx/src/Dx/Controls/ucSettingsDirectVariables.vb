@@ -55,13 +55,13 @@ Public Class ucSettingsDirectVariables
 
         ' Properties from different objects that share a group name end up in one list entry, in
         ' the order first seen.
-        Dim g = PropInfoAttLst.GroupBy(Function(x) x.Attribut.Groupname) 'Gruppieren nach Gruppenname
+        Dim Gruppen = PropInfoAttLst.GroupBy(Function(x) x.Attribut.Groupname) 'Gruppieren nach Gruppenname
 
         ' With no items, nothing is selected, and the later call clears the grid and caption.
-        If g.Count > 0 Then
+        If Gruppen.Count > 0 Then
 
-            For Each i In g
-                AddToList(i.Key, i)
+            For Each Gruppe In Gruppen
+                AddToList(Gruppe.Key, Gruppe)
             Next
 
             ' IsInitedTrs is still False here, so the change handler returns early; the explicit
