@@ -80,11 +80,11 @@ Public Class FktRadioGroup
 
     Public Shared Function Hole_Item_Mit_Value(RGRI As RepositoryItemRadioGroup, Value As Object) As RadioGroupItem
 
-        For Each RG As RadioGroupItem In RGRI.Items
+        For Each RIT As RadioGroupItem In RGRI.Items
             ' Equals also compares the type, so a boxed Integer 1 does not match an enum member
             ' whose value is 1.
-            If Equals(RG.Value, Value) Then
-                Return RG
+            If Equals(RIT.Value, Value) Then
+                Return RIT
             End If
         Next
 
