@@ -103,8 +103,8 @@ Public Class DXPopupMenuHelper
     ''' </summary>
     Public Shared Function Hole_DXMenuItem_Mit_Tag(Menu As DXPopupMenu, Tag As String) As DXMenuItem
         For Each Item As DXMenuItem In Menu.Items
-            Dim ls As String = TryCast(Item.Tag, String)
-            If ls = Tag Then Return Item
+            Dim ItemTag As String = TryCast(Item.Tag, String)
+            If ItemTag = Tag Then Return Item
         Next
         Return Nothing
     End Function
