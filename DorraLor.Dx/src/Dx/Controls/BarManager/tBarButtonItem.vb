@@ -52,9 +52,9 @@ Namespace Dx.Controls.BarManager
         ''' Setting Cancel in ItemClickBefore skips the base click handling entirely.
         ''' </summary>
         Protected Overrides Sub OnClick(ByVal link As BarItemLink)
-            Dim CE As New eItemClickBefore(Me, link)
-            RaiseEvent ItemClickBefore(Me, CE)
-            If CE.Cancel Then Exit Sub
+            Dim Args As New eItemClickBefore(Me, link)
+            RaiseEvent ItemClickBefore(Me, Args)
+            If Args.Cancel Then Exit Sub
             MyBase.OnClick(link)
         End Sub
     End Class
@@ -125,11 +125,11 @@ Namespace Dx.Controls.BarManager
         Protected Overloads Overrides Sub RaiseItemClick(ByVal e As ItemClickEventArgs)
             ' ItemClickBefore can stop the click. ItemClickAfter fires only when the click is not
             ' cancelled, after the base handling, and receives the same args object.
-            Dim CE As New eItemClickBefore(e.Item, e.Link)
-            RaiseEvent ItemClickBefore(Me, CE)
-            If CE.Cancel Then Exit Sub
+            Dim Args As New eItemClickBefore(e.Item, e.Link)
+            RaiseEvent ItemClickBefore(Me, Args)
+            If Args.Cancel Then Exit Sub
             MyBase.RaiseItemClick(e)
-            RaiseEvent ItemClickAfter(Me, CE)
+            RaiseEvent ItemClickAfter(Me, Args)
         End Sub
 
         '= SelectionInfo ersetzen ===========================================
