@@ -13,15 +13,15 @@ Public Class FktBarsRibbon
 
         ' The links are copied before Clear because the loop still needs them after the collection
         ' is emptied.
-        Dim Acts = Group.ItemLinks.ToArray
+        Dim Links = Group.ItemLinks.ToArray
 
         Group.ItemLinks.Clear()
 
-        For Each Act In Acts
-            res.Add(Act.Item)
+        For Each Lnk In Links
+            res.Add(Lnk.Item)
             ' The items are also removed from the ribbon's item collection, not just unlinked.
             ' They are returned so the caller can reuse or dispose of them.
-            Group.Ribbon.Items.Remove(Act.Item)
+            Group.Ribbon.Items.Remove(Lnk.Item)
         Next
 
         Return res
