@@ -126,10 +126,10 @@ Public Class CellValueToAllRowsHelper
         For Each RowHandle In e.ZielRows
             ' When the row object supports IEditableObject, each single write is wrapped in
             ' BeginEdit and EndEdit.
-            Dim L = TryCast(View.GetRow(RowHandle), System.ComponentModel.IEditableObject)
-            If L IsNot Nothing Then L.BeginEdit()
+            Dim EditableRow = TryCast(View.GetRow(RowHandle), System.ComponentModel.IEditableObject)
+            If EditableRow IsNot Nothing Then EditableRow.BeginEdit()
             View.SetRowCellValue(RowHandle, e.Column, e.Value)
-            If L IsNot Nothing Then L.EndEdit()
+            If EditableRow IsNot Nothing Then EditableRow.EndEdit()
         Next
         e.Cancel = False
         e.Wann = 1
