@@ -56,13 +56,13 @@ Public Class FktBaseEdits
     ''' </summary>
     Public Shared Function BindBaseEditsToObject(BaseEdits As IEnumerable(Of BaseEdit), DataSource As Object) As List(Of Binding)
         Dim ListOfBindingInfo As New List(Of Binding)
-        For Each dxee In BaseEdits
-            Dim DSUpdMode = GetDataSourceUpdateModeForBaseEdit(dxee)
-            Dim Bindung = BindBaseEditToDataSource(dxee, DataSource, dxee.Name)
+        For Each Be In BaseEdits
+            Dim DSUpdMode = GetDataSourceUpdateModeForBaseEdit(Be)
+            Dim Bindung = BindBaseEditToDataSource(Be, DataSource, Be.Name)
             ' Without a binding the editor is cleared, so it does not keep showing a value that no
             ' longer belongs to the current data source.
             If IsNothing(Bindung) Then
-                dxee.EditValue = Nothing
+                Be.EditValue = Nothing
             Else
                 ListOfBindingInfo.Add(Bindung)
             End If
@@ -168,9 +168,9 @@ Public Class FktBaseEdits
     ''' </summary>
     Public Shared Sub Set_ReadOnly([ReadOnly] As Boolean, BEs As IEnumerable(Of BaseEdit), AuchEnablen As Boolean)
 
-        For Each dxee In BEs
-            dxee.Properties.ReadOnly = [ReadOnly]
-            If AuchEnablen Then dxee.Enabled = Not [ReadOnly]
+        For Each Be In BEs
+            Be.Properties.ReadOnly = [ReadOnly]
+            If AuchEnablen Then Be.Enabled = Not [ReadOnly]
         Next
 
     End Sub
@@ -479,15 +479,15 @@ Public Class FktBaseEdits
         ' caller drops it.
         If LayoutControlItem IsNot Nothing Then
 
-            Dim dxee = TryCast(LayoutControlItem.Control, BaseEdit)
+            Dim Be = TryCast(LayoutControlItem.Control, BaseEdit)
 
-            If dxee IsNot Nothing Then
+            If Be IsNot Nothing Then
 
                 ' This type list works on editor controls and is separate from
                 ' GetDataSourceUpdateModeForRepositoryItem. Editors not listed here use
                 ' OnValidation, and changing one list does not change the other.
                 Dim UpdateMode = DataSourceUpdateMode.OnValidation
-                Dim Typ = dxee.GetType
+                Dim Typ = Be.GetType
 
                 Select Case True
                     Case GetType(CheckEdit).IsAssignableFrom(Typ) : UpdateMode = DataSourceUpdateMode.OnPropertyChanged
@@ -496,7 +496,7 @@ Public Class FktBaseEdits
                     Case GetType(RadioGroup).IsAssignableFrom(Typ) : UpdateMode = DataSourceUpdateMode.OnPropertyChanged
                 End Select
 
-                Return FktDataBinding.Bind_Object_To_DataSource(dxee, "EditValue", DataSource, dxee.Name, UpdateMode, "")
+                Return FktDataBinding.Bind_Object_To_DataSource(Be, "EditValue", DataSource, Be.Name, UpdateMode, "")
 
             End If
 
