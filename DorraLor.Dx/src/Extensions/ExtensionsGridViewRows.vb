@@ -15,12 +15,12 @@ Public Module ExtensionsGridViewRows
     ' The controller's CurrencyManager is not public, so it is read by reflection. The result is
     ' Nothing when the controller is Nothing or its runtime type has no such non-public instance
     ' property.
-    Dim bgcProperties As DevExpress.Data.BaseGridController = GridView.DataController
-    If (bgcProperties IsNot Nothing) Then
+    Dim DataController As DevExpress.Data.BaseGridController = GridView.DataController
+    If (DataController IsNot Nothing) Then
       Const bindingFlags As Reflection.BindingFlags = Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-      Dim propinfo As Reflection.PropertyInfo = bgcProperties.GetType().GetProperty("CurrencyManager", bindingFlags)
+      Dim propinfo As Reflection.PropertyInfo = DataController.GetType().GetProperty("CurrencyManager", bindingFlags)
       If propinfo IsNot Nothing Then
-        Return CType(propinfo.GetValue(bgcProperties, Nothing), CurrencyManager)
+        Return CType(propinfo.GetValue(DataController, Nothing), CurrencyManager)
       End If
     End If
 
