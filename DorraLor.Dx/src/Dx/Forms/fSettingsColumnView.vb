@@ -45,11 +45,11 @@ Public Class fSettingsColumnView
       .BeginInit()
       .ViewCaption = "Spalten"
 
-      Dim lst = FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of ColumnValue)(gvData, Nothing, Nothing)
+      Dim colInfoGrid = FktColumnInfoGridView.PopulateGridColumnsFromColumnInfos(Of ColumnValue)(gvData, Nothing, Nothing)
 
       Dim lcgLst = {LcgViewSettings}
-      Dim lst1 = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of PropsGridView)(lcgLst, Nothing, False)
-      Me.BaseEdits = lst1.GetBaseEdits
+      Dim colInfoLayoutControl = FktColumnInfoLayoutControl.AssignColumnInfosToEditorsInLayoutControlGroups(Of PropsGridView)(lcgLst, Nothing, False)
+      Me.BaseEdits = colInfoLayoutControl.GetBaseEdits
 
       Dim FieldNames = New String() {
           NameOf(ColumnValue.Visible),
