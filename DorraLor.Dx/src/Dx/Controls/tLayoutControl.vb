@@ -97,13 +97,13 @@ Public Class tLayoutControl
         End Select
 
         If FktPcInfo.IsDevPc Then
-            Dim x As DXMenuItem
-            x = menu.Add_ButtonItem("zeige Xml-String", Nothing, My.Resources.ExportXML_16, 0, False, AddressOf DoShowXmlString, Nothing)
+            Dim mi As DXMenuItem
+            mi = menu.Add_ButtonItem("zeige Xml-String", Nothing, My.Resources.ExportXML_16, 0, False, AddressOf DoShowXmlString, Nothing)
 
-            x = menu.Add_ButtonItem("zeige Item-Info", Nothing, My.Resources.info_16, 0, False, AddressOf DoShowItemInfo, Nothing)
+            mi = menu.Add_ButtonItem("zeige Item-Info", Nothing, My.Resources.info_16, 0, False, AddressOf DoShowItemInfo, Nothing)
             ' The popup arguments ride along in Tag so that DoShowItemInfo can read the hit item
             ' when the menu item is clicked.
-            x.Tag = e
+            mi.Tag = e
 
         End If
 
