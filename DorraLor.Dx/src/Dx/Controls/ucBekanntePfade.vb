@@ -31,9 +31,9 @@ Public Class ucBekanntePfade
     Private Sub DoOpenFolder()
         ' A missing focused row gives Nothing, which is skipped below. A row of any other type
         ' makes DirectCast throw, and TrySub reports that error.
-        Dim zRep = DirectCast(GvPfade.GetFocusedRow(), Global.DorraLor.Helpers.ReplaceValue)
-        If zRep IsNot Nothing Then
-            WinForms.FktApi.OpenFolder(zRep.ValueReplace)
+        Dim Pfad = DirectCast(GvPfade.GetFocusedRow(), Global.DorraLor.Helpers.ReplaceValue)
+        If Pfad IsNot Nothing Then
+            WinForms.FktApi.OpenFolder(Pfad.ValueReplace)
         End If
     End Sub
 
