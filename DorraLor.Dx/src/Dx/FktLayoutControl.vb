@@ -212,8 +212,8 @@ Public Class FktLayoutControl
     ''' <param name="Wie">Enabled</param>
     ''' <param name="Items">LayoutControlItems</param>
     Public Shared Sub Enablen_LCIs(Wie As Boolean, ParamArray Items() As LayoutControlItem)
-        For Each i In Items
-            i.Control.Enabled = Wie
+        For Each LCI In Items
+            LCI.Control.Enabled = Wie
         Next
     End Sub
     Public Shared Sub ReadOnly_LCIs(Wie As Boolean, Items As IEnumerable(Of LayoutControlItem))
@@ -251,10 +251,10 @@ Public Class FktLayoutControl
     ''' </summary>
     Public Shared Function SetSize0ToSizeMin(Lac As LayoutControl) As List(Of BaseLayoutItem)
         Dim res As New List(Of BaseLayoutItem)
-        For Each i As BaseLayoutItem In Lac.Items
-            If i.Size.Equals(Size.Empty) Then
-                i.Size = i.MinSize
-                res.Add(i)
+        For Each Item As BaseLayoutItem In Lac.Items
+            If Item.Size.Equals(Size.Empty) Then
+                Item.Size = Item.MinSize
+                res.Add(Item)
             End If
         Next
         Return res
