@@ -239,14 +239,14 @@ Public Class fShowDataEndUser
             ' view width.
             GVDaten.Columns.Clear()
 
-            Dim Lst As Interfaces.IGetDataSource
-            Lst = TryCast(value, Interfaces.IGetDataSource)
+            Dim Obj As Interfaces.IGetDataSource
+            Obj = TryCast(value, Interfaces.IGetDataSource)
             'test08.03.06
-            If Lst Is Nothing Then
+            If Obj Is Nothing Then
                 Me.GrdDaten.DataSource = value
                 Me.GVDaten.ViewCaption = ListBindingHelper.GetListName(DataSource, Nothing)
             Else
-                Me.GrdDaten.DataSource = Lst.GetDataSource
+                Me.GrdDaten.DataSource = Obj.GetDataSource
             End If
 
             Me.GVDaten.ViewCaption = ListBindingHelper.GetListName(Me.GrdDaten.DataSource, Nothing)
