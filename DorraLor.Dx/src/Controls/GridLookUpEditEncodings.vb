@@ -110,18 +110,18 @@ End Class
         If (Not Me.DesignMode) Then
             If Not Me.HasDaten Then
 
-                Dim Wrapper As New List(Of EcodingWrapper)
+                Dim Wrappers As New List(Of EcodingWrapper)
 
                 Dim Encoding_List As EncodingInfo() = Encoding.GetEncodings()
 
 
                 For Each EncodingInfoIt In Encoding_List
-                    Wrapper.Add(New EcodingWrapper(EncodingInfoIt))
+                    Wrappers.Add(New EcodingWrapper(EncodingInfoIt))
                 Next
 
                 ' EditValue is the encoding's Name, such as "utf-8", and the text shown is "Name
                 ' (DisplayName-CodePage)", for example "utf-8 (Unicode (UTF-8)-65001)".
-                Me.DataSource = Wrapper
+                Me.DataSource = Wrappers
                 Me.DisplayMember = NameOf(EcodingWrapper.DisplayMember)
                 Me.ValueMember = NameOf(EcodingWrapper.Name)
                 Me.HasDaten = True
