@@ -159,7 +159,7 @@ Public Class FktView
 
     ' No helper is created when no field qualifies.
     If feldnamen.Count > 0 Then
-      Dim tmp As New DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper(
+      Dim Helper As New DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper(
       View,
       DorraLor.Controls.Grid.Helpers.CellValueToAllRowsHelper.enMode.Feldnamen,
       feldnamen)
