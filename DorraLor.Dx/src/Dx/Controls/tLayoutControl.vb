@@ -240,21 +240,21 @@ Public Class tLayoutControl
         End Set
     End Property
     Public Function Hole_Alle_Mit_Name(Name As String) As List(Of BaseLayoutItem)
-        Dim i As BaseLayoutItem
-        Dim l As List(Of BaseLayoutItem)
+        Dim Item As BaseLayoutItem
+        Dim Res As List(Of BaseLayoutItem)
 
-        l = New List(Of BaseLayoutItem)
+        Res = New List(Of BaseLayoutItem)
 
 
-        For Each i In Me.Items
+        For Each Item In Me.Items
             ' Every item with an equal name is collected. With no match, the list is empty, never
             ' Nothing.
-            If i.Name = Name Then
-                l.Add(i)
+            If Item.Name = Name Then
+                Res.Add(Item)
             End If
         Next
 
-        Hole_Alle_Mit_Name = l
+        Hole_Alle_Mit_Name = Res
 
     End Function
 
