@@ -44,17 +44,17 @@ Public Class ModulesForm
         ' Removes the designer's placeholder element and any earlier entries, so a repeated load
         ' does not add duplicates.
         AccordionControl1.Elements.Clear()
-        For Each Group1 In ArgsIn.ModulGroupInfos
+        For Each groupInfo In ArgsIn.ModulGroupInfos
             Dim groupElement As New AccordionControlElement
             With groupElement
-                .Name = Group1.Name
-                .Text = Group1.ItemInfo.Text
-                .Hint = Group1.ItemInfo.Tooltip
-                .Expanded = Group1.Expanded
-                .ImageOptions.Image = Group1.ItemInfo.Image
+                .Name = groupInfo.Name
+                .Text = groupInfo.ItemInfo.Text
+                .Hint = groupInfo.ItemInfo.Tooltip
+                .Expanded = groupInfo.Expanded
+                .ImageOptions.Image = groupInfo.ItemInfo.Image
             End With
             AccordionControl1.Elements.Add(groupElement)
-            For Each moduleInfo In Group1.ModulInfos
+            For Each moduleInfo In groupInfo.ModulInfos
                 Dim moduleElement As New AccordionControlElement
                 With moduleElement
                     .Name = moduleInfo.Name
