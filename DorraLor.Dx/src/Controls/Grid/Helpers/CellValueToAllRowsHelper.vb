@@ -81,14 +81,14 @@ Public Class CellValueToAllRowsHelper
         If View.FocusedColumn Is Nothing = False Then
             Dim typ = View.FocusedColumn.ColumnType
             If typ IsNot Nothing Then
-                Dim _add As Boolean = True
+                Dim AddAllEmpty As Boolean = True
                 Select Case True
                     Case typ Is GetType(String)
                     Case typ.IsNumeric
                     Case Else
-                        _add = False
+                        AddAllEmpty = False
                 End Select
-                If _add Then
+                If AddAllEmpty Then
                     mi = New DevExpress.Utils.Menu.DXMenuItem("alle Zeilen, bei denen die Spalte leer ist", EH, img) With {.Tag = RowUmfang.All_Empty}
                     menuItem1.Items.Add(mi)
                 End If
