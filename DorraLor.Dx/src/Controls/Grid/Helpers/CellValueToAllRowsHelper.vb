@@ -108,7 +108,7 @@ Public Class CellValueToAllRowsHelper
         Dim Umfang = CType(MenuItem.Tag, RowUmfang)
         ' The source row is removed from the targets. If no target is left, no event is raised and
         ' nothing is written.
-        Dim e = New eCellValue_ToAllRows(0) With {.ZielRows = View.GetRowHandles(Umfang),
+        Dim e = New eCellValue_ToAllRows(Wann.Before) With {.ZielRows = View.GetRowHandles(Umfang),
                                                   .QuellRow = View.FocusedRowHandle}
         e.ZielRows.Remove(e.QuellRow)
         If e.ZielRows.Count = 0 Then
@@ -132,7 +132,7 @@ Public Class CellValueToAllRowsHelper
             If EditableRow IsNot Nothing Then EditableRow.EndEdit()
         Next
         e.Cancel = False
-        e.Wann = 1
+        e.Wann = Wann.After
         RaiseEvent _CellValue_ToAllRows(Me, e)
         ' Passes a copy, so CellValuesGesetzt handlers do not share the list held in e.
         Dim eGesetzt = New CellValuesGesetztEventArgs(New List(Of Integer)(e.ZielRows), e.Value)
