@@ -262,7 +262,7 @@ Partial Public Class TNavBar
                        Optional ItemClick As ItemClickEventHandler = Nothing) As BarButtonItem
     If Image Is Nothing Then
       Dim Images As ImageCollection = FktDx.Hole_Images_DataNavigator()
-      Image = Images.Images(6)
+      Image = Images.Images(TypNavigatorButton.Add)
     End If
 
     ' The lambda reads Control when the button is clicked, not when it is added. Control may be
@@ -285,7 +285,7 @@ Partial Public Class TNavBar
                        Optional ItemClick As ItemClickEventHandler = Nothing) As BarButtonItem
     If Image Is Nothing Then
       Dim Images As ImageCollection = FktDx.Hole_Images_DataNavigator()
-      Image = Images.Images(7)
+      Image = Images.Images(TypNavigatorButton.Remove)
     End If
 
     If ItemClick Is Nothing Then ItemClick = Sub(s, e) Control.DeleteCurrentItem()
@@ -532,23 +532,23 @@ Partial Public Class TNavBar
       ' Every button gets the same Index. Past the end, each one appends, giving TOP, UP, DOWN,
       ' BOTTOM, DROP. Inside the range, each one is inserted before the previous one, so Index 0
       ' gives DROP, BOTTOM, DOWN, UP, TOP.
-      BtnTOP = _Add_BarButton("TOP", "nach ganz oben", Index, Images.Images(13), BeginGroup, PaintStyle)
+      BtnTOP = _Add_BarButton("TOP", "nach ganz oben", Index, Images.Images(TypNavigatorButton.vFirst), BeginGroup, PaintStyle)
       ' Only the first button actually created starts the group, whichever of the flags are set.
       BeginGroup = False
     End If
 
     If UP Then
-      BtnUP = _Add_BarButton("UP", "nach oben", Index, Images.Images(15), BeginGroup, PaintStyle)
+      BtnUP = _Add_BarButton("UP", "nach oben", Index, Images.Images(TypNavigatorButton.vPrev), BeginGroup, PaintStyle)
       BeginGroup = False
     End If
 
     If DOWN Then
-      BtnDOWN = _Add_BarButton("DOWN", "nach unten", Index, Images.Images(16), BeginGroup, PaintStyle)
+      BtnDOWN = _Add_BarButton("DOWN", "nach unten", Index, Images.Images(TypNavigatorButton.vNext), BeginGroup, PaintStyle)
       BeginGroup = False
     End If
 
     If BOTTOM Then
-      BtnBOTTOM = _Add_BarButton("BOTTOM", "nach ganz unten", Index, Images.Images(18), BeginGroup, PaintStyle)
+      BtnBOTTOM = _Add_BarButton("BOTTOM", "nach ganz unten", Index, Images.Images(TypNavigatorButton.vLast), BeginGroup, PaintStyle)
       BeginGroup = False
     End If
 
