@@ -468,13 +468,13 @@ Public Class ViewSortAndRowsMoveViaMouseHelper
         If OldSortValue = NewSortValue Then Return
 
 
-        Dim xRow As IEditableObject = TryCast(View.GetRow(Rh), IEditableObject)
+        Dim EditableRow As IEditableObject = TryCast(View.GetRow(Rh), IEditableObject)
         ' BeginEdit and EndEdit wrap the write so an IEditableObject row commits the new value.
-        If xRow IsNot Nothing Then xRow.BeginEdit()
+        If EditableRow IsNot Nothing Then EditableRow.BeginEdit()
 
         View.SetRowCellValue(Rh, SortFieldname, NewSortValue)
 
-        If xRow IsNot Nothing Then xRow.EndEdit()
+        If EditableRow IsNot Nothing Then EditableRow.EndEdit()
 
     End Sub
     Public Shared Function PositionFromIsBefore(IsBefore As Boolean) As En.Position
