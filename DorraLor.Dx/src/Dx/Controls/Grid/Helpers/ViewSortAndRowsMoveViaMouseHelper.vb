@@ -419,19 +419,19 @@ Public Class ViewSortAndRowsMoveViaMouseHelper
             RowHandles.Add(i)
         Next
         Dim nZielHandle As Integer = e.targetRow
-        Dim nFocusedRowHandle As Integer = e.sourceRow
+        Dim nSourceHandle As Integer = e.sourceRow
 
-        If nFocusedRowHandle < e.targetRow Then
+        If nSourceHandle < e.targetRow Then
             ' Moving down with Davor lands just above the target, hence one less. For example,
             ' source 1 and target 4 Davor give 3: rows 2 and 3 take 1 and 2, and row 1 takes 3.
             If e.Position = En.Position.Davor Then nZielHandle -= 1 ' ZielRH um eins zurück versetzen
             If e.sourceRow = nZielHandle Then Return  'ist schon dort, wo es hin soll?
-            For i As Integer = nFocusedRowHandle + 1 To nZielHandle
+            For i As Integer = nSourceHandle + 1 To nZielHandle
                 RowHandles(i) -= 1
             Next
             RowHandles(e.sourceRow) = nZielHandle
             RowHandlesToUpdate = RowHandles
-        ElseIf nFocusedRowHandle > e.targetRow Then
+        ElseIf nSourceHandle > e.targetRow Then
             Dim PosVon As Integer = 0
             ' Moving up with Dahinter lands just below the target, hence one more. For example,
             ' source 4 and target 1 Dahinter give 2: rows 3 and 2 take 4 and 3, and row 4 takes 2.
