@@ -15,7 +15,7 @@ Public Class OptiOnlineTicket
 
     <Display(Name:="Email-Addresse", ShortName:="Email-Addresse")>
     <Description("Email-Addresse")>
-    Public Property EmailAddress As Integer
+    Public Property EmailAddress As String
 
     ''' <summary>
     ''' XmlIgnore only affects XML; under Serializable, binary serialization still writes the
