@@ -158,6 +158,19 @@ Public Class FrameworkDxTests
     End Sub
 
     <Fact>
+    Public Sub TimeSpanTextShownWithoutUnitsIsReadBackInTheShownUnits()
+        Using F As New Form, Ed As New Global.DorraLor.Dx.Controls.TimeSpanDblEdit
+            Ed.Properties._PlatzhalterAusgeben = False
+            F.Controls.Add(Ed) : F.Show()
+            Ed.EditValue = 1.5
+            Dim Box = AllControls(Ed).OfType(Of TextBoxMaskBox).Single
+            Assert.Equal("1 30", Box.Text)
+            Box.Text = "2 30"
+            Assert.Equal(2.5, CDbl(Ed.EditValue))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PasswordEditStoresEncryptedAndShowsDecrypted()
         Using F As New Form, Pwd As New Global.DorraLor.Dx.Controls.PasswordEdit
             Dim Crt As New Global.DorraLor.Crypt.StringCrypterSimple3Des

@@ -663,12 +663,16 @@ Namespace Dx.Controls
 
     Private Function ZeitTeile_Aufaddieren(ByRef ZeitTeile As List(Of String)) As TimeSpan
       Dim res As New TimeSpan()
+      ' Text shown without placeholders has one number per shown unit, in the order of the format
+      ' string; such a number is read in its unit, not in _Einheit_InputStd.
+      Dim Einheiten = {TimeSpanUnit.Tag, TimeSpanUnit.Stunde, TimeSpanUnit.Minute, TimeSpanUnit.Sekunde}.Where(Function(x) Anzeigen(x)).OrderBy(Function(x) InStr(m_Format_String, _PlatzHalter(x))).ToList
       ' Each part's number is converted in its own unit and the results are summed.
       For t As Integer = 0 To ZeitTeile.Count - 1
         Dim ZeitTeil As String = ZeitTeile(t)
         Dim ZeitWert As Double
         Dim Einheit As TimeSpanUnit
         HoleWert_Und_Einheit(ZeitTeil, ZeitWert, Einheit)
+        If Me._Format_Anzeige = TimeSpanUnitAnzeige.LautFormatString AndAlso Not Me._PlatzhalterAusgeben AndAlso ZeitTeile.Count = Einheiten.Count AndAlso Information.IsNumeric(ZeitTeil) Then Einheit = Einheiten(t)
 
         Dim TS As TimeSpan = FktTimeSpan.DBL_To_TimeSpan(ZeitWert, Einheit)
 
