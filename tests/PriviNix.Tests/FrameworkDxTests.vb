@@ -154,6 +154,12 @@ Public Class FrameworkDxTests
             Edits("Name").BaseEdit.EditValue = "Tanne"
             Edits("Name").BaseEdit.DoValidate()
             Assert.Equal("Tanne", Row.Name)
+
+            Dim Group As New DevExpress.XtraLayout.LayoutControlGroup
+            Lc.Root.Add(Group)
+            Dim Both = FktColumnInfoLayoutControl.CreateControlsForTypeInLayoutControlGroups(Global.DorraLor.GlobalInfos.TypeColumnInfos.GetItemForType(GetType(Brett)), {Lc.Root, Group})
+            Assert.Equal(8, Both.GetBaseEdits.Distinct.Count)
+            Assert.Equal(4, Group.Items.Count)
         End Using
     End Sub
 

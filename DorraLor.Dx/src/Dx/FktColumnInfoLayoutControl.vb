@@ -76,10 +76,11 @@ Namespace Dx
             Dim LayoutControlGroupControlsErzeugenOwner As ILayoutControl = LayoutControlGroupControlsErzeugen.Owner
 
             '2022-02
-            Dim alleBaseEditsInLayoutControl As List(Of BaseEdit) = FktLayoutControl.GetAllBaseEditsInLayoutControlGroups({LayoutControlGroupControlsErzeugenOwner.RootGroup}, False)
+            Dim alleBaseEditsInLayoutControl As List(Of BaseEdit) = FktLayoutControl.GetAllBaseEditsInLayoutControlGroups({LayoutControlGroupControlsErzeugen}, False)
             ' Existing editors are matched by control Name equal to EditorNamePrafix plus
-            ' FieldName, or else the bare FieldName. ToDictionary throws ArgumentException if two
-            ' editors in the whole layout control share a Name.
+            ' FieldName, or else the bare FieldName. Only editors directly in the target group
+            ' count, so another group's editors of the same columns are not taken over.
+            ' ToDictionary throws ArgumentException if two of them share a Name.
             Dim AllBaseEditsByFieldName As Dictionary(Of String, BaseEdit) = alleBaseEditsInLayoutControl.ToDictionary(Function(x) x.Name)
 
             Dim lastAddedItem As LayoutControlItem = Nothing
