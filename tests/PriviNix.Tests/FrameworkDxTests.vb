@@ -164,6 +164,19 @@ Public Class FrameworkDxTests
     End Sub
 
     <Fact>
+    Public Sub PackDialogRowFromAConnectionStringShowsItsTypeAndFile()
+        Dim Db = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".sqlite")
+        File.WriteAllBytes(Db, New Byte(99) {})
+        Using Dlg As New Global.DorraLor.Dx.Forms.fPackDataBases
+            Dlg.UcPackDataBases1.ConnectionStrings.Add("XpoProvider=SQLite;Data Source=" & Db)
+            Dlg.Show()
+            Dim Row = Dlg.UcPackDataBases1.DatabasesToPack.Single
+            Assert.Equal(Global.DorraLor.Dx.Controls.UcPackDataBases.DatabaseToPack.DataBaseTypEnum.SQLite, Row.DataBaseTyp)
+            Assert.Equal(100L, Row.FileSizeOri)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TimeSpanTextShownWithoutUnitsIsReadBackInTheShownUnits()
         Using F As New Form, Ed As New Global.DorraLor.Dx.Controls.TimeSpanDblEdit
             Ed.Properties._PlatzhalterAusgeben = False

@@ -482,9 +482,11 @@ Public Class UcPackDataBases
             Me.ConnectionString = ConnectionString
             ' Any exception while reading the connection string is swallowed. The row then keeps
             ' its defaults: MsAccess as the first enum value, an empty filename and no size.
+            ' Rows built from ConnectionStrings have no Connection, so their type is read from the
+            ' connection string.
             Try
                 Select Case True
-                    Case Me.Connection.IsOleDbConnection
+                    Case If(Me.Connection Is Nothing, FktConnectionString.IsForMsAccess(Me.ConnectionString), Me.Connection.IsOleDbConnection)
                         Me.DataBaseTyp = DataBaseTypEnum.MsAccess
 
                         Dim OleDbConnectionStringBuilder = New Data.OleDb.OleDbConnectionStringBuilder(Me.ConnectionString)
@@ -492,12 +494,12 @@ Public Class UcPackDataBases
                         Me.DatabaseName = Path.GetFileName(Me.FullFilename)
                     ' SQL Server has no file, so only the database name is taken and FullFilename
                     ' stays empty.
-                    Case Me.Connection.IsSqlConnection
+                    Case If(Me.Connection Is Nothing, FktConnectionString.IsForSqlServer(Me.ConnectionString), Me.Connection.IsSqlConnection)
                         Me.DataBaseTyp = DataBaseTypEnum.SqlServer
 
                         Dim ConnectionStringBuilder = New Data.SqlClient.SqlConnectionStringBuilder(Me.ConnectionString)
                         Me.DatabaseName = ConnectionStringBuilder.InitialCatalog
-                    Case Me.Connection.IsSQLiteConnection
+                    Case If(Me.Connection Is Nothing, FktConnectionString.IsForSQLite(Me.ConnectionString), Me.Connection.IsSQLiteConnection)
                         Me.DataBaseTyp = DataBaseTypEnum.SQLite
 
                         Dim DbConnectionStringBuilder = New Data.Common.DbConnectionStringBuilder
