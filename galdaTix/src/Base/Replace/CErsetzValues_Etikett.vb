@@ -189,7 +189,8 @@ Public Class ErsetzValueForType
 
 	Friend Sub Init_PropertyInfos()
 		' Expects ObjectType to carry VarInfoClassAttribute. The first one is read without a
-		' check.
+		' check. The general entry has no ObjectType and no property to bind.
+		If ObjectType Is Nothing Then Exit Sub
 		Dim ListAttrib = ObjectType.GetCustomAttributes(GetType(VarInfoClassAttribute), False)
 		Dim Attrib = DirectCast(ListAttrib(0), VarInfoClassAttribute)
 
