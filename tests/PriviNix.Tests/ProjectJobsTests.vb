@@ -623,6 +623,9 @@ Public Class ProjectJobsTests
         Assert.Subset(Listed.ToHashSet, New HashSet(Of String) From {"[$] Allgemein", "[SC_NA] SourceCut", "[RC_CO] ResultCut", "[PM_CO] Package", "[PM_ID] Package",
                       "[RPO_R] ResultPosition", "[RE_NrPg] Rest", "[RE_BR] Rest", "[HO_HO] Hole", "[GS_NrPg] GuillotineSnip"})
         Assert.All(Listed, Sub(x) Assert.Matches("^\[[^\]]+\] \w+$", x))
+        Dim L As New galdaTix.Base.Replace.ErsetzValueForTypeList ' as a report's pattern panel fills an empty list
+        L.Create() : L.Init_PropertyInfos()
+        Assert.Contains(vbCrLf & "Hole" & vbCrLf & "[HO_", L.Get_Text())
     End Sub
 
     <Fact>

@@ -89,7 +89,7 @@ Public Class ErsetzValueForTypeList
 		Dim Res As String = ""
 		For I = 0 To Me.Count - 1
 			If I > 0 Then Res &= vbCrLf
-			Dim Item = Me(I)
+			Dim Item = MyBase.Item(I)
 			Res &= Item.Get_Text()
 		Next
 		Return Res
