@@ -23,11 +23,11 @@ Public Class DrawingTests
     End Function
 
     ''' <summary>Draws as the results window does: standard appearances and draw infos (cut lines and holes on) on a 900x1200 px bitmap.</summary>
-    Private Shared Function Draw(Prj As Project, Layout As EN.Layout, Optional PackageId% = -1, Optional CutText$ = Nothing) As List(Of CDrawObject)
+    Private Shared Function Draw(Prj As Project, Layout As EN.Layout, Optional PackageId% = -1, Optional CutText$ = Nothing, Optional Lying As Boolean = False) As List(Of CDrawObject)
         Using Bmp As New Bitmap(900, 1200), Gr = Graphics.FromImage(Bmp)
             Dim A As New DrawArguments With {.Ersetzlisten = galdaTix.GlobalSettings.Ersetzlisten, .Appearances = New Appearances, .Layout = Layout}
             A.Ersetzlisten.Init_Standard_Formate(A.Appearances)
-            A.DrawInfos.InitStandard(Layout, False) : A.DrawInfos.Show_Schnittlinien = True : A.DrawInfos.Show_Holes = True
+            A.DrawInfos.InitStandard(Layout, False) : A.DrawInfos.Show_Schnittlinien = True : A.DrawInfos.Show_Holes = True : A.DrawInfos.IstLiegend = Lying
             If CutText IsNot Nothing Then A.Appearances.Dim2_Detail.Cuts.Text.Init(CutText, CutText, A.Appearances.Dim2_Detail.Cuts.Text.Font, ContentAlignment.MiddleCenter, Color.Black)
             A.DrawObjekt.Init(Prj, PackageId)
             DorraLor.Units.GraphicsDpi.SetGraphicsDpi(Gr)
@@ -80,6 +80,16 @@ Public Class DrawingTests
             Assert.True(Bounds.Contains(Blank), $"blank {Blank} inside {Bounds}")
             AssertMapped(Prj, Pg, PerBlank(Objs).Single)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub LyingDetailLabelsEachPartOnTheTopEdgeAboveThatPart()
+        Dim Prj = Calculated(), Pg = Prj.Result.Packages.First(Function(p) p.Dimension = DimensionEnum.DIM2)
+        Dim Objs = Draw(Prj, EN.Layout.Detail, Pg.Id, Lying:=True), Blank = Rects(Objs, Flag.Blanc).Single, Mid = Function(r As RectangleF) r.X + r.Width / 2
+        Dim Above = Objs.OfType(Of OptiText).Where(Function(t) t.Flag = Flag.Bemassung AndAlso t.Rect_MM.Bottom < Blank.Top).Select(Function(t) Mid(t.Rect_MM)).ToList
+        Dim Parts = Rects(Objs, Flag.Cut).Where(Function(r) Math.Abs(r.Top - Blank.Top) < 0.01).ToList
+        Assert.NotEmpty(Parts)
+        Assert.All(Parts, Sub(r) Assert.Contains(Above, Function(x) Math.Abs(x - Mid(r)) < 0.1))
     End Sub
 
     <Fact>

@@ -580,7 +580,7 @@ Namespace Intern
               ' keine
               Side_PgValues = mExtensions.Invers(Side_PgValues)
             Else
-              Invert = True
+              Invert = False
             End If
           Else
             If Draw.Args.DrawInfos.Show_Mirrored Then
