@@ -22,12 +22,15 @@ Public Class DatabaseTests
         Eiche.Save()
         Call New SourceItemDb(First.Session) With {.TypSourceItem = En.TypSourceItemEnum.Blanc, .MaterialKey = "Eiche", .Height = 2800, .Width = 2070, .Count = 3}.Save()
         Call New LabelFormat(First.Session) With {.LabelFormatName = "A4 3x7"}.Save()
+        Call New ProtectorDb(First.Session) With {.Color = System.Drawing.Color.White}.Save()
 
         Dim Second As New ProgramDatabase(File)
         Dim Found = Second.Session.FindObject(Of MaterialDb)(CriteriaOperator.Parse("MaterialKey = ?", "Eiche"))
         Assert.Equal(4.0, Found.CutWidth)
         Assert.Equal(DorraLor.En.TypConnectionStandards.Data.ToString, Second.Session.FindObject(Of tbConnections)(Nothing).ConnectionKey)
         Assert.Equal(2070.0, New XPCollection(Of SourceItemDb)(Second.Session, CriteriaOperator.Parse("MaterialKey = 'Eiche' And Count > 2")).Cast(Of SourceItemDb).Single.Width)
+        Assert.Equal(System.Drawing.Color.White.ToArgb, Second.Session.FindObject(Of ProtectorDb)(Nothing).Color.ToArgb)
+        Assert.True(Second.Session.FindObject(Of SourceItemDb)(Nothing).Color.IsEmpty)
         Assert.Equal("A4 3x7", Second.Session.GetObjectByKey(Of LabelFormat)(Second.Session.FindObject(Of LabelFormat)(Nothing).Id).LabelFormatName)
         Found.CutWidth = 3.2
         Found.Save()

@@ -11,7 +11,7 @@ Namespace Xpo.Converter
 
         Public Overrides ReadOnly Property StorageType As Type
             Get
-                Return GetType(Integer)
+                Return GetType(Integer?)
             End Get
         End Property
 
@@ -23,19 +23,20 @@ Namespace Xpo.Converter
 
             Dim eingabe As Color = DirectCast(value, Color)
 
-            ' Color.Empty is stored as -1, and -1 is read back as Color.Empty.
-            Return If(eingabe.IsEmpty, -1, eingabe.ToArgb())
+            ' Color.Empty is stored as NULL, so -1 stays free for opaque white.
+            Return If(eingabe.IsEmpty, Nothing, CType(eingabe.ToArgb(), Integer?))
         End Function
 
         Public Overrides Function ConvertFromStorageType(ByVal value As Object) As Object
-            ' Only a boxed Integer is converted; anything else gives Nothing.
+            ' Only a boxed Integer is converted; anything else, a NULL column too, gives Nothing,
+            ' which the Color property takes as Color.Empty.
             If Not TypeOf value Is Integer Then
                 Return Nothing
             End If
 
             Dim eingabe As Integer = Convert.ToInt32(value)
 
-            Return If(eingabe = -1, Color.Empty, Color.FromArgb(eingabe))
+            Return Color.FromArgb(eingabe)
         End Function
     End Class
 End Namespace
