@@ -5,7 +5,7 @@ Public Class FktConnectionString
         Dim csb As New System.Data.Common.DbConnectionStringBuilder
         csb.ConnectionString = ConnectionString
 
-        Dim LstRemove As New List(Of String)
+        Dim LstRemove As New List(Of String)(csb.Keys.Cast(Of String))
 
         For Each Key In LstRemove
             If CStr(csb(Key)) = "" Then

@@ -46,6 +46,9 @@ Public Class SettingsFilesTests
         Dim Obscure = FktConnectionString.DoMakeConnectionStringObscure(Plain)
         Assert.DoesNotContain("geheim", Obscure)
         Assert.Contains("db.sqlite", Obscure)
+        Dim Leer = "Data Source=db.sqlite;Password="""""
+        FktConnectionString.RemoveEmptyPartsFromConnectionString(Leer)
+        Assert.Equal("data source=db.sqlite", Leer.ToLower)
     End Sub
 
     <Fact>
