@@ -75,4 +75,20 @@ Public Class LayoutTests
         Second.Item1.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub CompletePathKeysOfUnkeyedComponentsDiffer()
+        Using F As New Form With {.Name = "Pfad"}
+            Dim A As New SplitContainer With {.Name = "A"}, B As New SplitContainer With {.Name = "B"}
+            F.Controls.AddRange({A, B})
+            Dim Provider As New DorraLor.AutoLayoutProvider.AutoLayoutProvider
+            Provider.BeginInit()
+            Provider.ContainerControl = F
+            For Each S In {A, B}
+                Provider.SetAutoLayout(S, New DorraLor.AutoLayoutProvider.Helpers.AutoLayout("", True, DorraLor.AutoLayoutProvider.En.ModeKeyRealEnum.CompletePath, "", False))
+            Next
+            Provider.EndInit()
+            Assert.NotEqual(Provider.UseComponents(A).KeyReal, Provider.UseComponents(B).KeyReal)
+        End Using
+    End Sub
+
 End Class

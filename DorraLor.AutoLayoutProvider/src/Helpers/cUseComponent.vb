@@ -96,7 +96,7 @@ Public MustInherit Class cUseComponent
                         If Not con Is Component Then Key.TvorRef(con.Name, GlobalSettings.KeyPathLimiter)
                         con = con.Parent
                     Loop
-                    Key.ThRef(AutoLayout.Key, GlobalSettings.KeyPathLimiter)
+                    Key.ThRef(KeyReal0, GlobalSettings.KeyPathLimiter)
             End Select
             Key &= AutoLayout.Zusatz
             Return Key
