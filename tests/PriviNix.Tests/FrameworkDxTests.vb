@@ -115,6 +115,24 @@ Public Class FrameworkDxTests
     End Sub
 
     <Fact>
+    Public Sub DeleteKeyDeletesTheRowOnlyWhereTheViewAllowsDeleting()
+        Using F As New Form, Grid As New Global.DorraLor.Dx.Controls.Grid.tGrid With {.Dock = DockStyle.Fill}
+            Dim View As New Global.DorraLor.Dx.Controls.Grid.TView, Rows As New List(Of Brett) From {New Brett With {.Name = "Buche"}}
+            Grid.MainView = View : Grid.ViewCollection.Add(View)
+            F.Controls.Add(Grid) : F.Show()
+            Grid.DataSource = Rows
+            Dim PressDelete = Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(AllControls(Grid).OfType(Of DataGridView).Single, {New KeyEventArgs(Keys.Delete)})
+            View._SettingsTRS.Sicherheitsabfrage = False
+            For Each Allow In {DevExpress.Utils.DefaultBoolean.False, DevExpress.Utils.DefaultBoolean.Default, DevExpress.Utils.DefaultBoolean.True}
+                Assert.Single(Rows)
+                View.OptionsBehavior.AllowDeleteRows = Allow
+                PressDelete()
+            Next
+            Assert.Empty(Rows)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ColumnSettingsKeepTheDisplayFormatOfAColumnWithoutEditor()
         Using F As New Form, Grid As New DevExpress.XtraGrid.GridControl With {.Dock = DockStyle.Fill}
             Dim View As New DevExpress.XtraGrid.Views.Grid.GridView

@@ -116,7 +116,7 @@ Public Class tGrid
         Select Case e.KeyCode
             Case Keys.Delete
 
-                If aView.OptionsBehavior.AllowDeleteRows = DevExpress.Utils.DefaultBoolean.True OrElse _
+                If aView.OptionsBehavior.AllowDeleteRows <> DevExpress.Utils.DefaultBoolean.True OrElse _
                   aView.OptionsBehavior.ReadOnly Then Exit Sub
 
                 ' Handled keeps the grid from processing the Delete key any further.
